@@ -1,0 +1,3 @@
+Friend Module basGL
+    Public ConnectionString As String
+End Module

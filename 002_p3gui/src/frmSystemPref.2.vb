@@ -1,0 +1,3 @@
+Partial Public Class frmSystemPref
+    Inherits clsP3DetailForm
+End Class

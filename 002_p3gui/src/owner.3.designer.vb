@@ -1,0 +1,39 @@
+Partial Public Class owner
+    Inherits clsP3DetailForm
+    Friend WithEvents cboRFrequency As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRTranType As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdReccChargeRemove As System.Windows.Forms.Button
+    Friend WithEvents cmdReccChargeAdd As System.Windows.Forms.Button
+    Friend WithEvents lvwRecurringCharges As System.Windows.Forms.ListView
+    Friend WithEvents tbpNotes As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents TabPage5 As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents cmdNotesDetails As System.Windows.Forms.Button
+    Friend WithEvents cmdNotesRemove As System.Windows.Forms.Button
+    Friend WithEvents cmdNotesAdd As System.Windows.Forms.Button
+    Friend WithEvents lvwNotes As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader11 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader13 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader14 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader15 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader16 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader19 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader20 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader10 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader9 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lvwLedger As System.Windows.Forms.ListView
+    Friend WithEvents txtCompany_name As System.Windows.Forms.TextBox
+    Friend WithEvents txtCheck_Memo As System.Windows.Forms.TextBox
+    Friend WithEvents txtPayee_city As System.Windows.Forms.TextBox
+    Friend WithEvents txtPayee_state As System.Windows.Forms.TextBox
+    Friend WithEvents txtPayee_zip As System.Windows.Forms.TextBox
+End Class

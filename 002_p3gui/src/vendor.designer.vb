@@ -1,0 +1,53 @@
+Partial Class vendor
+    Inherits p3_gui.clsP3DetailForm
+
+    Friend WithEvents txtlastuser_id As System.Windows.Forms.Label
+    Friend WithEvents lbllastuser_id As System.Windows.Forms.Label
+    Friend WithEvents cboVendorType As System.Windows.Forms.ComboBox
+    Friend WithEvents tabInner As Crownwood.Magic.Controls.TabControl
+    Friend WithEvents tbpLedger As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents tbpRecurringCharges As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdRDetail As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtRAmount As System.Windows.Forms.TextBox
+    Friend WithEvents cboRUntil As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cboRFrequency As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRTranType As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdReccChargeRemove As System.Windows.Forms.Button
+    Friend WithEvents cmdReccChargeAdd As System.Windows.Forms.Button
+    Friend WithEvents lvwRecurringCharges As System.Windows.Forms.ListView
+    Friend WithEvents tbpNotes As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents TabPage5 As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cmdNotesDetails As System.Windows.Forms.Button
+    Friend WithEvents cmdNotesRemove As System.Windows.Forms.Button
+    Friend WithEvents cmdNotesAdd As System.Windows.Forms.Button
+    Friend WithEvents lvwNotes As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader10 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader9 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TabPage2 As Crownwood.Magic.Controls.TabPage
+    Friend WithEvents lblcreationdate As System.Windows.Forms.Label
+    Friend WithEvents txtcreationdate As System.Windows.Forms.Label
+    Friend WithEvents lblenteredby As System.Windows.Forms.Label
+    Friend WithEvents txtenteredby As System.Windows.Forms.Label
+    Friend WithEvents lbllastupdated As System.Windows.Forms.Label
+    Friend WithEvents txtlastupdated As System.Windows.Forms.Label
+    Friend WithEvents txtNoteBox As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents fgExpense As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents txtVBalance As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmdBilldetail As System.Windows.Forms.Button
+End Class

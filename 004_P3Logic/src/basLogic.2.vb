@@ -1,0 +1,3 @@
+Module basLogic
+    Public ConnectionString As String
+End Module
