@@ -570,7 +570,7 @@ Public Class clspayable
     End Function
     Public Sub LoadLineItems(ByVal co_id As String)
         Try
-            Dim objDataLib As New P3DataLib.classDataLib(GLLogic.basGL.ConnectionString)
+            Dim objDataLib As New P3DataLib.classDataLib(basGL.ConnectionString)
             Dim dt As DataTable
             Dim strsql As String = "select * from payable_line where payable_id = '" & Replace(payable_id, "'", "''") & "' and co_id ='" & Replace(co_id, "'", "''") & "'"
             Dim line As clspayable_line
@@ -599,7 +599,7 @@ Public Class clspayable
     End Sub
     Public Function InvoiceBalance() As Decimal
         Try
-            Dim objDataLib As New P3DataLib.classDataLib(GLLogic.basGL.ConnectionString)
+            Dim objDataLib As New P3DataLib.classDataLib(basGL.ConnectionString)
             Dim dt As DataTable
             Dim strsql As String = "select sum(balance) from payable_line where payable_id = '" & Replace(payable_id, "'", "''") & "' and co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = objDataLib.GetDataTable(strsql)

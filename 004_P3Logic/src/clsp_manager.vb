@@ -255,7 +255,7 @@ Public Class clsp_manager
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
             If Len(p_manager_id) < 1 Then
-                Dim idgen As New P3Logic.clsP3IDGen
+                Dim idgen As New clsP3IDGen
                 p_manager_id = idgen.SetEntityID(co_id, 0, "p_manager", "p_manager_id")
             End If
             m_enteredby = user_id

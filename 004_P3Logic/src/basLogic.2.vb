@@ -1,3 +1,0 @@
-Module basLogic
-    Public ConnectionString As String
-End Module
