@@ -27,7 +27,7 @@ Namespace P3SystemWS2
             ' Each call goes to whatever Url holds at the time it is made, so callers may assign
             ' another address after construction. Invoke also obeys the Timeout property, which is
             ' 100000 ms unless it is changed.
-            Me.Url = "http://www.vendor-service.example/p3systemws/p3system.asmx"
+            Me.Url = System.Configuration.ConfigurationManager.AppSettings("p3_gui.P3SystemWS2.P3System")
         End Sub
         
         ''' <summary>
