@@ -19,9 +19,9 @@ End Class
 
 Public Class ReturnSignal
     Inherits Exception
-    Public ReadOnly Value As Integer
+    Public ReadOnly Value As Object
 
-    Sub New(ByVal value As Integer)
+    Sub New(ByVal value As Object)
         Me.Value = value
     End Sub
 End Class
@@ -40,7 +40,34 @@ Public Class Session
         Db.Open()
         Tsql.Register(Db)
         Run("PRAGMA foreign_keys = ON")
+        Using cmd = Db.CreateCommand()
+            cmd.CommandText = "SELECT name FROM sqlite_master WHERE name = 'p3_procedures'"
+            If cmd.ExecuteScalar() IsNot Nothing Then
+                cmd.CommandText = "SELECT name FROM p3_procedures WHERE returns IS NOT NULL"
+                Using rd = cmd.ExecuteReader()
+                    While rd.Read()
+                        RegisterFunction(rd.GetString(0))
+                    End While
+                End Using
+            End If
+        End Using
     End Sub
+
+    ''' <summary>A user-defined scalar function becomes a SQLite function that runs its body here.</summary>
+    Private Sub RegisterFunction(ByVal name As String)
+        Db.CreateFunction(Of Object)(name, Function(args) CallFunction(name, args))
+    End Sub
+
+    Private Function CallFunction(ByVal name As String, ByVal args As Object()) As Object
+        Dim routine = LoadRoutine(name)
+        Dim scope = BindParams(name, routine(0), args.ToList(), New Dictionary(Of String, Object))
+        Try
+            RunBody(routine(1), scope, New TdsWriter)
+        Catch r As ReturnSignal
+            Return Tsql.ToStored(Tsql.ConvertTo(routine(2), r.Value))
+        End Try
+        Return DBNull.Value
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Db.Dispose()
@@ -62,10 +89,10 @@ Public Class Session
         Dim failures = 0
         Using s As New Session(path)
             s.Run("PRAGMA journal_mode = WAL")
-            s.Run("CREATE TABLE p3_procedures (name TEXT PRIMARY KEY COLLATE NOCASE, params TEXT, body TEXT)")
+            s.Run("CREATE TABLE p3_procedures (name TEXT PRIMARY KEY COLLATE NOCASE, params TEXT, body TEXT, returns TEXT)")
             s.Run("CREATE VIEW sysobjects AS SELECT name COLLATE NOCASE AS name, name AS id, 'U' COLLATE NOCASE AS type, 'U' AS xtype FROM sqlite_master " &
                   "WHERE type = 'table' AND name NOT LIKE 'sqlite%' AND name <> 'p3_procedures' " &
-                  "UNION ALL SELECT name, name, 'P', 'P' FROM p3_procedures " &
+                  "UNION ALL SELECT name, name, CASE WHEN returns IS NULL THEN 'P' ELSE 'FN' END, CASE WHEN returns IS NULL THEN 'P' ELSE 'FN' END FROM p3_procedures " &
                   "UNION ALL SELECT name, name, 'V', 'V' FROM sqlite_master WHERE type = 'view' AND name <> 'sysobjects'")
             If script Is Nothing Then Return 0
             For Each batch In Regex.Split(IO.File.ReadAllText(script), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
@@ -168,7 +195,7 @@ Public Class Session
             End If
             Return
         End If
-        If (word = "CREATE" OrElse word = "ALTER") AndAlso (nextWord = "PROC" OrElse nextWord = "PROCEDURE") Then
+        If (word = "CREATE" OrElse word = "ALTER") AndAlso (nextWord = "PROC" OrElse nextWord = "PROCEDURE" OrElse nextWord = "FUNCTION") Then
             If live Then StoreProcedure(toks, pos)
             pos = toks.Count
             Return
@@ -201,7 +228,7 @@ Public Class Session
                     Next
                 End If
             Case "RETURN"
-                Throw New ReturnSignal(If(stmt.Count > 1, CInt(Convert.ToInt64(Eval(stmt.GetRange(1, stmt.Count - 1), scope))), 0))
+                Throw New ReturnSignal(If(stmt.Count > 1, Eval(stmt.GetRange(1, stmt.Count - 1), scope), 0L))
             Case "EXEC", "EXECUTE"
                 Dim positional As New List(Of Object), named As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
                 If stmt.Count > 2 Then
@@ -224,7 +251,7 @@ Public Class Session
                     Execute(stmt, scope, w)
                 End If
             Case "DROP"
-                If nextWord = "PROC" OrElse nextWord = "PROCEDURE" Then
+                If nextWord = "PROC" OrElse nextWord = "PROCEDURE" OrElse nextWord = "FUNCTION" Then
                     Using cmd = Db.CreateCommand()
                         cmd.CommandText = "DELETE FROM p3_procedures WHERE name = @n"
                         cmd.Parameters.AddWithValue("@n", BareName(stmt(2).Text))
@@ -368,8 +395,9 @@ Public Class Session
                     c.BaseColumn = column
                 End If
             End If
-            SetType(c, declared, rows, i)
-            If rows.Any(Function(r) Tsql.IsNullValue(r(i))) Then c.Nullable = True
+            Dim index = i
+            SetType(c, declared, rows, index)
+            If rows.Any(Function(r) Tsql.IsNullValue(r(index))) Then c.Nullable = True
             cols.Add(c)
         Next
         ' Key columns count only when the whole primary key of their table is in the result.
@@ -430,59 +458,81 @@ Public Class Session
             asAt += 1
         End While
         Dim params = toks.GetRange(pos + 3, asAt - pos - 3)
+        Dim returnsAt = params.FindIndex(Function(t) t.Up = "RETURNS")
+        Dim returns As Object = DBNull.Value
+        If returnsAt >= 0 Then
+            returns = String.Join("", params.Skip(returnsAt + 1).Select(Function(t) t.Text))
+            params = params.GetRange(0, returnsAt)
+        End If
         If params.Count > 0 AndAlso params(0).Text = "(" Then params = params.GetRange(1, params.Count - 2)
         Using cmd = Db.CreateCommand()
-            cmd.CommandText = "INSERT OR REPLACE INTO p3_procedures (name, params, body) VALUES (@n, @p, @b)"
+            cmd.CommandText = "INSERT OR REPLACE INTO p3_procedures (name, params, body, returns) VALUES (@n, @p, @b, @r)"
             cmd.Parameters.AddWithValue("@n", BareName(toks(pos + 2).Text))
             cmd.Parameters.AddWithValue("@p", Tsql.Render(params))
             cmd.Parameters.AddWithValue("@b", Tsql.Render(toks.Skip(asAt + 1)))
+            cmd.Parameters.AddWithValue("@r", returns)
             cmd.ExecuteNonQuery()
         End Using
+        If returnsAt >= 0 Then RegisterFunction(BareName(toks(pos + 2).Text))
     End Sub
 
-    ''' <summary>Runs a stored procedure with its arguments bound to its parameters, converted to their declared types.</summary>
-    Private Sub RunProcedure(ByVal name As String, ByVal positional As List(Of Object), ByVal named As Dictionary(Of String, Object),
-                             ByVal w As TdsWriter, ByVal asRpc As Boolean)
-        Dim params, body As String
+    ''' <summary>Parameters, body and return type (Nothing for a procedure) of a stored routine.</summary>
+    Private Function LoadRoutine(ByVal name As String) As String()
         Using cmd = Db.CreateCommand()
-            cmd.CommandText = "SELECT params, body FROM p3_procedures WHERE name = @n"
+            cmd.CommandText = "SELECT params, body, returns FROM p3_procedures WHERE name = @n"
             cmd.Parameters.AddWithValue("@n", BareName(name))
             Using rd = cmd.ExecuteReader()
                 If Not rd.Read() Then Throw New TsqlException(2812, "Could not find stored procedure '" & BareName(name) & "'.")
-                params = rd.GetString(0) : body = rd.GetString(1)
+                Return {rd.GetString(0), rd.GetString(1), If(rd.IsDBNull(2), Nothing, rd.GetString(2))}
             End Using
         End Using
+    End Function
+
+    ''' <summary>Binds arguments to a routine's parameters, converted to their declared types; defaults fill the rest.</summary>
+    Private Function BindParams(ByVal name As String, ByVal params As String, ByVal positional As List(Of Object), ByVal named As Dictionary(Of String, Object)) As Scope
         Dim scope As New Scope With {.DoneToken = &HFF}
         Dim ptoks = Tsql.Tokenize(params)
-        If ptoks.Count > 0 Then
-            Dim index = 0
-            For Each p In Split(ptoks, 0, ptoks.Count)
-                Dim pname = p(0).Text
-                Dim eq = p.FindIndex(Function(t) t.Text = "=")
-                scope.Types(pname) = String.Join("", p.GetRange(1, If(eq < 0, p.Count, eq) - 1).Where(Function(t) t.Up <> "AS" AndAlso t.Up <> "OUTPUT" AndAlso t.Up <> "OUT").Select(Function(t) t.Text))
-                Dim value As Object
-                If index < positional.Count Then
-                    value = positional(index)
-                ElseIf named.ContainsKey(pname) Then
-                    value = named(pname)
-                ElseIf eq > 0 Then
-                    value = Eval(p.GetRange(eq + 1, p.Count - eq - 1).Where(Function(t) t.Up <> "OUTPUT" AndAlso t.Up <> "OUT").ToList(), scope)
-                Else
-                    Throw New TsqlException(201, "Procedure or function '" & BareName(name) & "' expects parameter '" & pname & "', which was not supplied.")
-                End If
-                scope.Assign(pname, value)
-                index += 1
-            Next
-        End If
+        If ptoks.Count = 0 Then Return scope
+        Dim index = 0
+        For Each p In Split(ptoks, 0, ptoks.Count)
+            Dim pname = p(0).Text
+            Dim eq = p.FindIndex(Function(t) t.Text = "=")
+            Dim words = p.Where(Function(t) t.Up <> "AS" AndAlso t.Up <> "OUTPUT" AndAlso t.Up <> "OUT").ToList()
+            scope.Types(pname) = String.Join("", words.Skip(1).TakeWhile(Function(t) t.Text <> "=").Select(Function(t) t.Text))
+            Dim value As Object
+            If index < positional.Count Then
+                value = positional(index)
+            ElseIf named.ContainsKey(pname) Then
+                value = named(pname)
+            ElseIf eq > 0 Then
+                value = Eval(words.SkipWhile(Function(t) t.Text <> "=").Skip(1).ToList(), scope)
+            Else
+                Throw New TsqlException(201, "Procedure or function '" & BareName(name) & "' expects parameter '" & pname & "', which was not supplied.")
+            End If
+            scope.Assign(pname, value)
+            index += 1
+        Next
+        Return scope
+    End Function
+
+    Private Sub RunBody(ByVal body As String, ByVal scope As Scope, ByVal w As TdsWriter)
+        Dim toks = Tsql.Tokenize(body)
+        Dim pos = 0
+        While pos < toks.Count
+            RunStatement(toks, pos, scope, w, True)
+        End While
+    End Sub
+
+    ''' <summary>Runs a stored procedure with its arguments bound to its parameters.</summary>
+    Private Sub RunProcedure(ByVal name As String, ByVal positional As List(Of Object), ByVal named As Dictionary(Of String, Object),
+                             ByVal w As TdsWriter, ByVal asRpc As Boolean)
+        Dim routine = LoadRoutine(name)
+        Dim scope = BindParams(name, routine(0), positional, named)
         Dim status = 0
         Try
-            Dim toks = Tsql.Tokenize(body)
-            Dim pos = 0
-            While pos < toks.Count
-                RunStatement(toks, pos, scope, w, True)
-            End While
+            RunBody(routine(1), scope, w)
         Catch r As ReturnSignal
-            status = r.Value
+            status = CInt(Convert.ToInt64(Tsql.ToNumber(r.Value)))
         End Try
         w.ReturnStatus(status)
         w.Done(&HFE, If(asRpc, 0, TdsWriter.DoneMore), 0, 0)

@@ -154,10 +154,17 @@ Public Class TdsWriter
     End Sub
 
     Public Sub Row(ByVal cols As IList(Of ResultColumn), ByVal values As Object())
-        W.Write(CByte(&HD1))
-        For i = 0 To cols.Count - 1
-            Value(cols(i), values(i))
-        Next
+        ' A value that fails to convert must not leave half a row in the stream.
+        Dim start = Buf.Length
+        Try
+            W.Write(CByte(&HD1))
+            For i = 0 To cols.Count - 1
+                Value(cols(i), values(i))
+            Next
+        Catch
+            W.Flush() : Buf.SetLength(start)
+            Throw
+        End Try
     End Sub
 
     ''' <summary>A column that holds no NULL goes out in the fixed-length form of its type, as SQL Server sends it.</summary>

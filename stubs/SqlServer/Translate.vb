@@ -334,14 +334,15 @@ Public Module Tsql
 
     ''' <summary>
     ''' CREATE TABLE with SQL Server types. Text columns compare without case (COLLATE NOCASE) and
-    ''' date columns by date (COLLATE P3DATE, so 'M/D/YYYY' literals compare right); triggers keep
-    ''' dates stored as yyyy-MM-dd HH:mm:ss.fff whatever form they were written in.
+    ''' date columns by date (COLLATE P3DATE, so 'M/D/YYYY' literals compare right); triggers store
+    ''' text written to a date column as yyyy-MM-dd HH:mm:ss.fff and to a number column as a number
+    ''' ('' as 0), as SQL Server converts it.
     ''' </summary>
     Public Function CreateTable(ByVal toks As List(Of Tok)) As List(Of String)
         Dim open = toks.FindIndex(Function(t) t.Text = "(")
         Dim close = CloseParen(toks, open)
         Dim table = Render(toks.GetRange(2, open - 2))
-        Dim defs As New List(Of String), dateCols As New List(Of String)
+        Dim defs As New List(Of String), fixes As New List(Of String()), numeric = {"int", "smallint", "tinyint", "bigint", "bit", "decimal", "numeric", "money", "smallmoney", "float", "real"}
         Dim all = SplitArgs(toks, open, close)
         Dim identity = all.FirstOrDefault(Function(d) d.Any(Function(t) t.Up = "IDENTITY"))
         For Each def In all
@@ -378,16 +379,20 @@ Public Module Tsql
                 def.Insert(typeEnd, New Tok(TokKind.Word, "COLLATE NOCASE"))
             ElseIf {"datetime", "smalldatetime", "date"}.Contains(typeName) Then
                 def.Insert(typeEnd, New Tok(TokKind.Word, "COLLATE P3DATE"))
-                dateCols.Add(def(0).Text)
+                fixes.Add({def(0).Text, "p3_date", " AND NEW." & def(0).Text & " NOT LIKE '____-__-__ __:__:__.___'"})
+            ElseIf numeric.Contains(typeName) Then
+                fixes.Add({def(0).Text, "p3_num", ""})
             End If
             defs.Add(Render(def.Take(typeEnd)) & " " & Translate(def.Skip(typeEnd).ToList()))
         Next
         Dim result As New List(Of String) From {"CREATE TABLE " & table & " (" & String.Join(", ", defs) & ")"}
-        If dateCols.Count > 0 Then
-            Dim sets = String.Join(", ", dateCols.Select(Function(c) c & " = p3_date(" & c & ")"))
+        If fixes.Count > 0 Then
+            Dim sets = String.Join(", ", fixes.Select(Function(f) f(0) & " = " & f(1) & "(" & f(0) & ")"))
+            Dim cond = " WHEN " & String.Join(" OR ", fixes.Select(Function(f) "(typeof(NEW." & f(0) & ") = 'text'" & f(2) & ")"))
+            Dim body = " BEGIN UPDATE " & table & " SET " & sets & " WHERE rowid = NEW.rowid; END"
             Dim bare = table.Replace("""", "")
-            result.Add("CREATE TRIGGER ""p3_ins_" & bare & """ AFTER INSERT ON " & table & " BEGIN UPDATE " & table & " SET " & sets & " WHERE rowid = NEW.rowid; END")
-            result.Add("CREATE TRIGGER ""p3_upd_" & bare & """ AFTER UPDATE OF " & String.Join(", ", dateCols) & " ON " & table & " BEGIN UPDATE " & table & " SET " & sets & " WHERE rowid = NEW.rowid; END")
+            result.Add("CREATE TRIGGER ""p3_ins_" & bare & """ AFTER INSERT ON " & table & cond & body)
+            result.Add("CREATE TRIGGER ""p3_upd_" & bare & """ AFTER UPDATE OF " & String.Join(", ", fixes.Select(Function(f) f(0))) & " ON " & table & cond & body)
         End If
         Return result
     End Function
@@ -424,6 +429,7 @@ Public Module Tsql
         If TypeOf v Is Boolean Then Return If(CBool(v), 1L, 0L)
         Dim s = ToText(v).Trim()
         Dim l As Long, d As Decimal
+        If s = "" Then Return 0L
         If Long.TryParse(s, NumberStyles.AllowLeadingSign, Inv, l) Then Return l
         If Decimal.TryParse(s, NumberStyles.Float, Inv, d) Then Return d
         Throw New TsqlException(245, "Conversion failed when converting the varchar value '" & s & "' to data type int.")
@@ -502,6 +508,7 @@ Public Module Tsql
         db.CreateCollation("P3DATE", AddressOf CompareDates)
         db.CreateFunction("p3_now", Function() DateText(DateTime.Now))
         db.CreateFunction(Of Object, Object)("p3_date", Function(v) If(IsNullValue(v), DBNull.Value, CObj(DateText(ToDate(v)))))
+        db.CreateFunction(Of Object, Object)("p3_num", Function(v) If(TypeOf v Is String, ToStored(ToNumber(v)), v))
         db.CreateFunction(Of Object, Object, Object)("p3_add", AddressOf Add)
         db.CreateFunction(Of String, Object, Object)("p3_convert", Function(t, v) ConvertTo(t, v))
         db.CreateFunction(Of String, Object, Long, Object)("p3_convert", Function(t, v, s) ConvertTo(t, v, CInt(s)))
@@ -626,6 +633,8 @@ Public Module Tsql
         m = Regex.Match(msg, "NOT NULL constraint failed: (\w+)\.(\w+)")
         If m.Success Then number = 515 : Return "Cannot insert the value NULL into column '" & m.Groups(2).Value & "', table 'dbo." & m.Groups(1).Value & "'; column does not allow nulls."
         If msg.Contains("FOREIGN KEY constraint failed") Then number = 547 : Return "The statement conflicted with a FOREIGN KEY constraint."
+        If msg.StartsWith("Conversion failed") Then number = If(msg.Contains("date"), 241, 245)
+        If msg.StartsWith("Invalid length parameter") Then number = 536
         Return msg
     End Function
 End Module
