@@ -348,7 +348,7 @@ Public Class Session
                     rd.GetValues(values)
                     rows.Add(values)
                 End While
-                Dim cols = Describe(rd, schema, rows)
+                Dim cols = Describe(rd, schema, rows, cmd.CommandText)
                 w.ColMetadata(cols)
                 If Browse Then w.BrowseInfo(cols)
                 If Not FmtOnly Then
@@ -376,7 +376,7 @@ Public Class Session
         Return info
     End Function
 
-    Private Function Describe(ByVal rd As SqliteDataReader, ByVal schema As DataTable, ByVal rows As List(Of Object())) As List(Of ResultColumn)
+    Private Function Describe(ByVal rd As SqliteDataReader, ByVal schema As DataTable, ByVal rows As List(Of Object()), ByVal sql As String) As List(Of ResultColumn)
         Dim cols As New List(Of ResultColumn)
         Dim tables As New Dictionary(Of String, Dictionary(Of String, Object()))(StringComparer.OrdinalIgnoreCase)
         For i = 0 To rd.FieldCount - 1
@@ -395,6 +395,9 @@ Public Class Session
                     c.BaseColumn = column
                 End If
             End If
+            ' An expression without an alias has no name, as in SQL Server (SQLite names it by its text).
+            If c.BaseTable Is Nothing AndAlso Not Regex.IsMatch(c.Name, "^\w+$") AndAlso
+               Not sql.Contains("AS """ & c.Name.Replace("""", """""") & """") Then c.Name = ""
             Dim index = i
             SetType(c, declared, rows, index)
             If rows.Any(Function(r) Tsql.IsNullValue(r(index))) Then c.Nullable = True
