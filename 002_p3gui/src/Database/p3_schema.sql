@@ -1420,7 +1420,7 @@ CREATE TABLE trans (
     deposit_date datetime NULL,
     deposit_batch_id varchar(15) NULL,
     last_late_fee_date datetime NULL,
-    late_fee_count int NULL,
+    late_fee_count varchar(15) NULL,
     total_late_fees money NULL,
     running_balance money NULL,
     terms varchar(25) NULL,
