@@ -1770,14 +1770,14 @@ CREATE PROCEDURE p3_ui_get_tenant_balances
 AS
 BEGIN
     SELECT t.tenant_id,
-        (SELECT ISNULL(SUM(x.debit + x.credit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit + x.credit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.status_code <> 900) AS balance,
-        (SELECT ISNULL(SUM(x.balance), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.balance), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.effect = 'D'
             AND x.status_code = 100 AND x.balance > 0 AND x.due_date < GETDATE()) AS overdue_balance,
         (SELECT COUNT(*) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.trans_code = 9008 AND x.status_code <> 900) AS nsf_count,
-        (SELECT ISNULL(SUM(x.debit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.trans_code IN (9012, 9013, 9014) AND x.status_code = 100) AS tot_deposit,
         CONVERT(varchar(12), l.move_in, 101) AS move_in,
         CONVERT(varchar(12), l.move_out, 101) AS move_out,
@@ -1809,7 +1809,7 @@ CREATE PROCEDURE p3_ui_get_tenant_list
 AS
 BEGIN
     SELECT t.tenant_id, ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS [Tenant Name], s.description AS [Status],
-        (SELECT ISNULL(SUM(x.debit + x.credit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit + x.credit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.status_code <> 900) AS [Balance],
         t.phone AS [Phone], t.address AS [Address]
     FROM tenant t
@@ -1825,9 +1825,9 @@ CREATE PROCEDURE p3_ui_get_tenant_with_status
 AS
 BEGIN
     SELECT t.tenant_id, ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS t_name,
-        (SELECT ISNULL(SUM(x.debit + x.credit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit + x.credit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.status_code <> 900) AS balance,
-        (SELECT ISNULL(SUM(x.balance), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.balance), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.effect = 'D'
             AND x.status_code = 100 AND x.balance > 0 AND x.due_date < GETDATE()) AS overdue,
         t.tenant_status_code
@@ -1882,9 +1882,9 @@ AS
 BEGIN
     SELECT t.tenant_id, ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS [Tenant Name], s.description AS [Status],
         CONVERT(varchar(12), l.move_out, 101) AS [Move-out], l.rent AS [Rent],
-        (SELECT ISNULL(SUM(x.debit + x.credit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit + x.credit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.status_code <> 900) AS [Balance],
-        (SELECT ISNULL(SUM(x.balance), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.balance), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.effect = 'D'
             AND x.status_code = 100 AND x.balance > 0 AND x.due_date < GETDATE()) AS [Overdue]
     FROM tenant t
@@ -2024,12 +2024,12 @@ BEGIN
     SELECT p.unit_code AS [Unit Code], ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS [Name],
         CONVERT(varchar(12), l.move_in, 101) AS [Move-In], CONVERT(varchar(12), l.move_out, 101) AS [Move-Out],
         l.rent AS [Rent], l.subsized_rent AS [Subsidy],
-        (SELECT ISNULL(SUM(x.debit + x.credit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit + x.credit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.status_code <> 900) AS Balance,
-        (SELECT ISNULL(SUM(x.balance), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.balance), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.effect = 'D'
             AND x.status_code = 100 AND x.balance > 0 AND x.due_date < GETDATE()) AS Overdue,
-        (SELECT ISNULL(SUM(x.debit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.trans_code IN (9012, 9013, 9014) AND x.status_code = 100) AS [Deposit],
         (SELECT COUNT(*) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.trans_code = 9008 AND x.status_code <> 900) AS [NSFs],
@@ -2051,9 +2051,9 @@ CREATE PROCEDURE p3_ui_get_rentroll_for_tree
 AS
 BEGIN
     SELECT t.tenant_id, ISNULL(p.unit_code, '') + ' - ' + ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS name,
-        (SELECT ISNULL(SUM(x.debit + x.credit), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.debit + x.credit), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.status_code <> 900) AS balance,
-        (SELECT ISNULL(SUM(x.balance), 0) FROM trans x
+        (SELECT CONVERT(money, ISNULL(SUM(x.balance), 0)) FROM trans x
             WHERE x.co_id = t.co_id AND x.site_id = t.site_id AND x.tenant_id = t.tenant_id AND x.effect = 'D'
             AND x.status_code = 100 AND x.balance > 0 AND x.due_date < GETDATE()) AS overdue
     FROM lease l
@@ -2089,7 +2089,7 @@ CREATE PROCEDURE p3_ui_get_undeposited_trans
     @site_id int
 AS
 BEGIN
-    SELECT x.trans_id, CONVERT(varchar(12), x.trans_date, 101) AS [Date], 0 - x.credit AS [Amount], x.payment_code AS [Cd],
+    SELECT x.trans_id, CONVERT(varchar(12), x.trans_date, 101) AS [Date], CONVERT(money, 0 - x.credit) AS [Amount], x.payment_code AS [Cd],
         x.description AS [Trans Description], ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS [Tenant],
         x.property_id AS [Prop ID], x.trans_code AS [Code], x.effect
     FROM trans x
