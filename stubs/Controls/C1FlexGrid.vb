@@ -119,7 +119,7 @@ Namespace C1.Win.C1FlexGrid
         Private ReadOnly _owner As C1FlexGrid
         Friend ReadOnly List As New List(Of Column)
         Friend DefaultWidth As Integer = 90
-        Public Property Fixed As Integer = 1
+        Friend Fixed As Integer = 1
 
         Friend Sub New(ByVal owner As C1FlexGrid)
             _owner = owner
@@ -135,7 +135,7 @@ Namespace C1.Win.C1FlexGrid
             Get
                 Return List.Count
             End Get
-            Set(ByVal value As Integer)
+            Friend Set(ByVal value As Integer)
                 While List.Count > value
                     List.RemoveAt(List.Count - 1)
                 End While
@@ -185,8 +185,8 @@ Namespace C1.Win.C1FlexGrid
         Public Event RowColChange As EventHandler
 
         Friend ReadOnly Data As New List(Of Object())
-        Private ReadOnly _text As New EditBox
-        Private ReadOnly _combo As New EditCombo
+        Private ReadOnly _text As New TextBox
+        Private ReadOnly _combo As New ComboBox
         Private _editor As Control
         Private _editRow, _editCol As Integer
         Private _row As Integer = -1
@@ -218,6 +218,7 @@ Namespace C1.Win.C1FlexGrid
             For Each editor As Control In New Control() {_text, _combo}
                 editor.Visible = False
                 Controls.Add(editor)
+                AddHandler editor.PreviewKeyDown, AddressOf EditorPreviewKeyDown
                 AddHandler editor.KeyDown, AddressOf EditorKeyDown
                 AddHandler editor.Leave, AddressOf EditorLeave
             Next
@@ -270,7 +271,7 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        ''' <summary>A DataTable (or DataView) fills the grid: a column per field after the fixed ones, a row per record.</summary>
+        ''' <summary>A DataTable fills the grid: a column per field after the fixed ones, a row per record.</summary>
         Public Property DataSource As Object
             Get
                 Return _dataSource
@@ -278,7 +279,6 @@ Namespace C1.Win.C1FlexGrid
             Set(ByVal value As Object)
                 _dataSource = value
                 Dim table As DataTable = TryCast(value, DataTable)
-                If TypeOf value Is DataView Then table = DirectCast(value, DataView).ToTable()
                 If table Is Nothing Then Return
                 CancelEditing()
                 Cols.List.RemoveRange(Cols.Fixed, Cols.List.Count - Cols.Fixed)
@@ -540,7 +540,7 @@ Namespace C1.Win.C1FlexGrid
                 Dim flags As TextFormatFlags = TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or TextFormatFlags.SingleLine
                 If row < Rows.Fixed Then
                     flags = flags Or TextFormatFlags.HorizontalCenter
-                ElseIf IsNumericType(If(value Is Nothing, Nothing, value.GetType)) Then
+                ElseIf Cols(col).DataMap Is Nothing AndAlso IsNumericType(If(value Is Nothing, Nothing, value.GetType)) Then
                     flags = flags Or TextFormatFlags.Right
                 End If
                 TextRenderer.DrawText(g, CellText(row, col, True), Font, Rectangle.Inflate(r, -2, 0), fore, flags)
@@ -647,6 +647,11 @@ Namespace C1.Win.C1FlexGrid
             e.Handled = True
         End Sub
 
+        ''' <summary>The editors hand Enter, Tab and Escape to the grid instead of the form.</summary>
+        Private Sub EditorPreviewKeyDown(ByVal sender As Object, ByVal e As PreviewKeyDownEventArgs)
+            If e.KeyData = Keys.Enter OrElse e.KeyData = Keys.Tab OrElse e.KeyData = Keys.Escape Then e.IsInputKey = True
+        End Sub
+
         Private Sub EditorKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             If e.KeyData = Keys.Escape Then
                 CancelEditing()
@@ -660,12 +665,18 @@ Namespace C1.Win.C1FlexGrid
                 Return
             End If
             e.Handled = True
-            e.SuppressKeyPress = True
         End Sub
 
-        ''' <summary>Focus leaving the editor for another control ends the edit; the grid then reports LostFocus.</summary>
+        ''' <summary>
+        ''' Focus leaving the editor for another control ends the edit; the grid then reports LostFocus.
+        ''' Where focus went is looked at once the focus change is over.
+        ''' </summary>
         Private Sub EditorLeave(ByVal sender As Object, ByVal e As EventArgs)
-            If _editor Is Nothing Then Return
+            If _editor IsNot Nothing Then BeginInvoke(New MethodInvoker(AddressOf EditorLeft))
+        End Sub
+
+        Private Sub EditorLeft()
+            If _editor Is Nothing OrElse _editor.ContainsFocus Then Return
             FinishEditing(False)
             If Not Focused Then OnLostFocus(EventArgs.Empty)
         End Sub
@@ -731,20 +742,6 @@ Namespace C1.Win.C1FlexGrid
             Return Nothing
         End Function
 
-        ''' <summary>Editors that hand Enter, Tab and Escape to the grid instead of the form.</summary>
-        Private Class EditBox
-            Inherits TextBox
-            Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
-                Return keyData = Keys.Enter OrElse keyData = Keys.Tab OrElse keyData = Keys.Escape OrElse MyBase.IsInputKey(keyData)
-            End Function
-        End Class
-
-        Private Class EditCombo
-            Inherits ComboBox
-            Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
-                Return keyData = Keys.Enter OrElse keyData = Keys.Tab OrElse keyData = Keys.Escape OrElse MyBase.IsInputKey(keyData)
-            End Function
-        End Class
     End Class
 
 End Namespace

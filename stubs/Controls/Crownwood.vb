@@ -90,29 +90,32 @@ Namespace Crownwood.Magic.Controls
         End Sub
     End Class
 
-    Public Class TabPageCollection
-        Inherits Collection(Of TabPage)
-        Private ReadOnly _owner As TabControl
+    ''' <summary>The pages of a TabControl or a WizardControl; the owner hears of each page added or removed.</summary>
+    Public Class PageCollection(Of T As Control)
+        Inherits Collection(Of T)
+        Private ReadOnly _added As Action(Of T)
+        Private ReadOnly _removed As Action(Of T, Integer)
 
-        Friend Sub New(ByVal owner As TabControl)
-            _owner = owner
+        Friend Sub New(ByVal added As Action(Of T), ByVal removed As Action(Of T, Integer))
+            _added = added
+            _removed = removed
         End Sub
 
-        Public Sub AddRange(ByVal pages As TabPage())
-            For Each page As TabPage In pages
+        Public Sub AddRange(ByVal pages As T())
+            For Each page As T In pages
                 Add(page)
             Next
         End Sub
 
-        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal page As TabPage)
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal page As T)
             MyBase.InsertItem(index, page)
-            _owner.PageAdded(page)
+            _added(page)
         End Sub
 
         Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            Dim page As TabPage = Me(index)
+            Dim page As T = Me(index)
             MyBase.RemoveItem(index)
-            _owner.PageRemoved(page, index)
+            _removed(page, index)
         End Sub
     End Class
 
@@ -129,7 +132,7 @@ Namespace Crownwood.Magic.Controls
         Private _selected As TabPage
         Private _positionTop As Boolean = True
 
-        Public ReadOnly Property TabPages As TabPageCollection
+        Public ReadOnly Property TabPages As PageCollection(Of TabPage)
         Public Property Appearance As VisualAppearance
         Public Property Style As VisualStyle
         Public Property IDEPixelArea As Boolean
@@ -145,7 +148,7 @@ Namespace Crownwood.Magic.Controls
         Public Property BorderStyle As BorderStyle
 
         Public Sub New()
-            TabPages = New TabPageCollection(Me)
+            TabPages = New PageCollection(Of TabPage)(AddressOf PageAdded, AddressOf PageRemoved)
             SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer, True)
         End Sub
 
@@ -198,14 +201,14 @@ Namespace Crownwood.Magic.Controls
         End Sub
 
         ''' <summary>The first page added is shown without raising SelectionChanged.</summary>
-        Friend Sub PageAdded(ByVal page As TabPage)
+        Private Sub PageAdded(ByVal page As TabPage)
             page.Visible = False
             Controls.Add(page)
             page.Bounds = PageBounds()
             If _selected Is Nothing Then ShowPage(page) Else Invalidate()
         End Sub
 
-        Friend Sub PageRemoved(ByVal page As TabPage, ByVal index As Integer)
+        Private Sub PageRemoved(ByVal page As TabPage, ByVal index As Integer)
             Controls.Remove(page)
             If page IsNot _selected Then
                 Invalidate()
@@ -233,7 +236,7 @@ Namespace Crownwood.Magic.Controls
             Dim x As Integer = 2
             Dim y As Integer = If(_positionTop, 0, Height - TabHeight)
             For Each page As TabPage In TabPages
-                Dim w As Integer = TextRenderer.MeasureText(page.Title, Font).Width + 16
+                Dim w As Integer = TextRenderer.MeasureText(page.Title, Font, Size.Empty, TextFormatFlags.NoPrefix).Width + 16
                 If PageImage(page) IsNot Nothing Then w += 20
                 rects.Add(New Rectangle(x, y, w, TabHeight))
                 x += w
@@ -270,7 +273,7 @@ Namespace Crownwood.Magic.Controls
                 End If
                 Using f As New Font(Font, If(isSelected AndAlso BoldSelectedPage, FontStyle.Bold, FontStyle.Regular))
                     TextRenderer.DrawText(e.Graphics, page.Title, f, textRect, If(TextColor.IsEmpty, ForeColor, TextColor),
-                                          TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+                                          TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix)
                 End Using
             Next
         End Sub
@@ -310,26 +313,6 @@ Namespace Crownwood.Magic.Controls
         End Function
     End Class
 
-    Public Class WizardPageCollection
-        Inherits Collection(Of WizardPage)
-        Private ReadOnly _owner As WizardControl
-
-        Friend Sub New(ByVal owner As WizardControl)
-            _owner = owner
-        End Sub
-
-        Public Sub AddRange(ByVal pages As WizardPage())
-            For Each page As WizardPage In pages
-                Add(page)
-            Next
-        End Sub
-
-        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal page As WizardPage)
-            MyBase.InsertItem(index, page)
-            _owner.PageAdded(page)
-        End Sub
-    End Class
-
     ''' <summary>Pages shown one at a time with Back, Next, Finish and Cancel buttons below them.</summary>
     Public Class WizardControl
         Inherits UserControl
@@ -356,11 +339,11 @@ Namespace Crownwood.Magic.Controls
         Private _picture As Image
         Private _subTitleColor As Color = SystemColors.WindowText
 
-        Public ReadOnly Property WizardPages As WizardPageCollection
+        Public ReadOnly Property WizardPages As PageCollection(Of WizardPage)
         Public ReadOnly Property NextButton As New Button With {.Text = "Next >"}
 
         Public Sub New()
-            WizardPages = New WizardPageCollection(Me)
+            WizardPages = New PageCollection(Of WizardPage)(AddressOf PageAdded, Sub(page, index) _body.Controls.Remove(page))
             Dim x As Integer = 8
             For Each b As Button In New Button() {_back, NextButton, _finish, _cancel}
                 b.SetBounds(x, 8, 80, 24)
@@ -451,7 +434,7 @@ Namespace Crownwood.Magic.Controls
         End Sub
 
         ''' <summary>The first page added is shown without raising WizardPageEnter.</summary>
-        Friend Sub PageAdded(ByVal page As WizardPage)
+        Private Sub PageAdded(ByVal page As WizardPage)
             page.Visible = False
             page.Dock = DockStyle.Fill
             _body.Controls.Add(page)
@@ -472,11 +455,11 @@ Namespace Crownwood.Magic.Controls
             End If
             Dim heading As String = If(page Is Nothing OrElse String.IsNullOrEmpty(page.Title), _title, page.Title)
             Using bold As New Font(Font, FontStyle.Bold)
-                TextRenderer.DrawText(e.Graphics, heading, bold, New Rectangle(left, 6, right - left, 20), ForeColor, TextFormatFlags.Left)
+                TextRenderer.DrawText(e.Graphics, heading, bold, New Rectangle(left, 6, right - left, 20), ForeColor, TextFormatFlags.Left Or TextFormatFlags.NoPrefix)
             End Using
             If page IsNot Nothing Then
                 TextRenderer.DrawText(e.Graphics, page.SubTitle, Font, New Rectangle(left + 8, 28, right - left - 8, 34), _subTitleColor,
-                                      TextFormatFlags.Left Or TextFormatFlags.WordBreak)
+                                      TextFormatFlags.Left Or TextFormatFlags.WordBreak Or TextFormatFlags.NoPrefix)
             End If
             e.Graphics.DrawLine(SystemPens.ControlDark, 0, _header.Height - 1, _header.Width, _header.Height - 1)
         End Sub

@@ -137,6 +137,7 @@ Namespace CrystalDecisions.Windows.Forms
                 _reportSource = value
                 Dim report As CrystalReports.Engine.ReportDocument = TryCast(value, CrystalReports.Engine.ReportDocument)
                 _page.Text = If(report Is Nothing, Convert.ToString(value), report.Describe())
+                _page.Select(0, 0)
             End Set
         End Property
 
