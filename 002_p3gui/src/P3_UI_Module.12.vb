@@ -4,7 +4,6 @@ Imports P3DataLib
 
 Partial Module P3_UI_Module
 #Region "Module Variables"
-    Public Const sTempCode As String = ":S'T"
 
 #End Region
 
@@ -55,7 +54,7 @@ Partial Module P3_UI_Module
                                 ' A closed lease's reminder is removed only when move_out is more
                                 ' than 30 days ahead. A lease in any other status always has its
                                 ' reminder removed.
-                                If clsP3Lease.lease_status_code = LeaseStatusCode.Closed Then
+                                If clsP3Lease.lease_status_code = P3LeaseStatus.leaseInactive Then
                                     If clsP3Lease.move_out > Now.AddDays(30) Then
                                         ' The job is saved as DELETED before its row is deleted.
                                         ' The delete is run through GetDataTable.
@@ -267,7 +266,7 @@ Partial Module P3_UI_Module
 
     Public Function GLModuleEnabled(ByVal myForm As Form) As Boolean
         Try
-            If thisUser.GetUserType <> UserType.Manager Then
+            If thisUser.GetUserType <> P3UserType.Admin Then
                 Try
                     myForm.Close()
                 Catch ex As System.Exception

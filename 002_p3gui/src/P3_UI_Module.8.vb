@@ -101,7 +101,7 @@ Partial Module P3_UI_Module
       End Try
    End Sub
    Public Sub ViewEntityListManager(ByVal myMDI As System.Windows.Forms.Form, _
-      ByVal strEntity As String, ByVal fNewForm)
+      ByVal strEntity As String, ByVal fNewForm As Object)
       Try
          Dim chForm As System.Windows.Forms.Form
          Cursor.Current = Cursors.WaitCursor

@@ -39,7 +39,7 @@ Public Class frmSearch
             'controls when there isn't a record actively
             'being worked with
 
-            tbpSearch.ImageList = P3_UI_Module.P3ImageList()
+            tbpSearch.ImageList = P3_UI_Module.P3ImageList
             tbpSearch.ImageIndex = 11
 
 

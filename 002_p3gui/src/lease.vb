@@ -202,7 +202,7 @@ Public Class lease
 
             If RecMode = 1 Then
                 'This is a new record ...
-                rowAff = mylease.InsertRecord(CoID, SiteID, thisUser.user_id)
+                mylease.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' From here on a second save updates the inserted row instead of inserting another
                 ' one.
                 RecMode = 2
@@ -211,7 +211,7 @@ Public Class lease
                 KeyValue = mylease.lease_id
                 Bind_Controls()
             ElseIf RecMode = 2 Then
-                rowAff = mylease.UpdateRecord(CoID, SiteID, thisUser.user_id)
+                mylease.UpdateRecord(CoID, SiteID, thisUser.user_id)
 
             End If
 

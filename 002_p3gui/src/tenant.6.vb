@@ -6,8 +6,6 @@ Imports Microsoft.VisualBasic
 Partial Public Class tenant
     Inherits clsP3DetailForm
 
-    Property KeyValue() As String
-    Property RecMode() As Integer
 
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try

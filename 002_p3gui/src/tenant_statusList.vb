@@ -93,13 +93,13 @@ Public Class tenant_statusList
             ' The key column is selected first, then every column again, and strKeyName is passed
             ' so each row carries its tenant_status_id. Quotes in CoID are doubled so they cannot
             ' end the SQL string literal.
-            strSQL = "select tenant_status_id,tenant_status.* from tenant_status where site_id ='" & SiteID() & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+            strSQL = "select tenant_status_id,tenant_status.* from tenant_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
             Call LoadListView(lvwtenant_status, strSQL, ImageList1, 0, 0, True, strKeyName, "", "", False)
 
             ' The total comes from its own count query, not from the rows in the list. It uses the
             ' same site and company filter, so the two match unless the data changes between the
             ' queries.
-            strSQL = "select count(*) as total from tenant_status where site_id ='" & SiteID() & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+            strSQL = "select count(*) as total from tenant_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
             rsTemp = dl.GetDataTable(strSQL)
             ' count(*) always returns exactly one row, so Rows(0) exists even when no records
             ' match. For example, 12 shows as "12 record(s)".
