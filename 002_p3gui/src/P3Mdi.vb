@@ -392,4 +392,8 @@ Partial Public Class P3Mdi
     ''' </summary>
     Public bChangeSiteMode As Boolean
     Public bLogOff As Boolean
+
+    Public Sub ReloadWholeTree()
+        LoadManagementTree(Me, ManagementTree)
+    End Sub
 End Class

@@ -407,8 +407,8 @@ Partial Module P3_UI_Module
     Public Function GoodPermission(ByVal myForm As Form, ByVal sEntity As String) As Boolean
         Try
             If sEntity = "Accounting" Then
-                ' Only PERM_THREE users may open accounting.
-                If Not thisUser.GetUserType() = clsco_user.PERM_THREE Then
+                ' Only Admin users may open accounting.
+                If Not thisUser.GetUserType() = clsco_user.P3UserType.Admin Then
                     MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
                     Return False
                 End If
@@ -422,14 +422,14 @@ Partial Module P3_UI_Module
 
             Else ' job and job des
 
-                ' PERM_FOUR and PERM_FIVE users are refused every job screen.
-                If thisUser.GetUserType() = clsco_user.PERM_FOUR Or thisUser.GetUserType = clsco_user.PERM_FIVE Then
+                ' Limited and No Access users are refused every job screen.
+                If thisUser.GetUserType() = clsco_user.P3UserType.LimitedUser Or thisUser.GetUserType = clsco_user.P3UserType.NoAccess Then
                     MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
                     Return False
                 End If
 
-                ' PERM_ONE users are allowed only "job" and "job_activity".
-                If thisUser.GetUserType() = clsco_user.PERM_ONE And (sEntity <> "job" And sEntity <> "job_activity") Then
+                ' Technician users are allowed only "job" and "job_activity".
+                If thisUser.GetUserType() = clsco_user.P3UserType.Technician And (sEntity <> "job" And sEntity <> "job_activity") Then
                     MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
                     Return False
                 End If

@@ -331,6 +331,10 @@ Partial Module P3_UI_Module
         jobCancelled = 400
         jobParts_Ordered = 500
     End Enum
+    Public Enum JobStatusCode
+        OPEN = P3JobStatus.jobNew
+        DELETED = P3JobStatus.jobCancelled
+    End Enum
     Public Enum P3Icons
         iconPayment = 13
         iconDeposit = 13

@@ -10,7 +10,21 @@ Partial Module P3_UI_Module
     ''' <param name="ImageNumber">Default 0 (zero)</param>
     ''' <param name="WidthDiviser">0(zero)=4</param>
     ''' <param name="AllChecked">Default False</param>
-    Public Sub LoadListView(ByVal ctlListView As ListView, ByVal SQL As String, ByVal Images As ImageList, _
+    ''' <summary>
+    ''' Runs sSQL with pValues bound, in order, to its parameters @p0, @p1, ...
+    ''' </summary>
+    Public Function GetParamDataTable(ByVal sSQL As String, ByVal ParamArray pValues() As Object) As DataTable
+        Dim da As SqlClient.SqlDataAdapter = New P3DataLib.classDataLib(ConnectionString).GetSQLAdapter(sSQL)
+        Dim dt As New DataTable
+        For i As Integer = 0 To UBound(pValues)
+            da.SelectCommand.Parameters.AddWithValue("@p" & i, pValues(i))
+        Next
+        da.Fill(dt)
+        Return dt
+    End Function
+
+    ' SQL is the query text, or a DataTable already read (GetParamDataTable).
+    Public Sub LoadListView(ByVal ctlListView As ListView, ByVal SQL As Object, ByVal Images As ImageList, _
                             Optional ByVal ImageNumber As Long = 0, _
                             Optional ByVal WidthDiviser As Decimal = 0, Optional ByRef BuildHeaders As Boolean = True, _
                             Optional ByVal strKeyName As String = "", Optional ByVal strKeyColCaption As String = "", Optional ByVal sEntity As String = "", Optional ByVal AllChecked As Boolean = False)
@@ -34,7 +48,7 @@ Partial Module P3_UI_Module
                 iWidth = Convert.ToInt32(WidthDiviser)
             End If
 
-            dt = objDataLib.GetDataTable(SQL)
+            dt = If(TypeOf SQL Is DataTable, SQL, objDataLib.GetDataTable(SQL))
             With ctlListView
                 ' These display settings are reapplied on every load. Items are cleared but
                 ' existing columns are kept.

@@ -9,12 +9,12 @@ Partial Module P3_UI_Module
         Try
             ' Limited and Disabled users can never delete. Technicians may delete only "job"
             ' and "job_activity" records.
-            If thisUser.GetUserType = P3Logic.clsco_user.P3UserTypes.iLimited Or thisUser.GetUserType = P3Logic.clsco_user.P3UserTypes.iDisabled Then
+            If thisUser.GetUserType = P3Logic.clsco_user.P3UserType.LimitedUser Or thisUser.GetUserType = P3Logic.clsco_user.P3UserType.NoAccess Then
                 MsgBox("You do not have enough permissions to delete this record!", MsgBoxStyle.Critical, System.Windows.Forms.Application.ProductName)
                 ' Exit Function leaves the Boolean result False. Cancelling the prompt or an
                 ' error also returns False.
                 Exit Function
-            ElseIf thisUser.GetUserType = P3Logic.clsco_user.P3UserTypes.iTechnician And strEntity <> "job" And strEntity <> "job_activity" Then
+            ElseIf thisUser.GetUserType = P3Logic.clsco_user.P3UserType.Technician And strEntity <> "job" And strEntity <> "job_activity" Then
                 MsgBox("You do not have enough permissions to delete this record!", MsgBoxStyle.Critical, System.Windows.Forms.Application.ProductName)
                 Exit Function
 
@@ -198,7 +198,7 @@ Partial Module P3_UI_Module
                 myLogin.GetRecord(CoID, SiteID, strUserID)
             End If
 
-            If thisUser.GetUserType = P3Logic.clsco_user.P3UserTypes.iDisabled Then
+            If thisUser.GetUserType = P3Logic.clsco_user.P3UserType.NoAccess Then
                 MsgBox("This account is currently disabled. Please contact your Systems Administrator for assistance.", MsgBoxStyle.Critical, System.Windows.Forms.Application.ProductName)
                 myLogin = Nothing
                 Dim v As New System.Exception()
@@ -279,7 +279,7 @@ Partial Module P3_UI_Module
         Try
             ' Late-bound call. CheckBox has no SelectAll, so it is skipped.
             If TypeOf sender IsNot CheckBox Then sender.SelectAll()
-            sender.BackColor = Color.Azure
+            sender.BackColor = System.Drawing.Color.Azure
         Catch ex As Exception
         End Try
     End Function
@@ -294,7 +294,7 @@ Partial Module P3_UI_Module
                 End If
             Catch ex As Exception
             End Try
-            sender.BackColor = Color.Azure
+            sender.BackColor = System.Drawing.Color.Azure
         Catch ex As Exception
         End Try
     End Function
@@ -371,9 +371,9 @@ Partial Module P3_UI_Module
             With ctlControl
                 ' Root nodes appear in the order of these calls. Each Tag must match the
                 ' entity key ManageTreeNodeLoad is given.
-                myNode = TreeAddNode("Rent-roll", ctlControl, P3Icons.iconRentRoll, "rentroll", Color.Black)
+                myNode = TreeAddNode("Rent-roll", ctlControl, P3Icons.iconRentRoll, "rentroll", System.Drawing.Color.Black)
                 ManageTreeNodeLoad(myNode, ctlControl, "rentroll")
-                myNode = TreeAddNode("Bank Accounts", ctlControl, P3Icons.iconBankAccount, "bank_account", Color.Black)
+                myNode = TreeAddNode("Bank Accounts", ctlControl, P3Icons.iconBankAccount, "bank_account", System.Drawing.Color.Black)
                 ManageTreeNodeLoad(myNode, ctlControl, "bank_account")
 
 

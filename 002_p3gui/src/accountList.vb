@@ -83,11 +83,11 @@ Public Class accountList
     End Sub
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
-        Dim objMyGLAccount As P3Logic.clsaccount
+        Dim objMyGLAccount As GLLogic.clsaccount
         Try
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-            objMyGLAccount = New P3Logic.clsaccount
+            objMyGLAccount = New GLLogic.clsaccount
 
             If Me.lvwaccount.SelectedItems.Count > 0 Then
                 ' The first column holds account_id, so BuildHeaders must keep Account ID first.
@@ -254,7 +254,7 @@ Public Class accountList
             ' With no selection nothing opens, and failures while opening the register are ignored
             ' without a message.
             If Me.lvwaccount.SelectedItems.Count < 1 Then Exit Sub
-            Dim objAccount As New P3Logic.clsaccount
+            Dim objAccount As New GLLogic.clsaccount
             objAccount.account_id = Me.lvwaccount.SelectedItems(0).Text
             objAccount.GetRecord(CoID, thisUser.user_id)
 

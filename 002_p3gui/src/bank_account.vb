@@ -6,7 +6,7 @@ Imports p3_gui.P3_UI_Module
 Public Class bank_account
     Inherits clsP3DetailForm
 
-    Public mybank_account As New P3Logic.clsbank_account
+    Public mybank_account As New GLLogic.clsbank_account
     Dim strKeyValue As String
     Public strKeyName As String = "bank_account_id"
     Public strKeyName2 As String = ""
@@ -23,7 +23,7 @@ Public Class bank_account
         End Get
         Set(ByVal Value As String)
             strKeyValue = Value
-            mybank_account = New P3Logic.clsbank_account
+            mybank_account = New GLLogic.clsbank_account
             mybank_account.bank_account_id = strKeyValue
             mybank_account.GetRecord(P3_UI_Module.CoID, thisUser.user_id)
         End Set

@@ -174,7 +174,7 @@ Public Class ctlSmartShortcut
 
             ' This check is independent of the one above, so a non-administrator loses these links
             ' even with the ledger module on.
-            If thisUser.GetUserType <> UserValue.Administrator Then
+            If thisUser.GetUserType <> P3UserType.Admin Then
                 Me.lnkCheckbook.Enabled = False
                 Me.lnkEnterBills.Enabled = False
                 Me.lnkGL.Enabled = False

@@ -53,7 +53,7 @@ Partial Public Class frmSystemPref
 
             ' Only administrators may use this screen. Others get a message and the form closes
             ' before any data loads.
-            If thisUser.GetUserType <> thisUserType.eAdmin Then
+            If thisUser.GetUserType <> P3UserType.Admin Then
                 MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
                 Me.Close()
                 Exit Sub

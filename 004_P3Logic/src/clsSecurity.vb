@@ -28,6 +28,10 @@ Public Class clsSecurity
 
     End Function
 
+    Public Function CLiNXEncrypt(ByVal sTextValue As String, ByVal Operation As Boolean) As String
+        Return QuareRixEncrypt(sTextValue, Operation)
+    End Function
+
     'Decrypts the Text string came from the code generator
     Private Function Decrypt(ByVal sTextValue As String) As String
 
