@@ -3,7 +3,7 @@ Option Explicit On
 ''' Detail form for one job_type record. Its controls bind to myjob_type, and the buttons run the
 ''' list, new, save and delete actions for the "job_type" entity.
 ''' </summary>
-Public Class job_type
+Partial Public Class job_type
 Inherits clsP3DetailForm
 
     Public myjob_type As New P3Logic.clsjob_type
