@@ -352,7 +352,7 @@ Partial Module P3_UI_Module
             cd = AppDomain.CurrentDomain
             CFGFile_data = cd.SetupInformation.ConfigurationFile
 
-            mAppSet = AppSettings
+            mAppSet = System.Configuration.ConfigurationSettings.AppSettings
 
             ' The database settings come from a separate file whose name is stored under the
             ' P3DataConfig app setting.
