@@ -1,6 +1,6 @@
 ' Stand-in for the Crownwood Magic control library (Crownwood.Magic.Controls.TabControl, TabPage,
-' WizardControl, WizardPage; Crownwood.Magic.Docking.DockingManager; Crownwood.Magic.Common.VisualStyle),
-' which no package registry serves. Written from 002_p3gui's calls, not from the vendor's: the tab
+' WizardControl, WizardPage; Crownwood.Magic.Docking.DockingManager; Crownwood.Magic.Common.VisualStyle,
+' ResourceHelper), which no package registry serves. Written from 002_p3gui's calls, not from the vendor's: the tab
 ' control draws a tab for each page's Title, shows the selected page and raises SelectionChanged;
 ' the wizard shows one page at a time under its title and subtitle, steps with Back and Next,
 ' raises WizardPageLeave and WizardPageEnter, and raises FinishClick and CancelClick from its buttons.
@@ -12,6 +12,22 @@ Namespace Crownwood.Magic.Common
     Public Enum VisualStyle
         Plain
     End Enum
+
+    Public NotInheritable Class ResourceHelper
+        ''' <summary>
+        ''' Cuts a bitmap strip, kept as a resource of the type's assembly, into images of the given size;
+        ''' the colour of the pixel at transparentPixel becomes transparent.
+        ''' </summary>
+        Public Shared Function LoadBitmapStrip(ByVal assemblyType As Type, ByVal imageName As String, ByVal imageSize As Size, ByVal transparentPixel As Point) As ImageList
+            Using stream As IO.Stream = assemblyType.Assembly.GetManifestResourceStream(imageName)
+                If stream Is Nothing Then Throw New ArgumentException("No resource " & imageName & " in " & assemblyType.Assembly.GetName().Name)
+                Dim strip As New Bitmap(stream)
+                Dim images As New ImageList With {.ImageSize = imageSize, .TransparentColor = strip.GetPixel(transparentPixel.X, transparentPixel.Y)}
+                images.Images.AddStrip(strip)
+                Return images
+            End Using
+        End Function
+    End Class
 End Namespace
 
 Namespace Crownwood.Magic.Docking
