@@ -1,20 +1,23 @@
 ' Stand-in for Microsoft SQL Server: a TDS server bound to 127.0.0.1 that keeps its data in one
-' SQLite file. A new database file first gets the given T-SQL script.
+' SQLite file. A new database file first gets the given T-SQL script; a catalog named in a login
+' that the server does not hold yet is made the same way, in its own file beside it.
 '   mono SqlServer.exe --port 14330 --db /tmp/p3.db --script 002_p3gui/src/Database/p3_schema.sql
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
 
 Module Program
+    ''' <summary>The T-SQL script a new database gets.</summary>
+    Public Script As String
+
     Function Main(ByVal args As String()) As Integer
         SQLitePCL.raw.SetProvider(New SQLitePCL.SQLite3Provider_e_sqlite3())
         Dim port = 14330, db = "p3.db"
-        Dim script As String = Nothing
         For i = 0 To args.Length - 2
             Select Case args(i)
                 Case "--port" : port = CInt(args(i + 1))
                 Case "--db" : db = args(i + 1)
-                Case "--script" : script = args(i + 1)
+                Case "--script" : Script = args(i + 1)
             End Select
         Next
         If Not IO.File.Exists(db) Then

@@ -505,7 +505,20 @@ Public Class TdsConnection
         Return ms.ToArray()
     End Function
 
-    ''' <summary>LOGIN7: any user and password are accepted; the database is the one SQLite file.</summary>
+    ''' <summary>
+    ''' The file of a catalog: the --db file for its own name (or none); another name gets a file
+    ''' of its own beside it, made from the script when new.
+    ''' </summary>
+    Private Function CatalogPath(ByVal name As String) As String
+        If name = "" OrElse String.Equals(name, IO.Path.GetFileNameWithoutExtension(DbPath), StringComparison.OrdinalIgnoreCase) Then Return DbPath
+        Dim path = IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetFullPath(DbPath)), name & ".db")
+        SyncLock GetType(TdsConnection)
+            If Not IO.File.Exists(path) Then Session.CreateDatabase(path, Program.Script)
+        End SyncLock
+        Return path
+    End Function
+
+    ''' <summary>LOGIN7: any user and password are accepted; the database is the catalog's SQLite file.</summary>
     Private Sub Login(ByVal msg As Byte(), ByVal w As TdsWriter)
         Dim r As New TdsReader(msg)
         Dim requested = BitConverter.ToInt32(msg, 8)
@@ -513,7 +526,7 @@ Public Class TdsConnection
         Dim dbOff = r.U16(), dbLen = r.U16()
         r.Pos = dbOff
         Dim dbName = r.Ucs2(dbLen)
-        Session = New Session(DbPath)
+        Session = New Session(CatalogPath(dbName))
         w.EnvChange(1, If(dbName = "", "master", dbName), "master")
         w.EnvCollation()
         If requested >= 512 AndAlso requested <= 32767 Then

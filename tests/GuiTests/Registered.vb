@@ -15,16 +15,14 @@ Public Module Registered
     Public Const UserID As String = "tester"
     Public Const Password As String = "pass1"
 
-    Public ReadOnly Property Conn As String
-        Get
-            Dim port As String = Environment.GetEnvironmentVariable("P3_SQL_PORT")
-            If String.IsNullOrEmpty(port) Then port = "14330"
-            Return "server=127.0.0.1," & port & ";initial catalog=p3;user id=sa;password=p3;"
-        End Get
-    End Property
+    ''' <summary>The install's database: a new one each time, as the program holds one company.</summary>
+    Public Conn As String
 
     ''' <summary>A new company with site 1 and an administrator, logged in on that site.</summary>
     Public Sub Install(Optional ByVal userType As clsco_user.P3UserType = clsco_user.P3UserType.Admin)
+        Dim port As String = Environment.GetEnvironmentVariable("P3_SQL_PORT")
+        If String.IsNullOrEmpty(port) Then port = "14330"
+        Conn = "server=127.0.0.1," & port & ";initial catalog=t" & Guid.NewGuid().ToString("N") & ";user id=sa;password=p3;"
         P3_UI_Module.ConnectionString = Conn
         Call New clsLogicStartUp().SetConnectionString(Conn)
         Call New GLLogic.GLLogic().SetConnectionString(Conn)

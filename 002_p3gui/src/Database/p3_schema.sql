@@ -8,9 +8,9 @@
 -- and the keys of their WHERE clauses; plus the few tables only the forms of 002_p3gui/src read
 -- or write. Site-level rows are keyed by (id, co_id, site_id), company-level rows by (id, co_id).
 --
--- Rows: the lists a new company's first site starts with and its chart of accounts are kept
--- under co_id '' and site_id 0, which no company uses; p3_system_new_licensee copies them to
--- the company that registers, and p3_ui_clone_site_lists copies a site's lists to a new site.
+-- Rows: p3_system_new_licensee gives the company that registers its first site, with the lists
+-- it starts with (P3Logic.clsBusinessLogic enums and the codes the forms compare) and its chart
+-- of accounts; p3_ui_clone_site_lists copies a site's lists to a new site.
 -- p3_report holds one row per report the program prints. m_company starts empty.
 
 -- 004_P3Logic/src/clsaccount_type.vb
@@ -1613,14 +1613,105 @@ BEGIN
 
     IF NOT EXISTS (SELECT account_id FROM account WHERE co_id = @co_id)
     BEGIN
-        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id)
-        SELECT account_id, @co_id, account_code, description, account_type_code, account_type, 0, 1, notes, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM'
-        FROM account WHERE co_id = '';
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC21006', @co_id, 1006, 'Accounts Receivable', 1000, 'Asset', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC22001', @co_id, 2001, 'Accounts Payable', 2000, 'Liability', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC22022', @co_id, 2022, 'Security Deposits Held', 2000, 'Liability', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC23005', @co_id, 3005, 'Opening Balance Equity', 3000, 'Equity', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24001', @co_id, 4001, 'Rent Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24002', @co_id, 4002, 'Parking Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24003', @co_id, 4003, 'Cleaning Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24004', @co_id, 4004, 'Laundry Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24005', @co_id, 4005, 'Vending Commission Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24006', @co_id, 4006, 'Late Fee Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24007', @co_id, 4007, 'NSF Fee Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24008', @co_id, 4008, 'Repair and Maintenance Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24009', @co_id, 4009, 'Application Fee Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24010', @co_id, 4010, 'Interest Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24011', @co_id, 4011, 'Utility Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC26031', @co_id, 6031, 'Miscellaneous Expense', 6000, 'Expense', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
     END
 
     IF NOT EXISTS (SELECT trans_type_id FROM trans_type WHERE co_id = @co_id AND site_id = 1)
     BEGIN
-        EXEC p3_ui_clone_site_lists 0, 1, @co_id;
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20001', @co_id, 1, 100, 'New', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20002', @co_id, 1, 101, 'Screening', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20003', @co_id, 1, 102, 'Prospect', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20004', @co_id, 1, 103, 'Tenant', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20005', @co_id, 1, 104, 'Moved Out', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20006', @co_id, 1, 105, 'On Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20007', @co_id, 1, 106, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20008', @co_id, 1, 107, 'Occupant', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20009', @co_id, 1, 108, 'Waiting', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20010', @co_id, 1, 109, 'Cosigner', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_type (tenant_type_id, co_id, site_id, tenant_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TY0S20001', @co_id, 1, 100, 'Residential', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO tenant_type (tenant_type_id, co_id, site_id, tenant_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TY0S20002', @co_id, 1, 200, 'Commercial', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20001', @co_id, 1, 100, 'Single Rental', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20002', @co_id, 1, 101, 'Building', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20003', @co_id, 1, 102, 'Commercial', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20004', @co_id, 1, 103, 'Unit', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20001', @co_id, 1, 100, 'Vacant', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20002', @co_id, 1, 101, 'On Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20003', @co_id, 1, 102, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20004', @co_id, 1, 103, 'Building', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20001', @co_id, 1, 100, 'Active', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20002', @co_id, 1, 300, 'Transferred', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20003', @co_id, 1, 900, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20001', @co_id, 1, 100, 'Partnership', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20002', @co_id, 1, 101, 'Corporation', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20003', @co_id, 1, 102, 'Individual', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20004', @co_id, 1, 103, 'Government', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TU0S20001', @co_id, 1, 100, 'Normal', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TU0S20002', @co_id, 1, 700, 'Refunded', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TU0S20003', @co_id, 1, 900, 'Reversed', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20001', @co_id, 1, 100, 'New', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20002', @co_id, 1, 200, 'Complete', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20003', @co_id, 1, 300, 'In Progress', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20004', @co_id, 1, 400, 'Cancelled', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20005', @co_id, 1, 500, 'Parts Ordered', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20001', @co_id, 1, 100, 'End of Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20002', @co_id, 1, 101, 'Eviction', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20003', @co_id, 1, 102, 'Moved Out Early', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20004', @co_id, 1, 103, 'Purchased Home', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20001', @co_id, 1, 100, 0, 'General Maintenance', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20002', @co_id, 1, 200, 1, 'To Do Reminder', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20003', @co_id, 1, 201, 1, 'Lease Expiration', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20004', @co_id, 1, 212, 1, 'Process Eviction', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20005', @co_id, 1, 216, 1, 'Make Ready', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20006', @co_id, 1, 218, 1, 'Move Tenant', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20007', @co_id, 1, 220, 1, 'Rent Increase', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20008', @co_id, 1, 221, 1, 'Post Monthly Rent Charges', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20009', @co_id, 1, 222, 1, 'Post Late Payments', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20010', @co_id, 1, 223, 1, 'General Reminder', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20001', @co_id, 1, 'CH', 'Check', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20002', @co_id, 1, 'CS', 'Cash', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20003', @co_id, 1, 'MO', 'Money Order', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20004', @co_id, 1, 'CC', 'Credit Card', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LY0S20001', @co_id, 1, '12 Months', 12, 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LY0S20002', @co_id, 1, '6 Months', 6, 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LY0S20003', @co_id, 1, 'Month to Month', 1, 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20001', @co_id, 1, 1006, 9000, 'Tenant Payment', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20002', @co_id, 1, 4001, 9001, 'Rent Charge', 'D', 0, 0, 1, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20003', @co_id, 1, 4002, 9003, 'Parking Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20004', @co_id, 1, 4003, 9004, 'Cleaning Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20005', @co_id, 1, 4004, 9005, 'Laundry Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20006', @co_id, 1, 4005, 9006, 'Vending Commission', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20007', @co_id, 1, 4006, 9007, 'Late Payment Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20008', @co_id, 1, 4007, 9008, 'NSF Fee Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20009', @co_id, 1, 4008, 9009, 'Repair/Maintenance Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20010', @co_id, 1, 4009, 9010, 'Application Fee', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20011', @co_id, 1, 4001, 9011, 'Pro-rated Rent Charge', 'D', 0, 0, 1, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20012', @co_id, 1, 2022, 9012, 'Security Deposit', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20013', @co_id, 1, 2022, 9013, 'Pet Deposit', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20014', @co_id, 1, 2022, 9014, 'Key Deposit', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20015', @co_id, 1, 6031, 9015, 'Misc. Credit', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20016', @co_id, 1, 4001, 9016, 'Subsidized Rent Charge', 'D', 0, 0, 1, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20017', @co_id, 1, 1006, 9017, 'Subsidized Payment', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20018', @co_id, 1, 4010, 9018, 'Interest Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20019', @co_id, 1, 4011, 9019, 'Electricity Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20020', @co_id, 1, 4011, 9020, 'Water Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20021', @co_id, 1, 4011, 9021, 'Gas Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20022', @co_id, 1, 2022, 9022, 'Security Deposit Refund', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20023', @co_id, 1, 6031, 9023, 'Tenant Refund Check', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
     END
 END
 GO
@@ -1633,99 +1724,99 @@ AS
 BEGIN
     INSERT INTO address_type (address_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT address_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM address_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO amenity (amenity_id, co_id, site_id, description, monthly_cost, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT amenity_id, @co_id, @to_site_id, description, monthly_cost, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM amenity
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO appliance_type (appliance_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT appliance_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM appliance_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO color (color_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT color_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM color
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO job_status (job_status_id, job_status_code, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT job_status_id, job_status_code, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM job_status
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT job_type_id, @co_id, @to_site_id, job_type_code, non_maint, description, cost, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM job_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT lease_status_id, @co_id, @to_site_id, lease_status_code, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM lease_status
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, lastupdated, lastuser_id, creationdate, enteredby)
     SELECT lease_type_id, @co_id, @to_site_id, description, number_of_months, rent_surcharge, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM lease_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT owner_type_id, @co_id, @to_site_id, owner_type_code, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM owner_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, lastupdated, lastuser_id, creationdate, enteredby)
     SELECT payment_type_id, @co_id, @to_site_id, payment_code, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM payment_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO priority_type (priority_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT priority_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM priority_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO property_status (property_status_id, property_status_code, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT property_status_id, property_status_code, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM property_status
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT property_type_id, @co_id, @to_site_id, property_type_code, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM property_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO reason_type (reason_type_id, reason_type_code, co_id, site_id, description, creationdate, lastuser_id, enteredby, lastupdated)
     SELECT reason_type_id, reason_type_code, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', 'SYSTEM', GETDATE() FROM reason_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO referral_type (referral_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT referral_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM referral_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT relationship_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM relationship
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO tenant_activity_type (tenant_activity_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT tenant_activity_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM tenant_activity_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT tenant_status_id, @co_id, @to_site_id, tenant_status_code, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM tenant_status
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO tenant_type (tenant_type_id, tenant_type_code, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT tenant_type_id, tenant_type_code, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM tenant_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO termination_type (termination_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT termination_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM termination_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT trans_status_id, @co_id, @to_site_id, trans_status_code, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM trans_status
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT trans_type_id, @co_id, @to_site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM trans_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT unit_type_id, @co_id, @to_site_id, description, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM unit_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 
     INSERT INTO vendor_type (vendor_type_id, co_id, site_id, vendor_type, creationdate, enteredby, lastupdated, lastuser_id)
     SELECT vendor_type_id, @co_id, @to_site_id, vendor_type, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM' FROM vendor_type
-    WHERE site_id = @from_site_id AND co_id = (CASE WHEN @from_site_id = 0 THEN '' ELSE @co_id END);
+    WHERE site_id = @from_site_id AND co_id = @co_id;
 END
 GO
 
@@ -2587,105 +2678,6 @@ GO
 -- ============================================================================
 -- Fixed rows
 -- ============================================================================
-
--- Lists a new site starts with (P3Logic.clsBusinessLogic enums and the codes the forms compare).
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20001', '', 0, 100, 'New', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20002', '', 0, 101, 'Screening', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20003', '', 0, 102, 'Prospect', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20004', '', 0, 103, 'Tenant', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20005', '', 0, 104, 'Moved Out', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20006', '', 0, 105, 'On Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20007', '', 0, 106, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20008', '', 0, 107, 'Occupant', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20009', '', 0, 108, 'Waiting', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_status (tenant_status_id, co_id, site_id, tenant_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TS0S20010', '', 0, 109, 'Cosigner', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_type (tenant_type_id, co_id, site_id, tenant_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TY0S20001', '', 0, 100, 'Residential', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO tenant_type (tenant_type_id, co_id, site_id, tenant_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TY0S20002', '', 0, 200, 'Commercial', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20001', '', 0, 100, 'Single Rental', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20002', '', 0, 101, 'Building', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20003', '', 0, 102, 'Commercial', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_type (property_type_id, co_id, site_id, property_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PT0S20004', '', 0, 103, 'Unit', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20001', '', 0, 100, 'Vacant', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20002', '', 0, 101, 'On Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20003', '', 0, 102, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20004', '', 0, 103, 'Building', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20001', '', 0, 100, 'Active', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20002', '', 0, 300, 'Transferred', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20003', '', 0, 900, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20001', '', 0, 100, 'Partnership', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20002', '', 0, 101, 'Corporation', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20003', '', 0, 102, 'Individual', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO owner_type (owner_type_id, co_id, site_id, owner_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('OT0S20004', '', 0, 103, 'Government', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TU0S20001', '', 0, 100, 'Normal', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TU0S20002', '', 0, 700, 'Refunded', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_status (trans_status_id, co_id, site_id, trans_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TU0S20003', '', 0, 900, 'Reversed', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20001', '', 0, 100, 'New', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20002', '', 0, 200, 'Complete', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20003', '', 0, 300, 'In Progress', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20004', '', 0, 400, 'Cancelled', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_status (job_status_id, co_id, site_id, job_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JS0S20005', '', 0, 500, 'Parts Ordered', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20001', '', 0, 100, 'End of Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20002', '', 0, 101, 'Eviction', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20003', '', 0, 102, 'Moved Out Early', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO reason_type (reason_type_id, co_id, site_id, reason_type_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RT0S20004', '', 0, 103, 'Purchased Home', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20001', '', 0, 100, 0, 'General Maintenance', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20002', '', 0, 200, 1, 'To Do Reminder', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20003', '', 0, 201, 1, 'Lease Expiration', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20004', '', 0, 212, 1, 'Process Eviction', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20005', '', 0, 216, 1, 'Make Ready', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20006', '', 0, 218, 1, 'Move Tenant', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20007', '', 0, 220, 1, 'Rent Increase', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20008', '', 0, 221, 1, 'Post Monthly Rent Charges', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20009', '', 0, 222, 1, 'Post Late Payments', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO job_type (job_type_id, co_id, site_id, job_type_code, non_maint, description, cost, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('JT0S20010', '', 0, 223, 1, 'General Reminder', 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20001', '', 0, 'CH', 'Check', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20002', '', 0, 'CS', 'Cash', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20003', '', 0, 'MO', 'Money Order', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO payment_type (payment_type_id, co_id, site_id, payment_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PE0S20004', '', 0, 'CC', 'Credit Card', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LY0S20001', '', 0, '12 Months', 12, 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LY0S20002', '', 0, '6 Months', 6, 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO lease_type (lease_type_id, co_id, site_id, description, number_of_months, rent_surcharge, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LY0S20003', '', 0, 'Month to Month', 1, 0, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20001', '', 0, 1006, 9000, 'Tenant Payment', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20002', '', 0, 4001, 9001, 'Rent Charge', 'D', 0, 0, 1, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20003', '', 0, 4002, 9003, 'Parking Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20004', '', 0, 4003, 9004, 'Cleaning Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20005', '', 0, 4004, 9005, 'Laundry Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20006', '', 0, 4005, 9006, 'Vending Commission', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20007', '', 0, 4006, 9007, 'Late Payment Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20008', '', 0, 4007, 9008, 'NSF Fee Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20009', '', 0, 4008, 9009, 'Repair/Maintenance Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20010', '', 0, 4009, 9010, 'Application Fee', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20011', '', 0, 4001, 9011, 'Pro-rated Rent Charge', 'D', 0, 0, 1, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20012', '', 0, 2022, 9012, 'Security Deposit', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20013', '', 0, 2022, 9013, 'Pet Deposit', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20014', '', 0, 2022, 9014, 'Key Deposit', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20015', '', 0, 6031, 9015, 'Misc. Credit', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20016', '', 0, 4001, 9016, 'Subsidized Rent Charge', 'D', 0, 0, 1, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20017', '', 0, 1006, 9017, 'Subsidized Payment', 'C', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20018', '', 0, 4010, 9018, 'Interest Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20019', '', 0, 4011, 9019, 'Electricity Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20020', '', 0, 4011, 9020, 'Water Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20021', '', 0, 4011, 9021, 'Gas Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20022', '', 0, 2022, 9022, 'Security Deposit Refund', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20023', '', 0, 6031, 9023, 'Tenant Refund Check', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-
--- Chart of accounts a new company starts with (GLLogic constants and the trans_type accounts above).
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC21006', '', 1006, 'Accounts Receivable', 1000, 'Asset', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC22001', '', 2001, 'Accounts Payable', 2000, 'Liability', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC22022', '', 2022, 'Security Deposits Held', 2000, 'Liability', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC23005', '', 3005, 'Opening Balance Equity', 3000, 'Equity', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24001', '', 4001, 'Rent Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24002', '', 4002, 'Parking Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24003', '', 4003, 'Cleaning Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24004', '', 4004, 'Laundry Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24005', '', 4005, 'Vending Commission Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24006', '', 4006, 'Late Fee Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24007', '', 4007, 'NSF Fee Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24008', '', 4008, 'Repair and Maintenance Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24009', '', 4009, 'Application Fee Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24010', '', 4010, 'Interest Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC24011', '', 4011, 'Utility Income', 4000, 'Income', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
-INSERT INTO account (account_id, co_id, account_code, description, account_type_code, account_type, balance, active, notes, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('AC26031', '', 6031, 'Miscellaneous Expense', 6000, 'Expense', 0, 1, 'System account', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
 
 -- One row per P3_UI_Module.P3Reports value (and 1079, the unit type listing the menu prints).
 INSERT INTO p3_report (report_id, filename, no_site_id) VALUES (1001, 'Reports\Accrual_Balance_Sheet.rpt', 1);
