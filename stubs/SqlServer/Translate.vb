@@ -335,14 +335,14 @@ Public Module Tsql
     ''' <summary>
     ''' CREATE TABLE with SQL Server types. Text columns compare without case (COLLATE NOCASE) and
     ''' date columns by date (COLLATE P3DATE, so 'M/D/YYYY' literals compare right); triggers store
-    ''' text written to a date column as yyyy-MM-dd HH:mm:ss.fff and to a number column as a number
-    ''' ('' as 0), as SQL Server converts it.
+    ''' text written to a date column as yyyy-MM-dd HH:mm:ss.fff, to a number column as a number
+    ''' ('' as 0) and to a bit column as 1 or 0 (-1 and 'True' as 1), as SQL Server converts it.
     ''' </summary>
     Public Function CreateTable(ByVal toks As List(Of Tok)) As List(Of String)
         Dim open = toks.FindIndex(Function(t) t.Text = "(")
         Dim close = CloseParen(toks, open)
         Dim table = Render(toks.GetRange(2, open - 2))
-        Dim defs As New List(Of String), fixes As New List(Of String()), numeric = {"int", "smallint", "tinyint", "bigint", "bit", "decimal", "numeric", "money", "smallmoney", "float", "real"}
+        Dim defs As New List(Of String), fixes As New List(Of String()), numeric = {"int", "smallint", "tinyint", "bigint", "decimal", "numeric", "money", "smallmoney", "float", "real"}
         Dim all = SplitArgs(toks, open, close)
         Dim identity = all.FirstOrDefault(Function(d) d.Any(Function(t) t.Up = "IDENTITY"))
         For Each def In all
@@ -380,6 +380,8 @@ Public Module Tsql
             ElseIf {"datetime", "smalldatetime", "date"}.Contains(typeName) Then
                 def.Insert(typeEnd, New Tok(TokKind.Word, "COLLATE P3DATE"))
                 fixes.Add({def(0).Text, "p3_date", " AND NEW." & def(0).Text & " NOT LIKE '____-__-__ __:__:__.___'"})
+            ElseIf typeName = "bit" Then
+                fixes.Add({def(0).Text, "p3_bit", " OR NEW." & def(0).Text & " NOT IN (0, 1)"})
             ElseIf numeric.Contains(typeName) Then
                 fixes.Add({def(0).Text, "p3_num", ""})
             End If
@@ -509,6 +511,7 @@ Public Module Tsql
         db.CreateFunction("p3_now", Function() DateText(DateTime.Now))
         db.CreateFunction(Of Object, Object)("p3_date", Function(v) If(IsNullValue(v), DBNull.Value, CObj(DateText(ToDate(v)))))
         db.CreateFunction(Of Object, Object)("p3_num", Function(v) If(TypeOf v Is String, ToStored(ToNumber(v)), v))
+        db.CreateFunction(Of Object, Object)("p3_bit", Function(v) ConvertTo("bit", v))
         db.CreateFunction(Of Object, Object, Object)("p3_add", AddressOf Add)
         db.CreateFunction(Of String, Object, Object)("p3_convert", Function(t, v) ConvertTo(t, v))
         db.CreateFunction(Of String, Object, Long, Object)("p3_convert", Function(t, v, s) ConvertTo(t, v, CInt(s)))
