@@ -193,6 +193,7 @@ Public Module Tsql
         ' INSERT t ... and DELETE t ... need INTO and FROM in SQLite.
         If toks.Count > 1 AndAlso toks(0).Up = "INSERT" AndAlso toks(1).Up <> "INTO" Then toks.Insert(1, New Tok(TokKind.Word, "INTO"))
         If toks.Count > 1 AndAlso toks(0).Up = "DELETE" AndAlso toks(1).Up <> "FROM" Then toks.Insert(1, New Tok(TokKind.Word, "FROM"))
+        RewriteOuterJoins(toks)
         Dim i = 0
         While i < toks.Count
             Dim t = toks(i)
@@ -213,6 +214,89 @@ Public Module Tsql
         End While
         RewritePlus(toks)
         Return Render(toks)
+    End Function
+
+    ''' <summary>
+    ''' The old outer joins of a WHERE clause (a.x *= b.y keeps every row of a, a.x =* b.y every row
+    ''' of b) become LEFT JOINs in FROM. A condition on the inner table alone joins with it, as SQL
+    ''' Server applies it, so rows of the outer table without a match still come back.
+    ''' </summary>
+    Private Sub RewriteOuterJoins(ByVal toks As List(Of Tok))
+        If Not toks.Any(Function(t) t.Kind = TokKind.Sym AndAlso (t.Text = "*=" OrElse t.Text = "=*")) Then Return
+        Dim depth = 0, fromAt = -1, whereAt = -1, endAt = toks.Count
+        For j = 0 To toks.Count - 1
+            If toks(j).Kind = TokKind.Sym AndAlso toks(j).Text = "(" Then depth += 1
+            If toks(j).Kind = TokKind.Sym AndAlso toks(j).Text = ")" Then depth -= 1
+            If depth <> 0 Then Continue For
+            Dim u = toks(j).Up
+            If u = "FROM" AndAlso fromAt < 0 Then fromAt = j
+            If u = "WHERE" AndAlso fromAt >= 0 AndAlso whereAt < 0 Then whereAt = j
+            If whereAt >= 0 AndAlso endAt = toks.Count AndAlso ({"GROUP", "ORDER", "HAVING", "UNION"}.Contains(u) OrElse toks(j).Text = ";") Then endAt = j
+        Next
+        If whereAt < 0 Then Return
+        Dim wrapped As New List(Of Tok) From {New Tok(TokKind.Sym, "(")}
+        wrapped.AddRange(toks.GetRange(fromAt + 1, whereAt - fromAt - 1))
+        wrapped.Add(New Tok(TokKind.Sym, ")"))
+        Dim tables = SplitArgs(wrapped, 0, wrapped.Count - 1)
+        ' The WHERE clause as a list of conditions joined by AND.
+        Dim conds As New List(Of List(Of Tok)) From {New List(Of Tok)}
+        depth = 0
+        For j = whereAt + 1 To endAt - 1
+            Dim t = toks(j)
+            If t.Kind = TokKind.Sym AndAlso t.Text = "(" Then depth += 1
+            If t.Kind = TokKind.Sym AndAlso t.Text = ")" Then depth -= 1
+            If depth = 0 AndAlso t.Up = "OR" Then Return
+            If depth = 0 AndAlso t.Up = "AND" AndAlso Not conds.Last().Any(Function(x) x.Up = "BETWEEN") Then
+                conds.Add(New List(Of Tok))
+            Else
+                conds.Last().Add(t)
+            End If
+        Next
+        Dim tableOf = Function(item As List(Of Tok)) item.Last().Text.Trim(""""c).ToLowerInvariant()
+        Dim qualifiers = Function(cond As IEnumerable(Of Tok)) cond.Where(Function(t) (t.Kind = TokKind.Word OrElse t.Kind = TokKind.Name) AndAlso t.Text.Contains(".")).
+            Select(Function(t) t.Text.Substring(0, t.Text.LastIndexOf("."c)).Trim(""""c).ToLowerInvariant()).Distinct().ToList()
+        ' Each inner table with the outer table it hangs on and its ON conditions.
+        Dim outerOf As New Dictionary(Of String, String), onConds As New Dictionary(Of String, List(Of List(Of Tok)))
+        For Each c In conds.ToList()
+            Dim op = c.FindIndex(Function(t) t.Kind = TokKind.Sym AndAlso (t.Text = "*=" OrElse t.Text = "=*"))
+            If op < 0 Then Continue For
+            Dim sides = {qualifiers(c.Take(op)), qualifiers(c.Skip(op + 1))}
+            If sides(0).Count <> 1 OrElse sides(1).Count <> 1 Then Continue For
+            Dim keep = If(c(op).Text = "*=", sides(0)(0), sides(1)(0)), inner = If(c(op).Text = "*=", sides(1)(0), sides(0)(0))
+            c(op) = New Tok(TokKind.Sym, "=")
+            outerOf(inner) = keep
+            If Not onConds.ContainsKey(inner) Then onConds(inner) = New List(Of List(Of Tok))
+            onConds(inner).Add(c)
+            conds.Remove(c)
+        Next
+        For Each c In conds.ToList()
+            Dim q = qualifiers(c)
+            If q.Count = 1 AndAlso onConds.ContainsKey(q(0)) Then onConds(q(0)).Add(c) : conds.Remove(c)
+        Next
+        Dim from As New List(Of Tok)
+        For Each item In tables.Where(Function(x) Not outerOf.ContainsKey(tableOf(x)))
+            If from.Count > 0 Then from.Add(New Tok(TokKind.Sym, ","))
+            from.AddRange(item)
+            For Each inner In tables.Where(Function(x) outerOf.ContainsKey(tableOf(x)) AndAlso outerOf(tableOf(x)) = tableOf(item))
+                from.Add(New Tok(TokKind.Word, "LEFT JOIN"))
+                from.AddRange(inner)
+                from.Add(New Tok(TokKind.Word, "ON"))
+                from.AddRange(Joined(onConds(tableOf(inner))))
+            Next
+        Next
+        Dim where = Joined(conds)
+        If where.Count > 0 Then where.Insert(0, toks(whereAt))
+        toks.RemoveRange(fromAt + 1, endAt - fromAt - 1)
+        toks.InsertRange(fromAt + 1, from.Concat(where))
+    End Sub
+
+    Private Function Joined(ByVal conds As List(Of List(Of Tok))) As List(Of Tok)
+        Dim out As New List(Of Tok)
+        For Each c In conds
+            If out.Count > 0 Then out.Add(New Tok(TokKind.Word, "AND"))
+            out.AddRange(c)
+        Next
+        Return out
     End Function
 
     ''' <summary>SELECT TOP n ... becomes SELECT ... LIMIT n at the end of that SELECT.</summary>
