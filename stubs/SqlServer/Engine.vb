@@ -397,7 +397,7 @@ Public Class Session
             End If
             ' An expression without an alias has no name, as in SQL Server (SQLite names it by its text).
             If c.BaseTable Is Nothing AndAlso Not Regex.IsMatch(c.Name, "^\w+$") AndAlso
-               Not sql.Contains("AS """ & c.Name.Replace("""", """""") & """") Then c.Name = ""
+               sql.IndexOf("AS """ & c.Name.Replace("""", """""") & """", StringComparison.OrdinalIgnoreCase) < 0 Then c.Name = ""
             Dim index = i
             SetType(c, declared, rows, index)
             If rows.Any(Function(r) Tsql.IsNullValue(r(index))) Then c.Nullable = True
