@@ -319,7 +319,7 @@ Public Class Session
         Dim stmt As New List(Of Tok) From {New Tok(TokKind.Word, "SELECT")}
         stmt.AddRange(expr)
         Using cmd = Db.CreateCommand()
-            cmd.CommandText = Tsql.Translate(stmt)
+            cmd.CommandText = Tsql.Translate(stmt, TypeLookup(scope))
             Bind(cmd, stmt, scope)
             Dim v = cmd.ExecuteScalar()
             Return If(v, DBNull.Value)
@@ -330,8 +330,9 @@ Public Class Session
     Private Sub Execute(ByVal stmt As List(Of Tok), ByVal scope As Scope, ByVal w As TdsWriter)
         Dim first = stmt(0).Up
         If FmtOnly AndAlso first <> "SELECT" Then Return
+        Dim lookup = TypeLookup(scope)
         Using cmd = Db.CreateCommand()
-            cmd.CommandText = Tsql.Translate(stmt)
+            cmd.CommandText = Tsql.Translate(stmt, lookup)
             Bind(cmd, stmt, scope)
             Using rd = cmd.ExecuteReader()
                 If rd.FieldCount = 0 Then
@@ -348,7 +349,7 @@ Public Class Session
                     rd.GetValues(values)
                     rows.Add(values)
                 End While
-                Dim cols = Describe(rd, schema, rows, cmd.CommandText)
+                Dim cols = Describe(rd, schema, rows, cmd.CommandText, Tsql.SelectTypes(stmt, lookup))
                 w.ColMetadata(cols)
                 If Browse Then w.BrowseInfo(cols)
                 If Not FmtOnly Then
@@ -376,7 +377,8 @@ Public Class Session
         Return info
     End Function
 
-    Private Function Describe(ByVal rd As SqliteDataReader, ByVal schema As DataTable, ByVal rows As List(Of Object()), ByVal sql As String) As List(Of ResultColumn)
+    Private Function Describe(ByVal rd As SqliteDataReader, ByVal schema As DataTable, ByVal rows As List(Of Object()), ByVal sql As String,
+                              ByVal types As List(Of String)) As List(Of ResultColumn)
         Dim cols As New List(Of ResultColumn)
         Dim tables As New Dictionary(Of String, Dictionary(Of String, Object()))(StringComparer.OrdinalIgnoreCase)
         For i = 0 To rd.FieldCount - 1
@@ -399,6 +401,9 @@ Public Class Session
             If c.BaseTable Is Nothing AndAlso Not Regex.IsMatch(c.Name, "^\w+$") AndAlso
                sql.IndexOf("AS """ & c.Name.Replace("""", """""") & """", StringComparison.OrdinalIgnoreCase) < 0 Then c.Name = ""
             Dim index = i
+            ' An expression takes the type SQL Server gives it where its values fit it (text only when there are none).
+            If declared Is Nothing AndAlso i < types.Count AndAlso types(i) IsNot Nothing AndAlso
+               rows.All(Function(r) Fits(types(index), r(index))) Then declared = types(i)
             SetType(c, declared, rows, index)
             If rows.Any(Function(r) Tsql.IsNullValue(r(index))) Then c.Nullable = True
             cols.Add(c)
@@ -411,6 +416,33 @@ Public Class Session
             If Not whole Then cols.Where(Function(c) c.BaseTable = table).ToList().ForEach(Sub(c) c.IsKey = False)
         Next
         Return cols
+    End Function
+
+    Private Shared Function Fits(ByVal type As String, ByVal v As Object) As Boolean
+        If Tsql.IsNullValue(v) Then Return True
+        Dim d As DateTime
+        If Regex.IsMatch(type, "^(date|smalldatetime)") Then Return Tsql.TryDate(v, d)
+        If Regex.IsMatch(type, "^(n?(var)?char|n?text)") Then Return False
+        If TypeOf v Is String Then Return Regex.IsMatch(CStr(v), "^\s*[-+]?\d*\.?\d+\s*$")
+        Return TypeOf v Is Long OrElse TypeOf v Is Double
+    End Function
+
+    ''' <summary>Declared types for Tsql.SelectTypes: lookup(table, column), lookup("@", variable), lookup("()", function).</summary>
+    Private Function TypeLookup(ByVal scope As Scope) As Func(Of String, String, String)
+        Dim tables As New Dictionary(Of String, Dictionary(Of String, Object()))(StringComparer.OrdinalIgnoreCase)
+        Return Function(owner, name)
+                   If owner = "@" Then Return If(scope.Types.ContainsKey(name), scope.Types(name).ToLowerInvariant(), Nothing)
+                   If owner = "()" Then
+                       Using cmd = Db.CreateCommand()
+                           cmd.CommandText = "SELECT returns FROM p3_procedures WHERE name = @n"
+                           cmd.Parameters.AddWithValue("@n", BareName(name))
+                           Return TryCast(cmd.ExecuteScalar(), String)?.ToLowerInvariant()
+                       End Using
+                   End If
+                   If Not tables.ContainsKey(owner) Then tables(owner) = TableInfo(owner)
+                   If Not tables(owner).ContainsKey(name) Then Return Nothing
+                   Return Regex.Replace(CStr(tables(owner)(name)(0)).ToLowerInvariant(), "^integer\b.*", "int")
+               End Function
     End Function
 
     ''' <summary>The SQL Server type of a column: its declared type, or for an expression the kind of its values.</summary>

@@ -188,7 +188,7 @@ Public Module Tsql
     ' ---------------------------------------------------------------- statements
 
     ''' <summary>Turns one T-SQL statement into SQLite SQL.</summary>
-    Public Function Translate(ByVal source As List(Of Tok)) As String
+    Public Function Translate(ByVal source As List(Of Tok), Optional ByVal lookup As Func(Of String, String, String) = Nothing) As String
         Dim toks As New List(Of Tok)(source)
         ' INSERT t ... and DELETE t ... need INTO and FROM in SQLite.
         If toks.Count > 1 AndAlso toks(0).Up = "INSERT" AndAlso toks(1).Up <> "INTO" Then toks.Insert(1, New Tok(TokKind.Word, "INTO"))
@@ -208,7 +208,7 @@ Public Module Tsql
                 MoveTop(toks, i)
                 Continue While
             ElseIf IsFunction(toks, i) Then
-                MapFunction(toks, i)
+                MapFunction(toks, i, lookup)
             End If
             i += 1
         End While
@@ -324,7 +324,7 @@ Public Module Tsql
     End Sub
 
     ''' <summary>Replaces a T-SQL built-in call at i by its SQLite form.</summary>
-    Private Sub MapFunction(ByVal toks As List(Of Tok), ByVal i As Integer)
+    Private Sub MapFunction(ByVal toks As List(Of Tok), ByVal i As Integer, ByVal lookup As Func(Of String, String, String))
         Dim name = toks(i).Text.ToLowerInvariant()
         Dim close = CloseParen(toks, i + 1)
         Select Case name
@@ -348,6 +348,7 @@ Public Module Tsql
                 toks.RemoveRange(i + 2, args(0).Count)
                 toks.Insert(i + 2, New Tok(TokKind.Str, typeName))
                 toks(i) = New Tok(TokKind.Word, "p3_convert")
+                AddScale(toks, i, typeName, args(1), args.Count = 2, lookup)
             Case "cast"
                 ' CAST(x AS type) becomes p3_convert('type', x).
                 Dim asAt = i + 2
@@ -358,11 +359,24 @@ Public Module Tsql
                     asAt += 1
                 End While
                 Dim typeName = String.Join("", toks.GetRange(asAt + 1, close - asAt - 1).Select(Function(t) t.Text)).ToLowerInvariant()
+                Dim source = toks.GetRange(i + 2, asAt - i - 2)
                 toks.RemoveRange(asAt, close - asAt)
                 toks.Insert(i + 2, New Tok(TokKind.Sym, ","))
                 toks.Insert(i + 2, New Tok(TokKind.Str, typeName))
                 toks(i) = New Tok(TokKind.Word, "p3_convert")
+                AddScale(toks, i, typeName, source, True, lookup)
         End Select
+    End Sub
+
+    ''' <summary>Money or a decimal converted to text keeps its decimals ("12.50"): p3_convert gets the scale as a last argument.</summary>
+    Private Sub AddScale(ByVal toks As List(Of Tok), ByVal i As Integer, ByVal typeName As String, ByVal source As List(Of Tok), ByVal noStyle As Boolean,
+                         ByVal lookup As Func(Of String, String, String))
+        If lookup Is Nothing OrElse Not Regex.IsMatch(typeName, "^n?(var)?char") Then Return
+        Dim t = ExprType(source, TablesOf(toks), lookup)
+        If t Is Nothing OrElse Not Regex.IsMatch(t, "^(money|smallmoney|decimal|numeric)") Then Return
+        Dim close = CloseParen(toks, i + 1)
+        toks.InsertRange(close, {New Tok(TokKind.Sym, ","), New Tok(TokKind.Num, If(t.Contains("money"), "2", Scale(t).ToString()))})
+        If noStyle Then toks.InsertRange(close, {New Tok(TokKind.Sym, ","), New Tok(TokKind.Num, "0")})
     End Sub
 
     ''' <summary>a + b becomes p3_add(a, b), which joins strings and adds numbers as SQL Server does.</summary>
@@ -483,6 +497,218 @@ Public Module Tsql
         Return result
     End Function
 
+    ' ---------------------------------------------------------------- types
+
+    ' SQL Server's data type precedence, highest first: an expression of two types takes the higher.
+    Private ReadOnly Precedence As String() = ("datetime smalldatetime date float real decimal numeric money smallmoney bigint int smallint tinyint bit " &
+                                               "ntext text image uniqueidentifier nvarchar nchar varchar char varbinary binary").Split(" "c)
+
+    ''' <summary>
+    ''' SQL Server's type of each item of a SELECT's list (of the first SELECT, raised by those after
+    ''' UNION), from the declared types that lookup gives: lookup(table, column), lookup("@", variable)
+    ''' and lookup("()", function). Nothing where it can't be told; the list stops at a *.
+    ''' </summary>
+    Public Function SelectTypes(ByVal stmt As List(Of Tok), ByVal lookup As Func(Of String, String, String)) As List(Of String)
+        Dim result As List(Of String) = Nothing
+        Dim depth = 0, start = 0
+        For j = 0 To stmt.Count
+            If j < stmt.Count Then
+                If stmt(j).Text = "(" AndAlso stmt(j).Kind = TokKind.Sym Then depth += 1
+                If stmt(j).Text = ")" AndAlso stmt(j).Kind = TokKind.Sym Then depth -= 1
+                If depth <> 0 OrElse stmt(j).Up <> "UNION" Then Continue For
+            End If
+            Dim part = ItemTypes(stmt.GetRange(start, j - start), lookup)
+            If result Is Nothing Then
+                result = part
+            Else
+                For k = 0 To Math.Min(result.Count, part.Count) - 1
+                    result(k) = Higher(result(k), part(k))
+                Next
+            End If
+            start = j + 1
+            If start < stmt.Count AndAlso stmt(start).Up = "ALL" Then start += 1
+        Next
+        Return result
+    End Function
+
+    Private Function ItemTypes(ByVal sel As List(Of Tok), ByVal lookup As Func(Of String, String, String)) As List(Of String)
+        Dim types As New List(Of String)
+        Dim s = sel.FindIndex(Function(t) t.Up = "SELECT")
+        If s < 0 Then Return types
+        s += 1
+        While s < sel.Count AndAlso (sel(s).Up = "DISTINCT" OrElse sel(s).Up = "ALL")
+            s += 1
+        End While
+        If s < sel.Count AndAlso sel(s).Up = "TOP" Then s += If(sel(s + 1).Text = "(", CloseParen(sel, s + 1) - s + 1, 2)
+        If s < sel.Count AndAlso sel(s).Up = "PERCENT" Then s += 1
+        Dim e = s, depth = 0
+        While e < sel.Count
+            If sel(e).Text = "(" AndAlso sel(e).Kind = TokKind.Sym Then depth += 1
+            If sel(e).Text = ")" AndAlso sel(e).Kind = TokKind.Sym Then depth -= 1
+            If depth = 0 AndAlso {"FROM", "INTO", "WHERE", "GROUP", "ORDER", "HAVING"}.Contains(sel(e).Up) Then Exit While
+            e += 1
+        End While
+        Dim tables = TablesOf(sel)
+        For Each item In SplitArgs(sel, s - 1, e)
+            If item.Count = 0 OrElse item.Last().Text = "*" OrElse item.Last().Text.EndsWith(".*") Then Exit For
+            ' Drop the alias: expr AS name, expr name, name = expr.
+            Dim asAt = TopLevel(item, "AS")
+            If asAt > 0 Then
+                item = item.GetRange(0, asAt)
+            ElseIf item.Count > 2 AndAlso item(1).Text = "=" AndAlso item(0).Kind <> TokKind.Var Then
+                item = item.GetRange(2, item.Count - 2)
+            ElseIf item.Count > 1 AndAlso item.Last().Kind <> TokKind.Sym AndAlso item.Last().Kind <> TokKind.Num AndAlso Not Keywords.Contains(item.Last().Up) AndAlso
+                   IsOperandEnd(item(item.Count - 2)) AndAlso Not Keywords.Contains(item(item.Count - 2).Up) Then
+                item = item.GetRange(0, item.Count - 1)
+            End If
+            types.Add(ExprType(item, tables, lookup))
+        Next
+        Return types
+    End Function
+
+    Private Function TopLevel(ByVal toks As List(Of Tok), ByVal word As String) As Integer
+        Dim depth = 0
+        For j = 0 To toks.Count - 1
+            If toks(j).Text = "(" AndAlso toks(j).Kind = TokKind.Sym Then depth += 1
+            If toks(j).Text = ")" AndAlso toks(j).Kind = TokKind.Sym Then depth -= 1
+            If depth = 0 AndAlso toks(j).Up = word Then Return j
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>Tables named after FROM and JOIN anywhere in a statement, by alias (and by name).</summary>
+    Private Function TablesOf(ByVal toks As List(Of Tok)) As Dictionary(Of String, String)
+        Dim tables As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        For j = 0 To toks.Count - 2
+            If toks(j).Up <> "FROM" AndAlso toks(j).Up <> "JOIN" Then Continue For
+            Dim k = j + 1
+            While k < toks.Count AndAlso (toks(k).Kind = TokKind.Word OrElse toks(k).Kind = TokKind.Name) AndAlso Not Keywords.Contains(toks(k).Up)
+                Dim table = toks(k).Text.Trim(""""c)
+                tables(table) = table
+                k += 1
+                If k < toks.Count AndAlso toks(k).Up = "AS" Then k += 1
+                If k < toks.Count AndAlso (toks(k).Kind = TokKind.Word OrElse toks(k).Kind = TokKind.Name) AndAlso Not Keywords.Contains(toks(k).Up) Then
+                    tables(toks(k).Text.Trim(""""c)) = table
+                    k += 1
+                End If
+                If k >= toks.Count OrElse toks(k).Text <> "," Then Exit While
+                k += 1
+            End While
+        Next
+        Return tables
+    End Function
+
+    ''' <summary>SQL Server's type of an expression, or Nothing where it can't be told.</summary>
+    Public Function ExprType(ByVal e As List(Of Tok), ByVal tables As Dictionary(Of String, String), ByVal lookup As Func(Of String, String, String)) As String
+        If e.Count = 0 Then Return Nothing
+        ' Binary + - * / %: the operands' higher type (a decimal product adds the scales).
+        Dim depth = 0, result As String = Nothing, start = 0, op = ""
+        For j = 0 To e.Count
+            If j < e.Count Then
+                If e(j).Text = "(" AndAlso e(j).Kind = TokKind.Sym Then depth += 1
+                If e(j).Text = ")" AndAlso e(j).Kind = TokKind.Sym Then depth -= 1
+                If e(j).Up = "CASE" Then depth += 1
+                If e(j).Up = "END" Then depth -= 1
+                If depth <> 0 OrElse e(j).Kind <> TokKind.Sym OrElse Not "+-*/%".Contains(e(j).Text) OrElse j = start Then Continue For
+            End If
+            If start = 0 AndAlso j = e.Count Then Exit For
+            Dim t = ExprType(e.GetRange(start, j - start), tables, lookup)
+            result = If(start = 0, t, Higher(result, t, op = "*"))
+            If j < e.Count Then op = e(j).Text
+            start = j + 1
+        Next
+        If start > 0 Then Return result
+        If e(0).Kind = TokKind.Sym AndAlso (e(0).Text = "-" OrElse e(0).Text = "+") Then Return ExprType(e.GetRange(1, e.Count - 1), tables, lookup)
+        Dim f = e(0)
+        If f.Kind = TokKind.Sym AndAlso f.Text = "(" AndAlso CloseParen(e, 0) = e.Count - 1 Then
+            Dim inner = e.GetRange(1, e.Count - 2)
+            If inner.Count > 0 AndAlso inner(0).Up = "SELECT" Then
+                Dim sub1 = SelectTypes(inner, lookup)
+                Return If(sub1.Count > 0, sub1(0), Nothing)
+            End If
+            Return ExprType(inner, tables, lookup)
+        End If
+        If f.Up = "CASE" Then
+            ' The higher type of the THEN and ELSE results.
+            Dim level = 0, from = -1
+            For j = 0 To e.Count - 1
+                If e(j).Up = "CASE" Then level += 1
+                If level = 1 AndAlso from >= 0 AndAlso {"WHEN", "ELSE", "END"}.Contains(e(j).Up) Then
+                    result = Higher(result, ExprType(e.GetRange(from, j - from), tables, lookup))
+                    from = -1
+                End If
+                If level = 1 AndAlso (e(j).Up = "THEN" OrElse e(j).Up = "ELSE") Then from = j + 1
+                If e(j).Up = "END" Then level -= 1
+            Next
+            Return result
+        End If
+        If e.Count = 1 Then
+            Select Case f.Kind
+                Case TokKind.Num
+                    If f.Text.StartsWith("X'") Then Return "varbinary"
+                    If f.Text.Contains("."c) Then Return "decimal(18," & (f.Text.Length - f.Text.IndexOf("."c) - 1) & ")"
+                    Return If(f.Text.Contains("e") OrElse f.Text.Contains("E"), "float", "int")
+                Case TokKind.Str : Return "varchar(" & Math.Max(1, f.Text.Length) & ")"
+                Case TokKind.Var : Return lookup("@", f.Text)
+                Case TokKind.Sym : Return Nothing
+            End Select
+            If f.Up = "NULL" Then Return Nothing
+            Dim dot = f.Text.LastIndexOf("."c)
+            If dot > 0 Then
+                Dim owner = f.Text.Substring(0, dot).Trim(""""c)
+                Return lookup(If(tables.ContainsKey(owner), tables(owner), owner), f.Text.Substring(dot + 1).Trim(""""c))
+            End If
+            For Each table In tables.Values.Distinct()
+                Dim t = lookup(table, f.Text.Trim(""""c))
+                If t IsNot Nothing Then Return t
+            Next
+            Return Nothing
+        End If
+        If Not IsFunction(e, 0) OrElse CloseParen(e, 1) <> e.Count - 1 Then Return Nothing
+        Dim args = SplitArgs(e, 1, e.Count - 1)
+        Dim argType = Function(k As Integer) If(k < args.Count, ExprType(args(k), tables, lookup), Nothing)
+        Select Case f.Text.ToLowerInvariant()
+            Case "convert" : Return String.Join("", args(0).Select(Function(t) t.Text)).ToLowerInvariant()
+            Case "cast"
+                Dim asAt = TopLevel(args(0), "AS")
+                Return String.Join("", args(0).Skip(asAt + 1).Select(Function(t) t.Text)).ToLowerInvariant()
+            Case "sum", "avg"
+                Dim t = argType(0)
+                If t Is Nothing Then Return Nothing
+                If {"int", "smallint", "tinyint", "bit"}.Contains(t) Then Return "int"
+                If t.StartsWith("decimal") OrElse t.StartsWith("numeric") Then Return "decimal(38," & Scale(t) & ")"
+                Return t
+            Case "min", "max", "abs", "round", "floor", "ceiling" : Return argType(0)
+            Case "isnull" : Return If(argType(0), argType(1))
+            Case "coalesce" : Return Enumerable.Range(0, args.Count).Select(argType).Aggregate(Function(a, b) Higher(a, b))
+            Case "count", "datediff", "datepart", "year", "month", "day", "len", "charindex", "scope_identity" : Return "int"
+            Case "getdate", "dateadd" : Return "datetime"
+            Case "left", "right", "substring", "ltrim", "rtrim", "upper", "lower", "replace", "space" : Return "varchar"
+        End Select
+        Return lookup("()", f.Text)
+    End Function
+
+    Private Function Scale(ByVal t As String) As Integer
+        If t.StartsWith("money") OrElse t.StartsWith("smallmoney") Then Return 4
+        Dim m = Regex.Match(t, "^(?:decimal|numeric)\s*\(\s*\d+\s*,\s*(\d+)")
+        Return If(m.Success, CInt(m.Groups(1).Value), 0)
+    End Function
+
+    ''' <summary>The type of higher precedence; two decimals (or a decimal and money) give a decimal of the larger scale, or of both scales for a product.</summary>
+    Private Function Higher(ByVal a As String, ByVal b As String, Optional ByVal product As Boolean = False) As String
+        If a Is Nothing Then Return b
+        If b Is Nothing Then Return a
+        Dim rank = Function(t As String) Array.IndexOf(Precedence, Regex.Match(t, "^\w+").Value)
+        Dim ra = rank(a), rb = rank(b)
+        If ra < 0 Then Return b
+        If rb < 0 Then Return a
+        Dim top = If(rb < ra, b, a)
+        If top.StartsWith("decimal") OrElse top.StartsWith("numeric") Then
+            Return "decimal(38," & Math.Min(If(product, Scale(a) + Scale(b), Math.Max(Scale(a), Scale(b))), 10) & ")"
+        End If
+        Return top
+    End Function
+
     ' ---------------------------------------------------------------- values
 
     Public Function IsNullValue(ByVal v As Object) As Boolean
@@ -541,7 +767,7 @@ Public Module Tsql
     End Function
 
     ''' <summary>CONVERT(type, value [, style]) and the conversion of procedure arguments to their declared type.</summary>
-    Public Function ConvertTo(ByVal typeName As String, ByVal v As Object, Optional ByVal style As Integer = 0) As Object
+    Public Function ConvertTo(ByVal typeName As String, ByVal v As Object, Optional ByVal style As Integer = 0, Optional ByVal decimals As Integer = -1) As Object
         If IsNullValue(v) Then Return DBNull.Value
         Dim m = Regex.Match(typeName.ToLowerInvariant(), "^(\w+)\s*(?:\(\s*(\w+))?")
         Dim baseName = m.Groups(1).Value
@@ -564,6 +790,8 @@ Public Module Tsql
                     s = DateStyle(d, style)
                 ElseIf TypeOf v Is DateTime Then
                     s = DateStyle(CDate(v), style)
+                ElseIf decimals >= 0 Then
+                    s = Convert.ToDecimal(ToNumber(v)).ToString("F" & decimals, Inv)
                 Else
                     s = ToText(v)
                 End If
@@ -599,6 +827,7 @@ Public Module Tsql
         db.CreateFunction(Of Object, Object, Object)("p3_add", AddressOf Add)
         db.CreateFunction(Of String, Object, Object)("p3_convert", Function(t, v) ConvertTo(t, v))
         db.CreateFunction(Of String, Object, Long, Object)("p3_convert", Function(t, v, s) ConvertTo(t, v, CInt(s)))
+        db.CreateFunction(Of String, Object, Long, Long, Object)("p3_convert", Function(t, v, s, d) ConvertTo(t, v, CInt(s), CInt(d)))
         db.CreateFunction(Of Object, Object)("p3_len", Function(v) If(IsNullValue(v), DBNull.Value, CObj(CLng(ToText(v).TrimEnd(" "c).Length))))
         db.CreateFunction(Of Object, Object, Object)("p3_left", Function(v, n) Cut(v, n, True))
         db.CreateFunction(Of Object, Object, Object)("p3_right", Function(v, n) Cut(v, n, False))
