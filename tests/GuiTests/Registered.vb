@@ -67,7 +67,7 @@ End Module
 
 ''' <summary>
 ''' Answers the program's message boxes while a test drives a form: each box that opens is
-''' recorded with its text and closed with Answer.
+''' recorded with its text and closed with Answer; an error window (frmMessage) with its OK.
 ''' </summary>
 Public Module Dialogs
 
@@ -89,6 +89,9 @@ Public Module Dialogs
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
+            ElseIf TypeOf f Is frmMessage AndAlso f.Visible Then
+                Seen.Add(CType(f, frmMessage).txtMessage.Text)
+                f.DialogResult = DialogResult.OK
             End If
         Next
     End Sub
