@@ -403,7 +403,8 @@ Partial Module P3_UI_Module
 	Private Function ReadTable(ByVal SQLCmd As SqlCommand) As DataTable
 		Dim DT As New DataTable
 		' Because of CommandBehavior.CloseConnection, closing the reader also closes the command's
-		' connection, so each query needs a fresh command from GetSQLCommand.
+		' connection, so each query needs a fresh command from GetSQLCommand, opened again here.
+		If SQLCmd.Connection.State = ConnectionState.Closed Then SQLCmd.Connection.Open()
 		Dim DR As SqlDataReader = SQLCmd.ExecuteReader(CommandBehavior.CloseConnection)
 		Try
 			DT.Load(DR)
@@ -415,6 +416,7 @@ Partial Module P3_UI_Module
 
 	Private Sub RunCommand(ByVal SQLCmd As SqlCommand)
 		Try
+			If SQLCmd.Connection.State = ConnectionState.Closed Then SQLCmd.Connection.Open()
 			SQLCmd.ExecuteNonQuery()
 		Finally
 			' The connection is closed even when ExecuteNonQuery throws.

@@ -5,7 +5,7 @@ Imports p3_gui
 Public Class WorkOrderTests
 
     ''' <summary>A unit let to a tenant on an active lease; returns the tenant.</summary>
-    Friend Shared Function LetUnit(ByVal first As String, ByVal last As String) As clstenant
+    Friend Shared Function LetUnit(ByVal first As String, ByVal last As String, Optional ByVal months As Integer = 10) As clstenant
         Dim unit As New clsproperty
         unit.property_code = "MAPLE"
         unit.unit_code = "2B"
@@ -19,7 +19,7 @@ Public Class WorkOrderTests
         l.property_id = unit.property_id
         l.lease_status_code = 100
         l.move_in = Now.AddMonths(-2).ToShortDateString
-        l.move_out = Now.AddMonths(10).ToShortDateString
+        l.move_out = Now.AddMonths(months).ToShortDateString
         l.rent = 900
         l.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
         Return t
