@@ -152,8 +152,6 @@ Partial Public Class property_details
                 Me.ActiveControl = txtPropertyCode
 
             End If
-            ' The owners tab is removed in both branches, so it is never shown.
-            Me.TabControl2.TabPages.Remove(tdpOwners)
         Catch myException As Exception
             UIErrorMessage(Me, myException, "amenity_Load", "")
         Finally

@@ -825,8 +825,10 @@ CREATE TABLE priority_type (
 GO
 
 -- 004_P3Logic/src/clsproperty_amenity.vb
+-- property_amenity_id is read by property_amenityList.
 CREATE TABLE property_amenity (
     property_id varchar(15) NOT NULL,
+    property_amenity_id varchar(15) NULL,
     co_id varchar(4) NOT NULL,
     site_id int NOT NULL,
     amenity_id varchar(15) NOT NULL,
@@ -2609,6 +2611,10 @@ INSERT INTO property_status (property_status_id, co_id, site_id, property_status
 INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20002', '', 0, 101, 'On Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
 INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20003', '', 0, 102, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
 INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20004', '', 0, 103, 'Building', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20001', '', 0, 'Apartment', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20002', '', 0, 'House', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20003', '', 0, 'Condominium', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20004', '', 0, 'Townhouse', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
 INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20001', '', 0, 100, 'Active', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
 INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20002', '', 0, 300, 'Transferred', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
 INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20003', '', 0, 900, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');

@@ -1,0 +1,378 @@
+Imports P3Logic
+Imports p3_gui
+
+''' <summary>
+''' The property window (property_details) driven through its own controls inside a main window,
+''' as the program opens it, on a registered install. What another area's window does once opened
+''' (lease wizard, posting) is made through the logic class that window calls.
+''' </summary>
+Public Class PropertyTests
+
+    Private Main As Form
+    Private WithEvents Errors As Timer
+    Private ReadOnly bus As New clsBusinessLogic
+
+    Private Sub Start()
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Errors = New Timer With {.Interval = 50, .Enabled = True}
+        Main = New Form With {.IsMdiContainer = True, .Size = New Drawing.Size(1000, 800)}
+        Main.Show()
+    End Sub
+
+    ''' <summary>
+    ''' A property window in the main window, which holds the forms as P3Mdi does: a new one, or
+    ''' the saved property with the given id.
+    ''' </summary>
+    Private Function OpenProperty(Optional ByVal id As String = "") As property_details
+        If Main Is Nothing Then Start()
+        Dim f As New property_details
+        If id <> "" Then f.KeyValue = id
+        f.MdiParent = Main
+        f.Show()
+        Dialogs.Pump()
+        Return f
+    End Function
+
+    ''' <summary>The other windows are closed and the property is opened again.</summary>
+    Private Function Reopen(ByVal f As property_details, ByVal ParamArray others() As Form) As property_details
+        For Each o As Form In others
+            o.Close()
+        Next
+        f.Close()
+        Return OpenProperty(f.KeyValue)
+    End Function
+
+    ''' <summary>The program's error window is recorded in Dialogs.Seen and closed.</summary>
+    Private Sub Errors_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Errors.Tick
+        For Each m As frmMessage In Application.OpenForms.OfType(Of frmMessage)().ToList()
+            Dialogs.Seen.Add("ERROR " & m.txtSource.Text & ": " & m.txtMessage.Text)
+            m.DialogResult = DialogResult.OK
+        Next
+    End Sub
+
+    Private Function Child(Of T As Form)() As T
+        Return Main.MdiChildren.OfType(Of T)().LastOrDefault()
+    End Function
+
+    Private Shared Sub Pick(ByVal combo As ComboBox, ByVal text As String)
+        combo.SelectedIndex = combo.FindString(text)
+    End Sub
+
+    Private Shared Sub SelectRow(ByVal list As ListView, ByVal tag As String)
+        list.SelectedItems.Clear()
+        list.Items.Cast(Of ListViewItem)().First(Function(i) CStr(i.Tag) = tag).Selected = True
+    End Sub
+
+    Private Shared Function Tags(ByVal list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) CStr(i.Tag)).ToArray()
+    End Function
+
+    Private Shared Function Value(ByVal sql As String) As Object
+        Return Registered.Sql(sql).Rows(0)(0)
+    End Function
+
+    Private Sub NoErrors()
+        Assert.DoesNotContain(Dialogs.Seen, Function(s) s.StartsWith("ERROR"))
+        Main.Close()
+    End Sub
+
+    ''' <summary>A single rental saved with the window, as the creation test does.</summary>
+    Private Function SavedRental(ByVal code As String) As property_details
+        Dim f = OpenProperty()
+        f.txtPropertyCode.Text = code & CoID
+        f.txtAddress.Text = "7 " & code & " Rd"
+        Pick(f.cboPropertyType, "Single Rental")
+        f.cmdSave.PerformClick()
+        Return f
+    End Function
+
+    Private Function NewOwner(ByVal last As String) As String
+        Dim o As New clsowner
+        o.first_name = "Olga"
+        o.last_name = last
+        o.InsertRecord(CoID, Registered.UserID)
+        Return o.owner_id
+    End Function
+
+    ''' <summary>A tenant on a lease of the property, as the lease wizard's Finish makes them.</summary>
+    Private Function Lease(ByVal propertyId As String, ByVal last As String) As String
+        Dim t As New clstenant
+        t.first_name = "Tia"
+        t.last_name = last
+        t.InsertRecord(CoID, SiteID, Registered.UserID)
+        bus.CreateLease(CoID, SiteID, t.tenant_id, propertyId, "", 900D, 0D, 0D, 0D, Today, Today.AddMonths(12), Registered.UserID, 0D, "")
+        Return CStr(Value("SELECT lease_id FROM lease WHERE co_id = '" & CoID & "' AND tenant_id = '" & t.tenant_id & "'"))
+    End Function
+
+    <Fact>
+    Public Sub PropertyIsCreatedWithItsTypeAndOwner()
+        Start()
+        Dim ownerId = NewOwner("Ortiz")
+        Dim f = OpenProperty()
+        Assert.False(f.TabControl2.Visible)
+        f.txtPropertyCode.Text = "ELM"
+        f.txtAddress.Text = "1 Elm St"
+        Pick(f.cboPropertyType, "Building")
+        f.cmdSave.PerformClick()
+
+        Dim row = Registered.Sql("SELECT property_id, address, property_type_code, property_status_code FROM property WHERE co_id = '" & CoID & "' AND property_code = 'ELM'").Rows(0)
+        Assert.Equal("1 Elm St", row("address"))
+        Assert.Equal(101, CInt(row("property_type_code")))
+        Assert.Equal(103, CInt(row("property_status_code")))
+        Assert.Equal(CStr(row("property_id")), f.txtPropertyID.Text)
+        Assert.Equal("Building", f.txtPropertyType.Text)
+        Assert.True(f.TabControl2.Visible)
+
+        f.TabControl2.SelectedTab = f.tdpOwners
+        Pick(f.cboOwner, "Olga Ortiz")
+        f.txtOwnerPerc.Text = "100"
+        f.cmdOwnerAdd.PerformClick()
+        Assert.Equal(100D, CDec(Value("SELECT ownership_perc FROM property_owner WHERE property_id = '" & CStr(row("property_id")) & "' AND owner_id = '" & ownerId & "'")))
+        Assert.Equal({ownerId}, Tags(f.lvwOwner))
+
+        f.txtCity.Text = "Elmira"
+        f.cmdSave.PerformClick()
+        Assert.Equal("Elmira", Value("SELECT city FROM property WHERE property_id = '" & CStr(row("property_id")) & "' AND co_id = '" & CoID & "'"))
+
+        f.cmdAll.PerformClick()
+        Dialogs.Pump()
+        Assert.Contains(CStr(row("property_id")), Tags(Child(Of propertyList)().lvwproperty))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub SavingWithoutCodeOrTypeShowsTheMessageAndSavesNothing()
+        Dim f = OpenProperty()
+        Pick(f.cboPropertyType, "Single Rental")
+        f.cmdSave.PerformClick()
+        Assert.Contains("The Property Code is required!", Dialogs.Seen)
+
+        f.txtPropertyCode.Text = "OAK"
+        f.cboPropertyType.SelectedIndex = 0
+        f.cmdSave.PerformClick()
+        Assert.Contains("Please select the Property Type!", Dialogs.Seen)
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.False(f.TabControl2.Visible)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub UnitIsAddedToABuildingAndOpened()
+        Dim f = OpenProperty()
+        Dim code = "ASH" & CoID
+        f.txtPropertyCode.Text = code
+        Pick(f.cboPropertyType, "Building")
+        f.cmdSave.PerformClick()
+        f.txtUCode.Text = "1A"
+        f.txtURent.Text = "850"
+        f.cmdUnitAdd.PerformClick()
+
+        Dim unitId = CStr(Value("SELECT property_id FROM property WHERE co_id = '" & CoID & "' AND property_code = '" & code & "' AND unit_code = '1A' AND property_type_code = 103 AND rent = 850"))
+        Assert.Equal({unitId}, Tags(f.lvwUnits))
+        Assert.Equal("", f.txtUCode.Text)
+
+        f.txtUCode.Text = "1A"
+        f.cmdUnitAdd.PerformClick()
+        Assert.Contains("This unit already exists for the property!", Dialogs.Seen)
+        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+
+        SelectRow(f.lvwUnits, unitId)
+        f.cmdUnitDetails.PerformClick()
+        Dialogs.Pump()
+        Dim unit = Child(Of property_details)()
+        Assert.NotSame(f, unit)
+        Assert.Equal(unitId, unit.KeyValue)
+        Assert.Equal("1A", unit.txtUnitCode.Text)
+        unit.Close()
+
+        ' The licensed unit capacity holds: no unit past it.
+        MaxUnits = CLng(GetUnitsUsed())
+        f.txtUCode.Text = "1B"
+        f.cmdUnitAdd.PerformClick()
+        Dialogs.Pump()
+        Assert.Contains(Dialogs.Seen, Function(m) m.StartsWith("Unit Capacity has been reached."))
+        Assert.NotNull(Child(Of frmShopping)())
+        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+
+        SelectRow(f.lvwUnits, unitId)
+        f.cmdDeleteUnit.PerformClick()
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.Empty(f.lvwUnits.Items)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub AmenitiesAndAnApplianceAreGivenToTheProperty()
+        Start()
+        Dim pool As New clsamenity With {.description = "Pool", .monthly_cost = 20D}
+        pool.InsertRecord(CoID, SiteID, Registered.UserID)
+        Call New clsbrand With {.manufacturer = "Acme"}.InsertRecord(CoID, Registered.UserID)
+        Call New clsappliance_type With {.description = "Fridge"}.InsertRecord(CoID, SiteID, Registered.UserID)
+        Dim f = SavedRental("LIME")
+
+        f.TabControl2.SelectedTab = f.tbpAmenities
+        SelectRow(f.lvwAmenity, pool.amenity_id)
+        f.cmdAmenAdd.PerformClick()
+        Assert.Equal({pool.amenity_id}, Tags(f.lvwPAmenity))
+        Assert.Equal(pool.amenity_id, Value("SELECT amenity_id FROM property_amenity WHERE co_id = '" & CoID & "' AND property_id = '" & f.KeyValue & "'"))
+        f.cmdAmenRemAll.PerformClick()
+        Assert.Empty(f.lvwPAmenity.Items)
+
+        f.TabControl2.SelectedTab = f.tbpappliances
+        f.cmdAddNew.PerformClick()
+        Dialogs.Pump()
+        Dim a = Child(Of appliance)()
+        Assert.Equal(f.KeyValue, GetComboKey(a.cboProperty.SelectedItem))
+        Pick(a.cboBrand, "Acme")
+        Pick(a.cboApplianceType, "Fridge")
+        a.txtmodel.Text = "FR-9"
+        a.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Dim applianceId = CStr(Value("SELECT appliance_id FROM appliance WHERE co_id = '" & CoID & "' AND model = 'FR-9' AND property_id = '" & f.KeyValue & "'"))
+
+        f = Reopen(f)
+        f.TabControl2.SelectedTab = f.tbpappliances
+        Assert.Equal({applianceId}, Tags(f.lvwAppliances))
+        f.cmdApplianceDetails.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(applianceId, Child(Of appliance)().KeyValue)
+        Child(Of appliance)().cmdAll.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal({applianceId}, Tags(Child(Of applianceList)().lvwappliance))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub OwnerIsAddedOpenedAndRemoved()
+        Dim f = SavedRental("PINE")
+        f.TabControl2.SelectedTab = f.tdpOwners
+        f.cboOwner.SelectedIndex = 1
+        Dialogs.Pump()
+        Dim first = NewOwner("First")
+        NewOwner("Second")
+        f = Reopen(f, Child(Of owner)())
+
+        f.TabControl2.SelectedTab = f.tdpOwners
+        Pick(f.cboOwner, "Olga First")
+        f.txtOwnerPerc.Text = "60"
+        f.cmdOwnerAdd.PerformClick()
+        Pick(f.cboOwner, "Olga Second")
+        f.txtOwnerPerc.Text = "50"
+        f.cmdOwnerAdd.PerformClick()
+        Assert.Contains("The ownership percentage can be at most 40%!", Dialogs.Seen)
+        Assert.Equal({first}, Tags(f.lvwOwner))
+
+        SelectRow(f.lvwOwner, first)
+        f.cmdOwnerDetail.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(first, Child(Of owner)().KeyValue)
+
+        f.cmdOwnerRemove.PerformClick()
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property_owner WHERE co_id = '" & CoID & "'")))
+        Assert.Empty(f.lvwOwner.Items)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub LeaseIsAddedFromTheUnitAndOpened()
+        Dim f = SavedRental("BIRCH")
+        f.TabControl2.SelectedTab = f.tbpLeases
+        f.cmdAddNewlease.PerformClick()
+        Dialogs.Pump()
+        Dim wizard = Child(Of frmLeaseWiz)()
+        Assert.Equal(f.KeyValue, wizard.property_id)
+        Assert.False(wizard.cboProperty.Visible)
+        Dim leaseId = Lease(f.KeyValue, "Lane")
+
+        f = Reopen(f, wizard)
+        f.TabControl2.SelectedTab = f.tbpLeases
+        Assert.Equal({leaseId}, Tags(f.lvwLease))
+        SelectRow(f.lvwLease, leaseId)
+        f.cmdLeaseDetail.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(leaseId, Child(Of lease)().KeyValue)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub TransactionIsPostedForTheLeaseTenant()
+        Dim f = SavedRental("CEDAR")
+        Dim leaseId = Lease(f.KeyValue, "Post")
+        Dim tenantId = bus.GetTenantIDByLeaseID(leaseId, SiteID, CoID)
+        f = Reopen(f)
+        f.TabControl2.SelectedTab = f.tbpLeases
+        SelectRow(f.lvwLease, leaseId)
+        f.cmdPostTrans.PerformClick()
+        Dialogs.Pump()
+        Dim post = Child(Of frmPostTrans)()
+        Assert.Equal(tenantId, post.tenant_id)
+        Assert.Equal(tenantId, GetComboKey(post.cboTenant.SelectedItem))
+        Dim t = bus.ProcessTrans(CoID, SiteID, tenantId, CStr(clsBusinessLogic.P3TransType.Rent_Charge), "", 900D, Today, "", "rent", f.KeyValue, leaseId, Registered.UserID, "", "", "")
+
+        f = Reopen(f, post)
+        Assert.Equal({t.trans_id}, Tags(f.lvwLedger))
+        Assert.Equal(Format(900D, "Currency"), f.txtBalance.Text)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub LeaseIsTerminatedAndATenantTransferred()
+        Dim other = SavedRental("WALNUT")
+        Dim f = SavedRental("MAPLE")
+        Dim ended = Lease(f.KeyValue, "Ends")
+        Dim moving = Lease(f.KeyValue, "Moves")
+        other.Close()
+        f = Reopen(f)
+        f.TabControl2.SelectedTab = f.tbpLeases
+
+        SelectRow(f.lvwLease, ended)
+        f.cmdTerminate.PerformClick()
+        Dialogs.Pump()
+        Dim l = Child(Of lease)()
+        Assert.Equal(ended, l.KeyValue)
+        Pick(l.cboReason, "End of Lease")
+        l.cmdTerminateLease.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(900, CInt(Value("SELECT lease_status_code FROM lease WHERE co_id = '" & CoID & "' AND lease_id = '" & ended & "'")))
+        f = Reopen(f, l)
+        f.TabControl2.SelectedTab = f.tbpLeases
+        Assert.Equal({moving}, Tags(f.lvwLease))
+
+        SelectRow(f.lvwLease, moving)
+        f.cmdTransfer.PerformClick()
+        Dialogs.Pump()
+        l = Child(Of lease)()
+        Assert.Equal(moving, l.KeyValue)
+        SetComboItem(l.cboProperty, other.KeyValue)
+        l.cmdTransfer.PerformClick()
+        Dialogs.Pump()
+        Assert.Contains("The Tenant lease was successfully tranfered!", Dialogs.Seen)
+        Assert.Equal(300, CInt(Value("SELECT lease_status_code FROM lease WHERE co_id = '" & CoID & "' AND lease_id = '" & moving & "'")))
+        Assert.Equal(100, CInt(Value("SELECT property_status_code FROM property WHERE co_id = '" & CoID & "' AND property_id = '" & f.KeyValue & "'")))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM lease WHERE co_id = '" & CoID & "' AND property_id = '" & other.KeyValue & "' AND lease_status_code = 100")))
+        f = Reopen(f, Child(Of lease)())
+        Assert.Empty(f.lvwLease.Items)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub PropertyIsDeleted()
+        Dim f = SavedRental("FIR")
+        Dim id = f.KeyValue
+        f = Reopen(f)
+        f.cmdAll.PerformClick()
+        Dialogs.Pump()
+        Dim list = Child(Of propertyList)()
+        Assert.Contains(id, Tags(list.lvwproperty))
+
+        f.cmdDelete.PerformClick()
+        Dialogs.Pump()
+        Assert.Contains("Delete record [" & id & "] are you sure?", Dialogs.Seen)
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.True(f.IsDisposed)
+        Assert.DoesNotContain(id, Tags(list.lvwproperty))
+        NoErrors()
+    End Sub
+
+End Class
