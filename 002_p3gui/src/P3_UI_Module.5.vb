@@ -417,10 +417,11 @@ Partial Module P3_UI_Module
     Public Function LoadAccountTree(ByVal myForm As Form, ByVal ctlControl As TreeView) As Boolean
 
         Try
-            ' These nodes carry an empty entity key.
+            ' These nodes carry an empty entity key, but for Accounts, which lists the chart of
+            ' accounts.
             TreeAddNode("Payments", ctlControl, P3Icons.iconBullet, "")
             TreeAddNode("Banking", ctlControl, P3Icons.iconBullet, "")
-            TreeAddNode("Accounts", ctlControl, P3Icons.iconBullet, "")
+            ManageTreeNodeLoad(TreeAddNode("Accounts", ctlControl, P3Icons.iconBullet, "account"), ctlControl, "account")
             TreeAddNode("Receivables", ctlControl, P3Icons.iconBullet, "")
             TreeAddNode("Payables", ctlControl, P3Icons.iconBullet, "")
         Catch ex As Exception
