@@ -66,4 +66,42 @@ Public Class GLTests
         bank.Close()
     End Sub
 
+    <Fact>
+    Public Sub BalancedJournalEntryIsPostedAndUnbalancedOrAccountlessOneRefused()
+        Registered.Install()
+        Dialogs.Watch()
+        Dim je As New frmJournalEntry
+        je.Show()
+        Dialogs.Pump()
+        je.txtMemo.Text = "Accrue rent"
+        TypeCell(je.fgExpense, 1, 1, "1006")
+        TypeCell(je.fgExpense, 1, 5, "100")
+        TypeCell(je.fgExpense, 2, 1, "4001")
+        Assert.Equal(100D, je.fgExpense(2, 6))
+        TypeCell(je.fgExpense, 2, 6, "60")
+        je.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.StartsWith("The Journal Entry is not Balanced.", Dialogs.Seen.Last())
+
+        TypeCell(je.fgExpense, 2, 6, "100")
+        TypeCell(je.fgExpense, 3, 5, "25")
+        je.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal("The General Ledger Account was not specified for row # 3", Dialogs.Seen.Last())
+        Assert.Equal(0, Registered.Sql("SELECT * FROM gl_trx WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows.Count)
+
+        je.fgExpense.Row = 3
+        je.cmdClearRow.PerformClick()
+        je.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 2, String.Join("|", Dialogs.Seen))
+        Dim rows As DataTable = Registered.Sql("SELECT account_code, debit, credit, journal_id FROM gl_trx WHERE co_id = '" & P3_UI_Module.CoID & "' ORDER BY account_code")
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal(1006L, CLng(rows.Rows(0)("account_code")))
+        Assert.Equal(100D, CDec(rows.Rows(0)("debit")))
+        Assert.Equal(100D, CDec(rows.Rows(1)("credit")))
+        Assert.Equal("Accrue rent", Scalar("SELECT description FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & CStr(rows.Rows(0)("journal_id")) & "'"))
+        je.Close()
+    End Sub
+
 End Class

@@ -92,6 +92,10 @@ Public Module Dialogs
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
+            ElseIf TypeOf f Is frmMessage AndAlso f.Visible Then
+                ' The program's error dialog: its text is the error.
+                Seen.Add(DirectCast(f, frmMessage).txtMessage.Text)
+                f.DialogResult = DialogResult.Cancel
             End If
         Next
     End Sub
