@@ -104,4 +104,91 @@ Public Class GLTests
         je.Close()
     End Sub
 
+    ''' <summary>A bank account on a new GL account, made through the bank account window's own calls.</summary>
+    Private Shared Function NewBank() As GLLogic.clsbank_account
+        Dim gl As New GLLogic.GLLogic
+        Dim bank As New GLLogic.clsbank_account
+        bank.account_name = "Operating"
+        bank.bank_name = "First Bank"
+        bank.account_type = "C"
+        bank.check_type = 1110
+        bank.last_check_num = 1001
+        bank.account_code = gl.NewBankAccountGLAccount(P3_UI_Module.CoID, "Checking", "Operating", Registered.UserID)
+        bank.InsertRecord(P3_UI_Module.CoID, Registered.UserID)
+        Return bank
+    End Function
+
+    Private Shared Function NewVendor(ByVal name As String) As GLLogic.clsvendor
+        Dim v As New GLLogic.clsvendor
+        v.company_name = name
+        v.address = "2 Elm St"
+        v.city = "Springfield"
+        v.state = "IL"
+        v.zip = "62701"
+        v.InsertRecord(P3_UI_Module.CoID, Registered.UserID)
+        Return v
+    End Function
+
+    Private Shared Function BillBalance(ByVal payableId As String) As Decimal
+        Return CDec(Scalar("SELECT SUM(balance) FROM payable_line WHERE co_id = '" & P3_UI_Module.CoID & "' AND payable_id = '" & payableId & "'"))
+    End Function
+
+    <Fact>
+    Public Sub BillIsEnteredThenPaidInPartAndInFull()
+        Registered.Install()
+        Dim bank As GLLogic.clsbank_account = NewBank()
+        Dim vendor As GLLogic.clsvendor = NewVendor("Acme Plumbing")
+        Dialogs.Watch()
+
+        Dim bills As New frmEnterBills
+        bills.Show()
+        Dialogs.Pump()
+        bills.cboVendor.SelectedIndex = bills.cboVendor.Items.Cast(Of Object).ToList().FindIndex(Function(i) CStr(i).StartsWith("Acme Plumbing"))
+        bills.txtInvoice.Text = "INV-77"
+        bills.txtMemo.Text = "Pipes"
+        bills.txtAmount.Text = "300"
+        TypeCell(bills.fgExpense, 1, 1, "6031")
+        TypeCell(bills.fgExpense, 1, 4, "180")
+        TypeCell(bills.fgExpense, 2, 1, "6031")
+        TypeCell(bills.fgExpense, 2, 4, "120")
+        bills.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        bills.Close()
+        Dim payable As DataRow = Registered.Sql("SELECT payable_id, amount FROM payable WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)
+        Dim id As String = CStr(payable("payable_id"))
+        Assert.Equal(300D, CDec(payable("amount")))
+        Assert.Equal(2, Registered.Sql("SELECT * FROM payable_line WHERE co_id = '" & P3_UI_Module.CoID & "' AND payable_id = '" & id & "'").Rows.Count)
+        Assert.Equal(300D, BillBalance(id))
+
+        Dim pay As New frmPayBills
+        pay.Show()
+        Dialogs.Pump()
+        Assert.Equal(id, CStr(pay.fgExpense(1, 3)))
+        Assert.Equal(300D, CDec(pay.fgExpense(1, 6)))
+        pay.cboBankAccount.SelectedIndex = pay.cboBankAccount.Items.Cast(Of Object).ToList().FindIndex(Function(i) CStr(i).StartsWith("Operating"))
+        pay.optNoPrint.Checked = True
+        pay.fgExpense.Row = 1
+        pay.fgExpense.Col = 1
+        pay.fgExpense.StartEditing()
+        Assert.Equal(300D, CDec(pay.fgExpense(1, 7)))
+        TypeCell(pay.fgExpense, 1, 7, "200")
+        pay.cmdPayBills.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        Assert.Equal(100D, BillBalance(id))
+        Assert.Equal(100D, CDec(pay.fgExpense(1, 6)))
+
+        pay.fgExpense.Row = 1
+        pay.fgExpense.Col = 1
+        pay.fgExpense.StartEditing()
+        pay.cmdPayBills.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(0D, BillBalance(id))
+        Assert.Equal(1, pay.fgExpense.Rows.Count)
+        Assert.Equal(300D, CDec(Scalar("SELECT SUM(amount) FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
+        Assert.Equal(-300D, New GLLogic.GLLogic().GLAccountBalance(P3_UI_Module.CoID, bank.account_code))
+        pay.Close()
+    End Sub
+
 End Class
