@@ -191,4 +191,118 @@ Public Class GLTests
         pay.Close()
     End Sub
 
+    Private Shared Sub Choose(ByVal combo As ComboBox, ByVal text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object).ToList().FindIndex(Function(i) CStr(i).StartsWith(text))
+        Dialogs.Pump()
+    End Sub
+
+    <Fact>
+    Public Sub CheckWrittenLandsInRegisterAndGLAndIsPrinted()
+        Registered.Install()
+        Dim bank As GLLogic.clsbank_account = NewBank()
+        NewVendor("Lawn Care Co")
+        Dialogs.Watch()
+
+        Dim book As New frmCheckbook
+        book.Show()
+        Dialogs.Pump()
+        Choose(book.cboBankAccount, "Operating")
+        Choose(book.cboPayee, "Lawn Care Co")
+        book.txtAmount.Text = "150"
+        book.txtMemo.Text = "Mowing"
+        TypeCell(book.fgExpense, 1, 1, "6031")
+        TypeCell(book.fgExpense, 1, 4, "90")
+        TypeCell(book.fgExpense, 2, 1, "4001")
+        TypeCell(book.fgExpense, 2, 4, "60")
+        book.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        book.Close()
+
+        Dim reg As DataRow = Registered.Sql("SELECT register_id, journal_id, amount, payee, to_print FROM register WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)
+        Assert.Equal(150D, CDec(reg("amount")))
+        Assert.Equal("Lawn Care Co", reg("payee"))
+        Dim gl As DataTable = Registered.Sql("SELECT account_code, debit, credit FROM gl_trx WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & CStr(reg("journal_id")) & "' ORDER BY account_code")
+        Assert.Equal(3, gl.Rows.Count)
+        Assert.Equal(150D, CDec(gl.Select("account_code = " & bank.account_code)(0)("credit")))
+        Assert.Equal(90D, CDec(gl.Select("account_code = 6031")(0)("debit")))
+        Assert.Equal(60D, CDec(gl.Select("account_code = 4001")(0)("debit")))
+
+        Dim print As New frmPrintChecks
+        print.Show()
+        Dialogs.Pump()
+        Choose(print.cboBankAccount, "Operating")
+        Assert.Equal(CStr(reg("register_id")), CStr(print.fgExpense(1, 3)))
+        Assert.Equal(150D, CDec(print.fgExpense(1, 8)))
+        print.cmdSelectAll.PerformClick()
+        print.cmdPrint.PerformClick()
+        Dialogs.Pump()
+        Dim viewer As frmReportViewer = Application.OpenForms.OfType(Of frmReportViewer).Single()
+        Dim shown As String = viewer.cViewer.Controls(0).Text
+        Assert.Contains("Standard_Check.rpt", shown)
+        Assert.Contains("@register_id = " & CStr(reg("register_id")), shown)
+        Assert.Equal(1002L, CLng(Scalar("SELECT check_number FROM register WHERE register_id = '" & CStr(reg("register_id")) & "' AND co_id = '" & P3_UI_Module.CoID & "'")))
+        viewer.Close()
+        print.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DepositOfTwoPaymentsLandsInRegisterAndReconciliationShowsTheDifference()
+        Registered.Install()
+        Dim bank As GLLogic.clsbank_account = NewBank()
+        Dim bus As New P3Logic.clsBusinessLogic
+        Dim t As New P3Logic.clstenant
+        t.first_name = "Ann"
+        t.last_name = "Lee"
+        t.tenant_status_code = P3Logic.clsBusinessLogic.P3TenantStatus.statusNew
+        t.tenant_status_id = bus.GetTenantStatusIDByCode(t.tenant_status_code, 1, P3_UI_Module.CoID)
+        t.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        For Each amount As Decimal In {400D, 250D}
+            bus.ProcessTrans(P3_UI_Module.CoID, 1, t.tenant_id, CStr(P3Logic.clsBusinessLogic.P3TransType.Tenant_Payment), "CH", amount, Now, "77", "rent", "", "", Registered.UserID, "", "", "")
+        Next
+        Dialogs.Watch(DialogResult.No)
+
+        Dim dep As New frmGDeposit
+        dep.Show()
+        Dialogs.Pump()
+        Assert.Equal(2, dep.lvwPayments.Items.Count)
+        Choose(dep.cboBank, "Operating")
+        dep.cmdAll.PerformClick()
+        dep.cmdMakeDeposit.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 1, String.Join("|", Dialogs.Seen))
+        Assert.Contains("has been created", Dialogs.Seen(0))
+        Assert.Equal(650D, CDec(Scalar("SELECT amount FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
+        Assert.Equal(0, Registered.Sql("SELECT * FROM trans WHERE co_id = '" & P3_UI_Module.CoID & "' AND deposited = 0").Rows.Count)
+
+        ' A check of 150 after the deposit: the register runs 650, then 500.
+        Dim items As New Collection
+        items.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 150D})
+        Call New GLLogic.GLLogic().SubmitCheck(P3_UI_Module.CoID, bank.bank_account_id, bank.account_code, 0, Now.AddMinutes(1), 150D, "", "Gas Co", "", "", 0, "Vendor", "Gas", Registered.UserID, False, False, items)
+        Dim register As New frmRegister
+        register.Show()
+        Dialogs.Pump()
+        Choose(register.cboBankAccount, "Operating")
+        Assert.Equal(3, register.fgExpense.Rows.Count)
+        Assert.Equal(650D, CDec(register.fgExpense(1, register.fgExpense.Cols.Count - 1)))
+        Assert.Equal(500D, CDec(register.fgExpense(2, register.fgExpense.Cols.Count - 1)))
+        register.Close()
+
+        Dim recon As New frmBankRecon
+        recon.Show()
+        Dialogs.Pump()
+        recon.txtSBalance.Text = "650"
+        Choose(recon.cboBankAccount, "Operating")
+        Assert.Equal(2, recon.fgDeposit.Rows.Count)
+        Assert.Equal(2, recon.fgChecks.Rows.Count)
+        Assert.Equal(Format(500D, "currency"), recon.txtClearedBal.Text)
+        Assert.Equal(Format(150D, "currency"), recon.txtDifference.Text)
+        recon.fgChecks.Row = 1
+        recon.fgChecks.Col = 1
+        recon.fgChecks.StartEditing()
+        Assert.Equal(Format(650D, "currency"), recon.txtClearedBal.Text)
+        Assert.Equal(Format(0D, "currency"), recon.txtDifference.Text)
+        recon.Close()
+    End Sub
+
 End Class
