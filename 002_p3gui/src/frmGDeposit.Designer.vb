@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmGDeposit
     Inherits clsP3DetailForm
 
