@@ -139,9 +139,9 @@ Public Class frmEnterBills
 
             Dim dtAccounts As DataTable
 
-            Dim strSQL As String = "select account_code,account_type ,description from account where co_id = @p0 order by account_type asc"
+            Dim strSQL As String = "select account_code,account_type ,description from account order by account_type asc"
 
-            dtAccounts = GetParamDataTable(strSQL, CoID)
+            dtAccounts = dl.GetDataTable(strSQL)
 
 
             For Each dr In dtAccounts.Rows

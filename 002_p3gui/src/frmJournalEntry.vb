@@ -97,9 +97,9 @@ Public Class frmJournalEntry
 			Dim dtExpAccounts As DataTable
 			Dim dtExpName As DataRow
 			Dim strSQL As String
-			strSQL = "select account_code,account_type ,description from account where co_id = @p0 order by account_type asc"
+			strSQL = "select account_code,account_type ,description from account order by account_type asc"
 
-			dtExpAccounts = GetParamDataTable(strSQL, CoID)
+			dtExpAccounts = objP3Lib.GetDataTable(strSQL)
 			For Each dtExpName In dtExpAccounts.Rows
 				' ListDictionary.Add throws on a duplicate account_code. The catch then reports
 				' the error, and the map is not attached to column 1.

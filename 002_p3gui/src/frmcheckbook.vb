@@ -316,8 +316,8 @@ Public Class frmCheckbook
             Dim dtAccountGroups As DataTable
             Dim sSQL As String
             Dim drRow As DataRow
-            sSQL = "select account_code,account_type ,description from account where co_id = @p0 order by account_type asc"
-            dtAccountGroups = GetParamDataTable(sSQL, CoID)
+            sSQL = "select account_code,account_type ,description from account order by account_type asc"
+            dtAccountGroups = myLib.GetDataTable(sSQL)
 
             For Each drRow In dtAccountGroups.Rows
                 ' Hashtable.Add throws on a key that already exists. SetAccountMap must run only

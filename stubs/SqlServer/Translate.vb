@@ -380,9 +380,6 @@ Public Module Tsql
             ElseIf {"datetime", "smalldatetime", "date"}.Contains(typeName) Then
                 def.Insert(typeEnd, New Tok(TokKind.Word, "COLLATE P3DATE"))
                 fixes.Add({def(0).Text, "p3_date", " AND NEW." & def(0).Text & " NOT LIKE '____-__-__ __:__:__.___'"})
-            ElseIf typeName = "bit" Then
-                ' SQL Server stores any number other than 0 in a bit column as 1 (the program writes -1).
-                fixes.Add({def(0).Text, "p3_bit", " OR NEW." & def(0).Text & " NOT IN (0, 1)"})
             ElseIf numeric.Contains(typeName) Then
                 fixes.Add({def(0).Text, "p3_num", ""})
             End If
@@ -512,7 +509,6 @@ Public Module Tsql
         db.CreateFunction("p3_now", Function() DateText(DateTime.Now))
         db.CreateFunction(Of Object, Object)("p3_date", Function(v) If(IsNullValue(v), DBNull.Value, CObj(DateText(ToDate(v)))))
         db.CreateFunction(Of Object, Object)("p3_num", Function(v) If(TypeOf v Is String, ToStored(ToNumber(v)), v))
-        db.CreateFunction(Of Object, Object)("p3_bit", Function(v) ConvertTo("bit", v))
         db.CreateFunction(Of Object, Object, Object)("p3_add", AddressOf Add)
         db.CreateFunction(Of String, Object, Object)("p3_convert", Function(t, v) ConvertTo(t, v))
         db.CreateFunction(Of String, Object, Long, Object)("p3_convert", Function(t, v, s) ConvertTo(t, v, CInt(s)))
