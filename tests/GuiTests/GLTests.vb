@@ -251,12 +251,7 @@ Public Class GLTests
         Registered.Install()
         Dim bank As GLLogic.clsbank_account = NewBank()
         Dim bus As New P3Logic.clsBusinessLogic
-        Dim t As New P3Logic.clstenant
-        t.first_name = "Ann"
-        t.last_name = "Lee"
-        t.tenant_status_code = P3Logic.clsBusinessLogic.P3TenantStatus.statusNew
-        t.tenant_status_id = bus.GetTenantStatusIDByCode(t.tenant_status_code, 1, P3_UI_Module.CoID)
-        t.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim t As P3Logic.clstenant = NewTenant(bus)
         For Each amount As Decimal In {400D, 250D}
             bus.ProcessTrans(P3_UI_Module.CoID, 1, t.tenant_id, CStr(P3Logic.clsBusinessLogic.P3TransType.Tenant_Payment), "CH", amount, Now, "77", "rent", "", "", Registered.UserID, "", "", "")
         Next
@@ -303,6 +298,132 @@ Public Class GLTests
         Assert.Equal(Format(650D, "currency"), recon.txtClearedBal.Text)
         Assert.Equal(Format(0D, "currency"), recon.txtDifference.Text)
         recon.Close()
+    End Sub
+
+    Private Shared Function NewTenant(ByVal bus As P3Logic.clsBusinessLogic) As P3Logic.clstenant
+        Dim t As New P3Logic.clstenant
+        t.first_name = "Ann"
+        t.last_name = "Lee"
+        t.tenant_status_code = P3Logic.clsBusinessLogic.P3TenantStatus.statusNew
+        t.tenant_status_id = bus.GetTenantStatusIDByCode(t.tenant_status_code, 1, P3_UI_Module.CoID)
+        t.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Return t
+    End Function
+
+    Private Shared Function Lines(ByVal ParamArray sides() As Object) As Collection
+        Dim items As New Collection
+        For i As Integer = 0 To sides.Length - 1 Step 3
+            items.Add(New GLLogic.clsgl_trx With {.account_code = CLng(sides(i)), .debit = CDec(sides(i + 1)), .credit = CDec(sides(i + 2))})
+        Next
+        Return items
+    End Function
+
+    <Fact>
+    Public Sub LedgerViewListsAnAccountsEntriesForThePeriod()
+        Registered.Install()
+        Dim gl As New GLLogic.GLLogic
+        gl.AddJournalEntry(P3_UI_Module.CoID, "Old accrual", Now.AddYears(-2), Registered.UserID, Lines(1006, 40D, 0D, 4001, 0D, 40D))
+        gl.AddJournalEntry(P3_UI_Module.CoID, "Accrual", Now, Registered.UserID, Lines(1006, 100D, 0D, 4001, 0D, 100D))
+        gl.AddJournalEntry(P3_UI_Module.CoID, "Refund", Now, Registered.UserID, Lines(1006, 0D, 30D, 4001, 30D, 0D))
+        Dialogs.Watch()
+
+        Dim list As New accountList
+        list.Show()
+        Dialogs.Pump()
+        list.lvwaccount.SelectedItems.Clear()
+        list.lvwaccount.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(2).Text = "1006").Selected = True
+        list.cmdViewLedgerRegister.PerformClick()
+        Dialogs.Pump()
+        Dim view As frmGL = Application.OpenForms.OfType(Of frmGL).Single(Function(f) f.Visible)
+        Assert.Equal(3, view.fgExpense.Rows.Count)
+        Assert.Equal(100D, CDec(view.fgExpense(1, view.fgExpense.Cols.Count - 2)))
+        Assert.Equal(30D, CDec(view.fgExpense(2, view.fgExpense.Cols.Count - 1)))
+        Assert.Equal(Format(110D, "c"), view.txtBankBal.Text)
+        view.txtStart.Value = Now.AddYears(-3)
+        Assert.Equal(4, view.fgExpense.Rows.Count)
+        Assert.Equal(40D, CDec(view.fgExpense(1, view.fgExpense.Cols.Count - 2)))
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        view.Close()
+        list.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PostingATenantChargeWritesItsLedgerRowsOnce()
+        Registered.Install()
+        Dim bus As New P3Logic.clsBusinessLogic
+        Dim t As P3Logic.clstenant = NewTenant(bus)
+        Dim charge As P3Logic.clstrans = bus.ProcessTrans(P3_UI_Module.CoID, 1, t.tenant_id, CStr(P3Logic.clsBusinessLogic.P3TransType.Parking_Charge), "", 75D, Now, "", "parking", "", "", Registered.UserID, "", "", "")
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, t.tenant_id, CStr(P3Logic.clsBusinessLogic.P3TransType.Tenant_Payment), "CH", 75D, Now, "12", "", "", "", Registered.UserID, "", "", "")
+        Dim rows As DataTable = Registered.Sql("SELECT account_code, debit, credit, journal_id FROM gl_trx WHERE co_id = '" & P3_UI_Module.CoID & "' ORDER BY account_code")
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal(charge.journal_id, CStr(rows.Rows(0)("journal_id")))
+        Assert.Equal(75D, CDec(rows.Select("account_code = 1006")(0)("debit")))
+        Assert.Equal(75D, CDec(rows.Select("account_code = 4002")(0)("credit")))
+        Assert.Equal(charge.trans_id, Scalar("SELECT reference FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & charge.journal_id & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub LedgerFormsOpenForAdministratorsOfALicenceWithTheModule()
+        Registered.Install()
+        P3_UI_Module.MinGLUnits = 40
+        P3_UI_Module.GLModuleOn = False
+        P3_UI_Module.MaxUnits = 20
+        Dim small As New frmGL
+        small.Show()
+        Assert.True(small.IsDisposed)
+        P3_UI_Module.GLModuleOn = True
+        Dim addOn As New frmGL
+        addOn.Show()
+        Assert.False(addOn.IsDisposed)
+        addOn.Close()
+        P3_UI_Module.GLModuleOn = False
+        P3_UI_Module.MaxUnits = 40
+        Dim large As New frmGL
+        large.Show()
+        Assert.False(large.IsDisposed)
+        large.Close()
+
+        Registered.Install(P3Logic.clsco_user.P3UserType.StandardUser)
+        Dim standard As New frmGL
+        standard.Show()
+        Assert.True(standard.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub LedgerRulesRefuseUnbalancedEntriesAndOverpaymentsAndVoidsLeaveTheRunningBalance()
+        Registered.Install()
+        Dim gl As New GLLogic.GLLogic
+        Dim co As String = P3_UI_Module.CoID
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() gl.AddJournalEntry(co, "x", Now, Registered.UserID, Lines(1006, 100D, 0D, 4001, 0D, 90D)))
+        Assert.Equal("Journal Entry is not in balance!", ex.InnerException.Message)
+        Dim bank As GLLogic.clsbank_account = NewBank()
+        Dim items As New Collection
+        items.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 60D})
+        Assert.ThrowsAny(Of Exception)(Function() gl.SubmitCheck(co, bank.bank_account_id, bank.account_code, 0, Now, 70D, "", "P", "", "", 0, "Vendor", "", Registered.UserID, False, False, items))
+
+        Dim vendor As GLLogic.clsvendor = NewVendor("Roof Co")
+        Dim bill As New Collection
+        bill.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 300D})
+        bill.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 200D})
+        gl.SubmitInvoice(co, vendor.vendor_id, Now, Now, 500D, "R1", "", "", False, Registered.UserID, bill)
+        Dim id As String = CStr(Scalar("SELECT payable_id FROM payable WHERE co_id = '" & co & "'"))
+        ex = Assert.ThrowsAny(Of Exception)(Function() gl.PayInvoice(co, id, bank.bank_account_id, bank.account_code, 0, Now, 501D, "", "Roof Co", "", vendor.vendor_id, 0, "Vendor", "", Registered.UserID, False))
+        Assert.Contains("overpaid", ex.InnerException.Message)
+        gl.PayInvoice(co, id, bank.bank_account_id, bank.account_code, 0, Now, 400D, "", "Roof Co", "", vendor.vendor_id, 0, "Vendor", "", Registered.UserID, False)
+        Dim balances As DataTable = Registered.Sql("SELECT balance FROM payable_line WHERE co_id = '" & co & "' AND payable_id = '" & id & "' ORDER BY amount DESC")
+        Assert.Equal({0D, 100D}, balances.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray())
+        Assert.Equal(100D, gl.GetVendorBalance(co, vendor.vendor_id))
+
+        ' Voiding the check puts the bill back and drops it from the register's running balance.
+        gl.AddBankDeposit(co, bank.bank_account_id, bank.account_code, Now.AddDays(-1), 1000D, 1000D, 0D, Registered.UserID)
+        Dim check As String = CStr(Scalar("SELECT register_id FROM register WHERE co_id = '" & co & "' AND operation = 'Check'"))
+        gl.VoidRegisterItem(co, check, Registered.UserID)
+        Assert.Equal(500D, gl.GetVendorBalance(co, vendor.vendor_id))
+        Dim reg As DataTable = gl.GetRegisterDT(co, bank.account_code, Now.AddDays(-2), Now.AddDays(1))
+        Assert.Equal(2, reg.Rows.Count)
+        Assert.Equal(1000D, CDec(reg.Rows(0)("Balance")))
+        Assert.Equal(0D, CDec(reg.Rows(1)("Balance")))
+        Assert.Equal(1000D, gl.GLAccountBalance(co, bank.account_code))
     End Sub
 
 End Class
