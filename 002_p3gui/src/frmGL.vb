@@ -192,7 +192,7 @@ Partial Public Class frmGL
 
     End Sub
 
-    Private Sub fgExpense_RowColChange(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub fgExpense_RowColChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fgExpense.RowColChange
         Try
             ' Row 0 is the header row, so only data rows count as a selection.
             If fgExpense.Row > 0 And fgExpense.Row < fgExpense.Rows.Count Then

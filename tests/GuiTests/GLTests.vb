@@ -64,6 +64,14 @@ Public Class GLTests
         Assert.StartsWith("Cash in Bank - Checking: Operating", CStr(Scalar("SELECT description FROM account WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & row("account_code"))))
         Assert.Equal(2500D, New GLLogic.GLLogic().GLAccountBalance(P3_UI_Module.CoID, CLng(row("account_code"))))
         bank.Close()
+        Dim banks As New bank_accountList
+        banks.Show()
+        Dialogs.Pump()
+        Dim item As ListViewItem = banks.lvwbank_account.Items.Cast(Of ListViewItem).Single()
+        Assert.Equal("Operating", item.SubItems(1).Text)
+        Assert.Equal(Format(2500D, "currency"), item.SubItems(3).Text)
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        banks.Close()
     End Sub
 
     <Fact>
