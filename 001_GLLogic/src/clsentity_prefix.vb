@@ -93,11 +93,12 @@ Public Class clsentity_prefix
             End If
             SQL = "    INSERT INTO entity_prefix ("
             SQL = SQL & "entity,"
-            SQL = SQL & "prefix) "
+            SQL = SQL & "prefix,co_id,site_id) "
             SQL = SQL & " SELECT "
             ' Column widths: entity is cut to 50 characters and prefix to 2.
             SQL = SQL & "'" & FixSQL(m_entity, 50) & "',"
-            SQL = SQL & "'" & FixSQL(m_prefix, 2) & "'"
+            SQL = SQL & "'" & FixSQL(m_prefix, 2) & "',"
+            SQL = SQL & "'" & FixSQL(co_id, 4) & "'," & site_id
 
 
             DataLib.ExecuteSQL(SQL)

@@ -51,9 +51,10 @@ Public Class clsjournal_type
             End If
 
             Sql = "    INSERT INTO journal_type ("
-            Sql &= "description) "
+            Sql &= "description,co_id,site_id) "
             Sql &= " SELECT "
-            Sql &= "'" & FixSQL(Me.m_description, 50) & "'"
+            Sql &= "'" & FixSQL(Me.m_description, 50) & "',"
+            Sql &= "'" & FixSQL(co_id, 4) & "'," & site_id
 
             DBC.ExecuteSQL(Sql)
 
