@@ -151,7 +151,7 @@ Public Class GLTests
         Dim bills As New frmEnterBills
         bills.Show()
         Dialogs.Pump()
-        bills.cboVendor.SelectedIndex = bills.cboVendor.Items.Cast(Of Object).ToList().FindIndex(Function(i) CStr(i).StartsWith("Acme Plumbing"))
+        Choose(bills.cboVendor, "Acme Plumbing")
         bills.txtInvoice.Text = "INV-77"
         bills.txtMemo.Text = "Pipes"
         bills.txtAmount.Text = "300"
@@ -174,7 +174,7 @@ Public Class GLTests
         Dialogs.Pump()
         Assert.Equal(id, CStr(pay.fgExpense(1, 3)))
         Assert.Equal(300D, CDec(pay.fgExpense(1, 6)))
-        pay.cboBankAccount.SelectedIndex = pay.cboBankAccount.Items.Cast(Of Object).ToList().FindIndex(Function(i) CStr(i).StartsWith("Operating"))
+        Choose(pay.cboBankAccount, "Operating")
         pay.optNoPrint.Checked = True
         pay.fgExpense.Row = 1
         pay.fgExpense.Col = 1
