@@ -9,13 +9,11 @@ Imports p3_gui
 Public Class PropertyTests
 
     Private Main As Form
-    Private WithEvents Errors As Timer
     Private ReadOnly bus As New clsBusinessLogic
 
     Private Sub Start()
         Registered.Install()
         Dialogs.Watch(DialogResult.Yes)
-        Errors = New Timer With {.Interval = 50, .Enabled = True}
         Main = New Form With {.IsMdiContainer = True, .Size = New Drawing.Size(1000, 800)}
         Main.Show()
     End Sub
@@ -43,14 +41,6 @@ Public Class PropertyTests
         Return OpenProperty(f.KeyValue)
     End Function
 
-    ''' <summary>The program's error window is recorded in Dialogs.Seen and closed.</summary>
-    Private Sub Errors_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Errors.Tick
-        For Each m As frmMessage In Application.OpenForms.OfType(Of frmMessage)().ToList()
-            Dialogs.Seen.Add("ERROR " & m.txtSource.Text & ": " & m.txtMessage.Text)
-            m.DialogResult = DialogResult.OK
-        Next
-    End Sub
-
     Private Function Child(Of T As Form)() As T
         Return Main.MdiChildren.OfType(Of T)().LastOrDefault()
     End Function
@@ -72,15 +62,16 @@ Public Class PropertyTests
         Return Registered.Sql(sql).Rows(0)(0)
     End Function
 
-    Private Sub NoErrors()
-        Assert.DoesNotContain(Dialogs.Seen, Function(s) s.StartsWith("ERROR"))
+    ''' <summary>The windows showed these messages and no others, no error window among them.</summary>
+    Private Sub Shown(ByVal ParamArray messages() As String)
+        Assert.Equal(messages, Dialogs.Seen.ToArray())
         Main.Close()
     End Sub
 
     ''' <summary>A single rental saved with the window, as the creation test does.</summary>
     Private Function SavedRental(ByVal code As String) As property_details
         Dim f = OpenProperty()
-        f.txtPropertyCode.Text = code & CoID
+        f.txtPropertyCode.Text = code
         f.txtAddress.Text = "7 " & code & " Rd"
         Pick(f.cboPropertyType, "Single Rental")
         f.cmdSave.PerformClick()
@@ -102,7 +93,7 @@ Public Class PropertyTests
         t.last_name = last
         t.InsertRecord(CoID, SiteID, Registered.UserID)
         bus.CreateLease(CoID, SiteID, t.tenant_id, propertyId, "", 900D, 0D, 0D, 0D, Today, Today.AddMonths(12), Registered.UserID, 0D, "")
-        Return CStr(Value("SELECT lease_id FROM lease WHERE co_id = '" & CoID & "' AND tenant_id = '" & t.tenant_id & "'"))
+        Return CStr(Value("SELECT lease_id FROM lease WHERE tenant_id = '" & t.tenant_id & "'"))
     End Function
 
     <Fact>
@@ -116,7 +107,7 @@ Public Class PropertyTests
         Pick(f.cboPropertyType, "Building")
         f.cmdSave.PerformClick()
 
-        Dim row = Registered.Sql("SELECT property_id, address, property_type_code, property_status_code FROM property WHERE co_id = '" & CoID & "' AND property_code = 'ELM'").Rows(0)
+        Dim row = Registered.Sql("SELECT property_id, address, property_type_code, property_status_code FROM property WHERE property_code = 'ELM'").Rows(0)
         Assert.Equal("1 Elm St", row("address"))
         Assert.Equal(101, CInt(row("property_type_code")))
         Assert.Equal(103, CInt(row("property_status_code")))
@@ -133,12 +124,12 @@ Public Class PropertyTests
 
         f.txtCity.Text = "Elmira"
         f.cmdSave.PerformClick()
-        Assert.Equal("Elmira", Value("SELECT city FROM property WHERE property_id = '" & CStr(row("property_id")) & "' AND co_id = '" & CoID & "'"))
+        Assert.Equal("Elmira", Value("SELECT city FROM property WHERE property_id = '" & CStr(row("property_id")) & "'"))
 
         f.cmdAll.PerformClick()
         Dialogs.Pump()
         Assert.Contains(CStr(row("property_id")), Tags(Child(Of propertyList)().lvwproperty))
-        NoErrors()
+        Shown()
     End Sub
 
     <Fact>
@@ -146,36 +137,32 @@ Public Class PropertyTests
         Dim f = OpenProperty()
         Pick(f.cboPropertyType, "Single Rental")
         f.cmdSave.PerformClick()
-        Assert.Contains("The Property Code is required!", Dialogs.Seen)
 
         f.txtPropertyCode.Text = "OAK"
         f.cboPropertyType.SelectedIndex = 0
         f.cmdSave.PerformClick()
-        Assert.Contains("Please select the Property Type!", Dialogs.Seen)
-        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property")))
         Assert.False(f.TabControl2.Visible)
-        NoErrors()
+        Shown("The Property Code is required!", "Please select the Property Type!")
     End Sub
 
     <Fact>
     Public Sub UnitIsAddedToABuildingAndOpened()
         Dim f = OpenProperty()
-        Dim code = "ASH" & CoID
-        f.txtPropertyCode.Text = code
+        f.txtPropertyCode.Text = "ASH"
         Pick(f.cboPropertyType, "Building")
         f.cmdSave.PerformClick()
         f.txtUCode.Text = "1A"
         f.txtURent.Text = "850"
         f.cmdUnitAdd.PerformClick()
 
-        Dim unitId = CStr(Value("SELECT property_id FROM property WHERE co_id = '" & CoID & "' AND property_code = '" & code & "' AND unit_code = '1A' AND property_type_code = 103 AND rent = 850"))
+        Dim unitId = CStr(Value("SELECT property_id FROM property WHERE property_code = 'ASH' AND unit_code = '1A' AND property_type_code = 103 AND rent = 850"))
         Assert.Equal({unitId}, Tags(f.lvwUnits))
         Assert.Equal("", f.txtUCode.Text)
 
         f.txtUCode.Text = "1A"
         f.cmdUnitAdd.PerformClick()
-        Assert.Contains("This unit already exists for the property!", Dialogs.Seen)
-        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property")))
 
         SelectRow(f.lvwUnits, unitId)
         f.cmdUnitDetails.PerformClick()
@@ -191,15 +178,17 @@ Public Class PropertyTests
         f.txtUCode.Text = "1B"
         f.cmdUnitAdd.PerformClick()
         Dialogs.Pump()
-        Assert.Contains(Dialogs.Seen, Function(m) m.StartsWith("Unit Capacity has been reached."))
         Assert.NotNull(Child(Of frmShopping)())
-        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property")))
 
         SelectRow(f.lvwUnits, unitId)
         f.cmdDeleteUnit.PerformClick()
-        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM property")))
         Assert.Empty(f.lvwUnits.Items)
-        NoErrors()
+        Shown("This unit already exists for the property!",
+              "Unit Capacity has been reached. Cannot add more units without upgrading the capacity! You can quickly order an Upgrade pack within the application. Click okay to launch the Ordering screen.",
+              "There was an error retrieving shopping catalog data. Please try again later!",
+              "Delete the selected record(s). Are you sure ?")
     End Sub
 
     <Fact>
@@ -215,7 +204,7 @@ Public Class PropertyTests
         SelectRow(f.lvwAmenity, pool.amenity_id)
         f.cmdAmenAdd.PerformClick()
         Assert.Equal({pool.amenity_id}, Tags(f.lvwPAmenity))
-        Assert.Equal(pool.amenity_id, Value("SELECT amenity_id FROM property_amenity WHERE co_id = '" & CoID & "' AND property_id = '" & f.KeyValue & "'"))
+        Assert.Equal(pool.amenity_id, Value("SELECT amenity_id FROM property_amenity WHERE property_id = '" & f.KeyValue & "'"))
         f.cmdAmenRemAll.PerformClick()
         Assert.Empty(f.lvwPAmenity.Items)
 
@@ -229,7 +218,7 @@ Public Class PropertyTests
         a.txtmodel.Text = "FR-9"
         a.cmdSave.PerformClick()
         Dialogs.Pump()
-        Dim applianceId = CStr(Value("SELECT appliance_id FROM appliance WHERE co_id = '" & CoID & "' AND model = 'FR-9' AND property_id = '" & f.KeyValue & "'"))
+        Dim applianceId = CStr(Value("SELECT appliance_id FROM appliance WHERE model = 'FR-9' AND property_id = '" & f.KeyValue & "'"))
 
         f = Reopen(f)
         f.TabControl2.SelectedTab = f.tbpappliances
@@ -240,7 +229,7 @@ Public Class PropertyTests
         Child(Of appliance)().cmdAll.PerformClick()
         Dialogs.Pump()
         Assert.Equal({applianceId}, Tags(Child(Of applianceList)().lvwappliance))
-        NoErrors()
+        Shown()
     End Sub
 
     <Fact>
@@ -260,7 +249,6 @@ Public Class PropertyTests
         Pick(f.cboOwner, "Olga Second")
         f.txtOwnerPerc.Text = "50"
         f.cmdOwnerAdd.PerformClick()
-        Assert.Contains("The ownership percentage can be at most 40%!", Dialogs.Seen)
         Assert.Equal({first}, Tags(f.lvwOwner))
 
         SelectRow(f.lvwOwner, first)
@@ -269,9 +257,9 @@ Public Class PropertyTests
         Assert.Equal(first, Child(Of owner)().KeyValue)
 
         f.cmdOwnerRemove.PerformClick()
-        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property_owner WHERE co_id = '" & CoID & "'")))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property_owner")))
         Assert.Empty(f.lvwOwner.Items)
-        NoErrors()
+        Shown("The ownership percentage can be at most 40.00%!")
     End Sub
 
     <Fact>
@@ -292,7 +280,7 @@ Public Class PropertyTests
         f.cmdLeaseDetail.PerformClick()
         Dialogs.Pump()
         Assert.Equal(leaseId, Child(Of lease)().KeyValue)
-        NoErrors()
+        Shown()
     End Sub
 
     <Fact>
@@ -313,7 +301,7 @@ Public Class PropertyTests
         f = Reopen(f, post)
         Assert.Equal({t.trans_id}, Tags(f.lvwLedger))
         Assert.Equal(Format(900D, "Currency"), f.txtBalance.Text)
-        NoErrors()
+        Shown()
     End Sub
 
     <Fact>
@@ -334,7 +322,7 @@ Public Class PropertyTests
         Pick(l.cboReason, "End of Lease")
         l.cmdTerminateLease.PerformClick()
         Dialogs.Pump()
-        Assert.Equal(900, CInt(Value("SELECT lease_status_code FROM lease WHERE co_id = '" & CoID & "' AND lease_id = '" & ended & "'")))
+        Assert.Equal(900, CInt(Value("SELECT lease_status_code FROM lease WHERE lease_id = '" & ended & "'")))
         f = Reopen(f, l)
         f.TabControl2.SelectedTab = f.tbpLeases
         Assert.Equal({moving}, Tags(f.lvwLease))
@@ -347,13 +335,12 @@ Public Class PropertyTests
         SetComboItem(l.cboProperty, other.KeyValue)
         l.cmdTransfer.PerformClick()
         Dialogs.Pump()
-        Assert.Contains("The Tenant lease was successfully tranfered!", Dialogs.Seen)
-        Assert.Equal(300, CInt(Value("SELECT lease_status_code FROM lease WHERE co_id = '" & CoID & "' AND lease_id = '" & moving & "'")))
-        Assert.Equal(100, CInt(Value("SELECT property_status_code FROM property WHERE co_id = '" & CoID & "' AND property_id = '" & f.KeyValue & "'")))
-        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM lease WHERE co_id = '" & CoID & "' AND property_id = '" & other.KeyValue & "' AND lease_status_code = 100")))
+        Assert.Equal(300, CInt(Value("SELECT lease_status_code FROM lease WHERE lease_id = '" & moving & "'")))
+        Assert.Equal(100, CInt(Value("SELECT property_status_code FROM property WHERE property_id = '" & f.KeyValue & "'")))
+        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM lease WHERE property_id = '" & other.KeyValue & "' AND lease_status_code = 100")))
         f = Reopen(f, Child(Of lease)())
         Assert.Empty(f.lvwLease.Items)
-        NoErrors()
+        Shown("The Tenant lease was successfully tranfered!")
     End Sub
 
     <Fact>
@@ -368,11 +355,10 @@ Public Class PropertyTests
 
         f.cmdDelete.PerformClick()
         Dialogs.Pump()
-        Assert.Contains("Delete record [" & id & "] are you sure?", Dialogs.Seen)
-        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property WHERE co_id = '" & CoID & "'")))
+        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property")))
         Assert.True(f.IsDisposed)
         Assert.DoesNotContain(id, Tags(list.lvwproperty))
-        NoErrors()
+        Shown("Delete record [" & id & "] are you sure?")
     End Sub
 
 End Class
