@@ -40,7 +40,8 @@ Public Module Registered
         user.first_name = "Terry"
         user.last_name = "Tester"
         user.password = Password
-        user.user_type = CStr(CInt(userType))
+        ' The user type is kept as the text co_user's combo saves and GetUserType reads.
+        user.user_type = New String() {"Admin", "Technician", "Standard User", "Limited User", "No Access"}(userType - clsco_user.P3UserType.Admin)
         user.InsertRecord(co, 1, UserID)
         Dim permission As New clssite_permission
         permission.user_id = UserID
@@ -67,7 +68,7 @@ End Module
 
 ''' <summary>
 ''' Answers the program's message boxes while a test drives a form: each box that opens is
-''' recorded with its text and closed with Answer; an error window (frmMessage) with its OK.
+''' recorded with its text and closed with Answer.
 ''' </summary>
 Public Module Dialogs
 
@@ -90,8 +91,9 @@ Public Module Dialogs
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
             ElseIf TypeOf f Is frmMessage AndAlso f.Visible Then
-                Seen.Add(CType(f, frmMessage).txtMessage.Text)
-                f.DialogResult = DialogResult.OK
+                ' The program's error dialog: its text is the error.
+                Seen.Add(DirectCast(f, frmMessage).txtMessage.Text)
+                f.DialogResult = DialogResult.Cancel
             End If
         Next
     End Sub
