@@ -60,8 +60,9 @@ Partial Public Class frmSystemPref
             End If
 
             ' Assigning CoID goes through the setter, which creates and loads mym_company. The
-            ' site query and the bindings below need that object.
-            If KeyValue.Length < 1 Then
+            ' site query and the bindings below need that object. KeyValue already holds CoID
+            ' from the form's creation, so the company not yet loaded is what is tested.
+            If mym_company.co_id.Length < 1 Then
                 KeyValue = CoID
             End If
 
