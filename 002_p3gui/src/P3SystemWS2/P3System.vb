@@ -26,8 +26,9 @@ Namespace P3SystemWS2
             MyBase.New
             ' Each call goes to whatever Url holds at the time it is made, so callers may assign
             ' another address after construction. Invoke also obeys the Timeout property, which is
-            ' 100000 ms unless it is changed.
-            Me.Url = System.Configuration.ConfigurationManager.AppSettings("p3_gui.P3SystemWS2.P3System")
+            ' 100000 ms unless it is changed. The setting is read from the program's config file:
+            ' under Mono, MyBase.New hands AppSettings over to System.Web, which no longer sees it.
+            Me.Url = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("p3_gui.P3SystemWS2.P3System").Value
         End Sub
         
         ''' <summary>
