@@ -83,8 +83,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public ReadOnly Property DataDefinition As New DataDefinition
         Public Property RecordSelectionFormula As String = ""
 
-        ''' <summary>Takes the report file; its one table is named after the file.</summary>
+        ''' <summary>Takes the report file; its one table is named after the file. A path that names no file is refused.</summary>
         Public Sub Load(ByVal fileName As String)
+            If Path.GetFileName(fileName.Replace("\"c, "/"c)) = "" Then Throw New IOException("Load report failed: " & fileName & " names no report file.")
             _FileName = fileName
             Database.Tables.Clear()
             Database.Tables.Add(New Table With {.Name = Path.GetFileNameWithoutExtension(fileName.Replace("\"c, "/"c))})
