@@ -1,0 +1,140 @@
+Imports p3_gui
+
+''' <summary>
+''' Reports, behind the licence check: each goes through PrintReport as its command or form calls it
+''' and opens the report viewer on its p3_report file, logged on to the install's database.
+''' </summary>
+Public Class ReportTests
+
+    ''' <summary>
+    ''' Every report a command prints. param is the one parameter its caller adds: "" for the menu's
+    ''' report commands, else the tenant, journal, work-order or check printing call that passes it.
+    ''' </summary>
+    <Theory>
+    <InlineData(CInt(P3Reports.Amenity_Listing), "")>
+    <InlineData(CInt(P3Reports.Amenity_Listing_By_Property), "")>
+    <InlineData(CInt(P3Reports.appliance), "")>
+    <InlineData(CInt(P3Reports.Audit_Users), "")>
+    <InlineData(CInt(P3Reports.Audit_Property), "")>
+    <InlineData(CInt(P3Reports.Audit_Reversal), "")>
+    <InlineData(CInt(P3Reports.Audit_Tenants), "")>
+    <InlineData(CInt(P3Reports.Audit_Transaction_Entry), "")>
+    <InlineData(CInt(P3Reports.Bank_Deposit), "")>
+    <InlineData(CInt(P3Reports.bank_account), "")>
+    <InlineData(CInt(P3Reports.Brand), "")>
+    <InlineData(CInt(P3Reports.Chart_of_Accounts), "")>
+    <InlineData(CInt(P3Reports.Delinquencies), "")>
+    <InlineData(CInt(P3Reports.Deposit_Tickets), "")>
+    <InlineData(CInt(P3Reports.job_type), "")>
+    <InlineData(CInt(P3Reports.lease_type), "")>
+    <InlineData(CInt(P3Reports.line_item), "")>
+    <InlineData(CInt(P3Reports.Monthly_rent_By_Property), "")>
+    <InlineData(CInt(P3Reports.Monthly_rent_by_tenant), "")>
+    <InlineData(CInt(P3Reports.Move_In_Move_Out), "")>
+    <InlineData(CInt(P3Reports.notes_by_owner), "")>
+    <InlineData(CInt(P3Reports.notes_by_property), "")>
+    <InlineData(CInt(P3Reports.notes_by_tenant), "")>
+    <InlineData(CInt(P3Reports.notes_by_vendor), "")>
+    <InlineData(CInt(P3Reports.owner), "")>
+    <InlineData(CInt(P3Reports.p_manager), "")>
+    <InlineData(CInt(P3Reports.parking_garage_by_assignment), "")>
+    <InlineData(CInt(P3Reports.Property_Listing), "")>
+    <InlineData(CInt(P3Reports.property_amenity), "")>
+    <InlineData(CInt(P3Reports.property_owner), "")>
+    <InlineData(CInt(P3Reports.property_type), "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_owner), "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_property), "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_tenant), "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_vendor), "")>
+    <InlineData(CInt(P3Reports.referral_type), "")>
+    <InlineData(CInt(P3Reports.relationship_type), "")>
+    <InlineData(CInt(P3Reports.Rent_Roll), "")>
+    <InlineData(CInt(P3Reports.Security_Deposits), "")>
+    <InlineData(CInt(P3Reports.Site), "")>
+    <InlineData(CInt(P3Reports.tenant_statement), "")>
+    <InlineData(CInt(P3Reports.technician), "")>
+    <InlineData(CInt(P3Reports.Tenant_Pet_Listing), "")>
+    <InlineData(CInt(P3Reports.Tenant_Birhtdays), "")>
+    <InlineData(CInt(P3Reports.Tenant_Listing), "")>
+    <InlineData(CInt(P3Reports.tenant_occupant_by_tenant), "")>
+    <InlineData(CInt(P3Reports.termination_type), "")>
+    <InlineData(CInt(P3Reports.trans_type), "")>
+    <InlineData(CInt(P3Reports.transaction_listings), "")>
+    <InlineData(CInt(P3Reports.Users), "")>
+    <InlineData(CInt(P3Reports.Vendor_Listing), "")>
+    <InlineData(CInt(P3Reports.vendor_type), "")>
+    <InlineData(CInt(P3Reports.Work_order_by_property), "")>
+    <InlineData(CInt(P3Reports.Work_Order_by_Status), "")>
+    <InlineData(CInt(P3Reports.Work_order_by_technician), "")>
+    <InlineData(CInt(P3Reports.Work_Order_By_Tenant), "")>
+    <InlineData(CInt(P3Reports.Work_order_by_vendor), "")>
+    <InlineData(CInt(P3Reports.Balance_Sheet), "")>
+    <InlineData(CInt(P3Reports.Income_Statement), "")>
+    <InlineData(CInt(P3Reports.Cash_Flow_Statement), "")>
+    <InlineData(CInt(P3Reports.Trial_Balance), "")>
+    <InlineData(CInt(P3Reports.Owner_Equity_Statement), "")>
+    <InlineData(CInt(P3Reports.single_tenant_statement), "tenant_id")>
+    <InlineData(CInt(P3Reports.Tenant_Receipt), "tenant_id")>
+    <InlineData(CInt(P3Reports.Deposit_Tickets), "journal_id")>
+    <InlineData(CInt(P3Reports.Work_Order_Ticket), "job_id")>
+    <InlineData(CInt(P3Reports.Standard_Check), "register_id")>
+    <InlineData(CInt(P3Reports.Standard_Check_MICR), "register_id")>
+    <InlineData(CInt(P3Reports.Voucher_Check), "register_id")>
+    <InlineData(CInt(P3Reports.Voucher_Check_MICR), "register_id")>
+    Public Sub ReportOpensInTheViewerWithItsFileAndParameters(ByVal report As Integer, ByVal param As String)
+        Registered.Install()
+        LogOn()
+        Dialogs.Watch()
+        Dim value As String = "X" & report
+        Select Case param
+            Case "tenant_id"
+                Dim t As New P3Logic.clstenant With {.tenant_id = value}
+                If report = P3Reports.Tenant_Receipt Then PrintTenantReceipt(Nothing, t) Else PrintTenantStatement(Nothing, t)
+            Case "journal_id"
+                PrintDepositTicket(Nothing, New GLLogic.clsjournal With {.journal_id = value})
+            Case "job_id"
+                PrintWorkOrderTicket(Nothing, New P3Logic.clsjob With {.job_id = value})
+            Case "register_id"
+                ' The check's bank account picks the check layout.
+                Dim bank As New GLLogic.clsbank_account With {.account_name = "Operating", .check_type = report}
+                bank.InsertRecord(CoID, Registered.UserID)
+                PrintCheck(Nothing, New GLLogic.clsregister With {.register_id = value, .bank_account_id = bank.bank_account_id})
+            Case Else
+                PrintReport(Nothing, report, "", Nothing, "", CoID, SiteID, "")
+        End Select
+        Dialogs.Pump()
+
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        Dim viewer As frmReportViewer = Application.OpenForms.OfType(Of frmReportViewer).Single()
+        Dim shown As String = viewer.cViewer.Controls(0).Text
+        viewer.Close()
+        Dim row As DataRow = Registered.Sql("SELECT filename, no_site_id FROM p3_report WHERE report_id = " & report).Rows(0)
+        Assert.Contains("Report: " & Application.StartupPath & "\" & CStr(row("filename")), shown)
+        Assert.Contains(": server " & sSQLServername & ", database " & sSQLCatalog & ", user " & sSQLLoginID, shown)
+        Assert.Contains("@co_id = " & CoID, shown)
+        Assert.Equal(Not CBool(row("no_site_id")), shown.Contains("@site_id = 1"))
+        If param <> "" Then Assert.Contains("@" & param & " = " & value, shown)
+    End Sub
+
+    <Fact>
+    Public Sub ReportWithoutItsRowShowsTheProgramsErrorMessage()
+        Registered.Install()
+        LogOn()
+        Registered.Sql("DELETE FROM p3_report WHERE report_id = " & CInt(P3Reports.Rent_Roll))
+        Dialogs.Watch()
+        PrintReport(Nothing, P3Reports.Rent_Roll, "", Nothing, "", CoID, SiteID, "")
+        Dialogs.Pump()
+        Assert.Empty(Application.OpenForms.OfType(Of frmReportViewer))
+        Assert.True(Dialogs.Seen.Count = 1 AndAlso Dialogs.Seen(0).StartsWith("Load report failed"), String.Join("|", Dialogs.Seen))
+    End Sub
+
+    ''' <summary>The server, catalog and user that Load_Co_ID reads from the data config, here the install's.</summary>
+    Private Shared Sub LogOn()
+        Dim data As New System.Data.SqlClient.SqlConnectionStringBuilder(Registered.Conn)
+        sSQLServername = data.DataSource
+        sSQLCatalog = data.InitialCatalog
+        sSQLLoginID = data.UserID
+        sSQLPassword = data.Password
+    End Sub
+
+End Class
