@@ -18,6 +18,14 @@ Partial Public Class P3Mdi
     Friend WithEvents C1CommandLink1 As C1.Win.C1Command.C1CommandLink
     Friend WithEvents C1CommandLink3 As C1.Win.C1Command.C1CommandLink
 #Region "Windows Form Designer generated code "
+	Public Sub New()
+		MyBase.New()
+
+		'This call is required by the Windows Form Designer.
+		InitializeComponent()
+
+	End Sub
+
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 #End Region
@@ -396,4 +404,368 @@ Partial Public Class P3Mdi
     Public Sub ReloadWholeTree()
         LoadManagementTree(Me, ManagementTree)
     End Sub
+
+    Private Sub P3Mdi_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Me.Text = Me.Text & " - " & sSiteName & " - " & thisUser.user_id
+            pnlSite.Text = sSiteName
+            pnlUser.Text = thisUser.user_id
+            pnlDate.Text = Today.ToShortDateString()
+            ' The desktop panel docks left of the MDI area; its "P3 Data Explorer" tree is the
+            ' explorer tree.
+            myDesktop = New ctlP3Desktop
+            myDesktop.Dock = DockStyle.Left
+            Me.Controls.Add(myDesktop)
+            myDesktop.BringToFront()
+            ManagementTree = myDesktop.lvwTree
+            ReloadWholeTree()
+            tmrBackGroundTasks.Enabled = True
+        Catch ex As Exception
+            UIErrorMessage(Me, ex, "P3Mdi_Load", "")
+        End Try
+    End Sub
+
+    Private Sub P3Mdi_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        tmrBackGroundTasks.Enabled = False
+    End Sub
+
+    ' BackgroundTasks touches no control, so it runs on its own thread; a run still going is not
+    ' started again.
+    Private Sub tmrBackGroundTasks_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrBackGroundTasks.Tick
+        If myBackGroundTasksThread Is Nothing OrElse Not myBackGroundTasksThread.IsAlive Then
+            myBackGroundTasksThread = New System.Threading.Thread(AddressOf BackgroundTasks)
+            myBackGroundTasksThread.IsBackground = True
+            myBackGroundTasksThread.Start()
+        End If
+    End Sub
+
+    ' A record node opens its record, the "< Add New >" node (empty Tag) a new one of the root
+    ' node's entity; the root and folder nodes open nothing.
+    Private Sub ManagementTree_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ManagementTree.DoubleClick
+        Dim myNode As TreeNode = ManagementTree.SelectedNode
+        If myNode Is Nothing OrElse myNode.Parent Is Nothing OrElse myNode.ImageIndex = P3Icons.iconFolderOpen Then Exit Sub
+        Dim myRoot As TreeNode = myNode.Parent
+        Do While Not myRoot.Parent Is Nothing
+            myRoot = myRoot.Parent
+        Loop
+        If myNode.Tag = "" Then
+            NewEntityScreen(Me, myRoot.Tag)
+        Else
+            View_Entity_DetailsFromTreeView(Me, myRoot.Tag, Me, myNode.Tag)
+        End If
+    End Sub
+
+    Private Sub tlbrMain_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbrMain.ButtonClick
+        Select Case e.Button.Tag
+            Case "rentroll" : cmd_mnuRR_Click(sender, Nothing)
+            Case "tenant" : cmd_mnuManTenants_Click(sender, Nothing)
+            Case "property" : cmd_mnuManProperties_Click(sender, Nothing)
+            Case "post" : cmd_mnuPostTrans_Click(sender, Nothing)
+            Case "checkbook" : cmd_mnuWriteChecks_Click(sender, Nothing)
+            Case "search" : cmd_mnuSearch_Click(sender, Nothing)
+            Case "workorder" : cmd_mnuWorkOrders_Click(sender, Nothing)
+            Case "lease" : cmd_mnuLeaseWiz_Click(sender, Nothing)
+            Case "todo" : cmd_mnuReminder_Click(sender, Nothing)
+        End Select
+    End Sub
+
+    ' The GL windows open only when GLModuleEnabled allows them; it closes a refused window.
+    Private Sub ShowGLWindow(ByVal frm As Form)
+        If GLModuleEnabled(frm) Then ViewEntityListManager(Me, "", frm)
+    End Sub
+
+#Region "File"
+    Private Sub cmd_mnuChangeSite_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuChangeSite.Click
+        bChangeSiteMode = True
+        Me.Close()
+    End Sub
+
+    Private Sub cmd_mnuLogOff_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuLogOff.Click
+        bLogOff = True
+        Me.Close()
+    End Sub
+
+    Private Sub cmd_mnuChangePWD_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuChangePWD.Click
+        Dim frm As New frmChangePassword
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub cmd_mnuImportData_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuImportData.Click
+        ViewEntityListManager(Me, "", New frmImportData)
+    End Sub
+
+    ' Upgrade packs are ordered in the shopping window (the ordering screen that LoadImportDataToDB
+    ' opens when the unit capacity is reached).
+    Private Sub cmd_mnuShoppingCart_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuShoppingCart.Click, cmd_mnuUpgrageUnits.Click
+        ViewEntityListManager(Me, "", New frmShopping)
+    End Sub
+
+    Private Sub cmd_mnuVPNBackup_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuVPNBackup.Click
+        ViewEntityListManager(Me, "", New frmOffsiteGUARD)
+    End Sub
+
+    ' Main's loop ends the program once the window closes without a log-off or site change.
+    Private Sub cmd_mnuExit_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuExit.Click
+        Me.Close()
+    End Sub
+#End Region
+
+#Region "Manage"
+    Private Sub cmd_mnuReminder_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuReminder.Click
+        ViewEntityListManager(Me, "", New frmReminder)
+    End Sub
+
+    Private Sub cmd_mnuSearch_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuSearch.Click
+        ViewEntityListManager(Me, "", New frmSearch)
+    End Sub
+
+    Private Sub cmd_mnuManProperties_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuManProperties.Click
+        ViewEntityListManager(Me, "property", New propertyList)
+    End Sub
+
+    Private Sub cmd_mnuManTenants_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuManTenants.Click
+        ViewEntityListManager(Me, "tenant", New tenantList)
+    End Sub
+
+    Private Sub cmd_mnuRR_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuRR.Click
+        ViewEntityListManager(Me, "rentroll", New frmRR)
+    End Sub
+
+    Private Sub cmd_mnuWorkOrders_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuWorkOrders.Click
+        ViewEntityListManager(Me, "job", New jobList)
+    End Sub
+
+    Private Sub cmd_mnuPostTrans_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuPostTrans.Click
+        ViewEntityListManager(Me, "trans", New frmPostTrans)
+    End Sub
+
+    Private Sub cmd_mnuManageRentCharges_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuManageRentCharges.Click
+        ViewEntityListManager(Me, "", New frmRentLateMan)
+    End Sub
+
+    Private Sub cmd_mnuRecurChargManager_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuRecurChargManager.Click
+        ViewEntityListManager(Me, "recurring_charge", New frmRecurManager)
+    End Sub
+
+    Private Sub cmdMailMerge_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmdMailMerge.Click
+        ViewEntityListManager(Me, "", New frmMailMerge)
+    End Sub
+
+    Private Sub cmd_mnuLeaseWiz_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuLeaseWiz.Click
+        ViewEntityListManager(Me, "lease", New frmLeaseWiz)
+    End Sub
+#End Region
+
+#Region "Accounting"
+    Private Sub cmd_mnuBankDeposits_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuBankDeposits.Click
+        ShowGLWindow(New frmGDeposit)
+    End Sub
+
+    Private Sub cmd_mnuBankAccounts_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuBankAccounts.Click
+        ShowGLWindow(New bank_accountList)
+    End Sub
+
+    Private Sub cmd_mnuWriteChecks_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuWriteChecks.Click
+        ShowGLWindow(New frmCheckbook)
+    End Sub
+
+    Private Sub cmd_mnuCheckRegister_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuCheckRegister.Click
+        ShowGLWindow(New frmRegister)
+    End Sub
+
+    Private Sub cmd_mnuPrintChecks_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuPrintChecks.Click
+        ShowGLWindow(New frmPrintChecks)
+    End Sub
+
+    Private Sub cmd_mnuBankReconcilliation_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuBankReconcilliation.Click
+        ShowGLWindow(New frmBankRecon)
+    End Sub
+
+    Private Sub cmd_mnuEnterBills_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuEnterBills.Click
+        ShowGLWindow(New frmEnterBills)
+    End Sub
+
+    Private Sub cmd_mnuPayBills_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuPayBills.Click
+        ShowGLWindow(New frmPayBills)
+    End Sub
+
+    Private Sub cmd_mnuChartofAccount_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuChartofAccount.Click
+        ShowGLWindow(New accountList)
+    End Sub
+
+    Private Sub cmd_mnuPostToGL_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuPostToGL.Click
+        ShowGLWindow(New frmJournalEntry)
+    End Sub
+
+    Private Sub cmd_mnuGeneralLedger_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuGeneralLedger.Click
+        ShowGLWindow(New frmGL)
+    End Sub
+#End Region
+
+#Region "Setup"
+    Private Sub cmd_mnuVendors_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuVendors.Click
+        ViewEntityListManager(Me, "vendor", New VendorList)
+    End Sub
+
+    Private Sub cmd_mnuTransactionType_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuTransactionType.Click
+        ViewEntityListManager(Me, "trans_type", New trans_typeList)
+    End Sub
+
+    Private Sub cmd_mnuSites_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuSites.Click
+        ViewEntityListManager(Me, "site", New siteList)
+    End Sub
+
+    Private Sub cmd_mnuSystemSettings_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuSystemSettings.Click
+        ViewEntityListManager(Me, "m_company", New frmSystemPref)
+    End Sub
+
+    Private Sub cmd_SetupLetters_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_SetupLetters.Click
+        ViewEntityListManager(Me, "", New frmManageLetters)
+    End Sub
+
+    Private Sub cmd_mnUserLogins_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnUserLogins.Click
+        ViewEntityListManager(Me, "co_user", New co_userList)
+    End Sub
+
+    Private Sub cmd_mnuPaymentType_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuPaymentType.Click
+        ViewEntityListManager(Me, "payment_type", New payment_typeList)
+    End Sub
+
+    Private Sub cmd_mnuLeaseType_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuLeaseType.Click
+        ViewEntityListManager(Me, "lease_type", New lease_typeList)
+    End Sub
+
+    Private Sub cmd_mnuPManagers_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuPManagers.Click
+        ViewEntityListManager(Me, "p_manager", New p_managerList)
+    End Sub
+
+    Private Sub cmd_mnuOwner_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuOwner.Click
+        ViewEntityListManager(Me, "owner", New ownerList)
+    End Sub
+
+    Private Sub cmd_mnuAmenities_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuAmenities.Click
+        ViewEntityListManager(Me, "amenity", New amenityList)
+    End Sub
+
+    Private Sub cmd_mnuTenantTypes_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuTenantTypes.Click
+        ViewEntityListManager(Me, "tenant_type", New tenant_typeList)
+    End Sub
+
+    Private Sub cmd_mnuParkingGarages_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuParkingGarages.Click
+        ViewEntityListManager(Me, "parking_garage", New parking_garageList)
+    End Sub
+
+    Private Sub cmd_mnuTenantReferralType_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuTenantReferralType.Click
+        ViewEntityListManager(Me, "referral_type", New referral_typeList)
+    End Sub
+
+    Private Sub cmd_mnuTechnicians_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuTechnicians.Click
+        ViewEntityListManager(Me, "technician", New technicianList)
+    End Sub
+
+    Private Sub cmd_mnuAppliances_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuAppliances.Click
+        ViewEntityListManager(Me, "appliance", New applianceList)
+    End Sub
+
+    Private Sub cmd_mnuApplianceTypes_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuApplianceTypes.Click
+        ViewEntityListManager(Me, "appliance_type", New appliance_typeList)
+    End Sub
+
+    Private Sub cmd_mnuApplianceBrand_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuApplianceBrand.Click
+        ViewEntityListManager(Me, "brand", New brandList)
+    End Sub
+
+    Private Sub cmd_mnuTaskTypes_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuTaskTypes.Click
+        ViewEntityListManager(Me, "job_type", New job_typeList)
+    End Sub
+#End Region
+
+#Region "Reports"
+    ' Each of these report commands ends its name with its report's number, the P3Reports value.
+    Private Sub cmd_mnuRPT_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles _
+        cmd_mnuRPTAmenityByproperty1004.Click, cmd_mnuRPTAmenityList1003.Click, cmd_mnuRPTApplianceList1005.Click, _
+        cmd_mnuRPTBankAccounts1014.Click, cmd_mnuRPTBankDeposits1013.Click, cmd_mnuRPTBrands1015.Click, _
+        cmd_mnuRPTChartOfAccounts1021.Click, cmd_mnuRPTDelinqRR1022.Click, cmd_mnuRPTDepositTickets1023.Click, _
+        cmd_mnuRPTJobType1025.Click, cmd_mnuRPTLeaseType1030.Click, cmd_mnuRPTLineItems1031.Click, _
+        cmd_mnuRPTLocations1064.Click, cmd_mnuRPTMonthlyRentByProperty1032.Click, cmd_mnuRPTMonthlyRentByTenant1033.Click, _
+        cmd_mnuRPTMoveinMoveout1034.Click, cmd_mnuRPTNotesByProperty1036.Click, cmd_mnuRPTNotesByTenant1037.Click, _
+        cmd_mnuRPTNotesByVendor1038.Click, cmd_mnuRPTNotesByowner1035.Click, cmd_mnuRPTOccByTenant1070.Click, _
+        cmd_mnuRPTOwnerListing1039.Click, cmd_mnuRPTPManagers1040.Click, cmd_mnuRPTParkingAssignment1041.Click, _
+        cmd_mnuRPTPropertyAmenities1048.Click, cmd_mnuRPTPropertyAudit1007.Click, cmd_mnuRPTPropertyByowner1049.Click, _
+        cmd_mnuRPTPropertyList1046.Click, cmd_mnuRPTPropertyTypes1050.Click, cmd_mnuRPTReasonList1074.Click, _
+        cmd_mnuRPTRecurringChargeByProperty1054.Click, cmd_mnuRPTRecurringChargeByTenant1055.Click, _
+        cmd_mnuRPTRecurringChargebyOwner1053.Click, cmd_mnuRPTRecurringChargebyVendor1056.Click, _
+        cmd_mnuRPTRelationshipTypes1058.Click, cmd_mnuRPTRererralType1057.Click, cmd_mnuRPTReversalsAudit1008.Click, _
+        cmd_mnuRPTSecurityDeposits1063.Click, cmd_mnuRPTTechnicianListing1066.Click, cmd_mnuRPTTenantAudit1009.Click, _
+        cmd_mnuRPTTenantBirthdays1068.Click, cmd_mnuRPTTenantpetListing1067.Click, cmd_mnuRPTTransTypeList1076.Click, _
+        cmd_mnuRPTTransactionAudit1010.Click, cmd_mnuRPTTransactionListings1077.Click, cmd_mnuRPTUserLogins1081.Click, _
+        cmd_mnuRPTUserLoginsAudit1006.Click, cmd_mnuRPTVendorListing1083.Click, cmd_mnuRPTVendorType1084.Click, _
+        cmd_mnuRPTWorkOrderByStatus1086.Click, cmd_mnuRPTWorkOrderByTechnician1087.Click, cmd_mnuRPTWorkOrderByTenant1088.Click, _
+        cmd_mnuRPTWorkOrderByVendor1089.Click, cmd_mnuRPTWorkorderByProperty1085.Click, cmd_mnuRTenantList1069.Click
+        PrintReport(Me, CType(CInt(Microsoft.VisualBasic.Right(sender.Name, 4)), P3Reports), "", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuRPTTenantStatements_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuRPTTenantStatements.Click
+        PrintReport(Me, P3Reports.tenant_statement, "tenant", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuRPTRReport_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuRPTRReport.Click
+        PrintReport(Me, P3Reports.Rent_Roll, "rentroll", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_MenuItem11_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_MenuItem11.Click
+        PrintReport(Me, P3Reports.Lease_Expiration, "lease", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuBalanceSheet_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuBalanceSheet.Click
+        PrintReport(Me, P3Reports.Balance_Sheet, "account", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuIncomeStatement_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuIncomeStatement.Click
+        PrintReport(Me, P3Reports.Income_Statement, "account", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuTrialBal_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuTrialBal.Click
+        PrintReport(Me, P3Reports.Trial_Balance, "account", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuStmtOE_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuStmtOE.Click
+        PrintReport(Me, P3Reports.Owner_Equity_Statement, "account", Nothing, "", CoID, SiteID, "")
+    End Sub
+
+    Private Sub cmd_mnuCashFlowStatement_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuCashFlowStatement.Click
+        PrintReport(Me, P3Reports.Cash_Flow_Statement, "account", Nothing, "", CoID, SiteID, "")
+    End Sub
+#End Region
+
+#Region "Window and Help"
+    Private Sub cmnuTile_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmnuTile.Click
+        Me.LayoutMdi(MdiLayout.TileHorizontal)
+    End Sub
+
+    Private Sub cmnuCascade_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmnuCascade.Click
+        Me.LayoutMdi(MdiLayout.Cascade)
+    End Sub
+
+    Private Sub cmd_mnuReloadExplorer_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuReloadExplorer.Click
+        ReloadWholeTree()
+    End Sub
+
+    ' No help file ships; help is the support site the program's messages name.
+    Private Sub cmdHelpMenu_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmdHelpMenu.Click
+        Help.ShowHelp(Me, "http://www.support.example")
+    End Sub
+
+    Private Sub cmnuWelcomeScreen_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmnuWelcomeScreen.Click
+        myDesktop.Show()
+    End Sub
+
+    Private Sub cmd_CheckForUpdates_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_CheckForUpdates.Click
+        ManualCheckForNewVersion(True)
+    End Sub
+
+    Private Sub cmd_mnuAboutProperty3_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuAboutProperty3.Click
+        MsgBox(Application.ProductName & " " & Application.ProductVersion & vbCrLf & sLicensedTo & vbCrLf & UnitsUsedText(), MsgBoxStyle.Information, cmd_mnuAboutProperty3.Text)
+    End Sub
+#End Region
 End Class
