@@ -42,7 +42,8 @@ Public Module Registered
         user.first_name = "Terry"
         user.last_name = "Tester"
         user.password = Password
-        user.user_type = CStr(CInt(userType))
+        ' The user type is kept as the text co_user's combo saves and GetUserType reads.
+        user.user_type = New String() {"Admin", "Technician", "Standard User", "Limited User", "No Access"}(userType - clsco_user.P3UserType.Admin)
         user.InsertRecord(co, 1, UserID)
         Dim permission As New clssite_permission
         permission.user_id = UserID
