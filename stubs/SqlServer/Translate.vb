@@ -409,7 +409,7 @@ Public Module Tsql
             Loop
             ' Right operand: a term, then more terms joined by * / %.
             Dim e = p + 1
-            If e < toks.Count AndAlso (toks(e).Text = "-" OrElse toks(e).Text = "+") Then e += 1
+            If e < toks.Count AndAlso toks(e).Kind = TokKind.Sym AndAlso (toks(e).Text = "-" OrElse toks(e).Text = "+") Then e += 1
             Do
                 If e < toks.Count AndAlso toks(e).Text = "(" Then
                     e = CloseParen(toks, e)
