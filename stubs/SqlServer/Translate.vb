@@ -940,7 +940,7 @@ Public Module Tsql
         number = 50000
         m = Regex.Match(msg, "no such table: (?:main\.)?(.+)$")
         If m.Success Then number = 208 : Return "Invalid object name '" & m.Groups(1).Value & "'."
-        m = Regex.Match(msg, "no such column: (.+)$")
+        m = Regex.Match(msg, "(?:no such column: |has no column named )(.+)$")
         If m.Success Then number = 207 : Return "Invalid column name '" & m.Groups(1).Value & "'."
         m = Regex.Match(msg, "near ""(.*)"": syntax error")
         If m.Success Then number = 102 : Return "Incorrect syntax near '" & m.Groups(1).Value & "'."
