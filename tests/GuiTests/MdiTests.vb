@@ -9,7 +9,7 @@ Public Class MdiTests
     Implements IDisposable
 
     Private ReadOnly Mdi As P3Mdi
-    ''' <summary>Modal windows (dialogs, the error window frmMessage) that opened and were closed.</summary>
+    ''' <summary>Modal windows that opened and were closed (Dialogs answers message boxes and the error window).</summary>
     Private ReadOnly Modals As New List(Of Form)
     Private WithEvents Closer As New Timer With {.Interval = 100}
 
@@ -55,7 +55,7 @@ Public Class MdiTests
 
     Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.Modal AndAlso f.Visible AndAlso f.GetType().Name <> "MessageBoxForm" Then
+            If f.Modal AndAlso f.Visible AndAlso f.GetType().Name <> "MessageBoxForm" AndAlso Not TypeOf f Is frmMessage Then
                 Modals.Add(f)
                 f.Close()
             End If
@@ -95,15 +95,8 @@ Public Class MdiTests
         Return Application.OpenForms.Cast(Of Form).Concat(Modals).ToList()
     End Function
 
-    ''' <summary>The errors the program showed: its error window's texts and its message boxes.</summary>
-    Private Function Errors() As String
-        Dim seen As New List(Of String)(Dialogs.Seen)
-        For Each f As frmMessage In Modals.OfType(Of frmMessage)()
-            seen.Add(f.txtSource.Text & ": " & f.txtMessage.Text)
-        Next
-        Return String.Join(" | ", seen)
-    End Function
-
+    ' What each menu entry brings: the window of that type, or the report with that p3_report id in
+    ' the report viewer. Log-off, site change and exit close the window and are tested below.
     Private Shared ReadOnly Expected As New Dictionary(Of String, Object) From {
         {"&File/Change Password", GetType(frmChangePassword)},
         {"&File/Import Data from Excel Template..", GetType(frmImportData)},
@@ -223,14 +216,14 @@ Public Class MdiTests
             CloseAllBut(Mdi)
             Choose(Mdi, row.Key)
             If TypeOf row.Value Is Type Then
-                If Not Opened().Any(Function(f) f.GetType() Is row.Value) Then failed.Add(row.Key & ": no " & row.Value.Name & " " & Errors())
+                If Not Opened().Any(Function(f) f.GetType() Is row.Value) Then failed.Add(row.Key & ": no " & row.Value.Name & " " & String.Join(" | ", Dialogs.Seen))
             Else
                 Dim file As String = Registered.Sql("SELECT filename FROM p3_report WHERE report_id = " & row.Value).Rows(0)(0)
                 Dim viewer As frmReportViewer = Mdi.MdiChildren.OfType(Of frmReportViewer).FirstOrDefault()
                 Dim report As CrystalDecisions.CrystalReports.Engine.ReportDocument = If(viewer Is Nothing, Nothing, viewer.cViewer.ReportSource)
                 If report Is Nothing OrElse Not report.FileName.EndsWith(file) OrElse
                    report.DataDefinition.ParameterFields("@co_id").CurrentValues(0).Value <> P3_UI_Module.CoID Then
-                    failed.Add(row.Key & ": not report " & file & " " & Errors())
+                    failed.Add(row.Key & ": not report " & file & " " & String.Join(" | ", Dialogs.Seen))
                 End If
             End If
         Next
