@@ -7,81 +7,82 @@ Imports p3_gui
 Public Class ReportTests
 
     ''' <summary>
-    ''' Every report a command prints. param is the one parameter its caller adds: "" for the menu's
-    ''' report commands, else the tenant, journal, work-order or check printing call that passes it.
+    ''' Every report a command prints. A menu command passes its entity and no parameter; the tenant,
+    ''' deposit, work-order and check printing calls each add the one parameter param.
     ''' </summary>
     <Theory>
-    <InlineData(CInt(P3Reports.Amenity_Listing), "")>
-    <InlineData(CInt(P3Reports.Amenity_Listing_By_Property), "")>
-    <InlineData(CInt(P3Reports.appliance), "")>
-    <InlineData(CInt(P3Reports.Audit_Users), "")>
-    <InlineData(CInt(P3Reports.Audit_Property), "")>
-    <InlineData(CInt(P3Reports.Audit_Reversal), "")>
-    <InlineData(CInt(P3Reports.Audit_Tenants), "")>
-    <InlineData(CInt(P3Reports.Audit_Transaction_Entry), "")>
-    <InlineData(CInt(P3Reports.Bank_Deposit), "")>
-    <InlineData(CInt(P3Reports.bank_account), "")>
-    <InlineData(CInt(P3Reports.Brand), "")>
-    <InlineData(CInt(P3Reports.Chart_of_Accounts), "")>
-    <InlineData(CInt(P3Reports.Delinquencies), "")>
-    <InlineData(CInt(P3Reports.Deposit_Tickets), "")>
-    <InlineData(CInt(P3Reports.job_type), "")>
-    <InlineData(CInt(P3Reports.lease_type), "")>
-    <InlineData(CInt(P3Reports.line_item), "")>
-    <InlineData(CInt(P3Reports.Monthly_rent_By_Property), "")>
-    <InlineData(CInt(P3Reports.Monthly_rent_by_tenant), "")>
-    <InlineData(CInt(P3Reports.Move_In_Move_Out), "")>
-    <InlineData(CInt(P3Reports.notes_by_owner), "")>
-    <InlineData(CInt(P3Reports.notes_by_property), "")>
-    <InlineData(CInt(P3Reports.notes_by_tenant), "")>
-    <InlineData(CInt(P3Reports.notes_by_vendor), "")>
-    <InlineData(CInt(P3Reports.owner), "")>
-    <InlineData(CInt(P3Reports.p_manager), "")>
-    <InlineData(CInt(P3Reports.parking_garage_by_assignment), "")>
-    <InlineData(CInt(P3Reports.Property_Listing), "")>
-    <InlineData(CInt(P3Reports.property_amenity), "")>
-    <InlineData(CInt(P3Reports.property_owner), "")>
-    <InlineData(CInt(P3Reports.property_type), "")>
-    <InlineData(CInt(P3Reports.recurring_charge_by_owner), "")>
-    <InlineData(CInt(P3Reports.recurring_charge_by_property), "")>
-    <InlineData(CInt(P3Reports.recurring_charge_by_tenant), "")>
-    <InlineData(CInt(P3Reports.recurring_charge_by_vendor), "")>
-    <InlineData(CInt(P3Reports.referral_type), "")>
-    <InlineData(CInt(P3Reports.relationship_type), "")>
-    <InlineData(CInt(P3Reports.Rent_Roll), "")>
-    <InlineData(CInt(P3Reports.Security_Deposits), "")>
-    <InlineData(CInt(P3Reports.Site), "")>
-    <InlineData(CInt(P3Reports.tenant_statement), "")>
-    <InlineData(CInt(P3Reports.technician), "")>
-    <InlineData(CInt(P3Reports.Tenant_Pet_Listing), "")>
-    <InlineData(CInt(P3Reports.Tenant_Birhtdays), "")>
-    <InlineData(CInt(P3Reports.Tenant_Listing), "")>
-    <InlineData(CInt(P3Reports.tenant_occupant_by_tenant), "")>
-    <InlineData(CInt(P3Reports.termination_type), "")>
-    <InlineData(CInt(P3Reports.trans_type), "")>
-    <InlineData(CInt(P3Reports.transaction_listings), "")>
-    <InlineData(CInt(P3Reports.Users), "")>
-    <InlineData(CInt(P3Reports.Vendor_Listing), "")>
-    <InlineData(CInt(P3Reports.vendor_type), "")>
-    <InlineData(CInt(P3Reports.Work_order_by_property), "")>
-    <InlineData(CInt(P3Reports.Work_Order_by_Status), "")>
-    <InlineData(CInt(P3Reports.Work_order_by_technician), "")>
-    <InlineData(CInt(P3Reports.Work_Order_By_Tenant), "")>
-    <InlineData(CInt(P3Reports.Work_order_by_vendor), "")>
-    <InlineData(CInt(P3Reports.Balance_Sheet), "")>
-    <InlineData(CInt(P3Reports.Income_Statement), "")>
-    <InlineData(CInt(P3Reports.Cash_Flow_Statement), "")>
-    <InlineData(CInt(P3Reports.Trial_Balance), "")>
-    <InlineData(CInt(P3Reports.Owner_Equity_Statement), "")>
-    <InlineData(CInt(P3Reports.single_tenant_statement), "tenant_id")>
-    <InlineData(CInt(P3Reports.Tenant_Receipt), "tenant_id")>
-    <InlineData(CInt(P3Reports.Deposit_Tickets), "journal_id")>
-    <InlineData(CInt(P3Reports.Work_Order_Ticket), "job_id")>
-    <InlineData(CInt(P3Reports.Standard_Check), "register_id")>
-    <InlineData(CInt(P3Reports.Standard_Check_MICR), "register_id")>
-    <InlineData(CInt(P3Reports.Voucher_Check), "register_id")>
-    <InlineData(CInt(P3Reports.Voucher_Check_MICR), "register_id")>
-    Public Sub ReportOpensInTheViewerWithItsFileAndParameters(ByVal report As Integer, ByVal param As String)
+    <InlineData(CInt(P3Reports.Amenity_Listing), "", "")>
+    <InlineData(CInt(P3Reports.Amenity_Listing_By_Property), "", "")>
+    <InlineData(CInt(P3Reports.appliance), "", "")>
+    <InlineData(CInt(P3Reports.Audit_Users), "", "")>
+    <InlineData(CInt(P3Reports.Audit_Property), "", "")>
+    <InlineData(CInt(P3Reports.Audit_Reversal), "", "")>
+    <InlineData(CInt(P3Reports.Audit_Tenants), "", "")>
+    <InlineData(CInt(P3Reports.Audit_Transaction_Entry), "", "")>
+    <InlineData(CInt(P3Reports.Bank_Deposit), "", "")>
+    <InlineData(CInt(P3Reports.bank_account), "", "")>
+    <InlineData(CInt(P3Reports.Brand), "", "")>
+    <InlineData(CInt(P3Reports.Chart_of_Accounts), "", "")>
+    <InlineData(CInt(P3Reports.Delinquencies), "", "")>
+    <InlineData(CInt(P3Reports.Deposit_Tickets), "", "")>
+    <InlineData(CInt(P3Reports.job_type), "", "")>
+    <InlineData(CInt(P3Reports.lease_type), "", "")>
+    <InlineData(CInt(P3Reports.line_item), "", "")>
+    <InlineData(CInt(P3Reports.Monthly_rent_By_Property), "", "")>
+    <InlineData(CInt(P3Reports.Monthly_rent_by_tenant), "", "")>
+    <InlineData(CInt(P3Reports.Move_In_Move_Out), "", "")>
+    <InlineData(CInt(P3Reports.notes_by_owner), "", "")>
+    <InlineData(CInt(P3Reports.notes_by_property), "", "")>
+    <InlineData(CInt(P3Reports.notes_by_tenant), "", "")>
+    <InlineData(CInt(P3Reports.notes_by_vendor), "", "")>
+    <InlineData(CInt(P3Reports.owner), "", "")>
+    <InlineData(CInt(P3Reports.p_manager), "", "")>
+    <InlineData(CInt(P3Reports.parking_garage_by_assignment), "", "")>
+    <InlineData(CInt(P3Reports.Property_Listing), "", "")>
+    <InlineData(CInt(P3Reports.property_amenity), "", "")>
+    <InlineData(CInt(P3Reports.property_owner), "", "")>
+    <InlineData(CInt(P3Reports.property_type), "", "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_owner), "", "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_property), "", "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_tenant), "", "")>
+    <InlineData(CInt(P3Reports.recurring_charge_by_vendor), "", "")>
+    <InlineData(CInt(P3Reports.referral_type), "", "")>
+    <InlineData(CInt(P3Reports.relationship_type), "", "")>
+    <InlineData(CInt(P3Reports.Rent_Roll), "rentroll", "")>
+    <InlineData(CInt(P3Reports.Security_Deposits), "", "")>
+    <InlineData(CInt(P3Reports.Site), "", "")>
+    <InlineData(CInt(P3Reports.tenant_statement), "tenant", "")>
+    <InlineData(CInt(P3Reports.technician), "", "")>
+    <InlineData(CInt(P3Reports.Tenant_Pet_Listing), "", "")>
+    <InlineData(CInt(P3Reports.Tenant_Birhtdays), "", "")>
+    <InlineData(CInt(P3Reports.Tenant_Listing), "", "")>
+    <InlineData(CInt(P3Reports.tenant_occupant_by_tenant), "", "")>
+    <InlineData(CInt(P3Reports.termination_type), "", "")>
+    <InlineData(CInt(P3Reports.trans_type), "", "")>
+    <InlineData(CInt(P3Reports.transaction_listings), "", "")>
+    <InlineData(CInt(P3Reports.Users), "", "")>
+    <InlineData(CInt(P3Reports.Vendor_Listing), "", "")>
+    <InlineData(CInt(P3Reports.vendor_type), "", "")>
+    <InlineData(CInt(P3Reports.Work_order_by_property), "", "")>
+    <InlineData(CInt(P3Reports.Work_Order_by_Status), "", "")>
+    <InlineData(CInt(P3Reports.Work_order_by_technician), "", "")>
+    <InlineData(CInt(P3Reports.Work_Order_By_Tenant), "", "")>
+    <InlineData(CInt(P3Reports.Work_order_by_vendor), "", "")>
+    <InlineData(CInt(P3Reports.Balance_Sheet), "account", "")>
+    <InlineData(CInt(P3Reports.Income_Statement), "account", "")>
+    <InlineData(CInt(P3Reports.Cash_Flow_Statement), "account", "")>
+    <InlineData(CInt(P3Reports.Trial_Balance), "account", "")>
+    <InlineData(CInt(P3Reports.Owner_Equity_Statement), "account", "")>
+    <InlineData(CInt(P3Reports.Lease_Expiration), "lease", "")>
+    <InlineData(CInt(P3Reports.single_tenant_statement), "", "tenant_id")>
+    <InlineData(CInt(P3Reports.Tenant_Receipt), "", "tenant_id")>
+    <InlineData(CInt(P3Reports.Deposit_Tickets), "", "journal_id")>
+    <InlineData(CInt(P3Reports.Work_Order_Ticket), "", "job_id")>
+    <InlineData(CInt(P3Reports.Standard_Check), "", "register_id")>
+    <InlineData(CInt(P3Reports.Standard_Check_MICR), "", "register_id")>
+    <InlineData(CInt(P3Reports.Voucher_Check), "", "register_id")>
+    <InlineData(CInt(P3Reports.Voucher_Check_MICR), "", "register_id")>
+    Public Sub ReportOpensInTheViewerWithItsFileAndParameters(ByVal report As Integer, ByVal entity As String, ByVal param As String)
         Registered.Install()
         LogOn()
         Dialogs.Watch()
@@ -100,7 +101,7 @@ Public Class ReportTests
                 bank.InsertRecord(CoID, Registered.UserID)
                 PrintCheck(Nothing, New GLLogic.clsregister With {.register_id = value, .bank_account_id = bank.bank_account_id})
             Case Else
-                PrintReport(Nothing, report, "", Nothing, "", CoID, SiteID, "")
+                PrintReport(Nothing, report, entity, Nothing, "", CoID, SiteID, "")
         End Select
         Dialogs.Pump()
 
