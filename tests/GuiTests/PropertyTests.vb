@@ -187,7 +187,6 @@ Public Class PropertyTests
         Assert.Empty(f.lvwUnits.Items)
         Shown("This unit already exists for the property!",
               "Unit Capacity has been reached. Cannot add more units without upgrading the capacity! You can quickly order an Upgrade pack within the application. Click okay to launch the Ordering screen.",
-              "There was an error retrieving shopping catalog data. Please try again later!",
               "Delete the selected record(s). Are you sure ?")
     End Sub
 

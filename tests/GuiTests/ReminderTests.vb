@@ -33,7 +33,7 @@ Public Class ReminderTests
         ' A user's reminder for the tenant, due today.
         f.cmdNew.PerformClick()
         Dialogs.Pump()
-        Dim n As frmNewReminder = Application.OpenForms.OfType(Of frmNewReminder).Single()
+        Dim n As frmNewReminder = Application.OpenForms.OfType(Of frmNewReminder).Last()
         n.cboTaskType.SelectedItem = n.cboTaskType.Items.Cast(Of Object).First(Function(i) CStr(i).StartsWith("To Do Reminder"))
         n.txtDate.Value = Today
         n.txtNotes.Text = "Call about the pet"

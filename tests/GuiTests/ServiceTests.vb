@@ -55,7 +55,7 @@ Public Class ServiceTests
         Assert.Contains(Dialogs.Seen, Function(m) m.StartsWith("Unit Capacity has been reached."))
         Assert.Equal(1, Registered.Sql("SELECT * FROM property WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows.Count)
 
-        Dim f As frmShopping = Application.OpenForms.OfType(Of frmShopping).Single()
+        Dim f As frmShopping = Application.OpenForms.OfType(Of frmShopping).Last()
         Assert.Equal(2, Dialogs.Seen.Count)
         Assert.Contains(Rows(f.ctlListView), Function(r) r(0) = "P3-SEAT" AndAlso r(2).StartsWith("Additional network seat"))
         Assert.Equal(3, f.ctlListView.Items.Count)

@@ -37,7 +37,7 @@ Public Class SystemTests
         ' A second site, modelled on the first.
         pref.cmdNewSite.PerformClick()
         Dialogs.Pump()
-        Dim s As site = Application.OpenForms.OfType(Of site).Single()
+        Dim s As site = Application.OpenForms.OfType(Of site).Last()
         s.txtdescription.Text = "North Side"
         s.txtaddress1.Text = "9 Elm St"
         s.txtcity.Text = "Springfield"

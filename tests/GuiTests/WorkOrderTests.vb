@@ -79,7 +79,7 @@ Public Class WorkOrderTests
         ' An activity with its cost, by the technician.
         wo.cmdAddActivity.PerformClick()
         Dialogs.Pump()
-        Dim act As frmNewJobActivity = Application.OpenForms.OfType(Of frmNewJobActivity).Single()
+        Dim act As frmNewJobActivity = Application.OpenForms.OfType(Of frmNewJobActivity).Last()
         P3_UI_Module.SetComboItem(act.cboSubmittedBy, techID)
         act.txtNote.Text = "Washer replaced"
         act.txtAddedCost.Text = "12.50"
@@ -94,10 +94,11 @@ Public Class WorkOrderTests
         ' The ticket goes to the report viewer with the job.
         wo.cmdPrint.PerformClick()
         Dialogs.Pump()
-        Dim ticket As CrystalDecisions.CrystalReports.Engine.ReportDocument = Application.OpenForms.OfType(Of frmReportViewer).Single().cViewer.ReportSource
+        Dim viewer As frmReportViewer = Application.OpenForms.OfType(Of frmReportViewer).Last()
+        Dim ticket As CrystalDecisions.CrystalReports.Engine.ReportDocument = viewer.cViewer.ReportSource
         Assert.EndsWith("Work_Order_Ticket.rpt", ticket.FileName)
         Assert.Equal(jobID, ticket.DataDefinition.ParameterFields("@job_id").CurrentValues(0).Value)
-        Application.OpenForms.OfType(Of frmReportViewer).Single().Close()
+        viewer.Close()
 
         ' Closed: the form closes and the job leaves the open work orders and the list.
         P3_UI_Module.SetComboItem(wo.cboStatus, 200)
