@@ -71,6 +71,16 @@ Public Class WorkOrderTests
         Assert.Equal({techID, t.tenant_id, unit, "100"}, {row("technician_id"), row("tenant_id"), row("property_id"), CStr(row("job_status_code"))})
         Assert.Equal({jobID}, OpenOrders("tenant", t.tenant_id))
         Assert.Equal({jobID}, OpenOrders("property", unit))
+        ' The tenant's window and the unit's window list it among their service calls.
+        Dim tw As New tenant
+        tw.KeyValue = t.tenant_id
+        tw.Show()
+        Dim pw As New property_details
+        pw.KeyValue = unit
+        pw.Show()
+        Dialogs.Pump()
+        Assert.Equal({jobID}, tw.lvwServiceCalls.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)))
+        Assert.Equal({jobID}, pw.lvwServiceCalls.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)))
         Dim list As New jobList
         list.Show()
         Dialogs.Pump()
@@ -108,6 +118,12 @@ Public Class WorkOrderTests
         Assert.True(wo.IsDisposed)
         Assert.Empty(OpenOrders("tenant", t.tenant_id))
         Assert.Empty(OpenOrders("property", unit))
+        Activated(tw)
+        Activated(pw)
+        Assert.Empty(tw.lvwServiceCalls.Items)
+        Assert.Empty(pw.lvwServiceCalls.Items)
+        tw.Close()
+        pw.Close()
         Assert.Contains("Status Changed to: Complete", Registered.Sql("SELECT comment FROM job_activity WHERE job_id = '" & jobID & "'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
         list.cmdRefresh.PerformClick()
         Assert.DoesNotContain(Listed(list.lvwjob), Function(r) r.StartsWith(jobID & "|"))
