@@ -419,6 +419,8 @@ Partial Public Class P3Mdi
             myDesktop.BringToFront()
             ManagementTree = myDesktop.lvwTree
             ReloadWholeTree()
+            ' Reminders that are due open with the main window.
+            If DueReminders() Then cmd_mnuReminder_Click(Me, Nothing)
             tmrBackGroundTasks.Enabled = True
         Catch ex As Exception
             UIErrorMessage(Me, ex, "P3Mdi_Load", "")

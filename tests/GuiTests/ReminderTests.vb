@@ -43,6 +43,11 @@ Public Class ReminderTests
         Assert.Empty(Dialogs.Seen)
         Assert.True(n.IsDisposed)
         Assert.True(P3_UI_Module.DueReminders())
+        Dim main As New P3Mdi
+        main.Show()
+        Dialogs.Pump()
+        Assert.Single(main.MdiChildren.OfType(Of frmReminder))
+        main.Close()
         WorkOrderTests.Activated(f)
         Pick(f, "To Do Reminder")
         Assert.Equal("Call about the pet", f.txtDesc.Text)
