@@ -396,4 +396,28 @@ Partial Public Class P3Mdi
     Public Sub ReloadWholeTree()
         LoadManagementTree(Me, ManagementTree)
     End Sub
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    ' Main's loop reads bChangeSiteMode and bLogOff once the window has closed.
+    Private Sub cmd_mnuChangeSite_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuChangeSite.Click
+        bChangeSiteMode = True
+        Close()
+    End Sub
+
+    Private Sub cmd_mnuLogOff_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuLogOff.Click
+        bLogOff = True
+        Close()
+    End Sub
+
+    Private Sub cmd_mnuChangePWD_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuChangePWD.Click
+        ViewEntityListManager(Me, "", New frmChangePassword)
+    End Sub
+
+    Private Sub cmd_mnuExit_Click(ByVal sender As Object, ByVal e As ClickEventArgs) Handles cmd_mnuExit.Click
+        Close()
+    End Sub
 End Class
