@@ -42,7 +42,7 @@ Public Module Registered
         user.first_name = "Terry"
         user.last_name = "Tester"
         user.password = Password
-        user.user_type = CStr(CInt(userType))
+        user.user_type = {"Admin", "Technician", "Standard User", "Limited User", "No Access"}(userType - clsco_user.P3UserType.Admin)
         user.InsertRecord(co, 1, UserID)
         Dim permission As New clssite_permission
         permission.user_id = UserID
