@@ -1,0 +1,134 @@
+Imports P3Logic
+Imports p3_gui
+
+Public Class StartTests
+
+    ''' <summary>
+    ''' On a database without a serial, CheckLicense sends the user to the registration dialog; the
+    ''' serial typed there goes to the vendor-service stand-in, whose refusal is shown before the
+    ''' program ends, and Cancel ends it too. The program ends itself (End), so this runs in a child
+    ''' process: this assembly started on its own (LicenceCheck.Main).
+    ''' </summary>
+    <Fact>
+    Public Sub SerialIsRefusedByTheServiceAndCancelEnds()
+        Assert.Contains("MESSAGE: The serial number 'P3-TEST-7' cannot be registered", RunUnregistered("P3-TEST-7"))
+        Assert.Equal("", RunUnregistered())
+        Assert.Empty(Registered.Sql("SELECT co_id FROM m_company WHERE serial_number <> ''").Rows)
+    End Sub
+
+    Private Function RunUnregistered(ByVal ParamArray serial() As String) As String
+        Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GuiTests.exe")
+        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", serial)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim ended As Boolean = child.WaitForExit(60000)
+        If Not ended Then child.Kill()
+        Assert.True(ended, "the program did not end")
+        Return child.StandardOutput.ReadToEnd()
+    End Function
+
+    <Fact>
+    Public Sub PasswordChangedFromTheMainWindowLogsIn()
+        Registered.Install()
+        Dialogs.Watch()
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Choose(mdi, "Change Password")
+        Dim frm As frmChangePassword = mdi.MdiChildren.OfType(Of frmChangePassword)().Single()
+        frm.txtOld.Text = "wrong"
+        frm.txtNew.Text = "pass2"
+        frm.txtConfirm.Text = "pass2"
+        frm.cmdChange.PerformClick()
+        frm.txtOld.Text = Registered.Password
+        frm.cmdChange.PerformClick()
+        Assert.Equal({"A valid old password is required!", "Your password has been changed successfully!"}, Dialogs.Seen)
+        mdi.Close()
+
+        P3_UI_Module.thisUser = Nothing
+        Dim dlg As New Login
+        dlg.Show()
+        dlg.txtUserID.Text = Registered.UserID
+        dlg.txtPassword.Text = "pass2"
+        dlg.cmdOK.PerformClick()
+        Assert.True(dlg.LoginSuccess)
+        dlg.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The File menu's change site, log off and exit close the main window with the flags that
+    ''' Main's loop reads: a site change then asks the Login only for the site (ChangeSites).
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeSiteLogOffAndExitLeaveTheMainWindowForMainsLoop()
+        Registered.Install()
+        Dim site As Long = LoginTests.AddSite("North")
+        Dialogs.Watch()
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Choose(mdi, "Manage Different Location")
+        Assert.True(mdi.bChangeSiteMode)
+        Assert.False(mdi.Visible)
+        Dim pick As New Timer With {.Interval = 50}
+        AddHandler pick.Tick, Sub()
+                                  If myLogin.Visible Then
+                                      pick.Stop()
+                                      myLogin.cboSite.Text = "North"
+                                      myLogin.cmdOK.PerformClick()
+                                      myLogin.Close()
+                                  End If
+                              End Sub
+        pick.Start()
+        ChangeSites()
+        Assert.True(myLogin.LoginSuccess)
+        Assert.Equal(site, P3_UI_Module.SiteID)
+        Assert.Equal("North", P3_UI_Module.sSiteName)
+
+        mdi = New P3Mdi
+        mdi.Show()
+        Choose(mdi, "Logoff and Login as Different User")
+        Assert.True(mdi.bLogOff)
+        Assert.False(mdi.Visible)
+
+        mdi = New P3Mdi
+        mdi.Show()
+        Choose(mdi, "E&xit")
+        Assert.False(mdi.bLogOff Or mdi.bChangeSiteMode)
+        Assert.False(mdi.Visible)
+    End Sub
+
+    ''' <summary>Chooses a command of the main window's File menu, as a user clicks it.</summary>
+    Private Sub Choose(ByVal mdi As P3Mdi, ByVal command As String)
+        Dialogs.Pump()
+        Dim file As ToolStripMenuItem = mdi.MainMenu1.Items(0)
+        file.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = command).PerformClick()
+        Dialogs.Pump()
+    End Sub
+
+End Class
+
+''' <summary>
+''' Run as `mono GuiTests.exe [serial]` by SerialIsRefusedByTheServiceAndCancelEnds: the program's
+''' licence check on the test database, answering the registration dialog with the serial, or
+''' Cancel without one. Writes the texts of the message boxes shown, when the program ends.
+''' </summary>
+Public Module LicenceCheck
+
+    Public Sub Main(ByVal args() As String)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Console.Write(String.Join(vbLf, Dialogs.Seen))
+        P3_UI_Module.ConnectionString = Registered.Conn
+        Dialogs.Watch()
+        Dim typist As New Timer With {.Interval = 50}
+        AddHandler typist.Tick, Sub()
+                                    For Each reg As frmReg In Application.OpenForms.OfType(Of frmReg)().Where(Function(f) f.Visible).ToList()
+                                        If args.Length = 0 Then
+                                            reg.cmdCancel.PerformClick()
+                                        Else
+                                            reg.txtSerialNumber.Text = args(0)
+                                            reg.cmdRegister.PerformClick()
+                                        End If
+                                    Next
+                                End Sub
+        typist.Start()
+        CheckLicense()
+        Console.Write("licence passed")
+    End Sub
+
+End Module
