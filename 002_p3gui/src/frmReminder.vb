@@ -325,7 +325,9 @@ Public Class frmReminder
             P3_UI_Module.CheckAllReminders()
             cmdRefresh.PerformClick()
             If lvwjob.Items.Count < 1 Then
-                Me.Close()
+                ' Closed once Activated has returned: the first Activated comes while the window is
+                ' still being shown, where Mono cannot close an MDI child.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Close))
             End If
 
         Catch ex As Exception
