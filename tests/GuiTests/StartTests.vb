@@ -11,6 +11,7 @@ Public Class StartTests
     ''' </summary>
     <Fact>
     Public Sub SerialIsRefusedByTheServiceAndCancelEnds()
+        Registered.Install()
         Assert.Contains("MESSAGE: The serial number 'P3-TEST-7' cannot be registered", RunUnregistered("P3-TEST-7"))
         Assert.Equal("", RunUnregistered())
         Assert.Empty(Registered.Sql("SELECT co_id FROM m_company WHERE serial_number <> ''").Rows)
@@ -18,7 +19,7 @@ Public Class StartTests
 
     Private Function RunUnregistered(ByVal ParamArray serial() As String) As String
         Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GuiTests.exe")
-        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & String.Join(" ", serial)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ """ & Registered.Conn & """ " & String.Join(" ", serial)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim ended As Boolean = child.WaitForExit(60000)
         If Not ended Then child.Kill()
         Assert.True(ended, "the program did not end")
@@ -105,23 +106,23 @@ Public Class StartTests
 End Class
 
 ''' <summary>
-''' Run as `mono GuiTests.exe [serial]` by SerialIsRefusedByTheServiceAndCancelEnds: the program's
-''' licence check on the test database, answering the registration dialog with the serial, or
+''' Run as `mono GuiTests.exe connection [serial]` by SerialIsRefusedByTheServiceAndCancelEnds: the
+''' program's licence check on that database, answering the registration dialog with the serial, or
 ''' Cancel without one. Writes the texts of the message boxes shown, when the program ends.
 ''' </summary>
 Public Module LicenceCheck
 
     Public Sub Main(ByVal args() As String)
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Console.Write(String.Join(vbLf, Dialogs.Seen))
-        P3_UI_Module.ConnectionString = Registered.Conn
+        P3_UI_Module.ConnectionString = args(0)
         Dialogs.Watch()
         Dim typist As New Timer With {.Interval = 50}
         AddHandler typist.Tick, Sub()
                                     For Each reg As frmReg In Application.OpenForms.OfType(Of frmReg)().Where(Function(f) f.Visible).ToList()
-                                        If args.Length = 0 Then
+                                        If args.Length = 1 Then
                                             reg.cmdCancel.PerformClick()
                                         Else
-                                            reg.txtSerialNumber.Text = args(0)
+                                            reg.txtSerialNumber.Text = args(1)
                                             reg.cmdRegister.PerformClick()
                                         End If
                                     Next
