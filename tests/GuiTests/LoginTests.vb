@@ -41,7 +41,7 @@ Public Class LoginTests
         Dim mdi As New P3Mdi
         mdi.Show()
         Dialogs.Pump()
-        Assert.True(mdi.Visible)
+        Assert.Equal("Property3 Management Software - North - tester", mdi.Text)
         mdi.Close()
     End Sub
 

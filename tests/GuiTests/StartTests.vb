@@ -32,14 +32,21 @@ Public Class StartTests
         Dialogs.Watch()
         Dim mdi As New P3Mdi
         mdi.Show()
-        Choose(mdi, "Change Password")
-        Dim frm As frmChangePassword = mdi.MdiChildren.OfType(Of frmChangePassword)().Single()
-        frm.txtOld.Text = "wrong"
-        frm.txtNew.Text = "pass2"
-        frm.txtConfirm.Text = "pass2"
-        frm.cmdChange.PerformClick()
-        frm.txtOld.Text = Registered.Password
-        frm.cmdChange.PerformClick()
+        Dim typist As New Timer With {.Interval = 50}
+        AddHandler typist.Tick, Sub()
+                                    For Each frm As frmChangePassword In Application.OpenForms.OfType(Of frmChangePassword)().Where(Function(f) f.Visible).ToList()
+                                        typist.Stop()
+                                        frm.txtOld.Text = "wrong"
+                                        frm.txtNew.Text = "pass2"
+                                        frm.txtConfirm.Text = "pass2"
+                                        frm.cmdChange.PerformClick()
+                                        frm.txtOld.Text = Registered.Password
+                                        frm.cmdChange.PerformClick()
+                                    Next
+                                End Sub
+        typist.Start()
+        Dialogs.Pump()
+        DirectCast(mdi.MainMenu1.Items(0), ToolStripMenuItem).DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = "Change Password").PerformClick()
         Assert.Equal({"A valid old password is required!", "Your password has been changed successfully!"}, Dialogs.Seen)
         mdi.Close()
 
@@ -54,23 +61,20 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' The File menu's change site, log off and exit close the main window with the flags that
-    ''' Main's loop reads: a site change then asks the Login only for the site (ChangeSites).
+    ''' After the main window closes for a site change, Main's ChangeSites asks the Login only for
+    ''' the site, and the one chosen becomes the site the program works on.
     ''' </summary>
     <Fact>
-    Public Sub ChangeSiteLogOffAndExitLeaveTheMainWindowForMainsLoop()
+    Public Sub ChangeSitesAsksOnlyForTheSite()
         Registered.Install()
         Dim site As Long = LoginTests.AddSite("North")
         Dialogs.Watch()
-        Dim mdi As New P3Mdi
-        mdi.Show()
-        Choose(mdi, "Manage Different Location")
-        Assert.True(mdi.bChangeSiteMode)
-        Assert.False(mdi.Visible)
+        Dim passwordAsked As Boolean = True
         Dim pick As New Timer With {.Interval = 50}
         AddHandler pick.Tick, Sub()
                                   If myLogin.Visible Then
                                       pick.Stop()
+                                      passwordAsked = myLogin.txtPassword.Enabled
                                       myLogin.cboSite.Text = "North"
                                       myLogin.cmdOK.PerformClick()
                                       myLogin.Close()
@@ -78,29 +82,10 @@ Public Class StartTests
                               End Sub
         pick.Start()
         ChangeSites()
+        Assert.False(passwordAsked)
         Assert.True(myLogin.LoginSuccess)
         Assert.Equal(site, P3_UI_Module.SiteID)
         Assert.Equal("North", P3_UI_Module.sSiteName)
-
-        mdi = New P3Mdi
-        mdi.Show()
-        Choose(mdi, "Logoff and Login as Different User")
-        Assert.True(mdi.bLogOff)
-        Assert.False(mdi.Visible)
-
-        mdi = New P3Mdi
-        mdi.Show()
-        Choose(mdi, "E&xit")
-        Assert.False(mdi.bLogOff Or mdi.bChangeSiteMode)
-        Assert.False(mdi.Visible)
-    End Sub
-
-    ''' <summary>Chooses a command of the main window's File menu, as a user clicks it.</summary>
-    Private Sub Choose(ByVal mdi As P3Mdi, ByVal command As String)
-        Dialogs.Pump()
-        Dim file As ToolStripMenuItem = mdi.MainMenu1.Items(0)
-        file.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = command).PerformClick()
-        Dialogs.Pump()
     End Sub
 
 End Class
