@@ -117,6 +117,37 @@ Public Class DataLibTests
         Assert.Throws(Of Exception)(Sub() read.GetRecord(co, 1, "bob"))
     End Sub
 
+    ' A bank account's register as GLLogic reads it: the opening balance (a journal with no
+    ' register row, kept by the old outer join *= of GetRegisterDT) and a check to print (to_print
+    ' stored from VB's True as -1); balances summed in a procedure or by the function
+    ' GLAccount_balance come back as money, which the lists format as currency.
+    <Fact>
+    Public Sub BankRegisterChecksToPrintAndListBalancesAsMoney()
+        Dim db As New classDataLib(conn)
+        db.ExecuteSQL("INSERT INTO m_company (co_id, description) VALUES ('" & co & "', 'GL Co')")
+        db.GetDataTable("exec P3_system_new_licensee '" & co & "'")
+        Dim gl As New GLLogic.GLLogic
+        Dim bank As Long = gl.NewBankAccountGLAccount(co, "Checking", "Operating", "ann")
+        gl.AddBankOpeningBalance(co, bank, "BA1", 500D, #1/2/2024#, "ann")
+        Dim line As New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 120.5D}
+        gl.SubmitCheck(co, "BA1", bank, 101, #1/5/2024#, 120.5D, "", "Bob", "", "V1", 1, "vendor", "repairs", "ann", True, False, New Collection From {line})
+
+        Dim register As DataTable = gl.GetRegisterDT(co, bank, #1/1/2024#, #1/31/2024#)
+        Assert.Equal(2, register.Rows.Count)
+        Assert.True(IsDBNull(register.Rows(0)("Check #")))
+        Assert.Equal(500D, CDec(register.Rows(0)("Balance")))
+        Assert.Equal("101", CStr(register.Rows(1)("Check #")))
+        Assert.Equal(379.5D, CDec(register.Rows(1)("Balance")))
+        Assert.Equal(1, gl.GetChecksToPrintDT(co, bank).Rows.Count)
+
+        Dim t As New clstenant With {.first_name = "Ann", .last_name = "Lee"}
+        t.InsertRecord(co, 1, "ann")
+        Call New clsBusinessLogic().ProcessTrans(co, 1, t.tenant_id, CStr(clsBusinessLogic.P3TransType.Parking_Charge), "", 45.25D, Now, "", "parking", "", "", "ann", "", "", "")
+        Assert.Equal(45.25D, Assert.IsType(Of Decimal)(db.GetDataTable("EXEC p3_ui_get_tenant_list '" & co & "',1").Rows(0)("Balance")))
+        Dim accounts As DataTable = db.GetDataTable("select account_id, account_type, account_code as [Account Code], Description, property3.dbo.GLAccount_balance(co_id,account_code) as [Balance] from account where co_id ='" & co & "' and account_code = " & bank)
+        Assert.Equal(379.5D, Assert.IsType(Of Decimal)(accounts.Rows(0)("Balance")))
+    End Sub
+
     <Fact>
     Public Sub ServerErrorsReachTheCallerWithTheirMessage()
         Dim db As New classDataLib(conn)
