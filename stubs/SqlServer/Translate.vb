@@ -1,7 +1,8 @@
 ' Stand-in for Microsoft SQL Server's T-SQL dialect: the one place where the T-SQL that the
 ' program sends is turned into SQLite SQL, with SQL Server's built-in functions (GETDATE,
 ' CONVERT, ISNULL, LEN, LEFT, RIGHT, DATEDIFF, DATEADD, YEAR, MONTH, DAY), `+` joining strings,
-' [bracketed] names, TOP n, string aliases, M/D/YYYY dates and case-insensitive comparison.
+' [bracketed] names, TOP n, string aliases, M/D/YYYY dates, case-insensitive comparison, old
+' outer joins (*=, =*) and SQL Server's result types of expressions.
 Imports System.Globalization
 Imports System.Text
 Imports System.Text.RegularExpressions
