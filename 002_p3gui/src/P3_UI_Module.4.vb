@@ -196,6 +196,15 @@ Partial Module P3_UI_Module
                     frmEnt.MdiParent = IIf(myCallerForm.MdiParent Is Nothing, myCallerForm, myCallerForm.MdiParent)
                     frmEnt.Show()
 
+                Case Else
+                    ' Every other entity opens the detail form named after it.
+                    frmEnt = EntityForm(strEntity)
+                    If frmEnt Is Nothing Then Return
+                    frmEnt.CloseOnSave = CloseOnSave
+                    frmEnt.frmOpner = IIf(TypeOf myCallerForm Is P3Mdi, Nothing, myCallerForm)
+                    frmEnt.MdiParent = IIf(myCallerForm.MdiParent Is Nothing, myCallerForm, myCallerForm.MdiParent)
+                    frmEnt.Show()
+
             End Select
 
         Catch ex As Exception
@@ -269,6 +278,12 @@ Partial Module P3_UI_Module
 
                 Case "bank_account"
                     Dim frm As New p3_gui.bank_accountList
+                    frm.MdiParent = myForm.MdiParent
+                    frm.Show()
+
+                Case Else
+                    Dim frm As Form = EntityForm(strEntity, "List")
+                    If frm Is Nothing Then Return Nothing
                     frm.MdiParent = myForm.MdiParent
                     frm.Show()
 

@@ -319,7 +319,7 @@ Partial Module P3_UI_Module
                     LoadUniqueEntityDetailsForm(myForm, myMDIParent, f, sKeyValue)
 
                 Case "referral_type"
-                    Dim f As New relationship
+                    Dim f As New referral_type
                     LoadUniqueEntityDetailsForm(myForm, myMDIParent, f, sKeyValue)
 
                 Case "subsidy"
@@ -387,6 +387,10 @@ Partial Module P3_UI_Module
                     Dim f As New frmEnterBills
                     LoadUniqueEntityDetailsForm(myForm, myMDIParent, f, sKeyValue)
 
+                Case Else
+                    Dim f As Form = EntityForm(strEntity)
+                    If Not f Is Nothing Then LoadUniqueEntityDetailsForm(myForm, myMDIParent, f, sKeyValue)
+
             End Select
 
         Catch ex As Exception
@@ -397,6 +401,16 @@ Partial Module P3_UI_Module
             myForm.Cursor = Cursors.Default
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The form named after an entity (its detail form, or with sSuffix "List" its list), or
+    ''' Nothing when the program has none.
+    ''' </summary>
+    Function EntityForm(ByVal strEntity As String, Optional ByVal sSuffix As String = "") As Form
+        Dim t As Type = GetType(P3_UI_Module).Assembly.GetType("p3_gui." & strEntity & sSuffix, False, True)
+        If t Is Nothing OrElse Not GetType(clsP3DetailForm).IsAssignableFrom(t) Then Return Nothing
+        Return Activator.CreateInstance(t)
+    End Function
 
 #End Region
 
