@@ -29,7 +29,10 @@ Public Module Registered
         Call New clsLogicStartUp().SetConnectionString(Conn)
         Call New GLLogic.GLLogic().SetConnectionString(Conn)
 
-        Dim co As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 3).ToUpper()
+        Dim co As String
+        Do
+            co = "G" & Guid.NewGuid().ToString("N").Substring(0, 3).ToUpper()
+        Loop While Sql("SELECT co_id FROM m_company WHERE co_id = '" & co & "'").Rows.Count > 0
         Dim company As New clsm_company
         company.description = "Company " & co
         company.billing_cycle = 30
