@@ -94,6 +94,10 @@ Public Module Dialogs
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
+            ElseIf TypeOf f Is frmMessage AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
+                ' The program's error window (UIErrorMessage): its message and where it arose.
+                Seen.Add(CType(f, frmMessage).txtMessage.Text & CType(f, frmMessage).txtSource.Text)
+                f.DialogResult = DialogResult.OK
             End If
         Next
     End Sub
