@@ -10,7 +10,7 @@ Public Class address_history
     ''' </summary>
     Public myaddress_history As New P3Logic.clsaddress_history()
     Private strKeyValue As String
-    Public strKeyName As String = "address_history_id"
+    Public strKeyName As String = "address_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "address_history"
     Public myBus As New P3Logic.clsBusinessLogic()
@@ -26,6 +26,7 @@ Public Class address_history
         Set(ByVal Value As String)
             strKeyValue = Value
             myaddress_history = New P3Logic.clsaddress_history()
+            myaddress_history.address_id = strKeyValue
             myaddress_history.GetRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
         End Set
     End Property

@@ -5,7 +5,7 @@ Public Class address_historyList
     Inherits clsP3DetailForm
 
 
-    Public strKeyName As String = "address_history_id"
+    Public strKeyName As String = "address_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "address_history"
     Public Property KeyName() As String
@@ -69,7 +69,7 @@ Public Class address_historyList
             dao = New P3DataLib.classDataLib(ConnectionString)
             Cursor.Current = Cursors.WaitCursor
             Dim strsql As String
-            strsql = "select address_history_id,address_history.* from address_history where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+            strsql = "select address_id,address_history.* from address_history where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
             LoadListView(lvwaddress_history, strsql, ImageList1, 0, 0, True, strKeyName, "", "", False)
             ' This must keep the same site and company filter as the list query above, or the
             ' label count will disagree with the rows shown.
