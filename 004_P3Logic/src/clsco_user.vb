@@ -285,7 +285,7 @@ Public Class clsco_user
 
       'check for date/time stamp
       strSQL = "SELECT lastupdated, lastuser_id FROM co_user "
-      strSQL = strSQL & " WHERE user_id = '" & Replace(user_id, "'", "''") & "'"
+      strSQL = strSQL & " WHERE user_id = '" & Replace(Me.user_id, "'", "''") & "'"
       strSQL = strSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 
       dt = db.GetDataTable(strSQL)
