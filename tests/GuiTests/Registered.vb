@@ -45,7 +45,7 @@ Public Module Registered
         user.first_name = "Terry"
         user.last_name = "Tester"
         user.password = Password
-        user.user_type = CStr(CInt(userType))
+        user.user_type = Choose(CInt(userType) - 999, "Admin", "Technician", "Standard User", "Limited User", "No Access")
         user.InsertRecord(co, 1, UserID)
         Dim permission As New clssite_permission
         permission.user_id = UserID
