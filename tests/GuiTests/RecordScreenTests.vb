@@ -38,56 +38,131 @@ Public Class RecordScreenTests
     <Theory, MemberData(NameOf(Lookups))>
     Public Sub LookupIsListedAddedOpenedChangedGuardedAndDeleted(ByVal entity As String, ByVal listForm As String, ByVal field As String, ByVal value As String)
         Registered.Install()
-        Dialogs.Watch(DialogResult.Yes)
-        Screens.AddElsewhere(entity)
-        Dim mdi As New P3Mdi
-        mdi.Show()
-        Dim list As Form = Screens.OpenList(mdi, listForm)
-        Assert.Equal(Screens.Keys(entity), Screens.Rows(list, entity).Keys.OrderBy(Function(k) k))
-        Dim before As Integer = Screens.Rows(list, entity).Count
+        Screens.Walk(entity, listForm, "", field, value)
+    End Sub
 
-        ' New: an empty detail form; saving it adds a record the list shows.
-        Dim detail As Form = Screens.Click(mdi, list, "cmdNew")
-        Assert.Equal("", Screens.Text(detail, field))
-        Screens.Type(detail, field, value)
-        Screens.Click(mdi, detail, "cmdSave")
-        Assert.Empty(Dialogs.Seen)
-        Dim key As String = CStr(detail.GetType().GetProperty("KeyValue").GetValue(detail))
-        Assert.Equal(value, Registered.Sql("SELECT " & field.Substring(3) & " FROM " & entity & " WHERE " & entity & "_id = '" & key & "'").Rows(0)(0))
-        detail.Close()
-        Screens.Click(mdi, list, "cmdRefresh")
-        Assert.Equal(before + 1, Screens.Rows(list, entity).Count)
+    ''' <summary>
+    ''' The records of people, accounts and things: entity, list form, rows they refer to (SQL, {co}
+    ''' for the company), what else the new record is given, the text field changed and a value,
+    ''' the field the form requires with its message, and the key column when it is not entity_id.
+    ''' </summary>
+    Public Shared ReadOnly Property Records As IEnumerable(Of Object())
+        Get
+            Return {
+                New Object() {"technician", "technicianList", "", "txtfirst_name=Ann", "txtlast_name", "Smith", "", "", "", ""},
+                New Object() {"p_manager", "p_managerList", "", "txtfirst_name=Ann", "txtlast_name", "Smith", "", "", "", ""},
+                New Object() {"parking_garage", "parking_garageList", "", "", "txtdescription", "Lot B", "", "", "", ""},
+                New Object() {"subsidy", "subsidyList", "", "", "txtsubsidy_type", "Section 8", "", "", "", ""},
+                New Object() {"appliance", "applianceList",
+                    "INSERT INTO brand (brand_id, co_id, manufacturer) VALUES ('BR1', '{co}', 'Acme'); INSERT INTO appliance_type (appliance_type_id, co_id, site_id, description) VALUES ('AE1', '{co}', 1, 'Stove')",
+                    "cboApplianceType=Stove;cboBrand=Acme", "txtmodel", "X100", "cboBrand", "Please specify the Appliance Brand!", "", ""},
+                New Object() {"bank_account", "bank_accountList", "",
+                    "cboAccType=Checking;cboCheckType=Voucher;txtaccount_name=Operating;txtaccount_number=123;txtaddress=1 Main St;txtcity=Town;txtzip=12345;txtrouting_number=011000015",
+                    "txtbank_name", "First Bank", "txtaccount_name", "Account Name was not specified!", "", "Cannot delete Transaction Types! Action may render the system inoperative."},
+                New Object() {"account", "accountList", "", "cboAccountType=Expense;txtaccount_code=6123", "txtdescription", "Repairs", "cboAccountType", "Please specify the Account Type!", "", ""},
+                New Object() {"co_user", "co_userList", "", "txtuser_id=ann;txtpassword=secret;cboUserType=Standard", "txtlast_name", "Smith", "txtpassword", "Please enter a user Password! Has to be at least four (4) characters.", "user_id", ""},
+                New Object() {"address_history", "address_historyList", "", "", "txtcity", "Salem", "", "", "address_id", ""},
+                New Object() {"tenant_activity", "tenant_activityList", "", "", "txtcomment", "Called", "", "", "", ""},
+                New Object() {"owner", "ownerList", "", "", "txtlast_name", "Smith", "", "", "", ""},
+                New Object() {"vendor", "VendorList", "", "", "txtcompany", "Pipes Inc", "", "", "", ""},
+                New Object() {"tenant", "tenantList", "", "", "txtlast_name", "Smith", "", "", "", ""},
+                New Object() {"property", "propertyList", "", "", "txtaddress1", "1 Main St", "", "", "", ""},
+                New Object() {"job", "jobList", "", "", "txtdescription", "Leak", "", "", "", ""}
+            }
+        End Get
+    End Property
 
-        ' The saved record opens from the list with its values; a change saves and shows.
-        Screens.Select(list, entity, key)
-        detail = Screens.Click(mdi, list, "cmdDetail")
-        Assert.Equal(value, Screens.Text(detail, field))
-        Screens.Type(detail, field, value & " 2")
-        Screens.Click(mdi, detail, "cmdSave")
-        Assert.Empty(Dialogs.Seen)
-        Screens.Click(mdi, list, "cmdRefresh")
-        Assert.Contains(value & " 2", Screens.Rows(list, entity)(key))
-
-        ' Another user saved the record meanwhile: this save is refused.
-        Registered.Sql("UPDATE " & entity & " SET lastupdated = DATEADD(day, 1, GETDATE()), lastuser_id = 'other' WHERE " & entity & "_id = '" & key & "'")
-        Screens.Type(detail, field, value & " 3")
-        Screens.Click(mdi, detail, "cmdSave")
-        Assert.Contains(Dialogs.Seen, Function(m) m.Contains("This record has been changed by [other]"))
-        detail.Close()
-
-        ' Delete removes it from the table and the list.
-        Dialogs.Watch(DialogResult.Yes)
-        Screens.Select(list, entity, key)
-        Screens.Click(mdi, list, "cmdDelete")
-        Assert.False(Screens.Rows(list, entity).ContainsKey(key))
-        Assert.Equal(0, Registered.Sql("SELECT * FROM " & entity & " WHERE " & entity & "_id = '" & key & "'").Rows.Count)
-        mdi.Close()
+    <Theory, MemberData(NameOf(Records))>
+    Public Sub RecordIsListedAddedOpenedChangedGuardedAndDeleted(ByVal entity As String, ByVal listForm As String, ByVal refers As String, ByVal fills As String, ByVal field As String, ByVal value As String, ByVal required As String, ByVal message As String, ByVal keyColumn As String, ByVal keptWith As String)
+        Registered.Install()
+        If refers <> "" Then Registered.Sql(refers.Replace("{co}", P3_UI_Module.CoID))
+        Screens.Walk(entity, listForm, fills, field, value, required, message, keyColumn, keptWith)
     End Sub
 
 End Class
 
 ''' <summary>Drives the program's list and detail forms as a user does.</summary>
 Public Module Screens
+
+    ''' <summary>
+    ''' Opens the entity's list in the main window and takes one record through it: New gives an
+    ''' empty detail form, saving it adds a record the list shows, the record opens again from the
+    ''' list with its values, a change saves and shows, a save after another user's change is
+    ''' refused, and Delete removes it. fills are "control=text" (or "control=#n" for a list's
+    ''' item n) given to the new record besides field.
+    ''' </summary>
+    Public Sub Walk(ByVal entity As String, ByVal listForm As String, ByVal fills As String, ByVal field As String, ByVal value As String,
+                    Optional ByVal required As String = "", Optional ByVal message As String = "", Optional ByVal keyColumn As String = "",
+                    Optional ByVal keptWith As String = "")
+        If keyColumn = "" Then keyColumn = entity & "_id"
+        Dialogs.Watch(DialogResult.Yes)
+        AddElsewhere(entity, keyColumn)
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Dim list As Form = OpenList(mdi, listForm)
+        Assert.Equal(Keys(entity, keyColumn), Rows(list, entity).Keys.OrderBy(Function(k) k))
+        Dim before As Integer = Rows(list, entity).Count
+
+        Dim detail As Form = Click(mdi, list, "cmdNew")
+        Assert.Equal("", Text(detail, field))
+        Dim filled As String = ""
+        For Each fill As String In fills.Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+            If fill.Split("="c)(0) = required Then filled = fill.Split("="c)(1) Else Type(detail, fill.Split("="c)(0), fill.Split("="c)(1))
+        Next
+        Type(detail, field, value)
+        If required <> "" Then
+            ' Saving with the required field empty shows the form's message and saves nothing.
+            Click(mdi, detail, "cmdSave")
+            Assert.Equal({message}, Dialogs.Seen)
+            Assert.Equal(before, Keys(entity, keyColumn).Count)
+            Dialogs.Watch(DialogResult.Yes)
+            Type(detail, required, filled)
+        End If
+        Click(mdi, detail, "cmdSave")
+        NoMessage()
+        Dim key As String = CStr(detail.GetType().GetProperty("KeyValue").GetValue(detail))
+        Assert.Equal(value, CStr(Registered.Sql("SELECT " & field.Substring(3) & " FROM " & entity & Where(keyColumn, key)).Rows(0)(0)))
+        detail.Close()
+        Click(mdi, list, "cmdRefresh")
+        Assert.Equal(before + 1, Rows(list, entity).Count)
+
+        [Select](list, entity, key)
+        detail = Click(mdi, list, "cmdDetail")
+        Assert.Equal(value, Text(detail, field))
+        Type(detail, field, value & " 2")
+        Click(mdi, detail, "cmdSave")
+        NoMessage()
+        Click(mdi, list, "cmdRefresh")
+        Assert.Contains(value & " 2", Rows(list, entity)(key))
+
+        Registered.Sql("UPDATE " & entity & " SET lastupdated = DATEADD(day, 1, GETDATE()), lastuser_id = 'other'" & Where(keyColumn, key))
+        Type(detail, field, value & " 3")
+        Click(mdi, detail, "cmdSave")
+        Assert.Contains(Dialogs.Seen, Function(m) m.Contains("This record has been changed by [other]"))
+        detail.Close()
+
+        Dialogs.Watch(DialogResult.Yes)
+        [Select](list, entity, key)
+        Click(mdi, list, "cmdDelete")
+        If keptWith <> "" Then
+            ' A record the program never deletes stays, with the form's message.
+            Assert.Contains(keptWith, Dialogs.Seen)
+            Assert.Equal(1, Registered.Sql("SELECT * FROM " & entity & Where(keyColumn, key)).Rows.Count)
+        Else
+            Assert.False(Rows(list, entity).ContainsKey(key))
+            Assert.Equal(0, Registered.Sql("SELECT * FROM " & entity & Where(keyColumn, key)).Rows.Count)
+        End If
+        mdi.Close()
+    End Sub
+
+    Public Function Where(ByVal keyColumn As String, ByVal key As String) As String
+        Return " WHERE " & keyColumn & " = '" & key & "' AND co_id = '" & P3_UI_Module.CoID & "'"
+    End Function
+
+    ''' <summary>The program showed no message (or shows them in the failure).</summary>
+    Public Sub NoMessage()
+        Assert.True(Dialogs.Seen.Count = 0, String.Join(" / ", Dialogs.Seen))
+    End Sub
 
     Public Function OpenList(ByVal mdi As Form, ByVal listForm As String) As Form
         Dim list As Form = CType(Activator.CreateInstance(GetType(P3Mdi).Assembly.GetType("p3_gui." & listForm, True, True)), Form)
@@ -114,7 +189,12 @@ Public Module Screens
     End Function
 
     Public Sub Type(ByVal f As Form, ByVal field As String, ByVal value As String)
-        Find(f, field).Text = value
+        Dim c As Control = Find(f, field)
+        If TypeOf c Is ComboBox Then
+            CType(c, ComboBox).SelectedIndex = CType(c, ComboBox).FindString(value)
+        Else
+            c.Text = value
+        End If
     End Sub
 
     ''' <summary>The list's rows by key, with the text of their columns.</summary>
@@ -128,17 +208,17 @@ Public Module Screens
     End Function
 
     ''' <summary>A record the list must not show: of site 2, or of another company where records are the company's.</summary>
-    Public Sub AddElsewhere(ByVal entity As String)
+    Public Sub AddElsewhere(ByVal entity As String, ByVal keyColumn As String)
         If BySite(entity) Then
-            Registered.Sql("INSERT INTO " & entity & " (" & entity & "_id, co_id, site_id) VALUES ('ELSEWHERE', '" & P3_UI_Module.CoID & "', 2)")
+            Registered.Sql("INSERT INTO " & entity & " (" & keyColumn & ", co_id, site_id) VALUES ('ELSEWHERE', '" & P3_UI_Module.CoID & "', 2)")
         Else
-            Registered.Sql("INSERT INTO " & entity & " (" & entity & "_id, co_id) VALUES ('ELSEWHERE', '" & P3_UI_Module.CoID.Substring(1) & "')")
+            Registered.Sql("INSERT INTO " & entity & " (" & keyColumn & ", co_id) VALUES ('ELSEWHERE', '" & P3_UI_Module.CoID.Substring(1) & "')")
         End If
     End Sub
 
     ''' <summary>The keys of the entity's records of the current company and site.</summary>
-    Public Function Keys(ByVal entity As String) As IEnumerable(Of String)
-        Return Registered.Sql("SELECT " & entity & "_id FROM " & entity & " WHERE co_id = '" & P3_UI_Module.CoID & "'" & If(BySite(entity), " AND site_id = " & P3_UI_Module.SiteID, "")).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).OrderBy(Function(k) k).ToList()
+    Public Function Keys(ByVal entity As String, ByVal keyColumn As String) As IList(Of String)
+        Return Registered.Sql("SELECT " & keyColumn & " FROM " & entity & " WHERE co_id = '" & P3_UI_Module.CoID & "'" & If(BySite(entity), " AND site_id = " & P3_UI_Module.SiteID, "")).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).OrderBy(Function(k) k).ToList()
     End Function
 
     Public Sub [Select](ByVal list As Form, ByVal entity As String, ByVal key As String)
