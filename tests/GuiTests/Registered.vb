@@ -15,24 +15,19 @@ Public Module Registered
     Public Const UserID As String = "tester"
     Public Const Password As String = "pass1"
 
-    Public ReadOnly Property Conn As String
-        Get
-            Dim port As String = Environment.GetEnvironmentVariable("P3_SQL_PORT")
-            If String.IsNullOrEmpty(port) Then port = "14330"
-            Return "server=127.0.0.1," & port & ";initial catalog=p3;user id=sa;password=p3;"
-        End Get
-    End Property
+    ''' <summary>The install's database: a new one each time, as the program holds one company.</summary>
+    Public Conn As String
 
     ''' <summary>A new company with site 1 and an administrator, logged in on that site.</summary>
     Public Sub Install(Optional ByVal userType As clsco_user.P3UserType = clsco_user.P3UserType.Admin)
+        Dim port As String = Environment.GetEnvironmentVariable("P3_SQL_PORT")
+        If String.IsNullOrEmpty(port) Then port = "14330"
+        Conn = "server=127.0.0.1," & port & ";initial catalog=t" & Guid.NewGuid().ToString("N") & ";user id=sa;password=p3;"
         P3_UI_Module.ConnectionString = Conn
         Call New clsLogicStartUp().SetConnectionString(Conn)
         Call New GLLogic.GLLogic().SetConnectionString(Conn)
 
-        Dim co As String
-        Do
-            co = "G" & Guid.NewGuid().ToString("N").Substring(0, 3).ToUpper()
-        Loop While Sql("SELECT co_id FROM m_company WHERE co_id = '" & co & "'").Rows.Count > 0
+        Dim co As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 3).ToUpper()
         Dim company As New clsm_company
         company.description = "Company " & co
         company.billing_cycle = 30
@@ -45,7 +40,8 @@ Public Module Registered
         user.first_name = "Terry"
         user.last_name = "Tester"
         user.password = Password
-        user.user_type = Choose(CInt(userType) - 999, "Admin", "Technician", "Standard User", "Limited User", "No Access")
+        ' The user type is kept as the text co_user's combo saves and GetUserType reads.
+        user.user_type = New String() {"Admin", "Technician", "Standard User", "Limited User", "No Access"}(userType - clsco_user.P3UserType.Admin)
         user.InsertRecord(co, 1, UserID)
         Dim permission As New clssite_permission
         permission.user_id = UserID
@@ -94,10 +90,10 @@ Public Module Dialogs
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Seen.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
-            ElseIf TypeOf f Is frmMessage AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
-                ' The program's error window (UIErrorMessage): its message and where it arose.
-                Seen.Add(CType(f, frmMessage).txtMessage.Text & CType(f, frmMessage).txtSource.Text)
-                f.DialogResult = DialogResult.OK
+            ElseIf TypeOf f Is frmMessage AndAlso f.Visible Then
+                ' The program's error dialog: its text is the error.
+                Seen.Add(DirectCast(f, frmMessage).txtMessage.Text)
+                f.DialogResult = DialogResult.Cancel
             End If
         Next
     End Sub
