@@ -116,10 +116,9 @@ Public Class ownerList
             ' null.
             strSQL = "select owner_id, company_name as [Company name], First_Name + ' ' + last_name as [Name]"
             strSQL = strSQL + ", Phone,city "
-            ' SiteID is added without quotes, so it must be numeric.
-            strSQL = strSQL + " from owner where site_id =" & CStr(SiteID)
-            ' Single quotes in CoID are doubled so they cannot end the string literal early.
-            strSQL = strSQL + " and co_id ='" & Replace(CoID, "'", "''") & "'"
+            ' Owners are the company's, as clsowner keeps them (no site_id). Single quotes in CoID
+            ' are doubled so they cannot end the string literal early.
+            strSQL = strSQL + " from owner where co_id ='" & Replace(CoID, "'", "''") & "'"
 
 
             LoadListView(lvwowner, strSQL, P3ImageList, 22, 0, False, strKeyName, "Owner ID", "", False)

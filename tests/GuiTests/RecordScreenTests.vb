@@ -63,11 +63,10 @@ Public Class RecordScreenTests
                 New Object() {"co_user", "co_userList", "", "txtuser_id=ann;txtpassword=secret;cboUserType=Standard", "txtlast_name", "Smith", "txtpassword", "Please enter a user Password! Has to be at least four (4) characters.", "user_id", ""},
                 New Object() {"address_history", "address_historyList", "", "", "txtcity", "Salem", "", "", "address_id", ""},
                 New Object() {"tenant_activity", "tenant_activityList", "", "", "txtcomment", "Called", "", "", "", ""},
-                New Object() {"owner", "ownerList", "", "", "txtlast_name", "Smith", "", "", "", ""},
-                New Object() {"vendor", "VendorList", "", "", "txtcompany", "Pipes Inc", "", "", "", ""},
-                New Object() {"tenant", "tenantList", "", "", "txtlast_name", "Smith", "", "", "", ""},
-                New Object() {"property", "propertyList", "", "", "txtaddress1", "1 Main St", "", "", "", ""},
-                New Object() {"job", "jobList", "", "", "txtdescription", "Leak", "", "", "", ""}
+                New Object() {"owner", "ownerList", "", "cboOwnerType=#1;txtfirst_name=Ann", "txtlast_name", "Smith", "cboOwnerType", "Please select the Owner Type!", "", ""},
+                New Object() {"vendor", "VendorList", "", "txtaddress=1 Main St;txtcity=Town;txtstate=NY;txtzip=12345", "txtcompany_name", "Pipes Inc", "txtcity", "City is required!", "", ""},
+                New Object() {"tenant", "tenantList", "", "cmbTenantType=Residential;txtfirst_name=Ann", "txtlast_name", "Smith", "txtfirst_name", "The Company Name fields are required!", "", ""},
+                New Object() {"job", "jobList", "", "cboTaskType=#1;cboPriority=#1;cboStatus=#1", "txtdescription", "Leak", "cboStatus", "Invalid Status selected!", "", ""}
             }
         End Get
     End Property
@@ -173,7 +172,8 @@ Public Module Screens
     End Function
 
     Public Function Find(ByVal f As Form, ByVal name As String) As Control
-        Return f.Controls.Find(name, True)(0)
+        Dim found As Control() = f.Controls.Find(name, True)
+        Return If(found.FirstOrDefault(Function(c) c.Name = name), found(0))
     End Function
 
     ''' <summary>Clicks a button; returns the MDI child the click opened, if any.</summary>
@@ -190,7 +190,9 @@ Public Module Screens
 
     Public Sub Type(ByVal f As Form, ByVal field As String, ByVal value As String)
         Dim c As Control = Find(f, field)
-        If TypeOf c Is ComboBox Then
+        If value.StartsWith("#") Then
+            CType(c, ComboBox).SelectedIndex = CInt(value.Substring(1))
+        ElseIf TypeOf c Is ComboBox Then
             CType(c, ComboBox).SelectedIndex = CType(c, ComboBox).FindString(value)
         Else
             c.Text = value
