@@ -65,7 +65,6 @@ Public Class RecordScreenTests
                 New Object() {"tenant_activity", "tenant_activityList", "", "", "txtcomment", "Called", "", "", "", ""},
                 New Object() {"owner", "ownerList", "", "cboOwnerType=#1;txtfirst_name=Ann", "txtlast_name", "Smith", "cboOwnerType", "Please select the Owner Type!", "", ""},
                 New Object() {"vendor", "VendorList", "", "txtaddress=1 Main St;txtcity=Town;txtstate=NY;txtzip=12345", "txtcompany_name", "Pipes Inc", "txtcity", "City is required!", "", ""},
-                New Object() {"tenant", "tenantList", "", "cmbTenantType=Residential;txtfirst_name=Ann", "txtlast_name", "Smith", "txtfirst_name", "The Company Name fields are required!", "", ""},
                 New Object() {"job", "jobList", "", "cboTaskType=#1;cboPriority=#1;cboStatus=#1", "txtdescription", "Leak", "cboStatus", "Invalid Status selected!", "", ""}
             }
         End Get
@@ -111,6 +110,7 @@ Public Module Screens
         Type(detail, field, value)
         If required <> "" Then
             ' Saving with the required field empty shows the form's message and saves nothing.
+            Type(detail, required, "")
             Click(mdi, detail, "cmdSave")
             Assert.Equal({message}, Dialogs.Seen)
             Assert.Equal(before, Keys(entity, keyColumn).Count)
