@@ -734,7 +734,6 @@ Partial Class frmSystemPref
         'cboFiscalMonth
         '
         Me.cboFiscalMonth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboFiscalMonth.Items.AddRange(New Object() {"Balance Forward", "Rent First"})
         Me.cboFiscalMonth.Location = New System.Drawing.Point(256, 224)
         Me.cboFiscalMonth.Name = "cboFiscalMonth"
         Me.cboFiscalMonth.Size = New System.Drawing.Size(152, 21)
