@@ -77,6 +77,74 @@ Public Class RecordScreenTests
         Screens.Walk(entity, listForm, fills, field, value, required, message, keyColumn, keptWith)
     End Sub
 
+    ''' <summary>
+    ''' The company's preferences window (m_company's detail form) keeps the company record and its
+    ''' sites; the site list opens a site's form.
+    ''' </summary>
+    <Fact>
+    Public Sub CompanyAndItsSitesAreKeptFromThePreferencesWindow()
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        DisplayDetailsScreen(mdi, mdi, P3_UI_Module.CoID, "m_company")
+        Dialogs.Pump()
+        Dim pref As Form = mdi.MdiChildren.Single(Function(c) TypeOf c Is frmSystemPref)
+        Assert.Equal({"1"}, Screens.Rows(pref, "Sites").Keys)
+
+        ' A new site must be modelled on an existing one; then the window lists it.
+        Dim site As Form = Screens.Click(mdi, pref, "cmdNewSite")
+        For Each fill As String In {"txtdescription=North", "txtaddress1=1 Main St", "txtcity=Town", "txtstate=NY", "txtzip=12345", "txtphone=555-1234"}
+            Screens.Type(site, fill.Split("="c)(0), fill.Split("="c)(1))
+        Next
+        Screens.Click(mdi, site, "cmdSave")
+        Assert.Equal({"You are required to select an existing location/site to model system settings from!"}, Dialogs.Seen)
+        Assert.Equal(1, Screens.Keys("site", "site_id").Count)
+        Dialogs.Watch(DialogResult.Yes)
+        Screens.Type(site, "cboSite", "#1")
+        Screens.Click(mdi, site, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal("North", Registered.Sql("SELECT description FROM site" & Screens.Where("site_id", "2")).Rows(0)(0))
+        pref.Close()
+        DisplayDetailsScreen(mdi, mdi, P3_UI_Module.CoID, "m_company")
+        Dialogs.Pump()
+        pref = mdi.MdiChildren.Single(Function(c) TypeOf c Is frmSystemPref)
+        Assert.Equal({"1", "2"}, Screens.Rows(pref, "Sites").Keys.OrderBy(Function(k) k))
+
+        ' The site list opens it with its values; a change saves; another user's change is refused.
+        Dim list As Form = Screens.OpenList(mdi, "siteList")
+        Assert.Equal({"1", "2"}, Screens.Rows(list, "site").Keys.OrderBy(Function(k) k))
+        Screens.Select(list, "site", "2")
+        site = Screens.Click(mdi, list, "cmdDetail")
+        Assert.Equal("North", Screens.Text(site, "txtdescription"))
+        Screens.Type(site, "txtdescription", "North 2")
+        Screens.Click(mdi, site, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal("North 2", Registered.Sql("SELECT description FROM site" & Screens.Where("site_id", "2")).Rows(0)(0))
+        Registered.Sql("UPDATE site SET lastupdated = DATEADD(day, 1, GETDATE()), lastuser_id = 'other'" & Screens.Where("site_id", "2"))
+        Screens.Click(mdi, site, "cmdSave")
+        Assert.Contains(Dialogs.Seen, Function(m) m.Contains("This record has been changed by [other]"))
+        site.Close()
+
+        ' The company record saves from the window, and is guarded the same way.
+        Dialogs.Watch(DialogResult.Yes)
+        Screens.Type(pref, "txtdescription", "Renamed Co")
+        Screens.Click(mdi, pref, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal("Renamed Co", Registered.Sql("SELECT description FROM m_company WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)(0))
+        Registered.Sql("UPDATE m_company SET lastupdated = DATEADD(day, 1, GETDATE()), lastuser_id = 'other' WHERE co_id = '" & P3_UI_Module.CoID & "'")
+        Screens.Click(mdi, pref, "cmdSave")
+        Assert.Contains(Dialogs.Seen, Function(m) m.Contains("This record has been changed by [other]"))
+
+        ' Delete Site removes it; the first site stays.
+        Dialogs.Watch(DialogResult.Yes)
+        Screens.Select(pref, "Sites", "2")
+        Screens.Click(mdi, pref, "cmdDeleteSite")
+        Assert.Equal({"1"}, Screens.Rows(pref, "Sites").Keys)
+        Assert.Equal({"1"}, Screens.Keys("site", "site_id"))
+        mdi.Close()
+    End Sub
+
 End Class
 
 ''' <summary>Drives the program's list and detail forms as a user does.</summary>
