@@ -18,6 +18,14 @@ Partial Public Class P3Mdi
     Friend WithEvents C1CommandLink1 As C1.Win.C1Command.C1CommandLink
     Friend WithEvents C1CommandLink3 As C1.Win.C1Command.C1CommandLink
 #Region "Windows Form Designer generated code "
+	Public Sub New()
+		MyBase.New()
+
+		'This call is required by the Windows Form Designer.
+		InitializeComponent()
+
+	End Sub
+
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 #End Region
@@ -395,5 +403,14 @@ Partial Public Class P3Mdi
 
     Public Sub ReloadWholeTree()
         LoadManagementTree(Me, ManagementTree)
+    End Sub
+
+    ' The detail forms call this after a save or delete: the entity's branch of the explorer
+    ' tree is loaded again.
+    Public Sub RefreshExplorerNode(ByVal sEntity As String)
+        If ManagementTree Is Nothing Then Exit Sub
+        For Each myNode As TreeNode In ManagementTree.Nodes
+            If myNode.Tag = sEntity Then ManageTreeNodeLoad(myNode, ManagementTree, sEntity)
+        Next
     End Sub
 End Class
