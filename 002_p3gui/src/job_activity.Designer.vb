@@ -32,6 +32,7 @@
         Me.lbllastuser_id = New System.Windows.Forms.Label
         Me.txtlastuser_id = New System.Windows.Forms.Label
         Me.cmdClose = New System.Windows.Forms.Button
+        Me.cmdSave = New System.Windows.Forms.Button
         Me.TabControl1.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
@@ -279,6 +280,15 @@
         Me.txtlastuser_id.Size = New System.Drawing.Size(184, 21)
         Me.txtlastuser_id.TabIndex = 13
         '
+        'cmdSave
+        '
+        Me.cmdSave.Font = New System.Drawing.Font("Verdana", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.World)
+        Me.cmdSave.Location = New System.Drawing.Point(448, 8)
+        Me.cmdSave.Name = "cmdSave"
+        Me.cmdSave.Size = New System.Drawing.Size(64, 25)
+        Me.cmdSave.TabIndex = 13
+        Me.cmdSave.Text = "&Save"
+        '
         'cmdClose
         '
         Me.cmdClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
@@ -294,6 +304,7 @@
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 14)
         Me.ClientSize = New System.Drawing.Size(600, 461)
         Me.Controls.Add(Me.cmdClose)
+        Me.Controls.Add(Me.cmdSave)
         Me.Controls.Add(Me.TabControl1)
         Me.Font = New System.Drawing.Font("Verdana", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.World)
         Me.MaximizeBox = False
@@ -310,6 +321,7 @@
     Friend WithEvents TabControl1 As Crownwood.Magic.Controls.TabControl
     Friend WithEvents TabPage1 As Crownwood.Magic.Controls.TabPage
     Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents txtjob_activity_id As System.Windows.Forms.Label
     Friend WithEvents lbljob_activity_id As System.Windows.Forms.Label

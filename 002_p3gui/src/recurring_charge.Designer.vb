@@ -18,6 +18,7 @@ Partial Class recurring_charge
     Friend WithEvents TabControl1 As Crownwood.Magic.Controls.TabControl
     Friend WithEvents TabPage1 As Crownwood.Magic.Controls.TabPage
     Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents txtrecurring_charge_id As System.Windows.Forms.Label
     Friend WithEvents lblrecurring_charge_id As System.Windows.Forms.Label
@@ -109,6 +110,7 @@ Partial Class recurring_charge
         Me.lbllastupdated = New System.Windows.Forms.Label
         Me.txtlastupdated = New System.Windows.Forms.Label
         Me.cmdClose = New System.Windows.Forms.Button
+        Me.cmdSave = New System.Windows.Forms.Button
         Me.txtlastuser_id = New System.Windows.Forms.Label
         Me.lbllastuser_id = New System.Windows.Forms.Label
         Me.TabControl1.SuspendLayout()
@@ -547,6 +549,15 @@ Partial Class recurring_charge
         Me.txtlastupdated.Size = New System.Drawing.Size(144, 21)
         Me.txtlastupdated.TabIndex = 19
         '
+        'cmdSave
+        '
+        Me.cmdSave.Font = New System.Drawing.Font("Verdana", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.World)
+        Me.cmdSave.Location = New System.Drawing.Point(448, 8)
+        Me.cmdSave.Name = "cmdSave"
+        Me.cmdSave.Size = New System.Drawing.Size(64, 25)
+        Me.cmdSave.TabIndex = 13
+        Me.cmdSave.Text = "&Save"
+        '
         'cmdClose
         '
         Me.cmdClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
@@ -583,6 +594,7 @@ Partial Class recurring_charge
         Me.AutoScaleBaseSize = New System.Drawing.Size(7, 14)
         Me.ClientSize = New System.Drawing.Size(600, 549)
         Me.Controls.Add(Me.cmdClose)
+        Me.Controls.Add(Me.cmdSave)
         Me.Controls.Add(Me.TabControl1)
         Me.Font = New System.Drawing.Font("Verdana", 11.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.World)
         Me.Name = "recurring_charge"

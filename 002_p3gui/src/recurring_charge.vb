@@ -157,7 +157,7 @@ Public Class recurring_charge
         End Try
     End Sub
 
-    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim objParent As Object
         Try
             If Not ValidateForm(Me) Then Exit Sub

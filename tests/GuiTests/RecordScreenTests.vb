@@ -65,6 +65,8 @@ Public Class RecordScreenTests
                 New Object() {"tenant_activity", "tenant_activityList", "", "", "txtcomment", "Called", "", "", "", ""},
                 New Object() {"owner", "ownerList", "", "cboOwnerType=#1;txtfirst_name=Ann", "txtlast_name", "Smith", "cboOwnerType", "Please select the Owner Type!", "", ""},
                 New Object() {"vendor", "VendorList", "", "txtaddress=1 Main St;txtcity=Town;txtstate=NY;txtzip=12345", "txtcompany_name", "Pipes Inc", "txtcity", "City is required!", "", ""},
+                New Object() {"job_activity", "job_activityList", "", "", "txtcomment", "Fixed the sink", "", "", "", ""},
+                New Object() {"recurring_charge", "recurring_chargeList", "", "txtamount=50", "txttenant_id", "TN1S20001", "", "", "", ""},
                 New Object() {"job", "jobList", "", "cboTaskType=#1;cboPriority=#1;cboStatus=#1", "txtdescription", "Leak", "cboStatus", "Invalid Status selected!", "", ""}
             }
         End Get
