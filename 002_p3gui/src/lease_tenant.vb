@@ -7,7 +7,7 @@ Partial Public Class lease_tenant
     ''' <summary>
     ''' This is passed to the delete call as the key name, paired with strKeyValue.
     ''' </summary>
-    Public strKeyName As String = "lease_tenant_id"
+    Public strKeyName As String = "lease_id"
     Public strKeyName2 As String = ""
     ''' <summary>
     ''' This entity name drives the access formatting, the delete, the new-record screen and the
@@ -35,10 +35,9 @@ Partial Public Class lease_tenant
             strKeyValue = Value
             'set the proeprty of the class based upon the key field value
             mylease_tenant = New P3Logic.clslease_tenant()
-            ' The key is stored in tenant_id, not in a field named after strKeyName, and GetRecord
-            ' loads the record by it. Each set replaces mylease_tenant, so controls bound to the
-            ' old instance must be rebound afterwards.
-            mylease_tenant.tenant_id = strKeyValue
+            ' The key is the lease_id that GetRecord loads the record by. Each set replaces
+            ' mylease_tenant, so controls bound to the old instance must be rebound afterwards.
+            mylease_tenant.lease_id = strKeyValue
             mylease_tenant.GetRecord(CoID, SiteID, thisUser.user_id)
         End Set
     End Property
@@ -82,8 +81,8 @@ Partial Public Class lease_tenant
 
             SetFieldBindings(txtlease_id, mylease_tenant, "lease_id", "lease_id", "text")
             SetFieldBindings(txttenant_id, mylease_tenant, "tenant_id", "tenant_id", "text")
-            SetFieldBindings(txtroommate, mylease_tenant, "roommate", "roommate", "boolean")
-            SetFieldBindings(txtoccupant, mylease_tenant, "occupant", "occupant", "boolean")
+            SetFieldBindings(txtroommate, mylease_tenant, "roommate", "roommate", "text")
+            SetFieldBindings(txtoccupant, mylease_tenant, "occupant", "occupant", "text")
             SetFieldBindings(txtoccupant_rel_id, mylease_tenant, "occupant_rel_id", "occupant_rel_id", "text")
             SetFieldBindings(txtcreationdate, mylease_tenant, "creationdate", "creationdate", "text")
             SetFieldBindings(txtenteredby, mylease_tenant, "enteredby", "enteredby", "text")
@@ -173,7 +172,7 @@ Partial Public Class lease_tenant
                 mylease_tenant.InsertRecord(CoID, SiteID, thisUser.user_id)
 
                 'set the form's key value to the ID of the newly created record
-                KeyValue = mylease_tenant.tenant_id
+                KeyValue = mylease_tenant.lease_id
                 ' KeyValue has just swapped in a new object, so the controls are rebound to it.
                 ' Without this they keep editing the discarded instance.
                 Bind_Controls()

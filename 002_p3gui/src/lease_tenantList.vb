@@ -7,7 +7,7 @@ Imports P3DataLib
 Public Class lease_tenantList
     Inherits clsP3DetailForm
     '
-    Public strKeyName As String = "lease_tenant_id" '  This is the variable that contains the name of the primary field for the entity
+    Public strKeyName As String = "lease_id" '  This is the variable that contains the name of the primary field for the entity
     '
     Public strKeyName2 As String = "" ' use this one only when 2 fieds make the key for the entity
     ''' <summary>
@@ -77,7 +77,7 @@ Public Class lease_tenantList
         Try
             Dim p3Data As New classDataLib(P3_UI_Module.ConnectionString)
             Cursor.Current = Cursors.WaitCursor ' display wait cursor
-            strSQL = "select lease_tenant_id,lease_tenant.* from lease_tenant where site_id ='" & P3_UI_Module.SiteID & "' and co_id ='" & Replace(P3_UI_Module.CoID, "'", "''") & "'"
+            strSQL = "select lease_id,lease_tenant.* from lease_tenant where site_id ='" & P3_UI_Module.SiteID & "' and co_id ='" & Replace(P3_UI_Module.CoID, "'", "''") & "'"
             P3_UI_Module.LoadListView(lvwlease_tenant, strSQL, ImageList1, 0, 0, True, Me.strKeyName, "", "", False)
             ' update the record count
             strSQL = "select count(*) as total from lease_tenant where site_id ='" & P3_UI_Module.SiteID & "' and co_id ='" & Replace(P3_UI_Module.CoID, "'", "''") & "'"

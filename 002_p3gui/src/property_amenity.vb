@@ -18,7 +18,7 @@ Public Class property_amenity
     ''' without a key.
     ''' </summary>
     Dim strKeyValue As String
-    Public strKeyName As String = "property_amenity_id"
+    Public strKeyName As String = "property_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "property_amenity"
     

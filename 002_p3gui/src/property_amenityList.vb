@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Windows.forms
 Imports Microsoft.VisualBasic
 Public Class property_amenityList : Inherits clsP3DetailForm
-    Public strKeyName As String = "property_amenity_id"
+    Public strKeyName As String = "property_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "property_amenity"
 
@@ -70,7 +70,7 @@ Public Class property_amenityList : Inherits clsP3DetailForm
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             Dim tmpSQL As String
             ' Quotes in CoID are doubled so that the value stays inside its SQL string literal.
-            tmpSQL = "select property_amenity_id,property_amenity.* from property_amenity where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+            tmpSQL = "select property_id,property_amenity.* from property_amenity where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
             LoadListView(Me.lvwproperty_amenity, tmpSQL, Me.ImageList1, 0, 0, True, strKeyName, "", "", False)
             ' The total comes from its own query, so it can differ from the listed rows if records
             ' change between the two calls.

@@ -10,7 +10,7 @@ Public Class property_owner
 
     Public myproperty_owner As New P3Logic.clsproperty_owner
     Dim strKeyValue As String
-    Public strKeyName As String = "property_owner_id"
+    Public strKeyName As String = "owner_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "property_owner"
 

@@ -12,7 +12,7 @@ Public Class property_ownerList
 
 #Region "Global Declaration"
     'holds the key name for the table
-    Public strKeyName As String = "property_owner_id"
+    Public strKeyName As String = "owner_id"
     Public strKeyName2 As String = ""
     'holds location code 
     Public strEntity As String = "property_owner"
@@ -24,7 +24,7 @@ Public Class property_ownerList
         End Get
         Set(ByVal strNewValue As String)
             ' Empty values are ignored, so the key name is never blank and stays
-            ' "property_owner_id" until a non-empty name is set.
+            ' "owner_id" until a non-empty name is set.
             If Len(strNewValue) > 0 Then
                 strKeyName = strNewValue
             End If
@@ -77,7 +77,7 @@ Public Class property_ownerList
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
             ' Single quotes in CoID are doubled so the value stays inside its string literal.
-            strSQL = "select property_owner_id,property_owner.* from property_owner where site_id ='" & CStr(SiteID) & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+            strSQL = "select owner_id,property_owner.* from property_owner where site_id ='" & CStr(SiteID) & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
             ' now override as we are using check boxes
             LoadListView(Me.lvwproperty_owner, strSQL, Me.ImageList1, 0, 0D, True, Me.strKeyName, "", "", False)
 

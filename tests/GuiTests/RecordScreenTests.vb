@@ -80,6 +80,46 @@ Public Class RecordScreenTests
     End Sub
 
     ''' <summary>
+    ''' The records that link two others, made where the property and lease screens make them:
+    ''' entity, list form, the key column the list and form share, the linked columns and values,
+    ''' and the linked field the detail form shows.
+    ''' </summary>
+    Public Shared ReadOnly Property Links As IEnumerable(Of Object())
+        Get
+            Return {
+                New Object() {"property_amenity", "property_amenityList", "property_id", "property_id, amenity_id", "'PR1S20001', 'AM0S20001'", "txtamenity_id"},
+                New Object() {"property_owner", "property_ownerList", "owner_id", "owner_id, property_id", "'ON20001', 'PR1S20001'", "txtproperty_id"},
+                New Object() {"lease_tenant", "lease_tenantList", "lease_id", "lease_id, tenant_id", "'LS1S20001', 'TN1S20001'", "txttenant_id"}
+            }
+        End Get
+    End Property
+
+    <Theory, MemberData(NameOf(Links))>
+    Public Sub LinkIsListedOpenedAndDeleted(ByVal entity As String, ByVal listForm As String, ByVal keyColumn As String, ByVal columns As String, ByVal values As String, ByVal field As String)
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        For Each site As Integer In {1, 2}
+            Registered.Sql("INSERT INTO " & entity & " (" & columns & ", co_id, site_id) VALUES (" & values & ", '" & P3_UI_Module.CoID & "', " & site & ")")
+        Next
+        Dim key As String = values.Split(","c)(0).Trim("'"c, " "c)
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Dim list As Form = Screens.OpenList(mdi, listForm)
+        Assert.Equal({key}, Screens.Rows(list, entity).Keys)
+
+        Screens.Select(list, entity, key)
+        Dim detail As Form = Screens.Click(mdi, list, "cmdDetail")
+        Screens.NoMessage()
+        Assert.Equal(values.Split(","c)(1).Trim("'"c, " "c), Screens.Text(detail, field))
+        detail.Close()
+
+        Screens.Click(mdi, list, "cmdDelete")
+        Assert.Empty(Screens.Rows(list, entity))
+        Assert.Empty(Screens.Keys(entity, keyColumn))
+        mdi.Close()
+    End Sub
+
+    ''' <summary>
     ''' The company's preferences window (m_company's detail form) keeps the company record and its
     ''' sites; the site list opens a site's form.
     ''' </summary>
