@@ -340,14 +340,18 @@ Partial Module P3_UI_Module
             Case "string", "text" 'String
                 thisControl.DataBindings.Add(New Binding("Text", thisDataSource, strFieldName))
             Case "long" 'Long
-                thisControl.DataBindings.Add(New Binding("Text", thisDataSource, strFieldName))
+                Dim bndLong As New Binding("Text", thisDataSource, strFieldName)
+                AddHandler bndLong.Parse, AddressOf KeepNumberUnlessNumeric
+                thisControl.DataBindings.Add(bndLong)
             Case "decimal"
                 Dim bndDecimal As New Binding("Text", thisDataSource, strFieldName)
                 AddHandler bndDecimal.Format, AddressOf StringToDouble
                 AddHandler bndDecimal.Parse, AddressOf StringToMoney
                 thisControl.DataBindings.Add(bndDecimal)
             Case "combo"
-                thisControl.DataBindings.Add(New Binding("SelectedValue", thisDataSource, strFieldName))
+                Dim bndCombo As New Binding("SelectedValue", thisDataSource, strFieldName)
+                AddHandler bndCombo.Parse, AddressOf KeepNumberUnlessNumeric
+                thisControl.DataBindings.Add(bndCombo)
             Case "combo2"
         End Select
 
@@ -381,6 +385,12 @@ Partial Module P3_UI_Module
 
     Public Sub LastRecord(ByVal thisDataset As System.Data.DataTable, ByVal thisForm As System.Windows.Forms.Form)
         thisForm.BindingContext(thisDataset).Position = thisDataset.Rows.Count - 1
+    End Sub
+
+    ' A value that is no number (a combo's item text, or no selection) leaves the bound number
+    ' as it is instead of failing the save; the form sets such fields itself.
+    Public Sub KeepNumberUnlessNumeric(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)
+        If Not IsNumeric(e.Value) Then e.Value = CallByName(sender.DataSource, sender.BindingMemberInfo.BindingField, CallType.Get)
     End Sub
 
     Public Sub MoneyToString(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)

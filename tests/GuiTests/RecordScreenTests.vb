@@ -65,6 +65,8 @@ Public Class RecordScreenTests
                 New Object() {"tenant_activity", "tenant_activityList", "", "", "txtcomment", "Called", "", "", "", ""},
                 New Object() {"owner", "ownerList", "", "cboOwnerType=#1;txtfirst_name=Ann", "txtlast_name", "Smith", "cboOwnerType", "Please select the Owner Type!", "", ""},
                 New Object() {"vendor", "VendorList", "", "txtaddress=1 Main St;txtcity=Town;txtstate=NY;txtzip=12345", "txtcompany_name", "Pipes Inc", "txtcity", "City is required!", "", ""},
+                New Object() {"trans_type", "trans_typeList", "", "txtaccount_code=#2;txttrans_code=11050;optCredit=True", "txtdescription", "Pet fee", "txttrans_code", "The Transaction Code is required and has to above 11000 for user defined items!", "", "Cannot delete Transaction Types! Action may render the system inoperative."},
+                New Object() {"tenant", "tenantList", "", "cmbTenantType=Residential;txtfirst_name=Ann", "txtlast_name", "Smith", "txtfirst_name", "The Company Name fields are required!", "", ""},
                 New Object() {"job_activity", "job_activityList", "", "", "txtcomment", "Fixed the sink", "", "", "", ""},
                 New Object() {"recurring_charge", "recurring_chargeList", "", "txtamount=50", "txttenant_id", "TN1S20001", "", "", "", ""},
                 New Object() {"job", "jobList", "", "cboTaskType=#1;cboPriority=#1;cboStatus=#1", "txtdescription", "Leak", "cboStatus", "Invalid Status selected!", "", ""}
@@ -222,7 +224,7 @@ Public Module Screens
             ' Saving with the required field empty shows the form's message and saves nothing.
             Type(detail, required, "")
             Click(mdi, detail, "cmdSave")
-            Assert.Equal({message}, Dialogs.Seen)
+            Assert.True(Dialogs.Seen.SequenceEqual({message}), String.Join(" / ", Dialogs.Seen))
             Assert.Equal(before, Keys(entity, keyColumn).Count)
             Dialogs.Watch(DialogResult.Yes)
             Type(detail, required, filled)
@@ -302,6 +304,8 @@ Public Module Screens
         Dim c As Control = Find(f, field)
         If value.StartsWith("#") Then
             CType(c, ComboBox).SelectedIndex = CInt(value.Substring(1))
+        ElseIf TypeOf c Is RadioButton Then
+            CType(c, RadioButton).Checked = CBool(value)
         ElseIf TypeOf c Is ComboBox Then
             CType(c, ComboBox).SelectedIndex = CType(c, ComboBox).FindString(value)
         Else
