@@ -122,6 +122,28 @@ Public Class RecordScreenTests
     End Sub
 
     ''' <summary>
+    ''' The records other screens make and show (a ledger's transaction, a note, a lease): their
+    ''' forms open by key with the record's values.
+    ''' </summary>
+    <Theory>
+    <InlineData("trans", "trans_id, tenant_id, reference", "'TX1S20001', 'TN1S20001', 'R77'", "txtreference", "R77")>
+    <InlineData("notes", "notes_id, tenant_id, notes", "'NT1S20001', 'TN1S20001', 'Called twice'", "txtnotes", "Called twice")>
+    <InlineData("lease", "lease_id, tenant_id, property_id", "'LS1S20001', 'TN1S20001', 'PR1S20001'", "txtproperty_id", "PR1S20001")>
+    Public Sub ViewedRecordOpensWithItsValues(ByVal entity As String, ByVal columns As String, ByVal values As String, ByVal field As String, ByVal value As String)
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Registered.Sql("INSERT INTO tenant (tenant_id, co_id, site_id, first_name, last_name) VALUES ('TN1S20001', '" & P3_UI_Module.CoID & "', 1, 'Ann', 'Smith')")
+        Registered.Sql("INSERT INTO " & entity & " (" & columns & ", co_id, site_id) VALUES (" & values & ", '" & P3_UI_Module.CoID & "', 1)")
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        DisplayDetailsScreen(mdi, mdi, values.Split(","c)(0).Trim("'"c), entity)
+        Dialogs.Pump()
+        Screens.NoMessage()
+        Assert.Equal(value, Screens.Text(mdi.MdiChildren.Single(), field))
+        mdi.Close()
+    End Sub
+
+    ''' <summary>
     ''' The company's preferences window (m_company's detail form) keeps the company record and its
     ''' sites; the site list opens a site's form.
     ''' </summary>
