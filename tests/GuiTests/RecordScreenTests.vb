@@ -121,6 +121,39 @@ Public Class RecordScreenTests
         mdi.Close()
     End Sub
 
+    ''' <summary>A new user may use the site he was made on; ticking a site in his form allows another, unticking takes it away.</summary>
+    <Fact>
+    Public Sub UserIsAllowedOnTheSitesTickedInHisForm()
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Registered.Sql("INSERT INTO site (site_id, co_id, description) VALUES (2, '" & P3_UI_Module.CoID & "', 'North')")
+        Dim allowed = Function() Registered.Sql("SELECT site_id FROM site_permission WHERE user_id = 'ann' AND co_id = '" & P3_UI_Module.CoID & "' ORDER BY site_id").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToList()
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Dim list As Form = Screens.OpenList(mdi, "co_userList")
+        Dim user As Form = Screens.Click(mdi, list, "cmdNew")
+        For Each fill As String In {"txtuser_id=ann", "txtpassword=secret", "txtlast_name=Smith", "cboUserType=Standard"}
+            Screens.Type(user, fill.Split("="c)(0), fill.Split("="c)(1))
+        Next
+        Screens.Click(mdi, user, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal({1}, allowed())
+        user.Close()
+
+        Screens.Click(mdi, list, "cmdRefresh")
+        Screens.Select(list, "co_user", "ann")
+        user = Screens.Click(mdi, list, "cmdDetail")
+        Dim sites As CheckedListBox = CType(Screens.Find(user, "lstSites"), CheckedListBox)
+        Assert.Equal({True, False}, {sites.GetItemChecked(0), sites.GetItemChecked(1)})
+        sites.SelectedIndex = 1
+        sites.SetItemChecked(1, True)
+        Assert.Equal({1, 2}, allowed())
+        sites.SetItemChecked(1, False)
+        Assert.Equal({1}, allowed())
+        Screens.NoMessage()
+        mdi.Close()
+    End Sub
+
     ''' <summary>
     ''' The records other screens make and show (a ledger's transaction, a note, a lease): their
     ''' forms open by key with the record's values.
