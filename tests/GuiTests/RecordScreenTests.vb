@@ -165,7 +165,7 @@ Public Class RecordScreenTests
     Public Sub ViewedRecordOpensWithItsValues(ByVal entity As String, ByVal columns As String, ByVal values As String, ByVal field As String, ByVal value As String)
         Registered.Install()
         Dialogs.Watch(DialogResult.Yes)
-        Registered.Sql("INSERT INTO tenant (tenant_id, co_id, site_id, first_name, last_name) VALUES ('TN1S20001', '" & P3_UI_Module.CoID & "', 1, 'Ann', 'Smith')")
+        Registered.Sql("INSERT INTO tenant (tenant_id, co_id, site_id, first_name, last_name, tenant_status_code) VALUES ('TN1S20001', '" & P3_UI_Module.CoID & "', 1, 'Ann', 'Smith', 100)")
         Registered.Sql("INSERT INTO " & entity & " (" & columns & ", co_id, site_id) VALUES (" & values & ", '" & P3_UI_Module.CoID & "', 1)")
         Dim mdi As New P3Mdi
         mdi.Show()
