@@ -15,10 +15,10 @@ Public Class tran_statusList
     ''' <summary>
     ''' Column read from each list row to pick the records for detail and delete.
     ''' </summary>
-    Public strKeyName As String = "tran_status_id"
+    Public strKeyName As String = "trans_status_id"
     Public strKeyName2 As String = ""
 #End Region
-    Public strEntity As String = "tran_status"
+    Public strEntity As String = "trans_status"
 #Region "Standard Property Key Settings"
     Public Property KeyName() As String
         Get
@@ -87,11 +87,11 @@ Public Class tran_statusList
                 Cursor.Current = Cursors.WaitCursor
                 ' Quotes in CoID are doubled so the value stays one SQL literal. The count query
                 ' below must keep the same filter, or the total will not match the list.
-                strSelect = "select tran_status_id,tran_status.* from tran_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+                strSelect = "select trans_status_id,trans_status.* from trans_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
                 Call LoadListView(Me.lvwtran_status, strSelect, Me.ImageList1, 0, 0D, True, Me.strKeyName, "", "", False)
 
                 'get the total records
-                strSelect = "select count(*) as total from tran_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
+                strSelect = "select count(*) as total from trans_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
                 dtbResultTable = dclsDataAccess.GetDataTable(strSelect)
                 ' count(*) always returns exactly one row, so Rows(0) exists even with no matches
                 ' and shows "0 record(s)". "Total" finds the "total" alias because DataTable
