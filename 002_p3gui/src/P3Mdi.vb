@@ -405,6 +405,15 @@ Partial Public Class P3Mdi
         LoadManagementTree(Me, ManagementTree)
     End Sub
 
+    ' The detail forms call this after a save or delete: the entity's branch of the explorer
+    ' tree is loaded again.
+    Public Sub RefreshExplorerNode(ByVal sEntity As String)
+        If ManagementTree Is Nothing Then Exit Sub
+        For Each myNode As TreeNode In ManagementTree.Nodes
+            If myNode.Tag = sEntity Then ManageTreeNodeLoad(myNode, ManagementTree, sEntity)
+        Next
+    End Sub
+
     Private Sub P3Mdi_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.Text = Me.Text & " - " & sSiteName & " - " & thisUser.user_id
