@@ -347,7 +347,9 @@ Partial Module P3_UI_Module
                 AddHandler bndDecimal.Parse, AddressOf StringToMoney
                 thisControl.DataBindings.Add(bndDecimal)
             Case "combo"
-                thisControl.DataBindings.Add(New Binding("SelectedValue", thisDataSource, strFieldName))
+                ' Formatting on: a combo filled with plain items has no SelectedValue, and the field
+                ' keeps its value instead of failing the whole edit.
+                thisControl.DataBindings.Add(New Binding("SelectedValue", thisDataSource, strFieldName) With {.FormattingEnabled = True})
             Case "combo2"
         End Select
 

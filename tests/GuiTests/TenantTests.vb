@@ -1,0 +1,194 @@
+Imports P3Logic
+Imports p3_gui
+
+''' <summary>
+''' Tenants, leases and rent (issue 11), on a property with two units made through the program's
+''' own property logic; each job driven through its form as a user does.
+''' </summary>
+Public Class TenantTests
+
+    Private ReadOnly bus As New clsBusinessLogic
+
+    Public Sub New()
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        ErrorWindows.Watch()
+    End Sub
+
+    ''' <summary>A building with two units; returns the units' property ids.</summary>
+    Private Function TwoUnits() As String()
+        Dim building As New clsproperty
+        building.property_code = "OAK"
+        building.unit_code = "OAK"
+        building.address = "1 Oak St"
+        building.city = "Springfield"
+        building.state = "IL"
+        building.zip = "62701"
+        building.property_status_code = clsBusinessLogic.P3PropertyStatus.Building
+        building.property_status_id = bus.GetPropertyStatusIDByCode(building.property_status_code, 1, P3_UI_Module.CoID)
+        building.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        bus.AddUnitToProperty(building, "OAK", "OAK-1", "1 Oak St #1", "2", "1", 700D, 950D, 500D, P3_UI_Module.CoID, 1, Registered.UserID)
+        bus.AddUnitToProperty(building, "OAK", "OAK-2", "1 Oak St #2", "1", "1", 500D, 800D, 400D, P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim units As DataTable = Registered.Sql("SELECT property_id FROM property WHERE unit_code LIKE 'OAK-%' ORDER BY unit_code")
+        Return New String() {CStr(units.Rows(0)(0)), CStr(units.Rows(1)(0))}
+    End Function
+
+    ''' <summary>A new tenant typed into the tenant window and saved.</summary>
+    Private Function NewTenant(ByVal first As String, ByVal last As String) As tenant
+        Dim f As New tenant
+        f.Show()
+        Dialogs.Pump()
+        SetComboItem(f.cmbTenantType, "100")
+        f.txtfirst_name.Text = first
+        f.txtlast_name.Text = last
+        f.txtaddress.Text = "9 Elm Rd"
+        f.txtcity.Text = "Shelbyville"
+        f.txtstate.Text = "IL"
+        f.txtzip.Text = "62565"
+        f.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Return f
+    End Function
+
+    ''' <summary>A tenant on a lease of the unit, made through the program's lease logic.</summary>
+    Private Function LeasedTenant(ByVal unit As String, ByVal first As String, ByVal last As String, ByVal rent As Decimal, Optional ByVal deposit As Decimal = 0D) As String
+        Dim t As New clstenant
+        t.first_name = first
+        t.last_name = last
+        t.tenant_type_code = 100
+        t.tenant_type_id = bus.GetTenantTypeIDByCode(100, 1, P3_UI_Module.CoID)
+        t.tenant_status_code = clsBusinessLogic.P3TenantStatus.statusNew
+        t.tenant_status_id = bus.GetTenantStatusIDByCode(t.tenant_status_code, 1, P3_UI_Module.CoID)
+        t.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        bus.CreateLease(P3_UI_Module.CoID, 1, t.tenant_id, unit, "", rent, 0D, deposit, 0D, Today.AddMonths(-1), Today.AddMonths(11), Registered.UserID, 0D, "")
+        Return t.tenant_id
+    End Function
+
+    ''' <summary>No error window came up.</summary>
+    Private Sub NoErrorWindow()
+        Assert.True(ErrorWindows.Seen.Count = 0, String.Join(vbLf, ErrorWindows.Seen))
+    End Sub
+
+    <Fact>
+    Public Sub RentChargeAndPaymentPostedShowInTheLedgerAndBalance()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Ben", "Cole", 950D)
+
+        Dim post As New frmPostTrans
+        post.tenant_id = id
+        post.Show()
+        Dialogs.Pump()
+        post.txtAmount.Text = "100"
+        post.cmdPost.PerformClick()
+        Assert.Equal("Transaction Type was not selected!", Dialogs.Seen.Single())
+
+        SetComboItem(post.cboTranType, "9001")
+        Assert.Equal(950D, CDec(post.txtAmount.Text))
+        post.txtAmount.Text = "0"
+        post.cmdPost.PerformClick()
+        Assert.Equal("Amount cannot be zero", Dialogs.Seen(1))
+        post.txtAmount.Text = "950"
+        post.cmdPost.PerformClick()
+
+        SetComboItem(post.cboTranType, "9000")
+        SetComboItem(post.cboTender, "CH")
+        post.txtCheck.Text = "1001"
+        post.txtAmount.Text = "600"
+        post.cmdPost.PerformClick()
+        Assert.Equal(2, Dialogs.Seen.Count)
+        NoErrorWindow()
+        Assert.Equal(2, Registered.Sql("SELECT trans_id FROM trans WHERE tenant_id = '" & id & "'").Rows.Count)
+        post.Close()
+
+        Dim f As New tenant
+        f.KeyValue = id
+        f.Show()
+        Dialogs.Pump()
+        Assert.Equal(2, f.lvwTenantLedger.Items.Count)
+        Assert.Equal(350D, CDec(f.txtBalance1.Text.Replace("$", "")))
+        NoErrorWindow()
+    End Sub
+
+    ''' <summary>The button of the wizard that shows this text.</summary>
+    Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
+        Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)
+    End Function
+
+    <Fact>
+    Public Sub TenantWithOccupantAndNoteIsLeasedAUnitByTheWizard()
+        Dim units() As String = TwoUnits()
+        Dim occupant As tenant = NewTenant("Olive", "Stone")
+        Dim occupantID As String = occupant.KeyValue
+        occupant.Close()
+
+        Dim sister As New clsrelationship With {.description = "Sister"}
+        sister.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim f As tenant = NewTenant("Amy", "Stone")
+        Dim id As String = f.KeyValue
+        Assert.Equal("Amy", CStr(Registered.Sql("SELECT first_name FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
+
+        f.tabInner.SelectedTab = f.tbpOccupants
+        SetComboItem(f.cboNewOccupant, occupantID)
+        f.cboORelationship.SelectedIndex = 1
+        f.cmdOccupantsAdd.PerformClick()
+        Assert.Equal(id, CStr(Registered.Sql("SELECT tenant_id FROM occupant WHERE occupant_id = '" & occupantID & "'").Rows(0)(0)))
+        Assert.Equal(1, f.lvwOccupants.Items.Count)
+
+        f.tabInner.SelectedTab = f.tbpNotes
+        f.txtNotes.Text = "Prefers a ground floor"
+        f.cmdNotesAdd.PerformClick()
+        Assert.Equal(1, Registered.Sql("SELECT notes_id FROM notes WHERE tenant_id = '" & id & "' AND notes = 'Prefers a ground floor'").Rows.Count)
+        Assert.Equal(1, f.lvwNotes.Items.Count)
+
+        f.cmdNewLease2.PerformClick()
+        Dialogs.Pump()
+        Dim wiz As frmLeaseWiz = Application.OpenForms.OfType(Of frmLeaseWiz).Single()
+        SetComboItem(wiz.cboProperty, units(0))
+        Dialogs.Pump()
+        Assert.Equal(1, wiz.WizardControl1.SelectedIndex)
+        wiz.txtMoveIn.Value = Today.AddDays(-3)
+        WizardButton(wiz.WizardControl1, "Next >").PerformClick()
+        Assert.Equal(950D, CDec(wiz.txtRent.Text))
+        WizardButton(wiz.WizardControl1, "Next >").PerformClick()
+        wiz.txtDeposit.Text = "500"
+        wiz.txtBF.Text = "0"
+        WizardButton(wiz.WizardControl1, "Finish").PerformClick()
+        Dialogs.Pump()
+
+        Assert.Empty(ErrorWindows.Seen)
+        Assert.Contains("Lease was created successfully!", Dialogs.Seen)
+        Dim lease As DataRow = Registered.Sql("SELECT * FROM lease WHERE tenant_id = '" & id & "'").Rows(0)
+        Assert.Equal(units(0), CStr(lease("property_id")))
+        Assert.Equal(950D, CDec(lease("rent")))
+        Assert.Equal(500D, CDec(lease("deposit")))
+        Assert.Equal(Today.AddDays(-3), CDate(lease("move_in")))
+        Assert.Equal(105L, CLng(Registered.Sql("SELECT tenant_status_code FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
+    End Sub
+
+End Class
+
+''' <summary>
+''' Closes the program's error window (frmMessage, which UIErrorMessage shows modal) while a
+''' test drives a form, keeping the exception it was shown for.
+''' </summary>
+Public Module ErrorWindows
+
+    Public ReadOnly Seen As New List(Of String)
+    Private WithEvents Watcher As Timer
+
+    Public Sub Watch()
+        Seen.Clear()
+        If Watcher Is Nothing Then
+            Watcher = New Timer With {.Interval = 50}
+            Watcher.Start()
+        End If
+    End Sub
+
+    Private Sub Watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watcher.Tick
+        For Each f As frmMessage In Application.OpenForms.OfType(Of frmMessage).ToList()
+            Seen.Add(f.GetType().GetField("thisEx", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f).ToString())
+            f.Close()
+        Next
+    End Sub
+
+End Module
