@@ -8,9 +8,10 @@ Partial Module P3_UI_Module
 
 
     ''' <summary>
-    ''' sMonth is turned into text using the current culture's date format before it is sent.
+    ''' sMonth is the month key as the rent-month combo holds it (M/1/YYYY), the same text
+    ''' ProcessTrans stores in trans.ref_month.
     ''' </summary>
-    Public Sub LoadAllTenantsWithNoRentByMonth(ByVal lvwControl As ListView, ByVal sMonth As Date)
+    Public Sub LoadAllTenantsWithNoRentByMonth(ByVal lvwControl As ListView, ByVal sMonth As String)
 
         Dim DB As P3DataLib.classDataLib
         Dim DR As SqlDataReader

@@ -405,6 +405,8 @@ Partial Public Class frmRR
 
                 'Hardcoded trx_code = 9000
                 B.ProcessTrans(CoID, SiteID, strTenantID, "9000", GetComboKey(cboTender.SelectedItem), txtAmount.Text, Now.ToShortDateString, txtCheck.Text, txtMemo.Text, B.GetTenantPropertyIDByTenantID(strTenantID, SiteID, CoID), B.GetTenantLeaseIDByTenantID(strTenantID, SiteID, CoID), thisUser.user_id, GetComboKey(cboBankAccount.SelectedItem), "", "", False, Nothing, "")
+                ' The payment is applied to the open charges, as frmPostTrans does after a post.
+                B.ApplyTenantCreditByLineItem(strTenantID, SiteID, CoID, thisUser.user_id)
 
 
                 Dim t As New clstenant

@@ -109,6 +109,105 @@ Public Class TenantTests
         NoErrorWindow()
     End Sub
 
+    <Fact>
+    Public Sub RentRollShowsTheTenantWithRentAndBalance()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(1), "Cy", "Moss", 800D)
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, id, "9001", "", 800D, Today, "", "rent", units(1), bus.GetTenantLeaseIDByTenantID(id, 1, P3_UI_Module.CoID), Registered.UserID, "", "", Today.Month & "/1/" & Today.Year)
+
+        Dim rr As New frmRR
+        rr.Show()
+        Dialogs.Pump()
+        NoErrorWindow()
+        Dim row As ListViewItem = rr.lvwRR.Items.Cast(Of ListViewItem).Single()
+        Assert.Equal(id, CStr(row.Tag))
+        Assert.Equal("OAK-2", row.Text)
+        Assert.Equal("Cy Moss", row.SubItems(1).Text)
+        Assert.Equal(800D, CDec(row.SubItems(4).Text.Replace("$", "")))
+        Assert.Equal(800D, CDec(row.SubItems(6).Text.Replace("$", "")))
+        row.Selected = True
+        Assert.Equal(800D, CDec(rr.txtBalance.Text.Replace("$", "")))
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyRecurringChargePostsOncePerPeriod()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(1), "Dee", "Hart", 800D)
+        Dim f As New tenant
+        f.KeyValue = id
+        f.Show()
+        Dialogs.Pump()
+        f.tabInner.SelectedTab = f.tbpRecurringCharges
+        SetComboItem(f.cboRTranType, "9003")
+        f.cboRFrequency.SelectedItem = "Every Month"
+        f.cboRUntil.SelectedItem = "One year"
+        f.txtRAmount.Text = "75"
+        f.cmdReccChargeAdd.PerformClick()
+        NoErrorWindow()
+        Assert.Equal(1, f.lvwRecurringCharges.Items.Count)
+        Dim charge As String = CStr(f.lvwRecurringCharges.Items(0).Tag)
+
+        Dim manager As New frmRecurManager
+        manager.Show()
+        Dialogs.Pump()
+        Assert.Equal(charge, CStr(manager.lvwRecurringCharges.Items.Cast(Of ListViewItem).Single().Tag))
+
+        ' Forty days on, two monthly periods are due.
+        Registered.Sql("UPDATE recurring_charge SET creationdate = DATEADD(day, -40, GETDATE())")
+        bus.RunAllRecurringItems(P3_UI_Module.CoID, 1)
+        bus.RunAllRecurringItems(P3_UI_Module.CoID, 1)
+        Dim posted As DataTable = Registered.Sql("exec p3_ui_get_recurring_offsprings '" & charge & "','" & P3_UI_Module.CoID & "',1")
+        Assert.Equal(2, posted.Rows.Count)
+        Assert.Equal(75D, CDec(posted.Rows(0)("Debit")))
+        Assert.Equal(Today.AddDays(-10), CDate(posted.Rows(1)("Date")))
+
+        manager.lvwRecurringCharges.Items(0).Selected = True
+        manager.cmdDetails.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(2, Application.OpenForms.OfType(Of recurring_charge).Single().lvwPayments.Items.Count)
+        NoErrorWindow()
+    End Sub
+
+    <Fact>
+    Public Sub LateFeeIsPostedForTheTenantWhoHasNotPaidTheMonth()
+        Dim units() As String = TwoUnits()
+        Dim late As String = LeasedTenant(units(0), "Eve", "Long", 950D)
+        Dim paid As String = LeasedTenant(units(1), "Fay", "Park", 800D)
+
+        Dim manager As New frmRentLateMan
+        manager.Show()
+        Dialogs.Pump()
+        Assert.Equal(2, manager.lvwRent.CheckedItems.Count)
+        manager.cmdPostNow.PerformClick()
+        Assert.Equal(0, manager.lvwRent.Items.Count)
+        manager.Close()
+
+        Dim rr As New frmRR
+        rr.Show()
+        Dialogs.Pump()
+        rr.SetSelectedIndex(paid)
+        SetComboItem(rr.cboTender, "CH")
+        rr.txtCheck.Text = "2002"
+        rr.cmdPost.PerformClick()
+        NoErrorWindow()
+
+        ' The month's rent is past due.
+        Registered.Sql("UPDATE trans SET due_date = DATEADD(day, -1, GETDATE()) WHERE trans_code = 9001")
+        rr.optDelinq.Checked = True
+        Assert.Equal(late, CStr(rr.lvwRR.Items.Cast(Of ListViewItem).Single().Tag))
+        rr.SetSelectedIndex(late)
+        rr.cmdPostTRX.PerformClick()
+        Dialogs.Pump()
+        Dim post As frmPostTrans = Application.OpenForms.OfType(Of frmPostTrans).Single()
+        SetComboItem(post.cboTranType, "9007")
+        post.txtAmount.Text = "25"
+        post.cmdPost.PerformClick()
+
+        NoErrorWindow()
+        Assert.Equal(1, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND debit = 25 AND tenant_id = '" & late & "'").Rows.Count)
+        Assert.Equal(0, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND tenant_id = '" & paid & "'").Rows.Count)
+    End Sub
+
     ''' <summary>The button of the wizard that shows this text.</summary>
     Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
         Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)
