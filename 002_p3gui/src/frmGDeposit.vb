@@ -5,6 +5,11 @@ Public Class frmGDeposit
 
     Private myBus As New clsBusinessLogic
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Dim iLoading As Boolean, CCCount, CheckCount, MOCount, CashCount, OtherCOunt As Long
     Dim CCTot, CheckTot, MOTot, CashTot, OtherTot, TotalLiabilities, TotalIncome As Decimal
 

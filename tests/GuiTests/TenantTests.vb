@@ -208,6 +208,70 @@ Public Class TenantTests
         Assert.Equal(0, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND tenant_id = '" & paid & "'").Rows.Count)
     End Sub
 
+    ''' <summary>A bank account with its GL account, as the bank account window makes it.</summary>
+    Private Function NewBankAccount() As String
+        Dim bank As New GLLogic.clsbank_account
+        bank.account_name = "Operating"
+        bank.account_type = "Checking"
+        bank.account_code = New GLLogic.GLLogic().NewBankAccountGLAccount(P3_UI_Module.CoID, "Checking", "Operating", Registered.UserID)
+        bank.InsertRecord(P3_UI_Module.CoID, Registered.UserID)
+        Return bank.bank_account_id
+    End Function
+
+    ''' <summary>The report the report viewer shows, and the value of one of its parameters.</summary>
+    Private Function Shown(ByVal parameter As String) As String
+        Dim report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Application.OpenForms.OfType(Of frmReportViewer).Last().cViewer.ReportSource
+        Return IO.Path.GetFileName(report.FileName.Replace("\", "/")) & " " & CStr(report.DataDefinition.ParameterFields(parameter).CurrentValues(0).Value)
+    End Function
+
+    <Fact>
+    Public Sub UndepositedPaymentIsDepositedAndLeavesTheList()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Gus", "Reed", 950D)
+        Dim bank As String = NewBankAccount()
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, id, "9000", "CH", 950D, Today, "3003", "payment", units(0), "", Registered.UserID, bank, "", "")
+
+        Dim f As New frmGDeposit
+        f.Show()
+        Dialogs.Pump()
+        Assert.Equal(1, f.lvwPayments.Items.Count)
+        SetComboItem(f.cboBank, bank)
+        f.cmdAll.PerformClick()
+        Assert.Equal(950D, CDec(f.txtTotal.Text.Replace("$", "")))
+        f.cmdMakeDeposit.PerformClick()
+        Dialogs.Pump()
+
+        NoErrorWindow()
+        Assert.StartsWith("The deposit batch totalling", Dialogs.Seen.Single())
+        Assert.Equal(0, Registered.Sql("exec p3_ui_get_undeposited_trans '" & P3_UI_Module.CoID & "',1").Rows.Count)
+        Dim payment As DataRow = Registered.Sql("SELECT deposited, bank_account_id, journal_id FROM trans WHERE trans_code = 9000").Rows(0)
+        Assert.True(CBool(payment("deposited")))
+        Assert.Equal(bank, CStr(payment("bank_account_id")))
+        Assert.Equal("Deposit_Tickets.rpt " & CStr(payment("journal_id")), Shown("@journal_id"))
+    End Sub
+
+    <Fact>
+    Public Sub StatementAndReceiptReachTheReportViewerForTheTenant()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Hal", "Snow", 950D)
+        Dim f As New tenant
+        f.KeyValue = id
+        f.Show()
+        Dialogs.Pump()
+        f.tabInner.SelectedTab = f.tbpLedger
+        f.cmdLedgerPrint.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal("single_tenant_statement.rpt " & id, Shown("@tenant_id"))
+
+        f.cmdPostTrans.PerformClick()
+        Dialogs.Pump()
+        Application.OpenForms.OfType(Of frmPostTrans).Single().cmdPrintStatement.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal("Tenant_Receipt.rpt " & id, Shown("@tenant_id"))
+        Assert.Equal(P3_UI_Module.CoID, CStr(Application.OpenForms.OfType(Of frmReportViewer).Last().cViewer.ReportSource.DataDefinition.ParameterFields("@co_id").CurrentValues(0).Value))
+        NoErrorWindow()
+    End Sub
+
     ''' <summary>The button of the wizard that shows this text.</summary>
     Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
         Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)
