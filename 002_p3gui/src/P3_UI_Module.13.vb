@@ -230,7 +230,7 @@ Partial Module P3_UI_Module
         Try
             Dim resultDoc As String = oDoc
             Dim Myconn As New P3DataLib.classDataLib(ConnectionString)
-            Dim tmpData As DataTable = Myconn.GetDataTable("exec p3_ui_get_mailmerge_proc '" & Replace(CoID & "", "'", "''") & "'," & SiteID)
+            Dim tmpData As DataTable = Myconn.GetDataTable("exec p3_ui_get_mailmerge_proc '" & Replace(CoID & "", "'", "''") & "'," & SiteID & ",'" & Replace(myTenant.tenant_id & "", "'", "''") & "'")
             For Each thisRow As DataRow In tmpData.Rows
                 For Each thisColumn As DataColumn In tmpData.Columns
                     resultDoc = resultDoc.Replace("<% " & UCase(thisColumn.ColumnName) & " %>", thisRow(thisColumn.ColumnName) & "")

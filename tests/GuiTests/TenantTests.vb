@@ -10,9 +10,12 @@ Public Class TenantTests
     Private ReadOnly bus As New clsBusinessLogic
 
     Public Sub New()
+        For Each leftOver As Form In Application.OpenForms.Cast(Of Form).ToList()
+            leftOver.Dispose()
+        Next
         Registered.Install()
         Dialogs.Watch(DialogResult.Yes)
-        ErrorWindows.Watch()
+        ProgramWindows.Watch()
     End Sub
 
     ''' <summary>A building with two units; returns the units' property ids.</summary>
@@ -66,7 +69,7 @@ Public Class TenantTests
 
     ''' <summary>No error window came up.</summary>
     Private Sub NoErrorWindow()
-        Assert.True(ErrorWindows.Seen.Count = 0, String.Join(vbLf, ErrorWindows.Seen))
+        Assert.True(ProgramWindows.Seen.Count = 0, String.Join(vbLf, ProgramWindows.Seen))
     End Sub
 
     <Fact>
@@ -272,6 +275,37 @@ Public Class TenantTests
         NoErrorWindow()
     End Sub
 
+    <Fact>
+    Public Sub LetterIsWrittenSavedAndMergedForTheTenant()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Ida", "Vale", 950D)
+        P3_UI_Module.LTR_FOLDER = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+
+        Dim letters As New frmManageLetters
+        letters.Show()
+        Dialogs.Pump()
+        ProgramWindows.InputAnswer = "Welcome"
+        letters.cmdNew.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(1, letters.lvwLetter.Items.Count)
+        Dim editor As frmP3Editor = Application.OpenForms.OfType(Of frmP3Editor).Single()
+        editor.rtbLetter.Text = "Dear <% FIRST_NAME %> <% LAST_NAME %>, of <% ADDRESS %>, <% CITY %> <% STATE %> <% ZIP %>: welcome."
+        editor.cmdSave.PerformClick()
+        editor.Close()
+
+        Dim merge As New frmMailMerge
+        merge.Show()
+        Dialogs.Pump()
+        merge.cboLetter.SelectedIndex = 1
+        merge.lvwTenant.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = id).Checked = True
+        merge.cmdMailmerge.PerformClick()
+        Dialogs.Pump()
+
+        NoErrorWindow()
+        Dim merged As String = Application.OpenForms.OfType(Of frmP3Editor).Single().rtbLetter.Text
+        Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged)
+    End Sub
+
     ''' <summary>The button of the wizard that shows this text.</summary>
     Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
         Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)
@@ -318,7 +352,7 @@ Public Class TenantTests
         WizardButton(wiz.WizardControl1, "Finish").PerformClick()
         Dialogs.Pump()
 
-        Assert.Empty(ErrorWindows.Seen)
+        Assert.Empty(ProgramWindows.Seen)
         Assert.Contains("Lease was created successfully!", Dialogs.Seen)
         Dim lease As DataRow = Registered.Sql("SELECT * FROM lease WHERE tenant_id = '" & id & "'").Rows(0)
         Assert.Equal(units(0), CStr(lease("property_id")))
@@ -332,11 +366,13 @@ End Class
 
 ''' <summary>
 ''' Closes the program's error window (frmMessage, which UIErrorMessage shows modal) while a
-''' test drives a form, keeping the exception it was shown for.
+''' test drives a form, keeping the exception it was shown for, and answers an input box
+''' (InputBox's plain form) with InputAnswer.
 ''' </summary>
-Public Module ErrorWindows
+Public Module ProgramWindows
 
     Public ReadOnly Seen As New List(Of String)
+    Public InputAnswer As String = ""
     Private WithEvents Watcher As Timer
 
     Public Sub Watch()
@@ -351,6 +387,10 @@ Public Module ErrorWindows
         For Each f As frmMessage In Application.OpenForms.OfType(Of frmMessage).ToList()
             Seen.Add(f.GetType().GetField("thisEx", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f).ToString())
             f.Close()
+        Next
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(w) w.GetType() Is GetType(Form) AndAlso w.Modal).ToList()
+            f.Controls.OfType(Of TextBox).Single().Text = InputAnswer
+            f.DialogResult = DialogResult.OK
         Next
     End Sub
 

@@ -1988,15 +1988,18 @@ GO
 
 CREATE PROCEDURE p3_ui_get_mailmerge_proc
     @co_id varchar(4),
-    @site_id int
+    @site_id int,
+    @tenant_id varchar(15)
 AS
 BEGIN
     SELECT c.description AS company_name, c.address AS company_address, c.city AS company_city, c.state AS company_state,
         c.zip AS company_zip, c.phone AS company_phone, c.fax AS company_fax, c.email AS company_email,
         s.description AS site_name, s.address1 AS site_address, s.city AS site_city, s.state AS site_state, s.zip AS site_zip,
-        s.phone AS site_phone, CONVERT(varchar(12), GETDATE(), 101) AS today
+        s.phone AS site_phone, CONVERT(varchar(12), GETDATE(), 101) AS today,
+        t.tenant_id, t.first_name, t.mi, t.last_name, t.address, t.city, t.state, t.zip, t.phone, t.email
     FROM m_company c
     LEFT JOIN site s ON s.co_id = c.co_id AND s.site_id = @site_id
+    LEFT JOIN tenant t ON t.co_id = c.co_id AND t.site_id = @site_id AND t.tenant_id = @tenant_id
     WHERE c.co_id = @co_id;
 END
 GO
