@@ -81,7 +81,7 @@ Public Class clsBusinessLogic
     ''' </summary>
     Public Enum P3TransType
         Tenant_Payment = 9000
-        Misc_Charge = 9022
+        Misc_Charge = 9002
         Rent_Charge = 9001
         Parking_Charge = 9003
         Cleaning_Charge = 9004

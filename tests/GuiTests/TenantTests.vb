@@ -348,7 +348,7 @@ Public Class TenantTests
         Assert.Equal(950D, CDec(wiz.txtRent.Text))
         WizardButton(wiz.WizardControl1, "Next >").PerformClick()
         wiz.txtDeposit.Text = "500"
-        wiz.txtBF.Text = "0"
+        wiz.txtBF.Text = "120"
         WizardButton(wiz.WizardControl1, "Finish").PerformClick()
         Dialogs.Pump()
 
@@ -359,6 +359,7 @@ Public Class TenantTests
         Assert.Equal(950D, CDec(lease("rent")))
         Assert.Equal(500D, CDec(lease("deposit")))
         Assert.Equal(Today.AddDays(-3), CDate(lease("move_in")))
+        Assert.Equal(120D, CDec(Registered.Sql("SELECT debit FROM trans WHERE trans_code = 9002 AND tenant_id = '" & id & "'").Rows(0)(0)))
         Assert.Equal(105L, CLng(Registered.Sql("SELECT tenant_status_code FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
     End Sub
 

@@ -1712,6 +1712,7 @@ BEGIN
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20021', @co_id, 1, 4011, 9021, 'Gas Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20022', @co_id, 1, 2022, 9022, 'Security Deposit Refund', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20023', @co_id, 1, 6031, 9023, 'Tenant Refund Check', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20024', @co_id, 1, 6031, 9002, 'Misc. Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
     END
 END
 GO
