@@ -8,6 +8,8 @@ Imports p3_gui
 Public Class TenantTests
 
     Private ReadOnly bus As New clsBusinessLogic
+    ''' <summary>The main window's place: the forms open as its MDI children, as in the program.</summary>
+    Private ReadOnly host As New Form With {.IsMdiContainer = True, .WindowState = FormWindowState.Maximized}
 
     Public Sub New()
         For Each leftOver As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -16,6 +18,7 @@ Public Class TenantTests
         Registered.Install()
         Dialogs.Watch(DialogResult.Yes)
         ProgramWindows.Watch()
+        host.Show()
     End Sub
 
     ''' <summary>A building with two units; returns the units' property ids.</summary>
@@ -105,9 +108,16 @@ Public Class TenantTests
 
         Dim f As New tenant
         f.KeyValue = id
+        f.MdiParent = host
         f.Show()
         Dialogs.Pump()
         Assert.Equal(2, f.lvwTenantLedger.Items.Count)
+        f.tabInner.SelectedTab = f.tbpLedger
+        f.lvwTenantLedger.SelectedItems.Clear()
+        f.lvwTenantLedger.Items(1).Selected = True
+        f.cmdLedgerDetails.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(CStr(f.lvwTenantLedger.Items(1).Tag), Application.OpenForms.OfType(Of trans).Single().KeyValue)
         Assert.Equal(350D, CDec(f.txtBalance1.Text.Replace("$", "")))
         NoErrorWindow()
     End Sub
@@ -361,6 +371,15 @@ Public Class TenantTests
         Assert.Equal(Today.AddDays(-3), CDate(lease("move_in")))
         Assert.Equal(120D, CDec(Registered.Sql("SELECT debit FROM trans WHERE trans_code = 9002 AND tenant_id = '" & id & "'").Rows(0)(0)))
         Assert.Equal(105L, CLng(Registered.Sql("SELECT tenant_status_code FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
+
+        Dim again As New tenant
+        again.KeyValue = id
+        again.Show()
+        Dialogs.Pump()
+        again.cmdLeaseDetails2.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(CStr(lease("lease_id")), Application.OpenForms.OfType(Of p3_gui.lease).Single().txtlease_id.Text)
+        NoErrorWindow()
     End Sub
 
 End Class
