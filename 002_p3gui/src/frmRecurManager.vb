@@ -51,7 +51,10 @@ Partial Public Class frmRecurManager
             localClassDataLib = New P3DataLib.classDataLib(ConnectionString)
 
             stSQL = "update recurring_charge set expiration_date = '1/1/1900'"
-            localClassDataLib.ExecuteSQL(stSQL)
+            ' Only the selected charge is expired.
+            Dim cmd As SqlClient.SqlCommand = localClassDataLib.GetSQLCommand(stSQL & " where recurring_charge_id = @id")
+            cmd.Parameters.AddWithValue("@id", CStr(lvwRecurringCharges.SelectedItems(0).Tag))
+            cmd.ExecuteNonQuery()
 
             LoadMainListView()
         Catch ex As Exception

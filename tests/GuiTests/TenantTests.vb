@@ -178,6 +178,17 @@ Public Class TenantTests
         manager.cmdDetails.PerformClick()
         Dialogs.Pump()
         Assert.Equal(2, Application.OpenForms.OfType(Of recurring_charge).Single().lvwPayments.Items.Count)
+
+        ' Removing one charge in the manager expires that one only.
+        Dim other As New clsrecurring_charge With {.tenant_id = id, .trans_code = 9004, .amount = 20D, .billing_frequency = 30, .expiration_date = Today.AddYears(1).ToShortDateString, .last_trans_date = "1/1/1900"}
+        other.trans_type_id = bus.GetTranTypeIDByTranCode("9004", 1, P3_UI_Module.CoID)
+        other.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        manager.LoadMainListView()
+        manager.lvwRecurringCharges.SelectedItems.Clear()
+        manager.lvwRecurringCharges.Items.Cast(Of ListViewItem).Single(Function(i) CStr(i.Tag) = charge).Selected = True
+        manager.cmdRemove.PerformClick()
+        Assert.Equal(1900, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & charge & "'").Rows(0)(0)).Year)
+        Assert.Equal(Today.Year + 1, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & other.recurring_charge_id & "'").Rows(0)(0)).Year)
         NoErrorWindow()
     End Sub
 
