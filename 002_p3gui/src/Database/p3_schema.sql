@@ -825,8 +825,10 @@ CREATE TABLE priority_type (
 GO
 
 -- 004_P3Logic/src/clsproperty_amenity.vb
+-- property_amenity_id is read by property_amenityList.
 CREATE TABLE property_amenity (
     property_id varchar(15) NOT NULL,
+    property_amenity_id varchar(15) NULL,
     co_id varchar(4) NOT NULL,
     site_id int NOT NULL,
     amenity_id varchar(15) NOT NULL,
@@ -1653,6 +1655,10 @@ BEGIN
         INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20002', @co_id, 1, 101, 'On Lease', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20003', @co_id, 1, 102, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO property_status (property_status_id, co_id, site_id, property_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('PS0S20004', @co_id, 1, 103, 'Building', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20001', @co_id, 1, 'Apartment', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20002', @co_id, 1, 'House', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20003', @co_id, 1, 'Condominium', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO unit_type (unit_type_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('UT0S20004', @co_id, 1, 'Townhouse', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20001', @co_id, 1, 100, 'Active', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20002', @co_id, 1, 300, 'Transferred', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO lease_status (lease_status_id, co_id, site_id, lease_status_code, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('LS0S20003', @co_id, 1, 900, 'Inactive', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
