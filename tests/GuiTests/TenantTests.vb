@@ -17,7 +17,7 @@ Public Class TenantTests
         Next
         Registered.Install()
         Dialogs.Watch(DialogResult.Yes)
-        ProgramWindows.Watch()
+        InputBoxes.Watch()
         host.Show()
     End Sub
 
@@ -70,9 +70,9 @@ Public Class TenantTests
         Return t.tenant_id
     End Function
 
-    ''' <summary>No error window came up.</summary>
-    Private Sub NoErrorWindow()
-        Assert.True(ProgramWindows.Seen.Count = 0, String.Join(vbLf, ProgramWindows.Seen))
+    ''' <summary>The program said only this: its message boxes and error windows, each beginning so.</summary>
+    Private Sub Said(ByVal ParamArray starts() As String)
+        Assert.True(Dialogs.Seen.Count = starts.Length AndAlso Dialogs.Seen.Zip(starts, Function(s, b) s.StartsWith(b)).All(Function(ok) ok), String.Join(vbLf, Dialogs.Seen))
     End Sub
 
     <Fact>
@@ -101,8 +101,7 @@ Public Class TenantTests
         post.txtCheck.Text = "1001"
         post.txtAmount.Text = "600"
         post.cmdPost.PerformClick()
-        Assert.Equal(2, Dialogs.Seen.Count)
-        NoErrorWindow()
+        Said("Transaction Type was not selected!", "Amount cannot be zero")
         Assert.Equal(2, Registered.Sql("SELECT trans_id FROM trans WHERE tenant_id = '" & id & "'").Rows.Count)
         post.Close()
 
@@ -119,7 +118,7 @@ Public Class TenantTests
         Dialogs.Pump()
         Assert.Equal(CStr(f.lvwTenantLedger.Items(1).Tag), Application.OpenForms.OfType(Of trans).Single().KeyValue)
         Assert.Equal(350D, CDec(f.txtBalance1.Text.Replace("$", "")))
-        NoErrorWindow()
+        Said("Transaction Type was not selected!", "Amount cannot be zero")
     End Sub
 
     <Fact>
@@ -131,7 +130,7 @@ Public Class TenantTests
         Dim rr As New frmRR
         rr.Show()
         Dialogs.Pump()
-        NoErrorWindow()
+        Said()
         Dim row As ListViewItem = rr.lvwRR.Items.Cast(Of ListViewItem).Single()
         Assert.Equal(id, CStr(row.Tag))
         Assert.Equal("OAK-2", row.Text)
@@ -156,7 +155,7 @@ Public Class TenantTests
         f.cboRUntil.SelectedItem = "One year"
         f.txtRAmount.Text = "75"
         f.cmdReccChargeAdd.PerformClick()
-        NoErrorWindow()
+        Said()
         Assert.Equal(1, f.lvwRecurringCharges.Items.Count)
         Dim charge As String = CStr(f.lvwRecurringCharges.Items(0).Tag)
 
@@ -189,7 +188,7 @@ Public Class TenantTests
         manager.cmdRemove.PerformClick()
         Assert.Equal(1900, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & charge & "'").Rows(0)(0)).Year)
         Assert.Equal(Today.Year + 1, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & other.recurring_charge_id & "'").Rows(0)(0)).Year)
-        NoErrorWindow()
+        Said()
     End Sub
 
     <Fact>
@@ -213,7 +212,7 @@ Public Class TenantTests
         SetComboItem(rr.cboTender, "CH")
         rr.txtCheck.Text = "2002"
         rr.cmdPost.PerformClick()
-        NoErrorWindow()
+        Said("Post rent for the selected 2 leases.")
 
         ' The month's rent is past due.
         Registered.Sql("UPDATE trans SET due_date = DATEADD(day, -1, GETDATE()) WHERE trans_code = 9001")
@@ -227,7 +226,7 @@ Public Class TenantTests
         post.txtAmount.Text = "25"
         post.cmdPost.PerformClick()
 
-        NoErrorWindow()
+        Said("Post rent for the selected 2 leases.")
         Assert.Equal(1, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND debit = 25 AND tenant_id = '" & late & "'").Rows.Count)
         Assert.Equal(0, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND tenant_id = '" & paid & "'").Rows.Count)
     End Sub
@@ -265,8 +264,7 @@ Public Class TenantTests
         f.cmdMakeDeposit.PerformClick()
         Dialogs.Pump()
 
-        NoErrorWindow()
-        Assert.StartsWith("The deposit batch totalling", Dialogs.Seen.Single())
+        Said("The deposit batch totalling")
         Assert.Equal(0, Registered.Sql("exec p3_ui_get_undeposited_trans '" & P3_UI_Module.CoID & "',1").Rows.Count)
         Dim payment As DataRow = Registered.Sql("SELECT deposited, bank_account_id, journal_id FROM trans WHERE trans_code = 9000").Rows(0)
         Assert.True(CBool(payment("deposited")))
@@ -293,7 +291,7 @@ Public Class TenantTests
         Dialogs.Pump()
         Assert.Equal("Tenant_Receipt.rpt " & id, Shown("@tenant_id"))
         Assert.Equal(P3_UI_Module.CoID, CStr(Application.OpenForms.OfType(Of frmReportViewer).Last().cViewer.ReportSource.DataDefinition.ParameterFields("@co_id").CurrentValues(0).Value))
-        NoErrorWindow()
+        Said()
     End Sub
 
     <Fact>
@@ -305,7 +303,7 @@ Public Class TenantTests
         Dim letters As New frmManageLetters
         letters.Show()
         Dialogs.Pump()
-        ProgramWindows.InputAnswer = "Welcome"
+        InputBoxes.InputAnswer = "Welcome"
         letters.cmdNew.PerformClick()
         Dialogs.Pump()
         Assert.Equal(1, letters.lvwLetter.Items.Count)
@@ -322,7 +320,7 @@ Public Class TenantTests
         merge.cmdMailmerge.PerformClick()
         Dialogs.Pump()
 
-        NoErrorWindow()
+        Said()
         Dim merged As String = Application.OpenForms.OfType(Of frmP3Editor).Single().rtbLetter.Text
         Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged)
     End Sub
@@ -373,8 +371,7 @@ Public Class TenantTests
         WizardButton(wiz.WizardControl1, "Finish").PerformClick()
         Dialogs.Pump()
 
-        Assert.Empty(ProgramWindows.Seen)
-        Assert.Contains("Lease was created successfully!", Dialogs.Seen)
+        Said("Create tenant lease with the following properties:", "Lease was created successfully!")
         Dim lease As DataRow = Registered.Sql("SELECT * FROM lease WHERE tenant_id = '" & id & "'").Rows(0)
         Assert.Equal(units(0), CStr(lease("property_id")))
         Assert.Equal(950D, CDec(lease("rent")))
@@ -390,24 +387,20 @@ Public Class TenantTests
         again.cmdLeaseDetails2.PerformClick()
         Dialogs.Pump()
         Assert.Equal(CStr(lease("lease_id")), Application.OpenForms.OfType(Of p3_gui.lease).Single().txtlease_id.Text)
-        NoErrorWindow()
+        Said("Create tenant lease with the following properties:", "Lease was created successfully!")
     End Sub
 
 End Class
 
 ''' <summary>
-''' Closes the program's error window (frmMessage, which UIErrorMessage shows modal) while a
-''' test drives a form, keeping the exception it was shown for, and answers an input box
-''' (InputBox's plain form) with InputAnswer.
+''' Answers an input box (InputBox's plain modal form) with InputAnswer while a test drives a form.
 ''' </summary>
-Public Module ProgramWindows
+Public Module InputBoxes
 
-    Public ReadOnly Seen As New List(Of String)
     Public InputAnswer As String = ""
     Private WithEvents Watcher As Timer
 
     Public Sub Watch()
-        Seen.Clear()
         If Watcher Is Nothing Then
             Watcher = New Timer With {.Interval = 50}
             Watcher.Start()
@@ -415,10 +408,6 @@ Public Module ProgramWindows
     End Sub
 
     Private Sub Watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watcher.Tick
-        For Each f As frmMessage In Application.OpenForms.OfType(Of frmMessage).ToList()
-            Seen.Add(f.GetType().GetField("thisEx", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f).ToString())
-            f.Close()
-        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(w) w.GetType() Is GetType(Form) AndAlso w.Modal).ToList()
             f.Controls.OfType(Of TextBox).Single().Text = InputAnswer
             f.DialogResult = DialogResult.OK
