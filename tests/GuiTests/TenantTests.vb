@@ -42,6 +42,7 @@ Public Class TenantTests
     ''' <summary>A new tenant typed into the tenant window and saved.</summary>
     Private Function NewTenant(ByVal first As String, ByVal last As String) As tenant
         Dim f As New tenant
+        f.MdiParent = host
         f.Show()
         Dialogs.Pump()
         SetComboItem(f.cmbTenantType, "100")
@@ -68,6 +69,16 @@ Public Class TenantTests
         t.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
         bus.CreateLease(P3_UI_Module.CoID, 1, t.tenant_id, unit, "", rent, 0D, deposit, 0D, Today.AddMonths(-1), Today.AddMonths(11), Registered.UserID, 0D, "")
         Return t.tenant_id
+    End Function
+
+    ''' <summary>The tenant window of a saved tenant, opened in the main window.</summary>
+    Private Function TenantWindow(ByVal id As String) As tenant
+        Dim f As New tenant
+        f.KeyValue = id
+        f.MdiParent = host
+        f.Show()
+        Dialogs.Pump()
+        Return f
     End Function
 
     ''' <summary>The program said only this: its message boxes and error windows, each beginning so.</summary>
@@ -105,11 +116,7 @@ Public Class TenantTests
         Assert.Equal(2, Registered.Sql("SELECT trans_id FROM trans WHERE tenant_id = '" & id & "'").Rows.Count)
         post.Close()
 
-        Dim f As New tenant
-        f.KeyValue = id
-        f.MdiParent = host
-        f.Show()
-        Dialogs.Pump()
+        Dim f As tenant = TenantWindow(id)
         Assert.Equal(2, f.lvwTenantLedger.Items.Count)
         f.tabInner.SelectedTab = f.tbpLedger
         f.lvwTenantLedger.SelectedItems.Clear()
@@ -145,10 +152,7 @@ Public Class TenantTests
     Public Sub MonthlyRecurringChargePostsOncePerPeriod()
         Dim units() As String = TwoUnits()
         Dim id As String = LeasedTenant(units(1), "Dee", "Hart", 800D)
-        Dim f As New tenant
-        f.KeyValue = id
-        f.Show()
-        Dialogs.Pump()
+        Dim f As tenant = TenantWindow(id)
         f.tabInner.SelectedTab = f.tbpRecurringCharges
         SetComboItem(f.cboRTranType, "9003")
         f.cboRFrequency.SelectedItem = "Every Month"
@@ -276,10 +280,7 @@ Public Class TenantTests
     Public Sub StatementAndReceiptReachTheReportViewerForTheTenant()
         Dim units() As String = TwoUnits()
         Dim id As String = LeasedTenant(units(0), "Hal", "Snow", 950D)
-        Dim f As New tenant
-        f.KeyValue = id
-        f.Show()
-        Dialogs.Pump()
+        Dim f As tenant = TenantWindow(id)
         f.tabInner.SelectedTab = f.tbpLedger
         f.cmdLedgerPrint.PerformClick()
         Dialogs.Pump()
@@ -380,11 +381,7 @@ Public Class TenantTests
         Assert.Equal(120D, CDec(Registered.Sql("SELECT debit FROM trans WHERE trans_code = 9002 AND tenant_id = '" & id & "'").Rows(0)(0)))
         Assert.Equal(105L, CLng(Registered.Sql("SELECT tenant_status_code FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
 
-        Dim again As New tenant
-        again.KeyValue = id
-        again.Show()
-        Dialogs.Pump()
-        again.cmdLeaseDetails2.PerformClick()
+        TenantWindow(id).cmdLeaseDetails2.PerformClick()
         Dialogs.Pump()
         Assert.Equal(CStr(lease("lease_id")), Application.OpenForms.OfType(Of p3_gui.lease).Single().txtlease_id.Text)
         Said("Create tenant lease with the following properties:", "Lease was created successfully!")
