@@ -1722,6 +1722,7 @@ BEGIN
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20021', @co_id, 1, 4011, 9021, 'Gas Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20022', @co_id, 1, 2022, 9022, 'Security Deposit Refund', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20023', @co_id, 1, 6031, 9023, 'Tenant Refund Check', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20024', @co_id, 1, 6031, 9002, 'Misc. Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
     END
 END
 GO
@@ -1998,15 +1999,18 @@ GO
 
 CREATE PROCEDURE p3_ui_get_mailmerge_proc
     @co_id varchar(4),
-    @site_id int
+    @site_id int,
+    @tenant_id varchar(15)
 AS
 BEGIN
     SELECT c.description AS company_name, c.address AS company_address, c.city AS company_city, c.state AS company_state,
         c.zip AS company_zip, c.phone AS company_phone, c.fax AS company_fax, c.email AS company_email,
         s.description AS site_name, s.address1 AS site_address, s.city AS site_city, s.state AS site_state, s.zip AS site_zip,
-        s.phone AS site_phone, CONVERT(varchar(12), GETDATE(), 101) AS today
+        s.phone AS site_phone, CONVERT(varchar(12), GETDATE(), 101) AS today,
+        t.tenant_id, t.first_name, t.mi, t.last_name, t.address, t.city, t.state, t.zip, t.phone, t.email
     FROM m_company c
     LEFT JOIN site s ON s.co_id = c.co_id AND s.site_id = @site_id
+    LEFT JOIN tenant t ON t.co_id = c.co_id AND t.site_id = @site_id AND t.tenant_id = @tenant_id
     WHERE c.co_id = @co_id;
 END
 GO

@@ -1,0 +1,414 @@
+Imports P3Logic
+Imports p3_gui
+
+''' <summary>
+''' Tenants, leases and rent (issue 11), on a property with two units made through the program's
+''' own property logic; each job driven through its form as a user does.
+''' </summary>
+Public Class TenantTests
+
+    Private ReadOnly bus As New clsBusinessLogic
+    ''' <summary>The main window's place: the forms open as its MDI children, as in the program.</summary>
+    Private ReadOnly host As New Form With {.IsMdiContainer = True, .WindowState = FormWindowState.Maximized}
+
+    Public Sub New()
+        For Each leftOver As Form In Application.OpenForms.Cast(Of Form).ToList()
+            leftOver.Dispose()
+        Next
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        InputBoxes.Watch()
+        host.Show()
+    End Sub
+
+    ''' <summary>A building with two units; returns the units' property ids.</summary>
+    Private Function TwoUnits() As String()
+        Dim building As New clsproperty
+        building.property_code = "OAK"
+        building.unit_code = "OAK"
+        building.address = "1 Oak St"
+        building.city = "Springfield"
+        building.state = "IL"
+        building.zip = "62701"
+        building.property_status_code = clsBusinessLogic.P3PropertyStatus.Building
+        building.property_status_id = bus.GetPropertyStatusIDByCode(building.property_status_code, 1, P3_UI_Module.CoID)
+        building.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        bus.AddUnitToProperty(building, "OAK", "OAK-1", "1 Oak St #1", "2", "1", 700D, 950D, 500D, P3_UI_Module.CoID, 1, Registered.UserID)
+        bus.AddUnitToProperty(building, "OAK", "OAK-2", "1 Oak St #2", "1", "1", 500D, 800D, 400D, P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim units As DataTable = Registered.Sql("SELECT property_id FROM property WHERE unit_code LIKE 'OAK-%' ORDER BY unit_code")
+        Return New String() {CStr(units.Rows(0)(0)), CStr(units.Rows(1)(0))}
+    End Function
+
+    ''' <summary>A new tenant typed into the tenant window and saved.</summary>
+    Private Function NewTenant(ByVal first As String, ByVal last As String) As tenant
+        Dim f As New tenant
+        f.MdiParent = host
+        f.Show()
+        Dialogs.Pump()
+        SetComboItem(f.cmbTenantType, "100")
+        f.txtfirst_name.Text = first
+        f.txtlast_name.Text = last
+        f.txtaddress.Text = "9 Elm Rd"
+        f.txtcity.Text = "Shelbyville"
+        f.txtstate.Text = "IL"
+        f.txtzip.Text = "62565"
+        f.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Return f
+    End Function
+
+    ''' <summary>A tenant on a lease of the unit, made through the program's lease logic.</summary>
+    Private Function LeasedTenant(ByVal unit As String, ByVal first As String, ByVal last As String, ByVal rent As Decimal, Optional ByVal deposit As Decimal = 0D) As String
+        Dim t As New clstenant
+        t.first_name = first
+        t.last_name = last
+        t.tenant_type_code = 100
+        t.tenant_type_id = bus.GetTenantTypeIDByCode(100, 1, P3_UI_Module.CoID)
+        t.tenant_status_code = clsBusinessLogic.P3TenantStatus.statusNew
+        t.tenant_status_id = bus.GetTenantStatusIDByCode(t.tenant_status_code, 1, P3_UI_Module.CoID)
+        t.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        bus.CreateLease(P3_UI_Module.CoID, 1, t.tenant_id, unit, "", rent, 0D, deposit, 0D, Today.AddMonths(-1), Today.AddMonths(11), Registered.UserID, 0D, "")
+        Return t.tenant_id
+    End Function
+
+    ''' <summary>The tenant window of a saved tenant, opened in the main window.</summary>
+    Private Function TenantWindow(ByVal id As String) As tenant
+        Dim f As New tenant
+        f.KeyValue = id
+        f.MdiParent = host
+        f.Show()
+        Dialogs.Pump()
+        Return f
+    End Function
+
+    ''' <summary>The program said only this: its message boxes and error windows, each beginning so.</summary>
+    Private Sub Said(ByVal ParamArray starts() As String)
+        Assert.True(Dialogs.Seen.Count = starts.Length AndAlso Dialogs.Seen.Zip(starts, Function(s, b) s.StartsWith(b)).All(Function(ok) ok), String.Join(vbLf, Dialogs.Seen))
+    End Sub
+
+    <Fact>
+    Public Sub RentChargeAndPaymentPostedShowInTheLedgerAndBalance()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Ben", "Cole", 950D)
+
+        Dim post As New frmPostTrans
+        post.tenant_id = id
+        post.Show()
+        Dialogs.Pump()
+        post.txtAmount.Text = "100"
+        post.cmdPost.PerformClick()
+        Assert.Equal("Transaction Type was not selected!", Dialogs.Seen.Single())
+
+        SetComboItem(post.cboTranType, "9001")
+        Assert.Equal(950D, CDec(post.txtAmount.Text))
+        post.txtAmount.Text = "0"
+        post.cmdPost.PerformClick()
+        Assert.Equal("Amount cannot be zero", Dialogs.Seen(1))
+        post.txtAmount.Text = "950"
+        post.cmdPost.PerformClick()
+
+        SetComboItem(post.cboTranType, "9000")
+        SetComboItem(post.cboTender, "CH")
+        post.txtCheck.Text = "1001"
+        post.txtAmount.Text = "600"
+        post.cmdPost.PerformClick()
+        Said("Transaction Type was not selected!", "Amount cannot be zero")
+        Assert.Equal(2, Registered.Sql("SELECT trans_id FROM trans WHERE tenant_id = '" & id & "'").Rows.Count)
+        post.Close()
+
+        Dim f As tenant = TenantWindow(id)
+        Assert.Equal(2, f.lvwTenantLedger.Items.Count)
+        f.tabInner.SelectedTab = f.tbpLedger
+        f.lvwTenantLedger.SelectedItems.Clear()
+        f.lvwTenantLedger.Items(1).Selected = True
+        f.cmdLedgerDetails.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(CStr(f.lvwTenantLedger.Items(1).Tag), Application.OpenForms.OfType(Of trans).Single().KeyValue)
+        Assert.Equal(350D, CDec(f.txtBalance1.Text.Replace("$", "")))
+        Said("Transaction Type was not selected!", "Amount cannot be zero")
+    End Sub
+
+    <Fact>
+    Public Sub RentRollShowsTheTenantWithRentAndBalance()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(1), "Cy", "Moss", 800D)
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, id, "9001", "", 800D, Today, "", "rent", units(1), bus.GetTenantLeaseIDByTenantID(id, 1, P3_UI_Module.CoID), Registered.UserID, "", "", Today.Month & "/1/" & Today.Year)
+
+        Dim rr As New frmRR
+        rr.Show()
+        Dialogs.Pump()
+        Said()
+        Dim row As ListViewItem = rr.lvwRR.Items.Cast(Of ListViewItem).Single()
+        Assert.Equal(id, CStr(row.Tag))
+        Assert.Equal("OAK-2", row.Text)
+        Assert.Equal("Cy Moss", row.SubItems(1).Text)
+        Assert.Equal(800D, CDec(row.SubItems(4).Text.Replace("$", "")))
+        Assert.Equal(800D, CDec(row.SubItems(6).Text.Replace("$", "")))
+        row.Selected = True
+        Assert.Equal(800D, CDec(rr.txtBalance.Text.Replace("$", "")))
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyRecurringChargePostsOncePerPeriod()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(1), "Dee", "Hart", 800D)
+        Dim f As tenant = TenantWindow(id)
+        f.tabInner.SelectedTab = f.tbpRecurringCharges
+        SetComboItem(f.cboRTranType, "9003")
+        f.cboRFrequency.SelectedItem = "Every Month"
+        f.cboRUntil.SelectedItem = "One year"
+        f.txtRAmount.Text = "75"
+        f.cmdReccChargeAdd.PerformClick()
+        Said()
+        Assert.Equal(1, f.lvwRecurringCharges.Items.Count)
+        Dim charge As String = CStr(f.lvwRecurringCharges.Items(0).Tag)
+
+        Dim manager As New frmRecurManager
+        manager.Show()
+        Dialogs.Pump()
+        Assert.Equal(charge, CStr(manager.lvwRecurringCharges.Items.Cast(Of ListViewItem).Single().Tag))
+
+        ' Forty days on, two monthly periods are due.
+        Registered.Sql("UPDATE recurring_charge SET creationdate = DATEADD(day, -40, GETDATE())")
+        bus.RunAllRecurringItems(P3_UI_Module.CoID, 1)
+        bus.RunAllRecurringItems(P3_UI_Module.CoID, 1)
+        Dim posted As DataTable = Registered.Sql("exec p3_ui_get_recurring_offsprings '" & charge & "','" & P3_UI_Module.CoID & "',1")
+        Assert.Equal(2, posted.Rows.Count)
+        Assert.Equal(75D, CDec(posted.Rows(0)("Debit")))
+        Assert.Equal(Today.AddDays(-10), CDate(posted.Rows(1)("Date")))
+
+        manager.lvwRecurringCharges.Items(0).Selected = True
+        manager.cmdDetails.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(2, Application.OpenForms.OfType(Of recurring_charge).Single().lvwPayments.Items.Count)
+
+        ' Removing one charge in the manager expires that one only.
+        Dim other As New clsrecurring_charge With {.tenant_id = id, .trans_code = 9004, .amount = 20D, .billing_frequency = 30, .expiration_date = Today.AddYears(1).ToShortDateString, .last_trans_date = "1/1/1900"}
+        other.trans_type_id = bus.GetTranTypeIDByTranCode("9004", 1, P3_UI_Module.CoID)
+        other.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        manager.LoadMainListView()
+        manager.lvwRecurringCharges.SelectedItems.Clear()
+        manager.lvwRecurringCharges.Items.Cast(Of ListViewItem).Single(Function(i) CStr(i.Tag) = charge).Selected = True
+        manager.cmdRemove.PerformClick()
+        Assert.Equal(1900, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & charge & "'").Rows(0)(0)).Year)
+        Assert.Equal(Today.Year + 1, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & other.recurring_charge_id & "'").Rows(0)(0)).Year)
+        Said()
+    End Sub
+
+    <Fact>
+    Public Sub LateFeeIsPostedForTheTenantWhoHasNotPaidTheMonth()
+        Dim units() As String = TwoUnits()
+        Dim late As String = LeasedTenant(units(0), "Eve", "Long", 950D)
+        Dim paid As String = LeasedTenant(units(1), "Fay", "Park", 800D)
+
+        Dim manager As New frmRentLateMan
+        manager.Show()
+        Dialogs.Pump()
+        Assert.Equal(2, manager.lvwRent.CheckedItems.Count)
+        manager.cmdPostNow.PerformClick()
+        Assert.Equal(0, manager.lvwRent.Items.Count)
+        manager.Close()
+
+        Dim rr As New frmRR
+        rr.Show()
+        Dialogs.Pump()
+        rr.SetSelectedIndex(paid)
+        SetComboItem(rr.cboTender, "CH")
+        rr.txtCheck.Text = "2002"
+        rr.cmdPost.PerformClick()
+        Said("Post rent for the selected 2 leases.")
+
+        ' The month's rent is past due.
+        Registered.Sql("UPDATE trans SET due_date = DATEADD(day, -1, GETDATE()) WHERE trans_code = 9001")
+        rr.optDelinq.Checked = True
+        Assert.Equal(late, CStr(rr.lvwRR.Items.Cast(Of ListViewItem).Single().Tag))
+        rr.SetSelectedIndex(late)
+        rr.cmdPostTRX.PerformClick()
+        Dialogs.Pump()
+        Dim post As frmPostTrans = Application.OpenForms.OfType(Of frmPostTrans).Single()
+        SetComboItem(post.cboTranType, "9007")
+        post.txtAmount.Text = "25"
+        post.cmdPost.PerformClick()
+
+        Said("Post rent for the selected 2 leases.")
+        Assert.Equal(1, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND debit = 25 AND tenant_id = '" & late & "'").Rows.Count)
+        Assert.Equal(0, Registered.Sql("SELECT trans_id FROM trans WHERE trans_code = 9007 AND tenant_id = '" & paid & "'").Rows.Count)
+    End Sub
+
+    ''' <summary>A bank account with its GL account, as the bank account window makes it.</summary>
+    Private Function NewBankAccount() As String
+        Dim bank As New GLLogic.clsbank_account
+        bank.account_name = "Operating"
+        bank.account_type = "Checking"
+        bank.account_code = New GLLogic.GLLogic().NewBankAccountGLAccount(P3_UI_Module.CoID, "Checking", "Operating", Registered.UserID)
+        bank.InsertRecord(P3_UI_Module.CoID, Registered.UserID)
+        Return bank.bank_account_id
+    End Function
+
+    ''' <summary>The report the report viewer shows, and the value of one of its parameters.</summary>
+    Private Function Shown(ByVal parameter As String) As String
+        Dim report As CrystalDecisions.CrystalReports.Engine.ReportDocument = Application.OpenForms.OfType(Of frmReportViewer).Last().cViewer.ReportSource
+        Return IO.Path.GetFileName(report.FileName.Replace("\", "/")) & " " & CStr(report.DataDefinition.ParameterFields(parameter).CurrentValues(0).Value)
+    End Function
+
+    <Fact>
+    Public Sub UndepositedPaymentIsDepositedAndLeavesTheList()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Gus", "Reed", 950D)
+        Dim bank As String = NewBankAccount()
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, id, "9000", "CH", 950D, Today, "3003", "payment", units(0), "", Registered.UserID, bank, "", "")
+
+        Dim f As New frmGDeposit
+        f.Show()
+        Dialogs.Pump()
+        Assert.Equal(1, f.lvwPayments.Items.Count)
+        SetComboItem(f.cboBank, bank)
+        f.cmdAll.PerformClick()
+        Assert.Equal(950D, CDec(f.txtTotal.Text.Replace("$", "")))
+        f.cmdMakeDeposit.PerformClick()
+        Dialogs.Pump()
+
+        Said("The deposit batch totalling")
+        Assert.Equal(0, Registered.Sql("exec p3_ui_get_undeposited_trans '" & P3_UI_Module.CoID & "',1").Rows.Count)
+        Dim payment As DataRow = Registered.Sql("SELECT deposited, bank_account_id, journal_id FROM trans WHERE trans_code = 9000").Rows(0)
+        Assert.True(CBool(payment("deposited")))
+        Assert.Equal(bank, CStr(payment("bank_account_id")))
+        Assert.Equal("Deposit_Tickets.rpt " & CStr(payment("journal_id")), Shown("@journal_id"))
+    End Sub
+
+    <Fact>
+    Public Sub StatementAndReceiptReachTheReportViewerForTheTenant()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Hal", "Snow", 950D)
+        Dim f As tenant = TenantWindow(id)
+        f.tabInner.SelectedTab = f.tbpLedger
+        f.cmdLedgerPrint.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal("single_tenant_statement.rpt " & id, Shown("@tenant_id"))
+
+        f.cmdPostTrans.PerformClick()
+        Dialogs.Pump()
+        Application.OpenForms.OfType(Of frmPostTrans).Single().cmdPrintStatement.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal("Tenant_Receipt.rpt " & id, Shown("@tenant_id"))
+        Assert.Equal(P3_UI_Module.CoID, CStr(Application.OpenForms.OfType(Of frmReportViewer).Last().cViewer.ReportSource.DataDefinition.ParameterFields("@co_id").CurrentValues(0).Value))
+        Said()
+    End Sub
+
+    <Fact>
+    Public Sub LetterIsWrittenSavedAndMergedForTheTenant()
+        Dim units() As String = TwoUnits()
+        Dim id As String = LeasedTenant(units(0), "Ida", "Vale", 950D)
+        P3_UI_Module.LTR_FOLDER = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+
+        Dim letters As New frmManageLetters
+        letters.Show()
+        Dialogs.Pump()
+        InputBoxes.InputAnswer = "Welcome"
+        letters.cmdNew.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(1, letters.lvwLetter.Items.Count)
+        Dim editor As frmP3Editor = Application.OpenForms.OfType(Of frmP3Editor).Single()
+        editor.rtbLetter.Text = "Dear <% FIRST_NAME %> <% LAST_NAME %>, of <% ADDRESS %>, <% CITY %> <% STATE %> <% ZIP %>: welcome."
+        editor.cmdSave.PerformClick()
+        editor.Close()
+
+        Dim merge As New frmMailMerge
+        merge.Show()
+        Dialogs.Pump()
+        merge.cboLetter.SelectedIndex = 1
+        merge.lvwTenant.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = id).Checked = True
+        merge.cmdMailmerge.PerformClick()
+        Dialogs.Pump()
+
+        Said()
+        Dim merged As String = Application.OpenForms.OfType(Of frmP3Editor).Single().rtbLetter.Text
+        Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged)
+    End Sub
+
+    ''' <summary>The button of the wizard that shows this text.</summary>
+    Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
+        Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)
+    End Function
+
+    <Fact>
+    Public Sub TenantWithOccupantAndNoteIsLeasedAUnitByTheWizard()
+        Dim units() As String = TwoUnits()
+        Dim occupant As tenant = NewTenant("Olive", "Stone")
+        Dim occupantID As String = occupant.KeyValue
+        occupant.Close()
+
+        Dim sister As New clsrelationship With {.description = "Sister"}
+        sister.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim f As tenant = NewTenant("Amy", "Stone")
+        Dim id As String = f.KeyValue
+        Assert.Equal("Amy", CStr(Registered.Sql("SELECT first_name FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
+
+        f.tabInner.SelectedTab = f.tbpOccupants
+        SetComboItem(f.cboNewOccupant, occupantID)
+        f.cboORelationship.SelectedIndex = 1
+        f.cmdOccupantsAdd.PerformClick()
+        Assert.Equal(id, CStr(Registered.Sql("SELECT tenant_id FROM occupant WHERE occupant_id = '" & occupantID & "'").Rows(0)(0)))
+        Assert.Equal(1, f.lvwOccupants.Items.Count)
+
+        f.tabInner.SelectedTab = f.tbpNotes
+        f.txtNotes.Text = "Prefers a ground floor"
+        f.cmdNotesAdd.PerformClick()
+        Assert.Equal(1, Registered.Sql("SELECT notes_id FROM notes WHERE tenant_id = '" & id & "' AND notes = 'Prefers a ground floor'").Rows.Count)
+        Assert.Equal(1, f.lvwNotes.Items.Count)
+
+        f.cmdNewLease2.PerformClick()
+        Dialogs.Pump()
+        Dim wiz As frmLeaseWiz = Application.OpenForms.OfType(Of frmLeaseWiz).Single()
+        SetComboItem(wiz.cboProperty, units(0))
+        Dialogs.Pump()
+        Assert.Equal(1, wiz.WizardControl1.SelectedIndex)
+        wiz.txtMoveIn.Value = Today.AddDays(-3)
+        WizardButton(wiz.WizardControl1, "Next >").PerformClick()
+        Assert.Equal(950D, CDec(wiz.txtRent.Text))
+        WizardButton(wiz.WizardControl1, "Next >").PerformClick()
+        wiz.txtDeposit.Text = "500"
+        wiz.txtBF.Text = "120"
+        WizardButton(wiz.WizardControl1, "Finish").PerformClick()
+        Dialogs.Pump()
+
+        Said("Create tenant lease with the following properties:", "Lease was created successfully!")
+        Dim lease As DataRow = Registered.Sql("SELECT * FROM lease WHERE tenant_id = '" & id & "'").Rows(0)
+        Assert.Equal(units(0), CStr(lease("property_id")))
+        Assert.Equal(950D, CDec(lease("rent")))
+        Assert.Equal(500D, CDec(lease("deposit")))
+        Assert.Equal(Today.AddDays(-3), CDate(lease("move_in")))
+        Assert.Equal(120D, CDec(Registered.Sql("SELECT debit FROM trans WHERE trans_code = 9002 AND tenant_id = '" & id & "'").Rows(0)(0)))
+        Assert.Equal(105L, CLng(Registered.Sql("SELECT tenant_status_code FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
+
+        TenantWindow(id).cmdLeaseDetails2.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(CStr(lease("lease_id")), Application.OpenForms.OfType(Of p3_gui.lease).Single().txtlease_id.Text)
+        Said("Create tenant lease with the following properties:", "Lease was created successfully!")
+    End Sub
+
+End Class
+
+''' <summary>
+''' Answers an input box (InputBox's plain modal form) with InputAnswer while a test drives a form.
+''' </summary>
+Public Module InputBoxes
+
+    Public InputAnswer As String = ""
+    Private WithEvents Watcher As Timer
+
+    Public Sub Watch()
+        If Watcher Is Nothing Then
+            Watcher = New Timer With {.Interval = 50}
+            Watcher.Start()
+        End If
+    End Sub
+
+    Private Sub Watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watcher.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(w) w.GetType() Is GetType(Form) AndAlso w.Modal).ToList()
+            f.Controls.OfType(Of TextBox).Single().Text = InputAnswer
+            f.DialogResult = DialogResult.OK
+        Next
+    End Sub
+
+End Module
