@@ -1559,6 +1559,15 @@ CREATE TABLE unit_amenity (
 );
 GO
 
+-- Read by taskList.
+CREATE TABLE task (
+    task_id varchar(15) NOT NULL,
+    co_id varchar(4) NOT NULL,
+    site_id int NOT NULL,
+    PRIMARY KEY (task_id, co_id, site_id)
+);
+GO
+
 -- Read by task_statusList.
 CREATE TABLE task_status (
     task_status_id varchar(15) NOT NULL,
