@@ -28,9 +28,11 @@ CREATE TABLE account_type (
 GO
 
 -- 001_GLLogic/src/clsaccount.vb
+-- site_id is read by frmOLDJL.
 CREATE TABLE account (
     account_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
+    site_id int NULL,
     account_code int NULL,
     description varchar(35) NULL,
     account_type_code int NULL,
@@ -511,8 +513,11 @@ CREATE TABLE line_item (
 GO
 
 -- 004_P3Logic/src/clsm_company.vb
+-- m_company_id and site_id are read by m_companyList.
 CREATE TABLE m_company (
     co_id varchar(4) NOT NULL,
+    m_company_id varchar(4) NULL,
+    site_id int NULL,
     description varchar(50) NULL,
     address varchar(50) NULL,
     city varchar(50) NULL,
