@@ -165,10 +165,9 @@ Partial Public Class lease_tenant
             ' before the insert or update runs.
             Me.BindingContext(mylease_tenant).EndCurrentEdit()
 
-            ' A tenant_id shorter than 4 characters is treated as unsaved and inserted, and a
-            ' longer one is updated. The load message uses a different cut-off (more than 1
-            ' character), so an id of 2 or 3 characters shows as viewed but is inserted on save.
-            If mylease_tenant.tenant_id.Length < 4 Then
+            ' The key is typed by the user, so a record not yet read from or written to the
+            ' database is inserted, and one that was is updated.
+            If Not mylease_tenant.InDatabase Then
                 mylease_tenant.InsertRecord(CoID, SiteID, thisUser.user_id)
 
                 'set the form's key value to the ID of the newly created record

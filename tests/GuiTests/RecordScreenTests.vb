@@ -84,29 +84,39 @@ Public Class RecordScreenTests
     ''' <summary>
     ''' The records that link two others, made where the property and lease screens make them:
     ''' entity, list form, the key column the list and form share, the linked columns and values,
-    ''' and the linked field the detail form shows.
+    ''' the linked field the detail form shows, and whether the list's New adds one.
     ''' </summary>
     Public Shared ReadOnly Property Links As IEnumerable(Of Object())
         Get
             Return {
-                New Object() {"property_amenity", "property_amenityList", "property_id", "property_id, amenity_id", "'PR1S20001', 'AM0S20001'", "txtamenity_id"},
-                New Object() {"property_owner", "property_ownerList", "owner_id", "owner_id, property_id", "'ON20001', 'PR1S20001'", "txtproperty_id"},
-                New Object() {"lease_tenant", "lease_tenantList", "lease_id", "lease_id, tenant_id", "'LS1S20001', 'TN1S20001'", "txttenant_id"}
+                New Object() {"property_amenity", "property_amenityList", "property_id", "property_id, amenity_id", "'PR1S20001', 'AM0S20001'", "txtamenity_id", False},
+                New Object() {"property_owner", "property_ownerList", "owner_id", "owner_id, property_id", "'ON20001', 'PR1S20001'", "txtproperty_id", False},
+                New Object() {"lease_tenant", "lease_tenantList", "lease_id", "lease_id, tenant_id", "'LS1S20001', 'TN1S20001'", "txttenant_id", True}
             }
         End Get
     End Property
 
     <Theory, MemberData(NameOf(Links))>
-    Public Sub LinkIsListedOpenedAndDeleted(ByVal entity As String, ByVal listForm As String, ByVal keyColumn As String, ByVal columns As String, ByVal values As String, ByVal field As String)
+    Public Sub LinkIsListedOpenedAndDeleted(ByVal entity As String, ByVal listForm As String, ByVal keyColumn As String, ByVal columns As String, ByVal values As String, ByVal field As String, ByVal added As Boolean)
         Registered.Install()
         Dialogs.Watch(DialogResult.Yes)
-        For Each site As Integer In {1, 2}
+        For Each site As Integer In If(added, {2}, {1, 2})
             Registered.Sql("INSERT INTO " & entity & " (" & columns & ", co_id, site_id) VALUES (" & values & ", '" & P3_UI_Module.CoID & "', " & site & ")")
         Next
         Dim key As String = values.Split(","c)(0).Trim("'"c, " "c)
         Dim mdi As New P3Mdi
         mdi.Show()
         Dim list As Form = Screens.OpenList(mdi, listForm)
+        If added Then
+            ' New, both linked ids typed, Save.
+            Dim made As Form = Screens.Click(mdi, list, "cmdNew")
+            For i As Integer = 0 To 1
+                Screens.Type(made, "txt" & columns.Split(","c)(i).Trim(), values.Split(","c)(i).Trim("'"c, " "c))
+            Next
+            Screens.Click(mdi, made, "cmdSave")
+            Screens.NoMessage()
+            made.Close()
+        End If
         Assert.Equal({key}, Screens.Rows(list, entity).Keys)
 
         Screens.Select(list, entity, key)
