@@ -393,6 +393,7 @@ CREATE TABLE lease_status (
 GO
 
 -- 004_P3Logic/src/clslease_tenant.vb
+-- lastupdated is read by UpdateRecord's check for another user's change.
 CREATE TABLE lease_tenant (
     lease_id varchar(15) NOT NULL,
     tenant_id varchar(15) NOT NULL,
@@ -404,6 +405,7 @@ CREATE TABLE lease_tenant (
     creationdate datetime NULL,
     enteredby varchar(15) NULL,
     lastupdate datetime NULL,
+    lastupdated datetime NULL,
     lastuser_id varchar(15) NULL,
     relationship_id varchar(15) NULL,
     PRIMARY KEY (lease_id, tenant_id, co_id, site_id)
