@@ -384,8 +384,10 @@ Public Module Screens
         Return lvw.Items.Cast(Of ListViewItem).ToDictionary(Function(i) CStr(i.Tag), Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)))
     End Function
 
+    ''' <summary>The records are the site's: the table has site_id and the company's rows all carry one.</summary>
     Private Function BySite(ByVal entity As String) As Boolean
-        Return Registered.Sql("SELECT * FROM " & entity & " WHERE 1 = 0").Columns.Contains("site_id")
+        Dim rows As DataTable = Registered.Sql("SELECT * FROM " & entity & " WHERE co_id = '" & P3_UI_Module.CoID & "'")
+        Return rows.Columns.Contains("site_id") AndAlso Not rows.Rows.Cast(Of DataRow).Any(Function(r) IsDBNull(r("site_id")))
     End Function
 
     ''' <summary>A record the list must not show: of site 2, or of another company where records are the company's.</summary>
