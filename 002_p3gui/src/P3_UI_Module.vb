@@ -524,7 +524,9 @@ start:
             oXMLConfigParth = System.AppDomain.CurrentDomain
             CFGFile_data = oXMLConfigParth.SetupInformation.ConfigurationFile()
             mAppSet = System.Configuration.ConfigurationSettings.AppSettings
-            oFileStream = New appsettings(mAppSet.Item(P3_CONFIG_FILE_KEY), True)
+            ' The setting is read from the program's config file: under Mono, once a service proxy
+            ' has been made (Main's first pass), AppSettings no longer sees it when log-off comes back here.
+            oFileStream = New appsettings(System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings(P3_CONFIG_FILE_KEY).Value, True)
 
 
             userpwd = New P3Logic.clsSecurity

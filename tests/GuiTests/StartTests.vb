@@ -61,6 +61,20 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
+    ''' Log-off brings Main's loop back to Load_Co_ID, after the first pass has called the service
+    ''' (UpdateClientInfo): the data config named in the program's settings is read again.
+    ''' </summary>
+    <Fact>
+    Public Sub LogOffReadsTheDataConfigAgain()
+        Registered.Install()
+        Dialogs.Watch()
+        UpdateClientInfo()
+        Load_Co_ID()
+        Assert.Empty(Dialogs.Seen)
+        Assert.Equal("server=127.0.0.1,14330;initial catalog=p3;user id=sa;password=p3;", P3_UI_Module.ConnectionString)
+    End Sub
+
+    ''' <summary>
     ''' After the main window closes for a site change, Main's ChangeSites asks the Login only for
     ''' the site, and the one chosen becomes the site the program works on.
     ''' </summary>
