@@ -15,10 +15,6 @@ Public Class GLTests
         Dialogs.Pump()
     End Sub
 
-    Private Shared Function Scalar(ByVal text As String) As Object
-        Return Registered.Sql(text).Rows(0)(0)
-    End Function
-
     <Fact>
     Public Sub AccountAddedShowsInChartAndTreeAndBankAccountIsCreatedOnIt()
         Registered.Install()
@@ -33,7 +29,7 @@ Public Class GLTests
         Dialogs.Pump()
         Dim code As Long = CLng(acct.txtaccount_code.Text)
         Assert.InRange(code, 6300L, 6999L)
-        Assert.Equal("Expense", Scalar("SELECT account_type FROM account WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & code))
+        Assert.Equal("Expense", Registered.Scalar("SELECT account_type FROM account WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & code))
         acct.Close()
 
         Dim list As New accountList
@@ -61,7 +57,7 @@ Public Class GLTests
         Assert.Empty(Dialogs.Seen)
         Dim row As DataRow = Registered.Sql("SELECT account_code, account_name FROM bank_account WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)
         Assert.Equal("Operating", row("account_name"))
-        Assert.StartsWith("Cash in Bank - Checking: Operating", CStr(Scalar("SELECT description FROM account WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & row("account_code"))))
+        Assert.StartsWith("Cash in Bank - Checking: Operating", CStr(Registered.Scalar("SELECT description FROM account WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & row("account_code"))))
         Assert.Equal(2500D, New GLLogic.GLLogic().GLAccountBalance(P3_UI_Module.CoID, CLng(row("account_code"))))
         bank.Close()
         Dim banks As New bank_accountList
@@ -108,7 +104,7 @@ Public Class GLTests
         Assert.Equal(1006L, CLng(rows.Rows(0)("account_code")))
         Assert.Equal(100D, CDec(rows.Rows(0)("debit")))
         Assert.Equal(100D, CDec(rows.Rows(1)("credit")))
-        Assert.Equal("Accrue rent", Scalar("SELECT description FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & CStr(rows.Rows(0)("journal_id")) & "'"))
+        Assert.Equal("Accrue rent", Registered.Scalar("SELECT description FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & CStr(rows.Rows(0)("journal_id")) & "'"))
         je.Close()
     End Sub
 
@@ -138,7 +134,7 @@ Public Class GLTests
     End Function
 
     Private Shared Function BillBalance(ByVal payableId As String) As Decimal
-        Return CDec(Scalar("SELECT SUM(balance) FROM payable_line WHERE co_id = '" & P3_UI_Module.CoID & "' AND payable_id = '" & payableId & "'"))
+        Return CDec(Registered.Scalar("SELECT SUM(balance) FROM payable_line WHERE co_id = '" & P3_UI_Module.CoID & "' AND payable_id = '" & payableId & "'"))
     End Function
 
     <Fact>
@@ -194,7 +190,7 @@ Public Class GLTests
         Dialogs.Pump()
         Assert.Equal(0D, BillBalance(id))
         Assert.Equal(1, pay.fgExpense.Rows.Count)
-        Assert.Equal(300D, CDec(Scalar("SELECT SUM(amount) FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
+        Assert.Equal(300D, CDec(Registered.Scalar("SELECT SUM(amount) FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
         Assert.Equal(-300D, New GLLogic.GLLogic().GLAccountBalance(P3_UI_Module.CoID, bank.account_code))
         pay.Close()
     End Sub
@@ -249,7 +245,7 @@ Public Class GLTests
         Dim shown As String = viewer.cViewer.Controls(0).Text
         Assert.Contains("Standard_Check.rpt", shown)
         Assert.Contains("@register_id = " & CStr(reg("register_id")), shown)
-        Assert.Equal(1002L, CLng(Scalar("SELECT check_number FROM register WHERE register_id = '" & CStr(reg("register_id")) & "' AND co_id = '" & P3_UI_Module.CoID & "'")))
+        Assert.Equal(1002L, CLng(Registered.Scalar("SELECT check_number FROM register WHERE register_id = '" & CStr(reg("register_id")) & "' AND co_id = '" & P3_UI_Module.CoID & "'")))
         viewer.Close()
         print.Close()
     End Sub
@@ -275,7 +271,7 @@ Public Class GLTests
         Dialogs.Pump()
         Assert.True(Dialogs.Seen.Count = 1, String.Join("|", Dialogs.Seen))
         Assert.Contains("has been created", Dialogs.Seen(0))
-        Assert.Equal(650D, CDec(Scalar("SELECT amount FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
+        Assert.Equal(650D, CDec(Registered.Scalar("SELECT amount FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
         Assert.Equal(0, Registered.Sql("SELECT * FROM trans WHERE co_id = '" & P3_UI_Module.CoID & "' AND deposited = 0").Rows.Count)
 
         ' A check of 150 after the deposit: the register runs 650, then 500.
@@ -367,7 +363,7 @@ Public Class GLTests
         Assert.Equal(charge.journal_id, CStr(rows.Rows(0)("journal_id")))
         Assert.Equal(75D, CDec(rows.Select("account_code = 1006")(0)("debit")))
         Assert.Equal(75D, CDec(rows.Select("account_code = 4002")(0)("credit")))
-        Assert.Equal(charge.trans_id, Scalar("SELECT reference FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & charge.journal_id & "'"))
+        Assert.Equal(charge.trans_id, Registered.Scalar("SELECT reference FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & charge.journal_id & "'"))
     End Sub
 
     <Fact>
@@ -414,7 +410,7 @@ Public Class GLTests
         bill.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 300D})
         bill.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 200D})
         gl.SubmitInvoice(co, vendor.vendor_id, Now, Now, 500D, "R1", "", "", False, Registered.UserID, bill)
-        Dim id As String = CStr(Scalar("SELECT payable_id FROM payable WHERE co_id = '" & co & "'"))
+        Dim id As String = CStr(Registered.Scalar("SELECT payable_id FROM payable WHERE co_id = '" & co & "'"))
         ex = Assert.ThrowsAny(Of Exception)(Function() gl.PayInvoice(co, id, bank.bank_account_id, bank.account_code, 0, Now, 501D, "", "Roof Co", "", vendor.vendor_id, 0, "Vendor", "", Registered.UserID, False))
         Assert.Contains("overpaid", ex.InnerException.Message)
         gl.PayInvoice(co, id, bank.bank_account_id, bank.account_code, 0, Now, 400D, "", "Roof Co", "", vendor.vendor_id, 0, "Vendor", "", Registered.UserID, False)
@@ -424,7 +420,7 @@ Public Class GLTests
 
         ' Voiding the check puts the bill back and drops it from the register's running balance.
         gl.AddBankDeposit(co, bank.bank_account_id, bank.account_code, Now.AddDays(-1), 1000D, 1000D, 0D, Registered.UserID)
-        Dim check As String = CStr(Scalar("SELECT register_id FROM register WHERE co_id = '" & co & "' AND operation = 'Check'"))
+        Dim check As String = CStr(Registered.Scalar("SELECT register_id FROM register WHERE co_id = '" & co & "' AND operation = 'Check'"))
         gl.VoidRegisterItem(co, check, Registered.UserID)
         Assert.Equal(500D, gl.GetVendorBalance(co, vendor.vendor_id))
         Dim reg As DataTable = gl.GetRegisterDT(co, bank.account_code, Now.AddDays(-2), Now.AddDays(1))

@@ -58,10 +58,6 @@ Public Class PropertyTests
         Return list.Items.Cast(Of ListViewItem)().Select(Function(i) CStr(i.Tag)).ToArray()
     End Function
 
-    Private Shared Function Value(ByVal sql As String) As Object
-        Return Registered.Sql(sql).Rows(0)(0)
-    End Function
-
     ''' <summary>The windows showed these messages and no others, no error window among them.</summary>
     Private Sub Shown(ByVal ParamArray messages() As String)
         Assert.Equal(messages, Dialogs.Seen.ToArray())
@@ -93,7 +89,7 @@ Public Class PropertyTests
         t.last_name = last
         t.InsertRecord(CoID, SiteID, Registered.UserID)
         bus.CreateLease(CoID, SiteID, t.tenant_id, propertyId, "", 900D, 0D, 0D, 0D, Today, Today.AddMonths(12), Registered.UserID, 0D, "")
-        Return CStr(Value("SELECT lease_id FROM lease WHERE tenant_id = '" & t.tenant_id & "'"))
+        Return CStr(Registered.Scalar("SELECT lease_id FROM lease WHERE tenant_id = '" & t.tenant_id & "'"))
     End Function
 
     <Fact>
@@ -119,12 +115,12 @@ Public Class PropertyTests
         Pick(f.cboOwner, "Olga Ortiz")
         f.txtOwnerPerc.Text = "100"
         f.cmdOwnerAdd.PerformClick()
-        Assert.Equal(100D, CDec(Value("SELECT ownership_perc FROM property_owner WHERE property_id = '" & CStr(row("property_id")) & "' AND owner_id = '" & ownerId & "'")))
+        Assert.Equal(100D, CDec(Registered.Scalar("SELECT ownership_perc FROM property_owner WHERE property_id = '" & CStr(row("property_id")) & "' AND owner_id = '" & ownerId & "'")))
         Assert.Equal({ownerId}, Tags(f.lvwOwner))
 
         f.txtCity.Text = "Elmira"
         f.cmdSave.PerformClick()
-        Assert.Equal("Elmira", Value("SELECT city FROM property WHERE property_id = '" & CStr(row("property_id")) & "'"))
+        Assert.Equal("Elmira", Registered.Scalar("SELECT city FROM property WHERE property_id = '" & CStr(row("property_id")) & "'"))
 
         f.cmdAll.PerformClick()
         Dialogs.Pump()
@@ -141,7 +137,7 @@ Public Class PropertyTests
         f.txtPropertyCode.Text = "OAK"
         f.cboPropertyType.SelectedIndex = 0
         f.cmdSave.PerformClick()
-        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property")))
+        Assert.Equal(0, CInt(Registered.Scalar("SELECT COUNT(*) FROM property")))
         Assert.False(f.TabControl2.Visible)
         Shown("The Property Code is required!", "Please select the Property Type!")
     End Sub
@@ -156,13 +152,13 @@ Public Class PropertyTests
         f.txtURent.Text = "850"
         f.cmdUnitAdd.PerformClick()
 
-        Dim unitId = CStr(Value("SELECT property_id FROM property WHERE property_code = 'ASH' AND unit_code = '1A' AND property_type_code = 103 AND rent = 850"))
+        Dim unitId = CStr(Registered.Scalar("SELECT property_id FROM property WHERE property_code = 'ASH' AND unit_code = '1A' AND property_type_code = 103 AND rent = 850"))
         Assert.Equal({unitId}, Tags(f.lvwUnits))
         Assert.Equal("", f.txtUCode.Text)
 
         f.txtUCode.Text = "1A"
         f.cmdUnitAdd.PerformClick()
-        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property")))
+        Assert.Equal(2, CInt(Registered.Scalar("SELECT COUNT(*) FROM property")))
 
         SelectRow(f.lvwUnits, unitId)
         f.cmdUnitDetails.PerformClick()
@@ -179,11 +175,11 @@ Public Class PropertyTests
         f.cmdUnitAdd.PerformClick()
         Dialogs.Pump()
         Assert.NotNull(Child(Of frmShopping)())
-        Assert.Equal(2, CInt(Value("SELECT COUNT(*) FROM property")))
+        Assert.Equal(2, CInt(Registered.Scalar("SELECT COUNT(*) FROM property")))
 
         SelectRow(f.lvwUnits, unitId)
         f.cmdDeleteUnit.PerformClick()
-        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM property")))
+        Assert.Equal(1, CInt(Registered.Scalar("SELECT COUNT(*) FROM property")))
         Assert.Empty(f.lvwUnits.Items)
         Shown("This unit already exists for the property!",
               "Unit Capacity has been reached. Cannot add more units without upgrading the capacity! You can quickly order an Upgrade pack within the application. Click okay to launch the Ordering screen.",
@@ -203,7 +199,7 @@ Public Class PropertyTests
         SelectRow(f.lvwAmenity, pool.amenity_id)
         f.cmdAmenAdd.PerformClick()
         Assert.Equal({pool.amenity_id}, Tags(f.lvwPAmenity))
-        Assert.Equal(pool.amenity_id, Value("SELECT amenity_id FROM property_amenity WHERE property_id = '" & f.KeyValue & "'"))
+        Assert.Equal(pool.amenity_id, Registered.Scalar("SELECT amenity_id FROM property_amenity WHERE property_id = '" & f.KeyValue & "'"))
         f.cmdAmenRemAll.PerformClick()
         Assert.Empty(f.lvwPAmenity.Items)
 
@@ -217,7 +213,7 @@ Public Class PropertyTests
         a.txtmodel.Text = "FR-9"
         a.cmdSave.PerformClick()
         Dialogs.Pump()
-        Dim applianceId = CStr(Value("SELECT appliance_id FROM appliance WHERE model = 'FR-9' AND property_id = '" & f.KeyValue & "'"))
+        Dim applianceId = CStr(Registered.Scalar("SELECT appliance_id FROM appliance WHERE model = 'FR-9' AND property_id = '" & f.KeyValue & "'"))
 
         f = Reopen(f)
         f.TabControl2.SelectedTab = f.tbpappliances
@@ -256,7 +252,7 @@ Public Class PropertyTests
         Assert.Equal(first, Child(Of owner)().KeyValue)
 
         f.cmdOwnerRemove.PerformClick()
-        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property_owner")))
+        Assert.Equal(0, CInt(Registered.Scalar("SELECT COUNT(*) FROM property_owner")))
         Assert.Empty(f.lvwOwner.Items)
         Shown("The ownership percentage can be at most 40.00%!")
     End Sub
@@ -321,7 +317,7 @@ Public Class PropertyTests
         Pick(l.cboReason, "End of Lease")
         l.cmdTerminateLease.PerformClick()
         Dialogs.Pump()
-        Assert.Equal(900, CInt(Value("SELECT lease_status_code FROM lease WHERE lease_id = '" & ended & "'")))
+        Assert.Equal(900, CInt(Registered.Scalar("SELECT lease_status_code FROM lease WHERE lease_id = '" & ended & "'")))
         f = Reopen(f, l)
         f.TabControl2.SelectedTab = f.tbpLeases
         Assert.Equal({moving}, Tags(f.lvwLease))
@@ -334,9 +330,9 @@ Public Class PropertyTests
         SetComboItem(l.cboProperty, other.KeyValue)
         l.cmdTransfer.PerformClick()
         Dialogs.Pump()
-        Assert.Equal(300, CInt(Value("SELECT lease_status_code FROM lease WHERE lease_id = '" & moving & "'")))
-        Assert.Equal(100, CInt(Value("SELECT property_status_code FROM property WHERE property_id = '" & f.KeyValue & "'")))
-        Assert.Equal(1, CInt(Value("SELECT COUNT(*) FROM lease WHERE property_id = '" & other.KeyValue & "' AND lease_status_code = 100")))
+        Assert.Equal(300, CInt(Registered.Scalar("SELECT lease_status_code FROM lease WHERE lease_id = '" & moving & "'")))
+        Assert.Equal(100, CInt(Registered.Scalar("SELECT property_status_code FROM property WHERE property_id = '" & f.KeyValue & "'")))
+        Assert.Equal(1, CInt(Registered.Scalar("SELECT COUNT(*) FROM lease WHERE property_id = '" & other.KeyValue & "' AND lease_status_code = 100")))
         f = Reopen(f, Child(Of lease)())
         Assert.Empty(f.lvwLease.Items)
         Shown("The Tenant lease was successfully tranfered!")
@@ -354,7 +350,7 @@ Public Class PropertyTests
 
         f.cmdDelete.PerformClick()
         Dialogs.Pump()
-        Assert.Equal(0, CInt(Value("SELECT COUNT(*) FROM property")))
+        Assert.Equal(0, CInt(Registered.Scalar("SELECT COUNT(*) FROM property")))
         Assert.True(f.IsDisposed)
         Assert.DoesNotContain(id, Tags(list.lvwproperty))
         Shown("Delete record [" & id & "] are you sure?")

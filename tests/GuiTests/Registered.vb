@@ -64,6 +64,11 @@ Public Module Registered
         Return New P3DataLib.classDataLib(Conn).GetDataTable(text)
     End Function
 
+    ''' <summary>The first value of the first row.</summary>
+    Public Function Scalar(ByVal text As String) As Object
+        Return Sql(text).Rows(0)(0)
+    End Function
+
 End Module
 
 ''' <summary>
