@@ -219,7 +219,7 @@ Partial Class frmPostTrans
         Me.txtBalance.ForeColor = System.Drawing.Color.Navy
         Me.txtBalance.Location = New System.Drawing.Point(344, 64)
         Me.txtBalance.Name = "txtBalance"
-        Me.txtBalance.Size = New System.Drawing.Size(104, 12)
+        Me.txtBalance.Size = New System.Drawing.Size(104, 14)
         Me.txtBalance.TabIndex = 15
         Me.txtBalance.Text = "-"
         Me.txtBalance.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -229,7 +229,7 @@ Partial Class frmPostTrans
         Me.Label21.ForeColor = System.Drawing.Color.Gray
         Me.Label21.Location = New System.Drawing.Point(256, 64)
         Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(72, 12)
+        Me.Label21.Size = New System.Drawing.Size(72, 14)
         Me.Label21.TabIndex = 14
         Me.Label21.Text = "Balance:"
         Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -240,7 +240,7 @@ Partial Class frmPostTrans
         Me.txtDeposit.ForeColor = System.Drawing.Color.Navy
         Me.txtDeposit.Location = New System.Drawing.Point(128, 64)
         Me.txtDeposit.Name = "txtDeposit"
-        Me.txtDeposit.Size = New System.Drawing.Size(112, 12)
+        Me.txtDeposit.Size = New System.Drawing.Size(112, 14)
         Me.txtDeposit.TabIndex = 13
         Me.txtDeposit.Text = "-"
         Me.txtDeposit.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -250,7 +250,7 @@ Partial Class frmPostTrans
         Me.Label23.ForeColor = System.Drawing.Color.Gray
         Me.Label23.Location = New System.Drawing.Point(56, 64)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(64, 12)
+        Me.Label23.Size = New System.Drawing.Size(64, 14)
         Me.Label23.TabIndex = 12
         Me.Label23.Text = "Deposit:"
         Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -261,7 +261,7 @@ Partial Class frmPostTrans
         Me.txtOverdue.ForeColor = System.Drawing.Color.Red
         Me.txtOverdue.Location = New System.Drawing.Point(344, 48)
         Me.txtOverdue.Name = "txtOverdue"
-        Me.txtOverdue.Size = New System.Drawing.Size(96, 12)
+        Me.txtOverdue.Size = New System.Drawing.Size(96, 14)
         Me.txtOverdue.TabIndex = 11
         Me.txtOverdue.Text = "-"
         Me.txtOverdue.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -271,7 +271,7 @@ Partial Class frmPostTrans
         Me.txtNSF.ForeColor = System.Drawing.Color.Navy
         Me.txtNSF.Location = New System.Drawing.Point(344, 32)
         Me.txtNSF.Name = "txtNSF"
-        Me.txtNSF.Size = New System.Drawing.Size(96, 12)
+        Me.txtNSF.Size = New System.Drawing.Size(96, 14)
         Me.txtNSF.TabIndex = 10
         Me.txtNSF.Text = "-"
         Me.txtNSF.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -281,7 +281,7 @@ Partial Class frmPostTrans
         Me.txtRent.ForeColor = System.Drawing.Color.Navy
         Me.txtRent.Location = New System.Drawing.Point(344, 16)
         Me.txtRent.Name = "txtRent"
-        Me.txtRent.Size = New System.Drawing.Size(96, 12)
+        Me.txtRent.Size = New System.Drawing.Size(96, 14)
         Me.txtRent.TabIndex = 9
         Me.txtRent.Text = "-"
         Me.txtRent.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -291,7 +291,7 @@ Partial Class frmPostTrans
         Me.Label14.ForeColor = System.Drawing.Color.Gray
         Me.Label14.Location = New System.Drawing.Point(256, 48)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(72, 12)
+        Me.Label14.Size = New System.Drawing.Size(72, 14)
         Me.Label14.TabIndex = 8
         Me.Label14.Text = "Over Due:"
         Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -301,7 +301,7 @@ Partial Class frmPostTrans
         Me.Label15.ForeColor = System.Drawing.Color.Gray
         Me.Label15.Location = New System.Drawing.Point(288, 32)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(40, 12)
+        Me.Label15.Size = New System.Drawing.Size(40, 14)
         Me.Label15.TabIndex = 7
         Me.Label15.Text = "NSFs:"
         Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -311,7 +311,7 @@ Partial Class frmPostTrans
         Me.Label16.ForeColor = System.Drawing.Color.Gray
         Me.Label16.Location = New System.Drawing.Point(256, 16)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(72, 12)
+        Me.Label16.Size = New System.Drawing.Size(72, 14)
         Me.Label16.TabIndex = 6
         Me.Label16.Text = "Rent:"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -321,7 +321,7 @@ Partial Class frmPostTrans
         Me.txtPropID.ForeColor = System.Drawing.Color.Navy
         Me.txtPropID.Location = New System.Drawing.Point(128, 48)
         Me.txtPropID.Name = "txtPropID"
-        Me.txtPropID.Size = New System.Drawing.Size(64, 12)
+        Me.txtPropID.Size = New System.Drawing.Size(64, 14)
         Me.txtPropID.TabIndex = 5
         Me.txtPropID.Text = "-"
         Me.txtPropID.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -331,7 +331,7 @@ Partial Class frmPostTrans
         Me.txtMovein.ForeColor = System.Drawing.Color.Navy
         Me.txtMovein.Location = New System.Drawing.Point(128, 32)
         Me.txtMovein.Name = "txtMovein"
-        Me.txtMovein.Size = New System.Drawing.Size(144, 12)
+        Me.txtMovein.Size = New System.Drawing.Size(144, 14)
         Me.txtMovein.TabIndex = 4
         Me.txtMovein.Text = "-"
         Me.txtMovein.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -341,7 +341,7 @@ Partial Class frmPostTrans
         Me.txtUnitCode.ForeColor = System.Drawing.Color.Navy
         Me.txtUnitCode.Location = New System.Drawing.Point(128, 16)
         Me.txtUnitCode.Name = "txtUnitCode"
-        Me.txtUnitCode.Size = New System.Drawing.Size(56, 12)
+        Me.txtUnitCode.Size = New System.Drawing.Size(56, 14)
         Me.txtUnitCode.TabIndex = 3
         Me.txtUnitCode.Text = "-"
         Me.txtUnitCode.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -351,7 +351,7 @@ Partial Class frmPostTrans
         Me.Label4.ForeColor = System.Drawing.Color.Gray
         Me.Label4.Location = New System.Drawing.Point(56, 48)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(64, 12)
+        Me.Label4.Size = New System.Drawing.Size(64, 14)
         Me.Label4.TabIndex = 2
         Me.Label4.Text = "Prop. ID:"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -361,7 +361,7 @@ Partial Class frmPostTrans
         Me.Label3.ForeColor = System.Drawing.Color.Gray
         Me.Label3.Location = New System.Drawing.Point(56, 32)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(64, 12)
+        Me.Label3.Size = New System.Drawing.Size(64, 14)
         Me.Label3.TabIndex = 1
         Me.Label3.Text = "Move-In:"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -371,7 +371,7 @@ Partial Class frmPostTrans
         Me.Label2.ForeColor = System.Drawing.Color.Gray
         Me.Label2.Location = New System.Drawing.Point(56, 16)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(64, 12)
+        Me.Label2.Size = New System.Drawing.Size(64, 14)
         Me.Label2.TabIndex = 0
         Me.Label2.Text = "Unit:"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight

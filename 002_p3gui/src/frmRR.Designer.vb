@@ -369,7 +369,7 @@ Partial Class frmRR
         Me.txtBalance.ForeColor = System.Drawing.Color.Navy
         Me.txtBalance.Location = New System.Drawing.Point(288, 64)
         Me.txtBalance.Name = "txtBalance"
-        Me.txtBalance.Size = New System.Drawing.Size(64, 12)
+        Me.txtBalance.Size = New System.Drawing.Size(64, 14)
         Me.txtBalance.TabIndex = 15
         Me.txtBalance.Text = "-"
         Me.txtBalance.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -379,7 +379,7 @@ Partial Class frmRR
         Me.Label21.ForeColor = System.Drawing.Color.Gray
         Me.Label21.Location = New System.Drawing.Point(224, 64)
         Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(64, 12)
+        Me.Label21.Size = New System.Drawing.Size(64, 14)
         Me.Label21.TabIndex = 14
         Me.Label21.Text = "Balance:"
         Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -390,7 +390,7 @@ Partial Class frmRR
         Me.txtDeposit.ForeColor = System.Drawing.Color.Navy
         Me.txtDeposit.Location = New System.Drawing.Point(72, 72)
         Me.txtDeposit.Name = "txtDeposit"
-        Me.txtDeposit.Size = New System.Drawing.Size(136, 12)
+        Me.txtDeposit.Size = New System.Drawing.Size(136, 14)
         Me.txtDeposit.TabIndex = 13
         Me.txtDeposit.Text = "-"
         Me.txtDeposit.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -400,7 +400,7 @@ Partial Class frmRR
         Me.Label23.ForeColor = System.Drawing.Color.Gray
         Me.Label23.Location = New System.Drawing.Point(8, 72)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(64, 12)
+        Me.Label23.Size = New System.Drawing.Size(64, 14)
         Me.Label23.TabIndex = 12
         Me.Label23.Text = "Deposit:"
         Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -411,7 +411,7 @@ Partial Class frmRR
         Me.txtOverdue.ForeColor = System.Drawing.Color.Red
         Me.txtOverdue.Location = New System.Drawing.Point(288, 48)
         Me.txtOverdue.Name = "txtOverdue"
-        Me.txtOverdue.Size = New System.Drawing.Size(64, 12)
+        Me.txtOverdue.Size = New System.Drawing.Size(64, 14)
         Me.txtOverdue.TabIndex = 11
         Me.txtOverdue.Text = "-"
         Me.txtOverdue.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -421,7 +421,7 @@ Partial Class frmRR
         Me.txtNSF.ForeColor = System.Drawing.Color.Navy
         Me.txtNSF.Location = New System.Drawing.Point(288, 32)
         Me.txtNSF.Name = "txtNSF"
-        Me.txtNSF.Size = New System.Drawing.Size(64, 12)
+        Me.txtNSF.Size = New System.Drawing.Size(64, 14)
         Me.txtNSF.TabIndex = 10
         Me.txtNSF.Text = "-"
         Me.txtNSF.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -431,7 +431,7 @@ Partial Class frmRR
         Me.txtRent.ForeColor = System.Drawing.Color.Navy
         Me.txtRent.Location = New System.Drawing.Point(288, 16)
         Me.txtRent.Name = "txtRent"
-        Me.txtRent.Size = New System.Drawing.Size(64, 12)
+        Me.txtRent.Size = New System.Drawing.Size(64, 14)
         Me.txtRent.TabIndex = 9
         Me.txtRent.Text = "-"
         Me.txtRent.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -441,7 +441,7 @@ Partial Class frmRR
         Me.Label14.ForeColor = System.Drawing.Color.Gray
         Me.Label14.Location = New System.Drawing.Point(224, 48)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(64, 12)
+        Me.Label14.Size = New System.Drawing.Size(64, 14)
         Me.Label14.TabIndex = 8
         Me.Label14.Text = "Over Due:"
         Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -451,7 +451,7 @@ Partial Class frmRR
         Me.Label15.ForeColor = System.Drawing.Color.Gray
         Me.Label15.Location = New System.Drawing.Point(248, 32)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(40, 12)
+        Me.Label15.Size = New System.Drawing.Size(40, 14)
         Me.Label15.TabIndex = 7
         Me.Label15.Text = "NSFs:"
         Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -461,7 +461,7 @@ Partial Class frmRR
         Me.Label16.ForeColor = System.Drawing.Color.Gray
         Me.Label16.Location = New System.Drawing.Point(248, 16)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(40, 12)
+        Me.Label16.Size = New System.Drawing.Size(40, 14)
         Me.Label16.TabIndex = 6
         Me.Label16.Text = "Rent:"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -471,7 +471,7 @@ Partial Class frmRR
         Me.txtPropID.ForeColor = System.Drawing.Color.Navy
         Me.txtPropID.Location = New System.Drawing.Point(72, 56)
         Me.txtPropID.Name = "txtPropID"
-        Me.txtPropID.Size = New System.Drawing.Size(136, 12)
+        Me.txtPropID.Size = New System.Drawing.Size(136, 14)
         Me.txtPropID.TabIndex = 5
         Me.txtPropID.Text = "-"
         Me.txtPropID.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -481,7 +481,7 @@ Partial Class frmRR
         Me.txtMovein.ForeColor = System.Drawing.Color.Navy
         Me.txtMovein.Location = New System.Drawing.Point(72, 40)
         Me.txtMovein.Name = "txtMovein"
-        Me.txtMovein.Size = New System.Drawing.Size(168, 12)
+        Me.txtMovein.Size = New System.Drawing.Size(168, 14)
         Me.txtMovein.TabIndex = 4
         Me.txtMovein.Text = "-"
         Me.txtMovein.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -491,7 +491,7 @@ Partial Class frmRR
         Me.txtUnitCode.ForeColor = System.Drawing.Color.Navy
         Me.txtUnitCode.Location = New System.Drawing.Point(72, 16)
         Me.txtUnitCode.Name = "txtUnitCode"
-        Me.txtUnitCode.Size = New System.Drawing.Size(96, 12)
+        Me.txtUnitCode.Size = New System.Drawing.Size(96, 14)
         Me.txtUnitCode.TabIndex = 3
         Me.txtUnitCode.Text = "-"
         Me.txtUnitCode.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -501,7 +501,7 @@ Partial Class frmRR
         Me.Label4.ForeColor = System.Drawing.Color.Gray
         Me.Label4.Location = New System.Drawing.Point(8, 56)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(64, 12)
+        Me.Label4.Size = New System.Drawing.Size(64, 14)
         Me.Label4.TabIndex = 2
         Me.Label4.Text = "Prop. ID:"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -511,7 +511,7 @@ Partial Class frmRR
         Me.Label3.ForeColor = System.Drawing.Color.Gray
         Me.Label3.Location = New System.Drawing.Point(8, 40)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(64, 12)
+        Me.Label3.Size = New System.Drawing.Size(64, 14)
         Me.Label3.TabIndex = 1
         Me.Label3.Text = "Move-In:"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -521,7 +521,7 @@ Partial Class frmRR
         Me.Label2.ForeColor = System.Drawing.Color.Gray
         Me.Label2.Location = New System.Drawing.Point(8, 16)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(64, 12)
+        Me.Label2.Size = New System.Drawing.Size(64, 14)
         Me.Label2.TabIndex = 0
         Me.Label2.Text = "Unit:"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -242,7 +242,7 @@ Partial Class lease
         Me.txtBalance.ForeColor = System.Drawing.Color.Navy
         Me.txtBalance.Location = New System.Drawing.Point(456, 64)
         Me.txtBalance.Name = "txtBalance"
-        Me.txtBalance.Size = New System.Drawing.Size(112, 12)
+        Me.txtBalance.Size = New System.Drawing.Size(112, 14)
         Me.txtBalance.TabIndex = 15
         Me.txtBalance.Text = "-"
         Me.txtBalance.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -252,7 +252,7 @@ Partial Class lease
         Me.Label21.ForeColor = System.Drawing.Color.Gray
         Me.Label21.Location = New System.Drawing.Point(344, 64)
         Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(72, 12)
+        Me.Label21.Size = New System.Drawing.Size(72, 14)
         Me.Label21.TabIndex = 14
         Me.Label21.Text = "Balance:"
         Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -263,7 +263,7 @@ Partial Class lease
         Me.Label4.ForeColor = System.Drawing.Color.Navy
         Me.Label4.Location = New System.Drawing.Point(136, 64)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(168, 12)
+        Me.Label4.Size = New System.Drawing.Size(168, 14)
         Me.Label4.TabIndex = 13
         Me.Label4.Text = "-"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -273,7 +273,7 @@ Partial Class lease
         Me.Label23.ForeColor = System.Drawing.Color.Gray
         Me.Label23.Location = New System.Drawing.Point(32, 64)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(72, 12)
+        Me.Label23.Size = New System.Drawing.Size(72, 14)
         Me.Label23.TabIndex = 12
         Me.Label23.Text = "Deposit:"
         Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -284,7 +284,7 @@ Partial Class lease
         Me.txtOverdue.ForeColor = System.Drawing.Color.Navy
         Me.txtOverdue.Location = New System.Drawing.Point(456, 48)
         Me.txtOverdue.Name = "txtOverdue"
-        Me.txtOverdue.Size = New System.Drawing.Size(112, 12)
+        Me.txtOverdue.Size = New System.Drawing.Size(112, 14)
         Me.txtOverdue.TabIndex = 11
         Me.txtOverdue.Text = "-"
         Me.txtOverdue.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -294,7 +294,7 @@ Partial Class lease
         Me.txtNSF.ForeColor = System.Drawing.Color.Navy
         Me.txtNSF.Location = New System.Drawing.Point(456, 32)
         Me.txtNSF.Name = "txtNSF"
-        Me.txtNSF.Size = New System.Drawing.Size(112, 12)
+        Me.txtNSF.Size = New System.Drawing.Size(112, 14)
         Me.txtNSF.TabIndex = 10
         Me.txtNSF.Text = "-"
         Me.txtNSF.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -304,7 +304,7 @@ Partial Class lease
         Me.txtRent.ForeColor = System.Drawing.Color.Navy
         Me.txtRent.Location = New System.Drawing.Point(456, 16)
         Me.txtRent.Name = "txtRent"
-        Me.txtRent.Size = New System.Drawing.Size(112, 12)
+        Me.txtRent.Size = New System.Drawing.Size(112, 14)
         Me.txtRent.TabIndex = 9
         Me.txtRent.Text = "-"
         Me.txtRent.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -314,7 +314,7 @@ Partial Class lease
         Me.Label16.ForeColor = System.Drawing.Color.Gray
         Me.Label16.Location = New System.Drawing.Point(344, 48)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(72, 12)
+        Me.Label16.Size = New System.Drawing.Size(72, 14)
         Me.Label16.TabIndex = 8
         Me.Label16.Text = "Over Due:"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -324,7 +324,7 @@ Partial Class lease
         Me.Label17.ForeColor = System.Drawing.Color.Gray
         Me.Label17.Location = New System.Drawing.Point(344, 32)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(72, 12)
+        Me.Label17.Size = New System.Drawing.Size(72, 14)
         Me.Label17.TabIndex = 7
         Me.Label17.Text = "NSFs:"
         Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -334,7 +334,7 @@ Partial Class lease
         Me.Label18.ForeColor = System.Drawing.Color.Gray
         Me.Label18.Location = New System.Drawing.Point(344, 16)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(72, 12)
+        Me.Label18.Size = New System.Drawing.Size(72, 14)
         Me.Label18.TabIndex = 6
         Me.Label18.Text = "Rent:"
         Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -344,7 +344,7 @@ Partial Class lease
         Me.txtPropID.ForeColor = System.Drawing.Color.Navy
         Me.txtPropID.Location = New System.Drawing.Point(136, 48)
         Me.txtPropID.Name = "txtPropID"
-        Me.txtPropID.Size = New System.Drawing.Size(144, 12)
+        Me.txtPropID.Size = New System.Drawing.Size(144, 14)
         Me.txtPropID.TabIndex = 5
         Me.txtPropID.Text = "-"
         Me.txtPropID.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -354,7 +354,7 @@ Partial Class lease
         Me.txtMovein.ForeColor = System.Drawing.Color.Navy
         Me.txtMovein.Location = New System.Drawing.Point(136, 32)
         Me.txtMovein.Name = "txtMovein"
-        Me.txtMovein.Size = New System.Drawing.Size(192, 12)
+        Me.txtMovein.Size = New System.Drawing.Size(192, 14)
         Me.txtMovein.TabIndex = 4
         Me.txtMovein.Text = "-"
         Me.txtMovein.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -364,7 +364,7 @@ Partial Class lease
         Me.txtUnitCode.ForeColor = System.Drawing.Color.Navy
         Me.txtUnitCode.Location = New System.Drawing.Point(136, 16)
         Me.txtUnitCode.Name = "txtUnitCode"
-        Me.txtUnitCode.Size = New System.Drawing.Size(124, 12)
+        Me.txtUnitCode.Size = New System.Drawing.Size(124, 14)
         Me.txtUnitCode.TabIndex = 3
         Me.txtUnitCode.Text = "-"
         Me.txtUnitCode.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -374,7 +374,7 @@ Partial Class lease
         Me.Label20.ForeColor = System.Drawing.Color.Gray
         Me.Label20.Location = New System.Drawing.Point(32, 48)
         Me.Label20.Name = "Label20"
-        Me.Label20.Size = New System.Drawing.Size(72, 12)
+        Me.Label20.Size = New System.Drawing.Size(72, 14)
         Me.Label20.TabIndex = 2
         Me.Label20.Text = "Prop. ID:"
         Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -384,7 +384,7 @@ Partial Class lease
         Me.Label22.ForeColor = System.Drawing.Color.Gray
         Me.Label22.Location = New System.Drawing.Point(32, 32)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(72, 12)
+        Me.Label22.Size = New System.Drawing.Size(72, 14)
         Me.Label22.TabIndex = 1
         Me.Label22.Text = "Move-In:"
         Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -394,7 +394,7 @@ Partial Class lease
         Me.Label24.ForeColor = System.Drawing.Color.Gray
         Me.Label24.Location = New System.Drawing.Point(32, 16)
         Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(72, 12)
+        Me.Label24.Size = New System.Drawing.Size(72, 14)
         Me.Label24.TabIndex = 0
         Me.Label24.Text = "Unit Code:"
         Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -1461,7 +1461,7 @@ Partial Class tenant
         Me.txtBalance1.ForeColor = System.Drawing.Color.Navy
         Me.txtBalance1.Location = New System.Drawing.Point(332, 72)
         Me.txtBalance1.Name = "txtBalance1"
-        Me.txtBalance1.Size = New System.Drawing.Size(112, 12)
+        Me.txtBalance1.Size = New System.Drawing.Size(112, 14)
         Me.txtBalance1.TabIndex = 47
         Me.txtBalance1.Text = "-"
         Me.txtBalance1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1472,7 +1472,7 @@ Partial Class tenant
         Me.Label17.ForeColor = System.Drawing.Color.Gray
         Me.Label17.Location = New System.Drawing.Point(244, 72)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(72, 12)
+        Me.Label17.Size = New System.Drawing.Size(72, 14)
         Me.Label17.TabIndex = 46
         Me.Label17.Text = "Balance:"
         Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1483,7 +1483,7 @@ Partial Class tenant
         Me.txtDeposit.ForeColor = System.Drawing.Color.Navy
         Me.txtDeposit.Location = New System.Drawing.Point(92, 72)
         Me.txtDeposit.Name = "txtDeposit"
-        Me.txtDeposit.Size = New System.Drawing.Size(124, 12)
+        Me.txtDeposit.Size = New System.Drawing.Size(124, 14)
         Me.txtDeposit.TabIndex = 45
         Me.txtDeposit.Text = "-"
         Me.txtDeposit.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1494,7 +1494,7 @@ Partial Class tenant
         Me.Label18.ForeColor = System.Drawing.Color.Gray
         Me.Label18.Location = New System.Drawing.Point(12, 72)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(72, 12)
+        Me.Label18.Size = New System.Drawing.Size(72, 14)
         Me.Label18.TabIndex = 44
         Me.Label18.Text = "Deposit:"
         Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1505,7 +1505,7 @@ Partial Class tenant
         Me.txtOverdue.ForeColor = System.Drawing.Color.Maroon
         Me.txtOverdue.Location = New System.Drawing.Point(332, 56)
         Me.txtOverdue.Name = "txtOverdue"
-        Me.txtOverdue.Size = New System.Drawing.Size(112, 12)
+        Me.txtOverdue.Size = New System.Drawing.Size(112, 14)
         Me.txtOverdue.TabIndex = 43
         Me.txtOverdue.Text = "-"
         Me.txtOverdue.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1516,7 +1516,7 @@ Partial Class tenant
         Me.txtNSF.ForeColor = System.Drawing.Color.Navy
         Me.txtNSF.Location = New System.Drawing.Point(332, 40)
         Me.txtNSF.Name = "txtNSF"
-        Me.txtNSF.Size = New System.Drawing.Size(112, 12)
+        Me.txtNSF.Size = New System.Drawing.Size(112, 14)
         Me.txtNSF.TabIndex = 42
         Me.txtNSF.Text = "-"
         Me.txtNSF.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1527,7 +1527,7 @@ Partial Class tenant
         Me.txtRent.ForeColor = System.Drawing.Color.Navy
         Me.txtRent.Location = New System.Drawing.Point(332, 24)
         Me.txtRent.Name = "txtRent"
-        Me.txtRent.Size = New System.Drawing.Size(112, 12)
+        Me.txtRent.Size = New System.Drawing.Size(112, 14)
         Me.txtRent.TabIndex = 41
         Me.txtRent.Text = "-"
         Me.txtRent.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1538,7 +1538,7 @@ Partial Class tenant
         Me.Label20.ForeColor = System.Drawing.Color.Gray
         Me.Label20.Location = New System.Drawing.Point(244, 56)
         Me.Label20.Name = "Label20"
-        Me.Label20.Size = New System.Drawing.Size(72, 12)
+        Me.Label20.Size = New System.Drawing.Size(72, 14)
         Me.Label20.TabIndex = 40
         Me.Label20.Text = "Overdue:"
         Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1549,7 +1549,7 @@ Partial Class tenant
         Me.Label22.ForeColor = System.Drawing.Color.Gray
         Me.Label22.Location = New System.Drawing.Point(272, 40)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(44, 12)
+        Me.Label22.Size = New System.Drawing.Size(44, 14)
         Me.Label22.TabIndex = 39
         Me.Label22.Text = "NSFs:"
         Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1560,7 +1560,7 @@ Partial Class tenant
         Me.Label23.ForeColor = System.Drawing.Color.Gray
         Me.Label23.Location = New System.Drawing.Point(244, 24)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(72, 12)
+        Me.Label23.Size = New System.Drawing.Size(72, 14)
         Me.Label23.TabIndex = 38
         Me.Label23.Text = "Rent:"
         Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1571,7 +1571,7 @@ Partial Class tenant
         Me.txtPropID.ForeColor = System.Drawing.Color.Navy
         Me.txtPropID.Location = New System.Drawing.Point(92, 56)
         Me.txtPropID.Name = "txtPropID"
-        Me.txtPropID.Size = New System.Drawing.Size(124, 12)
+        Me.txtPropID.Size = New System.Drawing.Size(124, 14)
         Me.txtPropID.TabIndex = 37
         Me.txtPropID.Text = "-"
         Me.txtPropID.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1582,7 +1582,7 @@ Partial Class tenant
         Me.txtMoveIn.ForeColor = System.Drawing.Color.Navy
         Me.txtMoveIn.Location = New System.Drawing.Point(92, 40)
         Me.txtMoveIn.Name = "txtMoveIn"
-        Me.txtMoveIn.Size = New System.Drawing.Size(164, 12)
+        Me.txtMoveIn.Size = New System.Drawing.Size(164, 14)
         Me.txtMoveIn.TabIndex = 36
         Me.txtMoveIn.Text = "-"
         Me.txtMoveIn.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1593,7 +1593,7 @@ Partial Class tenant
         Me.txtUnitCode.ForeColor = System.Drawing.Color.Navy
         Me.txtUnitCode.Location = New System.Drawing.Point(92, 24)
         Me.txtUnitCode.Name = "txtUnitCode"
-        Me.txtUnitCode.Size = New System.Drawing.Size(124, 12)
+        Me.txtUnitCode.Size = New System.Drawing.Size(124, 14)
         Me.txtUnitCode.TabIndex = 35
         Me.txtUnitCode.Text = "-"
         Me.txtUnitCode.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1604,7 +1604,7 @@ Partial Class tenant
         Me.Label27.ForeColor = System.Drawing.Color.Gray
         Me.Label27.Location = New System.Drawing.Point(12, 40)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(72, 12)
+        Me.Label27.Size = New System.Drawing.Size(72, 14)
         Me.Label27.TabIndex = 33
         Me.Label27.Text = "Move-In:"
         Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1615,7 +1615,7 @@ Partial Class tenant
         Me.Label24.ForeColor = System.Drawing.Color.Gray
         Me.Label24.Location = New System.Drawing.Point(12, 56)
         Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(72, 12)
+        Me.Label24.Size = New System.Drawing.Size(72, 14)
         Me.Label24.TabIndex = 34
         Me.Label24.Text = "Prop. ID:"
         Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1626,7 +1626,7 @@ Partial Class tenant
         Me.Label28.ForeColor = System.Drawing.Color.Gray
         Me.Label28.Location = New System.Drawing.Point(12, 24)
         Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(72, 12)
+        Me.Label28.Size = New System.Drawing.Size(72, 14)
         Me.Label28.TabIndex = 32
         Me.Label28.Text = "Unit Code:"
         Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight

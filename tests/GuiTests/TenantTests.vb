@@ -148,6 +148,22 @@ Public Class TenantTests
         Assert.Equal(800D, CDec(rr.txtBalance.Text.Replace("$", "")))
     End Sub
 
+    ''' <summary>The values are drawn, not only held: a label shorter than its font's line shows nothing under Mono.</summary>
+    <Fact>
+    Public Sub TenantGlanceDrawsTheTenantsValues()
+        Dim post As New frmPostTrans
+        post.tenant_id = LeasedTenant(TwoUnits()(0), "Di", "Roe", 950D, 500D)
+        post.Show()
+        Dialogs.Pump()
+        For Each value As Label In New Label() {post.txtUnitCode, post.txtRent, post.txtDeposit, post.txtBalance}
+            Dim shot As New Drawing.Bitmap(value.Width, value.Height)
+            value.DrawToBitmap(shot, value.ClientRectangle)
+            Dim back As Integer = shot.GetPixel(0, 0).ToArgb()
+            Assert.True(Enumerable.Range(0, shot.Width * shot.Height).Any(Function(i) shot.GetPixel(i Mod shot.Width, i \ shot.Width).ToArgb() <> back), value.Name & " """ & value.Text & """ is not drawn")
+        Next
+        Said()
+    End Sub
+
     <Fact>
     Public Sub MonthlyRecurringChargePostsOncePerPeriod()
         Dim units() As String = TwoUnits()
