@@ -2480,7 +2480,7 @@ Public Class clsBusinessLogic
 
     ''' <summary>
     ''' Posts every missed period of each recurring charge still before its expiration, up to but
-    ''' not including today, then writes dPostDate back as last_trans_date. Any exception ends the
+    ''' not including today, writing each posted date back as last_trans_date. Any exception ends the
     ''' whole run silently. A charge ProcessTrans rejects by message just posts nothing for that
     ''' period.
     ''' </summary>
@@ -2509,11 +2509,11 @@ Public Class clsBusinessLogic
                 ' waits for the next run.
                 Do While dPostDate < row.Item("expiration_date") And dPostDate < Now.ToShortDateString
                     ProcessTrans(co_id, site_id, row.Item("tenant_id").ToString, row.Item("trans_code").ToString, "", CDec(row.Item("amount")), dPostDate, row.Item("recurring_charge_id"), "recurring transaction ID ref: " & row.Item("recurring_charge_id"), row.Item("property_id").ToString, row.Item("lease_id").ToString, "", "", "", "")
+                    strSQL = "update recurring_charge set last_trans_date = '" & CStr(dPostDate) & "' where recurring_charge_id ='" & SqlText(row.Item("recurring_charge_id") & "") & "'"
+                    myData.ExecuteSQL(strSQL)
                     dPostDate = DateAdd(DateInterval.Day, CDbl(row.Item("billing_frequency")), dPostDate)
                     I = I + 1
                 Loop
-                strSQL = "update recurring_charge set last_trans_date = '" & CStr(dPostDate) & "' where recurring_charge_id ='" & SqlText(row.Item("recurring_charge_id") & "") & "'"
-                myData.ExecuteSQL(strSQL)
 
             Next
             Exit Function

@@ -306,7 +306,7 @@ Public Class MdiTests
                        P3_UI_Module.CoID & "', 1, 9003, 30, 50, '" & Today.AddYears(1).ToString("M/d/yyyy") & "', '" & last.ToString("M/d/yyyy") & "', 'T1', '" & last.ToString("M/d/yyyy") & "')")
         GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Mdi.tmrBackGroundTasks, {EventArgs.Empty})
         Assert.True(Mdi.myBackGroundTasksThread.Join(20000))
-        Assert.Equal(last.AddDays(60), CDate(Registered.Sql("SELECT last_trans_date FROM recurring_charge WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)(0)))
+        Assert.Equal(last.AddDays(30), CDate(Registered.Sql("SELECT last_trans_date FROM recurring_charge WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)(0)))
     End Sub
 
 End Class

@@ -196,6 +196,21 @@ Public Class TenantTests
     End Sub
 
     <Fact>
+    Public Sub RecurringChargeKeepsTheDateOfTheLastChargeItPosted()
+        ' A charge last posted 65 days ago is two 30-day periods behind; one never posted (1900) was made today.
+        Dim behind As New clsrecurring_charge With {.tenant_id = "T1", .trans_code = 9003, .amount = 40D, .billing_frequency = 30, .expiration_date = Today.AddYears(1).ToShortDateString, .last_trans_date = Today.AddDays(-65).ToShortDateString}
+        Dim fresh As New clsrecurring_charge With {.tenant_id = "T1", .trans_code = 9004, .amount = 20D, .billing_frequency = 30, .expiration_date = Today.AddYears(1).ToShortDateString, .last_trans_date = "1/1/1900"}
+        behind.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        fresh.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        For run As Integer = 1 To 2
+            bus.RunAllRecurringItems(P3_UI_Module.CoID, 1)
+            Assert.Equal(2, Registered.Sql("exec p3_ui_get_recurring_offsprings '" & behind.recurring_charge_id & "','" & P3_UI_Module.CoID & "',1").Rows.Count)
+            Assert.Equal(Today.AddDays(-5), CDate(Registered.Scalar("SELECT last_trans_date FROM recurring_charge WHERE recurring_charge_id = '" & behind.recurring_charge_id & "'")))
+            Assert.Equal(1900, CDate(Registered.Scalar("SELECT last_trans_date FROM recurring_charge WHERE recurring_charge_id = '" & fresh.recurring_charge_id & "'")).Year)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub LateFeeIsPostedForTheTenantWhoHasNotPaidTheMonth()
         Dim units() As String = TwoUnits()
         Dim late As String = LeasedTenant(units(0), "Eve", "Long", 950D)
