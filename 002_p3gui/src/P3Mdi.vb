@@ -410,7 +410,7 @@ Partial Public Class P3Mdi
     Public Sub RefreshExplorerNode(ByVal sEntity As String)
         If ManagementTree Is Nothing Then Exit Sub
         For Each myNode As TreeNode In ManagementTree.Nodes
-            If myNode.Tag = sEntity Then ManageTreeNodeLoad(myNode, ManagementTree, sEntity)
+            If myNode.Tag = sEntity OrElse (myNode.Tag = "rentroll" AndAlso sEntity = "rr") Then ManageTreeNodeLoad(myNode, ManagementTree, sEntity)
         Next
     End Sub
 

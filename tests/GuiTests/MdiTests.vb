@@ -279,6 +279,24 @@ Public Class MdiTests
     End Sub
 
     <Fact>
+    Public Sub PostingReloadsTheRentRollBranchOfTheExplorer()
+        ' A lease made after the main window opened; frmPostTrans's posting asks for the "rr" branch.
+        Dim cy As New P3Logic.clstenant With {.tenant_id = "T1", .first_name = "Cy", .last_name = "Moss"}
+        cy.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim unit As New P3Logic.clsproperty With {.property_code = "ELM", .unit_code = "ELM-1", .address = "1 Elm St", .rent = 500D}
+        unit.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Call New P3Logic.clsBusinessLogic().CreateLease(P3_UI_Module.CoID, 1, "T1", unit.property_id, "", 500D, 0D, 0D, 0D, Today.AddMonths(-1), Today.AddMonths(11), Registered.UserID, 0D, "")
+        Dim post As New frmPostTrans With {.tenant_id = "T1", .MdiParent = Mdi}
+        post.Show()
+        Dialogs.Pump()
+        P3_UI_Module.SetComboItem(post.cboTranType, "9003")
+        post.txtAmount.Text = "40"
+        post.cmdPost.PerformClick()
+        Dim rentRoll As TreeNode = Mdi.ManagementTree.Nodes.Cast(Of TreeNode).Single(Function(n) n.Tag = "rentroll")
+        Assert.Equal("ELM-1 - Cy Moss - " & Format(40D, "currency"), rentRoll.Nodes.Cast(Of TreeNode).Single(Function(n) n.Tag = "T1").Text)
+    End Sub
+
+    <Fact>
     Public Sub WindowAndHelpCommandsDoTheirActions()
         Assert.Contains(P3_UI_Module.sSiteName, Mdi.Text)
         Assert.Contains(Registered.UserID, Mdi.Text)
