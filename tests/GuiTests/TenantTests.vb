@@ -117,7 +117,7 @@ Public Class TenantTests
         post.Close()
 
         Dim f As tenant = TenantWindow(id)
-        Assert.Equal(2, f.lvwTenantLedger.Items.Count)
+        Assert.Equal({"Rent Charge", "Tenant Payment"}, f.lvwTenantLedger.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
         f.tabInner.SelectedTab = f.tbpLedger
         f.lvwTenantLedger.SelectedItems.Clear()
         f.lvwTenantLedger.Items(1).Selected = True
@@ -353,14 +353,13 @@ Public Class TenantTests
         Dim occupantID As String = occupant.KeyValue
         occupant.Close()
 
-        Dim sister As New clsrelationship With {.description = "Sister"}
-        sister.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
         Dim f As tenant = NewTenant("Amy", "Stone")
         Dim id As String = f.KeyValue
         Assert.Equal("Amy", CStr(Registered.Sql("SELECT first_name FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
 
         f.tabInner.SelectedTab = f.tbpOccupants
         SetComboItem(f.cboNewOccupant, occupantID)
+        ' The first relationship type a new install is seeded with.
         f.cboORelationship.SelectedIndex = 1
         f.cmdOccupantsAdd.PerformClick()
         Assert.Equal(id, CStr(Registered.Sql("SELECT tenant_id FROM occupant WHERE occupant_id = '" & occupantID & "'").Rows(0)(0)))

@@ -1739,6 +1739,11 @@ BEGIN
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20022', @co_id, 1, 2022, 9022, 'Security Deposit Refund', 'N', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20023', @co_id, 1, 6031, 9023, 'Tenant Refund Check', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO trans_type (trans_type_id, co_id, site_id, account_code, trans_code, description, effect, charge_per_unit, due_days, apply_late_fees, tenant_related, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('TT0S20024', @co_id, 1, 6031, 9002, 'Misc. Charge', 'D', 0, 0, 0, 1, GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20001', @co_id, 1, 'Spouse', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20002', @co_id, 1, 'Child', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20003', @co_id, 1, 'Parent', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20004', @co_id, 1, 'Roommate', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20005', @co_id, 1, 'Other', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
     END
 END
 GO
@@ -1913,7 +1918,8 @@ CREATE PROCEDURE p3_ui_get_tenant_ledger
     @site_id int
 AS
 BEGIN
-    SELECT trans_id, CONVERT(varchar(12), trans_date, 101) AS [Date], trans_code AS [Code], description AS [Transaction],
+    SELECT trans_id, CONVERT(varchar(12), trans_date, 101) AS [Date], trans_code AS [Code],
+        (SELECT tt.description FROM trans_type tt WHERE tt.trans_code = trans.trans_code AND tt.co_id = trans.co_id AND tt.site_id = trans.site_id) AS [Transaction],
         debit AS [Debit], credit AS [Credit], balance AS [Line Bal.], effect
     FROM trans
     WHERE co_id = @co_id AND site_id = @site_id AND tenant_id = @tenant_id
