@@ -279,6 +279,24 @@ Public Class MdiTests
     End Sub
 
     <Fact>
+    Public Sub PostingReloadsTheRentRollBranchOfTheExplorer()
+        ' A lease made after the main window opened; frmPostTrans's posting asks for the "rr" branch.
+        Dim cy As New P3Logic.clstenant With {.tenant_id = "T1", .first_name = "Cy", .last_name = "Moss"}
+        cy.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim unit As New P3Logic.clsproperty With {.property_code = "ELM", .unit_code = "ELM-1", .address = "1 Elm St", .rent = 500D}
+        unit.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Call New P3Logic.clsBusinessLogic().CreateLease(P3_UI_Module.CoID, 1, "T1", unit.property_id, "", 500D, 0D, 0D, 0D, Today.AddMonths(-1), Today.AddMonths(11), Registered.UserID, 0D, "")
+        Dim post As New frmPostTrans With {.tenant_id = "T1", .MdiParent = Mdi}
+        post.Show()
+        Dialogs.Pump()
+        P3_UI_Module.SetComboItem(post.cboTranType, "9003")
+        post.txtAmount.Text = "40"
+        post.cmdPost.PerformClick()
+        Dim rentRoll As TreeNode = Mdi.ManagementTree.Nodes.Cast(Of TreeNode).Single(Function(n) n.Tag = "rentroll")
+        Assert.Equal("ELM-1 - Cy Moss - " & Format(40D, "currency"), rentRoll.Nodes.Cast(Of TreeNode).Single(Function(n) n.Tag = "T1").Text)
+    End Sub
+
+    <Fact>
     Public Sub WindowAndHelpCommandsDoTheirActions()
         Assert.Contains(P3_UI_Module.sSiteName, Mdi.Text)
         Assert.Contains(Registered.UserID, Mdi.Text)
@@ -306,7 +324,7 @@ Public Class MdiTests
                        P3_UI_Module.CoID & "', 1, 9003, 30, 50, '" & Today.AddYears(1).ToString("M/d/yyyy") & "', '" & last.ToString("M/d/yyyy") & "', 'T1', '" & last.ToString("M/d/yyyy") & "')")
         GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Mdi.tmrBackGroundTasks, {EventArgs.Empty})
         Assert.True(Mdi.myBackGroundTasksThread.Join(20000))
-        Assert.Equal(last.AddDays(60), CDate(Registered.Sql("SELECT last_trans_date FROM recurring_charge WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)(0)))
+        Assert.Equal(last.AddDays(30), CDate(Registered.Sql("SELECT last_trans_date FROM recurring_charge WHERE co_id = '" & P3_UI_Module.CoID & "'").Rows(0)(0)))
     End Sub
 
 End Class

@@ -117,7 +117,7 @@ Public Class TenantTests
         post.Close()
 
         Dim f As tenant = TenantWindow(id)
-        Assert.Equal(2, f.lvwTenantLedger.Items.Count)
+        Assert.Equal({"Rent Charge", "Tenant Payment"}, f.lvwTenantLedger.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
         f.tabInner.SelectedTab = f.tbpLedger
         f.lvwTenantLedger.SelectedItems.Clear()
         f.lvwTenantLedger.Items(1).Selected = True
@@ -209,6 +209,21 @@ Public Class TenantTests
         Assert.Equal(1900, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & charge & "'").Rows(0)(0)).Year)
         Assert.Equal(Today.Year + 1, CDate(Registered.Sql("SELECT expiration_date FROM recurring_charge WHERE recurring_charge_id = '" & other.recurring_charge_id & "'").Rows(0)(0)).Year)
         Said()
+    End Sub
+
+    <Fact>
+    Public Sub RecurringChargeKeepsTheDateOfTheLastChargeItPosted()
+        ' A charge last posted 65 days ago is two 30-day periods behind; one never posted (1900) was made today.
+        Dim behind As New clsrecurring_charge With {.tenant_id = "T1", .trans_code = 9003, .amount = 40D, .billing_frequency = 30, .expiration_date = Today.AddYears(1).ToShortDateString, .last_trans_date = Today.AddDays(-65).ToShortDateString}
+        Dim fresh As New clsrecurring_charge With {.tenant_id = "T1", .trans_code = 9004, .amount = 20D, .billing_frequency = 30, .expiration_date = Today.AddYears(1).ToShortDateString, .last_trans_date = "1/1/1900"}
+        behind.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        fresh.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        For run As Integer = 1 To 2
+            bus.RunAllRecurringItems(P3_UI_Module.CoID, 1)
+            Assert.Equal(2, Registered.Sql("exec p3_ui_get_recurring_offsprings '" & behind.recurring_charge_id & "','" & P3_UI_Module.CoID & "',1").Rows.Count)
+            Assert.Equal(Today.AddDays(-5), CDate(Registered.Scalar("SELECT last_trans_date FROM recurring_charge WHERE recurring_charge_id = '" & behind.recurring_charge_id & "'")))
+            Assert.Equal(1900, CDate(Registered.Scalar("SELECT last_trans_date FROM recurring_charge WHERE recurring_charge_id = '" & fresh.recurring_charge_id & "'")).Year)
+        Next
     End Sub
 
     <Fact>
@@ -354,14 +369,13 @@ Public Class TenantTests
         Dim occupantID As String = occupant.KeyValue
         occupant.Close()
 
-        Dim sister As New clsrelationship With {.description = "Sister"}
-        sister.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
         Dim f As tenant = NewTenant("Amy", "Stone")
         Dim id As String = f.KeyValue
         Assert.Equal("Amy", CStr(Registered.Sql("SELECT first_name FROM tenant WHERE tenant_id = '" & id & "'").Rows(0)(0)))
 
         f.tabInner.SelectedTab = f.tbpOccupants
         SetComboItem(f.cboNewOccupant, occupantID)
+        ' The first relationship type a new install is seeded with.
         f.cboORelationship.SelectedIndex = 1
         f.cmdOccupantsAdd.PerformClick()
         Assert.Equal(id, CStr(Registered.Sql("SELECT tenant_id FROM occupant WHERE occupant_id = '" & occupantID & "'").Rows(0)(0)))
