@@ -663,7 +663,8 @@ cboVendor.TextChanged, _
             End Try
 
             ' Each list is repopulated so newly added entries appear, and the old selection is
-            ' then restored by position only. Indexes 0 and 1 are not restored.
+            ' then restored by position only. Index 0 (< none >) of the tenant and property lists is not
+            ' restored, nor indexes 0 and 1 (< Add New >, < none >) of the technician and vendor lists.
             Dim iIndex As Long = 0
             Dim strsql As String
 
@@ -671,7 +672,7 @@ cboVendor.TextChanged, _
             strsql = "exec p3_ui_get_tenant_with_lease '" & Replace(CoID, "'", "''") & "'," & SiteID
             PopulateCombo(cboTenant, "tenant_id", "t_name", "tenant", strsql, comboBlankEntries.sNoneString, "", "")
             Try
-                If iIndex > 1 And cboTenant.SelectedItem <> "< Add New >" Then Me.cboTenant.SelectedIndex = iIndex
+                If iIndex > 0 And cboTenant.SelectedItem <> "< Add New >" Then Me.cboTenant.SelectedIndex = iIndex
             Catch ex As Exception
 
             End Try
@@ -681,7 +682,7 @@ cboVendor.TextChanged, _
             strsql = "exec p3_ui_get_properties_all '" & Replace(CoID, "'", "''") & "'," & SiteID
             PopulateCombo(cboproperty, "property_id", "property_code", "property", strsql, comboBlankEntries.sNoneString, "", "")
             Try
-                If iIndex > 1 And cboproperty.SelectedItem <> "< Add New >" Then Me.cboproperty.SelectedIndex = iIndex
+                If iIndex > 0 And cboproperty.SelectedItem <> "< Add New >" Then Me.cboproperty.SelectedIndex = iIndex
             Catch ex As Exception
 
             End Try

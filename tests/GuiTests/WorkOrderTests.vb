@@ -130,4 +130,28 @@ Public Class WorkOrderTests
         list.Close()
     End Sub
 
+    <Fact>
+    Public Sub WorkOrderForFirstTenantAndPropertyKeepsThemWhenActivatedAndSaved()
+        Registered.Install()
+        Dialogs.Watch()
+        Dim t As clstenant = LetUnit("Fay", "First")
+        Dim unit As String = New clsBusinessLogic().GetPropertyIDByTenantID(t.tenant_id, 1, P3_UI_Module.CoID)
+        Dim wo As New job
+        wo.Show()
+        Dialogs.Pump()
+        ' Normal and Urgent, each once, after < none >.
+        Assert.Equal(3, wo.cboPriority.Items.Count)
+        wo.cboTaskType.SelectedIndex = 1
+        wo.cboTenant.SelectedIndex = 1
+        Assert.Equal(1, wo.cboproperty.SelectedIndex)
+        wo.txtdescription.Text = "Door sticks"
+        Activated(wo)
+        wo.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.Empty(Dialogs.Seen)
+        Dim row As DataRow = Registered.Sql("SELECT * FROM job WHERE job_id = '" & wo.myjob.job_id & "'").Rows(0)
+        Assert.Equal({t.tenant_id, unit}, {row("tenant_id"), row("property_id")})
+        wo.Close()
+    End Sub
+
 End Class
