@@ -265,10 +265,12 @@ Partial Module P3_UI_Module
     End Sub
 
     Public Function GLModuleEnabled(ByVal myForm As Form) As Boolean
+        ' A refused window is disposed, not closed: the GL windows ask from their Load, where
+        ' Mono cannot close an MDI child that is being shown (their own Close after it does nothing).
         Try
             If thisUser.GetUserType <> P3UserType.Admin Then
                 Try
-                    myForm.Close()
+                    myForm.Dispose()
                 Catch ex As System.Exception
                 End Try
                 Return False
@@ -279,7 +281,7 @@ Partial Module P3_UI_Module
             If MaxUnits < MinGLUnits _
                 And GLModuleOn = False Then
                 Try
-                    myForm.Close()
+                    myForm.Dispose()
                 Catch ex As System.Exception
                 End Try
                 Return False

@@ -28,11 +28,11 @@ Public Class co_user
     Private Sub co_user_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Cursor.Current = Cursors.WaitCursor
-            ' Any user whose GetUserType is not 1000 is refused, and the form closes before any
-            ' data is bound.
+            ' Any user whose GetUserType is not 1000 is refused with no data bound, and the form
+            ' closes once Load has returned (Mono cannot close an MDI child while it is shown).
             If P3_UI_Module.thisUser.GetUserType <> 1000 Then
                 MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
-                Me.Close()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                 Exit Sub
             End If
             P3_UI_Module.Standard_Form_Load_Formatting(Me, strEntity)

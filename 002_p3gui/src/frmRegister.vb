@@ -28,7 +28,7 @@ Public Class frmRegister
         Try
             If Not GoodPermission(Me, "Accounting") Then
                 Try
-                    Me.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                 Catch ex As Exception
                 End Try
                 Exit Sub

@@ -51,11 +51,11 @@ Partial Public Class frmSystemPref
 
             Cursor.Current = Cursors.WaitCursor
 
-            ' Only administrators may use this screen. Others get a message and the form closes
-            ' before any data loads.
+            ' Only administrators may use this screen. Others get a message, nothing loads, and the
+            ' form closes once Load has returned (Mono cannot close an MDI child while it is shown).
             If thisUser.GetUserType <> P3UserType.Admin Then
                 MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
-                Me.Close()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                 Exit Sub
             End If
 

@@ -279,6 +279,20 @@ Public Class MdiTests
     End Sub
 
     <Fact>
+    Public Sub StandardUserOpeningSystemSettingsSeesThePermissionMessageAndNoError()
+        Registered.Install(P3Logic.clsco_user.P3UserType.StandardUser)
+        CloseAllBut(Mdi)
+        ' The program sets no handler, so an error raised while a window is shown opens Mono's error
+        ' window; here it is recorded instead.
+        Dim errorWindow As Threading.ThreadExceptionEventHandler = Sub(s, e) Dialogs.Seen.Add(e.Exception.Message)
+        AddHandler Application.ThreadException, errorWindow
+        Choose(Mdi, "&Setup/System Settings")
+        RemoveHandler Application.ThreadException, errorWindow
+        Assert.Equal({"You do not have enough permissions to perform this operation!"}, Dialogs.Seen)
+        Assert.Empty(Mdi.MdiChildren)
+    End Sub
+
+    <Fact>
     Public Sub WindowAndHelpCommandsDoTheirActions()
         Assert.Contains(P3_UI_Module.sSiteName, Mdi.Text)
         Assert.Contains(Registered.UserID, Mdi.Text)
