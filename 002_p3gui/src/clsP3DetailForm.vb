@@ -15,6 +15,20 @@ Public Class clsP3DetailForm
     ' +++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
     Public DataChanged As Boolean = False
     Public CloseOnSave As Boolean
-    Public frmOpner As Object
+    Private m_frmOpner As Object
+
+    ''' <summary>
+    ''' The list whose LoadMainListView() a Save calls. A window without one (another detail
+    ''' window: its own New, or job's activity) hands on its own opener, the list if any.
+    ''' </summary>
+    Public Property frmOpner() As Object
+        Get
+            Return m_frmOpner
+        End Get
+        Set(ByVal value As Object)
+            If TypeOf value Is clsP3DetailForm AndAlso value.GetType().GetMethod("LoadMainListView", Type.EmptyTypes) Is Nothing Then value = value.frmOpner
+            m_frmOpner = value
+        End Set
+    End Property
 
 End Class

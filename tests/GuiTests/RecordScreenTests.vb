@@ -187,6 +187,45 @@ Public Class RecordScreenTests
     End Sub
 
     ''' <summary>
+    ''' A detail window opened from another detail window saves without an error window: an
+    ''' account's own New, whose save reloads the chart of accounts it came from, and a work
+    ''' order's activity, whose list's reload takes a filter.
+    ''' </summary>
+    <Fact>
+    Public Sub DetailOpenedFromADetailWindowSaves()
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Dim list As Form = Screens.OpenList(mdi, "accountList")
+        Dim before As Integer = Screens.Rows(list, "account").Count
+        Screens.Select(list, "account", Screens.Rows(list, "account").Keys.First())
+        Dim made As Form = Screens.Click(mdi, Screens.Click(mdi, list, "cmdDetail"), "cmdNew")
+        Screens.Type(made, "cboAccountType", "Expense")
+        Screens.Type(made, "txtdescription", "Repairs")
+        Screens.Click(mdi, made, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal(before + 1, Screens.Rows(list, "account").Count)
+
+        list = Screens.OpenList(mdi, "jobList")
+        made = Screens.Click(mdi, list, "cmdNew")
+        Screens.Type(made, "cboTaskType", "#1")
+        Screens.Type(made, "txtdescription", "Leak")
+        Screens.Click(mdi, made, "cmdSave")
+        made.Close()
+        Screens.Click(mdi, list, "cmdRefresh")
+        Screens.Select(list, "job", Screens.Rows(list, "job").Keys.Single())
+        Dim wo As Form = Screens.Click(mdi, list, "cmdDetail")
+        Screens.Select(wo, "Notes", Screens.Rows(wo, "Notes").Keys.Single())
+        made = Screens.Click(mdi, wo, "cmdDetals")
+        Screens.Type(made, "txtcomment", "Fixed the sink")
+        Screens.Click(mdi, made, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal("Fixed the sink", Registered.Scalar("SELECT comment FROM job_activity WHERE co_id = '" & P3_UI_Module.CoID & "'"))
+        mdi.Close()
+    End Sub
+
+    ''' <summary>
     ''' The company's preferences window (m_company's detail form) keeps the company record and its
     ''' sites; the site list opens a site's form.
     ''' </summary>
