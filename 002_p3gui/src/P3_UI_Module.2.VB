@@ -388,9 +388,10 @@ Partial Module P3_UI_Module
     End Sub
 
     ' A value that is no number (a combo's item text, or no selection) leaves the bound number
-    ' as it is instead of failing the save; the form sets such fields itself.
+    ' as it is instead of failing the save; the form sets such fields itself. A numeric text,
+    ' currency text included, reaches the field as a number of the field's type.
     Public Sub KeepNumberUnlessNumeric(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)
-        If Not IsNumeric(e.Value) Then e.Value = CallByName(sender.DataSource, sender.BindingMemberInfo.BindingField, CallType.Get)
+        If Not IsNumeric(e.Value) Then e.Value = CallByName(sender.DataSource, sender.BindingMemberInfo.BindingField, CallType.Get) Else e.Value = CTypeDynamic(e.Value, e.DesiredType)
     End Sub
 
     Public Sub MoneyToString(ByVal sender As Object, ByVal e As System.Windows.Forms.ConvertEventArgs)

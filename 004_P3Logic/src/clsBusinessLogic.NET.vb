@@ -492,7 +492,7 @@ Public Class clsBusinessLogic
             Dim myLease As New clslease
 
             myLease.lease_id = GetTenantLeaseIDByTenantID(tenant_id, site_id, co_id)
-            myLease.GetRecord(co_id, site_id, "")
+            If myLease.lease_id <> "" Then myLease.GetRecord(co_id, site_id, "")
 
             If myLease.InDatabase Then
                 strSQL = "select * from trans where lease_id = '" & SqlText(myLease.lease_id) & "' and site_id = " & site_id & " and co_id ='" & SqlText(co_id) & "' and tenant_id = '" & SqlText(tenant_id) & "' and trans_code in (9001,9011) and status_code = 100 and ref_month = '" & SqlText(sRentMonth.Trim) & "'"

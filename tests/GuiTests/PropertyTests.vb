@@ -339,6 +339,46 @@ Public Class PropertyTests
     End Sub
 
     <Fact>
+    Public Sub RentReminderOfATerminatedLeaseIsCheckedWithoutAnErrorWindow()
+        Dim f = SavedRental("ASPEN")
+        Dim leaseId = Lease(f.KeyValue, "Gone")
+        Dim tenantId = bus.GetTenantIDByLeaseID(leaseId, SiteID, CoID)
+        ReminderRegister()
+        Dim month = CStr(Registered.Scalar("SELECT reference FROM job WHERE job_type_code = 221"))
+        bus.ProcessTrans(CoID, SiteID, tenantId, CStr(clsBusinessLogic.P3TransType.Rent_Charge), "", 900D, Today, "", "rent", f.KeyValue, leaseId, Registered.UserID, "", "", month)
+        f = Reopen(f)
+        f.TabControl2.SelectedTab = f.tbpLeases
+        SelectRow(f.lvwLease, leaseId)
+        f.cmdTerminate.PerformClick()
+        Dialogs.Pump()
+        Pick(Child(Of lease)().cboReason, "End of Lease")
+        Child(Of lease)().cmdTerminateLease.PerformClick()
+        Dialogs.Pump()
+
+        ' The main window's reminder check: the rent posted under the ended lease is found.
+        CheckAllReminders()
+        Assert.Equal(0, CInt(Registered.Scalar("SELECT COUNT(*) FROM task_reference WHERE tenant_id = '" & tenantId & "'")))
+        Shown()
+    End Sub
+
+    <Fact>
+    Public Sub LeaseWindowWithItsSummaryCloses()
+        Dim f = SavedRental("ALDER")
+        Dim leaseId = Lease(f.KeyValue, "Shut")
+        f = Reopen(f)
+        f.TabControl2.SelectedTab = f.tbpLeases
+        SelectRow(f.lvwLease, leaseId)
+        f.cmdLeaseDetail.PerformClick()
+        Dialogs.Pump()
+        Dim l = Child(Of lease)()
+        Assert.Equal(Format(0D, "Currency"), l.txtdeposit.Text)
+        l.cmdClose.PerformClick()
+        Dialogs.Pump()
+        Assert.True(l.IsDisposed)
+        Shown()
+    End Sub
+
+    <Fact>
     Public Sub PropertyIsDeleted()
         Dim f = SavedRental("FIR")
         Dim id = f.KeyValue
