@@ -2215,7 +2215,7 @@ CREATE PROCEDURE p3_ui_get_undeposited_trans
 AS
 BEGIN
     SELECT x.trans_id, CONVERT(varchar(12), x.trans_date, 101) AS [Date], CONVERT(money, 0 - x.credit) AS [Amount], x.payment_code AS [Cd],
-        x.description AS [Trans Description], ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS [Tenant],
+        (SELECT tt.description FROM trans_type tt WHERE tt.trans_code = x.trans_code AND tt.co_id = x.co_id AND tt.site_id = x.site_id) AS [Trans Description], ISNULL(t.first_name, '') + ' ' + ISNULL(t.last_name, '') AS [Tenant],
         x.property_id AS [Prop ID], x.trans_code AS [Code], x.effect
     FROM trans x
     LEFT JOIN tenant t ON t.tenant_id = x.tenant_id AND t.co_id = x.co_id AND t.site_id = x.site_id
@@ -2348,7 +2348,8 @@ CREATE PROCEDURE p3_ui_get_property_ledger
     @site_id int
 AS
 BEGIN
-    SELECT trans_id, CONVERT(varchar(12), trans_date, 101) AS [Date], trans_code AS [Code], description AS [Transaction],
+    SELECT trans_id, CONVERT(varchar(12), trans_date, 101) AS [Date], trans_code AS [Code],
+        (SELECT tt.description FROM trans_type tt WHERE tt.trans_code = trans.trans_code AND tt.co_id = trans.co_id AND tt.site_id = trans.site_id) AS [Transaction],
         debit AS [Debit], credit AS [Credit], balance AS [Line Bal.], effect
     FROM trans
     WHERE co_id = @co_id AND site_id = @site_id AND property_id = @property_id
@@ -2480,7 +2481,8 @@ CREATE PROCEDURE p3_ui_get_owner_ledger
     @site_id int
 AS
 BEGIN
-    SELECT trans_id, CONVERT(varchar(12), trans_date, 101) AS [Date], trans_code AS [Code], description AS [Transaction],
+    SELECT trans_id, CONVERT(varchar(12), trans_date, 101) AS [Date], trans_code AS [Code],
+        (SELECT tt.description FROM trans_type tt WHERE tt.trans_code = trans.trans_code AND tt.co_id = trans.co_id AND tt.site_id = trans.site_id) AS [Transaction],
         debit AS [Debit], credit AS [Credit], balance AS [Balance], effect
     FROM trans
     WHERE co_id = @co_id AND site_id = @site_id
@@ -2597,7 +2599,7 @@ CREATE PROCEDURE p3_ui_get_recurring_offsprings
 AS
 BEGIN
     SELECT x.trans_id, CONVERT(varchar(12), x.trans_date, 101) AS [Date], x.credit AS [Credit], x.debit AS [Debit], x.balance AS [Balance],
-        x.description AS [Trans Description], x.property_id AS [Prop ID], x.tenant_id AS [Tenant], x.vendor_id AS [Vendor],
+        (SELECT tt.description FROM trans_type tt WHERE tt.trans_code = x.trans_code AND tt.co_id = x.co_id AND tt.site_id = x.site_id) AS [Trans Description], x.property_id AS [Prop ID], x.tenant_id AS [Tenant], x.vendor_id AS [Vendor],
         x.trans_code AS [Code], x.bank_account_id AS [Bank Account], x.effect
     FROM trans x
     WHERE x.co_id = @co_id AND x.site_id = @site_id AND x.reference = @recurring_charge_id
