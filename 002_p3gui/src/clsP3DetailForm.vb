@@ -31,4 +31,16 @@ Public Class clsP3DetailForm
         End Set
     End Property
 
+    ''' <summary>
+    ''' Mono hands the focus back to an MDI child, when the window in front of it closes, through the
+    ''' child's kept ActiveControl, which makes the child the main window's ActiveControl before Mono
+    ''' asks whether to raise Activated, so it raises none. Activated is raised here in that case, so the
+    ''' lists reloaded there show what the closed window saved (&H7: WM_SETFOCUS, the focus handed back).
+    ''' </summary>
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        Dim wasActive As Boolean = MdiParent Is Nothing OrElse MdiParent.ActiveControl Is Me
+        MyBase.WndProc(m)
+        If m.Msg = &H7 AndAlso Not wasActive AndAlso MdiParent IsNot Nothing AndAlso MdiParent.ActiveControl Is Me Then OnActivated(EventArgs.Empty)
+    End Sub
+
 End Class

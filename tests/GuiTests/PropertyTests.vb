@@ -258,6 +258,24 @@ Public Class PropertyTests
     End Sub
 
     <Fact>
+    Public Sub OwnerAddedFromTheOwnerComboIsInItOnReturn()
+        Dim f = Reopen(SavedRental("POPLAR"))
+        f.TabControl2.SelectedTab = f.tdpOwners
+        f.cboOwner.Select() ' clicked by the user, so it keeps the focus while the owner window is in front
+        Pick(f.cboOwner, "< Add New >")
+        Dialogs.Pump()
+        Dim o = Child(Of owner)()
+        o.cboOwnerType.SelectedIndex = 1
+        o.txtfirst_name.Text = "Olga"
+        o.txtlast_name.Text = "Poe"
+        o.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.True(o.IsDisposed)
+        Assert.NotEqual(-1, f.cboOwner.FindString("Olga Poe"))
+        Shown()
+    End Sub
+
+    <Fact>
     Public Sub LeaseIsAddedFromTheUnitAndOpened()
         Dim f = SavedRental("BIRCH")
         f.TabControl2.SelectedTab = f.tbpLeases
