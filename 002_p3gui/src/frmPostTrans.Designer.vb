@@ -162,7 +162,7 @@ Partial Class frmPostTrans
         Me.cmdTenantDetails.Enabled = False
         Me.cmdTenantDetails.Location = New System.Drawing.Point(432, 12)
         Me.cmdTenantDetails.Name = "cmdTenantDetails"
-        Me.cmdTenantDetails.Size = New System.Drawing.Size(68, 20)
+        Me.cmdTenantDetails.Size = New System.Drawing.Size(68, 23)
         Me.cmdTenantDetails.TabIndex = 68
         Me.cmdTenantDetails.Text = "D&etails.."
         '

@@ -1430,7 +1430,7 @@ Partial Class tenant
         Me.cmdNewLease2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.cmdNewLease2.Location = New System.Drawing.Point(468, 68)
         Me.cmdNewLease2.Name = "cmdNewLease2"
-        Me.cmdNewLease2.Size = New System.Drawing.Size(112, 20)
+        Me.cmdNewLease2.Size = New System.Drawing.Size(112, 23)
         Me.cmdNewLease2.TabIndex = 50
         Me.cmdNewLease2.TabStop = False
         Me.cmdNewLease2.Text = "New Lease"
@@ -1440,7 +1440,7 @@ Partial Class tenant
         Me.cmdProperty2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.cmdProperty2.Location = New System.Drawing.Point(468, 44)
         Me.cmdProperty2.Name = "cmdProperty2"
-        Me.cmdProperty2.Size = New System.Drawing.Size(112, 20)
+        Me.cmdProperty2.Size = New System.Drawing.Size(112, 23)
         Me.cmdProperty2.TabIndex = 49
         Me.cmdProperty2.TabStop = False
         Me.cmdProperty2.Text = "View Property"
@@ -1450,7 +1450,7 @@ Partial Class tenant
         Me.cmdLeaseDetails2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.cmdLeaseDetails2.Location = New System.Drawing.Point(468, 20)
         Me.cmdLeaseDetails2.Name = "cmdLeaseDetails2"
-        Me.cmdLeaseDetails2.Size = New System.Drawing.Size(112, 20)
+        Me.cmdLeaseDetails2.Size = New System.Drawing.Size(112, 23)
         Me.cmdLeaseDetails2.TabIndex = 48
         Me.cmdLeaseDetails2.TabStop = False
         Me.cmdLeaseDetails2.Text = "Lease Details"
