@@ -131,6 +131,30 @@ Public Class RecordScreenTests
         mdi.Close()
     End Sub
 
+    ''' <summary>A vendor saved with a type from those a new install is seeded with shows it when reopened from the list.</summary>
+    <Fact>
+    Public Sub VendorTypeChosenIsKeptAfterSaveAndReopen()
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Dim list As Form = Screens.OpenList(mdi, "VendorList")
+        Dim made As Form = Screens.Click(mdi, list, "cmdNew")
+        For Each fill As String In {"txtcompany_name=Drip Fix", "txtaddress=1 Main St", "txtcity=Town", "txtstate=NY", "txtzip=12345", "cboVendorType=Landscaping"}
+            Screens.Type(made, fill.Split("="c)(0), fill.Split("="c)(1))
+        Next
+        Screens.Click(mdi, made, "cmdSave")
+        Screens.NoMessage()
+        made.Close()
+
+        Screens.Click(mdi, list, "cmdRefresh")
+        Screens.Select(list, "vendor", Screens.Rows(list, "vendor").Keys.Single())
+        Dim detail As Form = Screens.Click(mdi, list, "cmdDetail")
+        Assert.Equal("Landscaping", GetComboBoxTextWithoutKey(Screens.Text(detail, "cboVendorType")))
+        Screens.NoMessage()
+        mdi.Close()
+    End Sub
+
     ''' <summary>A new user may use the site he was made on; ticking a site in his form allows another, unticking takes it away.</summary>
     <Fact>
     Public Sub UserIsAllowedOnTheSitesTickedInHisForm()

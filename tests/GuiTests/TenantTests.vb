@@ -357,6 +357,28 @@ Public Class TenantTests
         Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged)
     End Sub
 
+    ''' <summary>Both vehicles' colours, chosen from those a new install is seeded with, stay after Save and reopen.</summary>
+    <Fact>
+    Public Sub VehicleColoursChosenAreKeptAfterSaveAndReopen()
+        Dim f As New tenant
+        f.MdiParent = host
+        f.Show()
+        Dialogs.Pump()
+        SetComboItem(f.cmbTenantType, "100")
+        f.txtfirst_name.Text = "Vi"
+        f.txtlast_name.Text = "Lane"
+        Screens.Type(f, "cmbAuto1Color", "Silver")
+        Screens.Type(f, "cmbAuto2Color", "Red")
+        f.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Dim id As String = f.KeyValue
+        f.Close()
+
+        f = TenantWindow(id)
+        Assert.Equal({"Silver", "Red"}, {f.cmbAuto1Color, f.cmbAuto2Color}.Select(Function(c) GetComboBoxTextWithoutKey(c.Text)))
+        Said()
+    End Sub
+
     ''' <summary>The button of the wizard that shows this text.</summary>
     Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
         Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)

@@ -1742,6 +1742,16 @@ BEGIN
         INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20003', @co_id, 1, 'Parent', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20004', @co_id, 1, 'Roommate', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
         INSERT INTO relationship (relationship_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('RL0S20005', @co_id, 1, 'Other', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO color (color_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('CL0S20001', @co_id, 1, 'Black', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO color (color_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('CL0S20002', @co_id, 1, 'White', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO color (color_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('CL0S20003', @co_id, 1, 'Silver', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO color (color_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('CL0S20004', @co_id, 1, 'Red', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO color (color_id, co_id, site_id, description, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('CL0S20005', @co_id, 1, 'Blue', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO vendor_type (vendor_type_id, co_id, site_id, vendor_type, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('VO0S20001', @co_id, 1, 'Plumbing', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO vendor_type (vendor_type_id, co_id, site_id, vendor_type, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('VO0S20002', @co_id, 1, 'Electrical', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO vendor_type (vendor_type_id, co_id, site_id, vendor_type, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('VO0S20003', @co_id, 1, 'Landscaping', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO vendor_type (vendor_type_id, co_id, site_id, vendor_type, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('VO0S20004', @co_id, 1, 'Cleaning', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
+        INSERT INTO vendor_type (vendor_type_id, co_id, site_id, vendor_type, creationdate, enteredby, lastupdated, lastuser_id) VALUES ('VO0S20005', @co_id, 1, 'Supplies', GETDATE(), 'SYSTEM', GETDATE(), 'SYSTEM');
     END
 END
 GO
