@@ -6,29 +6,32 @@
 ' As a licence server it refuses every registration: InitialRegistration and
 ' GenerateClientSerialNumber answer with a SOAP fault whose text starts "MESSAGE:". The other calls
 ' are answered as for an unpaid customer with nothing due: no backup due, no OffsiteGUARD
-' subscription, no new version, no screening providers. LogError and UpdateClientStats are written
-' to P3SystemService.log in the store folder and to standard output; ReceiveBackupDataset keeps each
-' backup it is sent in the store folder and GetRecentBackups lists them; GetShoppingCatalog and
-' GetShoppingCatalog2 list catalog.xml, which stands beside this program.
+' subscription, no new version. LogError and UpdateClientStats are written to P3SystemService.log in
+' the store folder and to standard output; ReceiveBackupDataset keeps each backup it is sent in the
+' store folder and GetRecentBackups lists them; GetShoppingCatalog and GetShoppingCatalog2 list
+' catalog.xml, which stands beside this program. GetScreeningProviders lists one tenant-screening
+' provider, the stand-in in ScreeningProvider.vb, which answers on this same port;
+' GetProviderReportTypes lists its report types and GetScreeningProviderURL(it, "REP_REQUEST") gives
+' its URL on 127.0.0.1 and this port ("" for another provider or command).
 Module P3SystemService
     Private Const SERVICE_NS As String = "http://tempuri.org/P3SystemWS/P3System"
     Private Const SOAP_NS As String = "http://schemas.xmlsoap.org/soap/envelope/"
     Private Const SERVICE_PATH As String = "/p3systemws/p3system.asmx"
 
     Private StoreFolder As String = Path.Combine(Path.GetTempPath(), "P3SystemService")
+    Private Port As Integer = 18080
 
     Sub Main(ByVal args() As String)
-        Dim port As Integer = 18080
         For i As Integer = 0 To args.Length - 2
-            If args(i) = "--port" Then port = CInt(args(i + 1))
+            If args(i) = "--port" Then Port = CInt(args(i + 1))
             If args(i) = "--store" Then StoreFolder = Path.GetFullPath(args(i + 1))
         Next
         Directory.CreateDirectory(StoreFolder)
 
         Dim listener As New Net.HttpListener
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/p3systemws/")
+        listener.Prefixes.Add("http://127.0.0.1:" & Port & "/p3systemws/")
         listener.Start()
-        Console.WriteLine("P3SystemService on http://127.0.0.1:" & port & SERVICE_PATH & ", store " & StoreFolder)
+        Console.WriteLine("P3SystemService on http://127.0.0.1:" & Port & SERVICE_PATH & ", store " & StoreFolder)
         Do
             Dim context As Net.HttpListenerContext = listener.GetContext()
             Try
@@ -44,6 +47,10 @@ Module P3SystemService
     ' Reads one SOAP request, performs it and sends its response envelope, or a SOAP fault (HTTP 500)
     ' carrying the message of whatever the call threw.
     Private Sub Answer(ByVal context As Net.HttpListenerContext)
+        If String.Equals(context.Request.Url.AbsolutePath, ScreeningProvider.REQUEST_PATH, StringComparison.OrdinalIgnoreCase) Then
+            ScreeningProvider.Answer(context)
+            Return
+        End If
         If context.Request.HttpMethod <> "POST" OrElse Not String.Equals(context.Request.Url.AbsolutePath, SERVICE_PATH, StringComparison.OrdinalIgnoreCase) Then
             context.Response.StatusCode = 404
             Return
@@ -88,11 +95,18 @@ Module P3SystemService
                 catalog.ReadXml(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "catalog.xml"))
                 Return catalog
             Case "GetScreeningProviders"
-                Return NewList("provider_name", "ts_provider_id")
+                Dim providers As DataSet = NewList("provider_name", "ts_provider_id")
+                providers.Tables(0).Rows.Add(ScreeningProvider.PROVIDER_NAME, ScreeningProvider.PROVIDER_ID)
+                Return providers
             Case "GetProviderReportTypes"
-                Return NewList("ts_report_type_id", "description")
+                Dim types As DataSet = NewList("ts_report_type_id", "description")
+                For i As Integer = 0 To ScreeningProvider.ReportTypes.GetUpperBound(0)
+                    If Argument(request, "sProviderID") = ScreeningProvider.PROVIDER_ID Then types.Tables(0).Rows.Add(ScreeningProvider.ReportTypes(i, 0), ScreeningProvider.ReportTypes(i, 1))
+                Next
+                Return types
             Case "GetScreeningProviderURL"
-                Return ""
+                If Argument(request, "sProviderID") <> ScreeningProvider.PROVIDER_ID OrElse Argument(request, "sCMD") <> "REP_REQUEST" Then Return ""
+                Return "http://127.0.0.1:" & Port & ScreeningProvider.REQUEST_PATH
         End Select
         Throw New Exception("P3SystemService does not answer " & request.LocalName)
     End Function
@@ -106,10 +120,14 @@ Module P3SystemService
     ' Appends the call with every argument it carries to P3SystemService.log and standard output,
     ' and returns the time it was recorded under.
     Private Function Record(ByVal request As XmlElement) As String
+        Return Record(request.LocalName, request.ChildNodes.Cast(Of XmlNode).Select(Function(value) New KeyValuePair(Of String, String)(value.LocalName, value.InnerText)))
+    End Function
+
+    Public Function Record(ByVal operation As String, ByVal values As IEnumerable(Of KeyValuePair(Of String, String))) As String
         Dim stamp As String = Now.ToString("s")
-        Dim text As New Text.StringBuilder(stamp & " " & request.LocalName & Environment.NewLine)
-        For Each value As XmlNode In request.ChildNodes
-            text.AppendLine("    " & value.LocalName & ": " & value.InnerText)
+        Dim text As New Text.StringBuilder(stamp & " " & operation & Environment.NewLine)
+        For Each value As KeyValuePair(Of String, String) In values
+            text.AppendLine("    " & value.Key & ": " & value.Value)
         Next
         File.AppendAllText(Path.Combine(StoreFolder, "P3SystemService.log"), text.ToString())
         Console.Write(text.ToString())
