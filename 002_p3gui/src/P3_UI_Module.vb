@@ -45,7 +45,7 @@ Partial Module P3_UI_Module
     Public ConnectionString As String
 
     Public CFGFile_data As String
-    Public TS_FOLDER As String = "C:\Program Files\CyleLio Inc\Property3 Management Software\Data\Tenant Screening\"
+    Public TS_FOLDER As String = IO.Path.Combine(Application.StartupPath, "Data", "Tenant Screening") & IO.Path.DirectorySeparatorChar
     Public LTR_FOLDER As String = "C:\Program Files\CyleLio Inc\Property3 Management Software\Data\Letters\"
 
     Public mAppSet As System.Collections.Specialized.NameValueCollection
