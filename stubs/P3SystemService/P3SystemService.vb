@@ -100,9 +100,11 @@ Module P3SystemService
                 Return providers
             Case "GetProviderReportTypes"
                 Dim types As DataSet = NewList("ts_report_type_id", "description")
-                For i As Integer = 0 To ScreeningProvider.ReportTypes.GetUpperBound(0)
-                    If Argument(request, "sProviderID") = ScreeningProvider.PROVIDER_ID Then types.Tables(0).Rows.Add(ScreeningProvider.ReportTypes(i, 0), ScreeningProvider.ReportTypes(i, 1))
-                Next
+                If Argument(request, "sProviderID") = ScreeningProvider.PROVIDER_ID Then
+                    For i As Integer = 0 To ScreeningProvider.ReportTypes.GetUpperBound(0)
+                        types.Tables(0).Rows.Add(ScreeningProvider.ReportTypes(i, 0), ScreeningProvider.ReportTypes(i, 1))
+                    Next
+                End If
                 Return types
             Case "GetScreeningProviderURL"
                 If Argument(request, "sProviderID") <> ScreeningProvider.PROVIDER_ID OrElse Argument(request, "sCMD") <> "REP_REQUEST" Then Return ""

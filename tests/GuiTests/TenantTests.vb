@@ -360,13 +360,7 @@ Public Class TenantTests
     ''' <summary>Both vehicles' colours, chosen from those a new install is seeded with, stay after Save and reopen.</summary>
     <Fact>
     Public Sub VehicleColoursChosenAreKeptAfterSaveAndReopen()
-        Dim f As New tenant
-        f.MdiParent = host
-        f.Show()
-        Dialogs.Pump()
-        SetComboItem(f.cmbTenantType, "100")
-        f.txtfirst_name.Text = "Vi"
-        f.txtlast_name.Text = "Lane"
+        Dim f As tenant = NewTenant("Vi", "Lane")
         Screens.Type(f, "cmbAuto1Color", "Silver")
         Screens.Type(f, "cmbAuto2Color", "Red")
         f.cmdSave.PerformClick()
