@@ -92,9 +92,9 @@ Public Class GLLogic
                     'Do nothing here
                 End Try
             End If
-            ' Asset and Equity balances are debits minus credits; every other account type is
+            ' Asset and Expense balances are debits minus credits; every other account type is
             ' credits minus debits.
-            If acct.account_type = GetGL(GL.Asset) Or acct.account_type = GetGL(GL.Equity) Then
+            If acct.account_type = GetGL(GL.Asset) Or acct.account_type = GetGL(GL.Expense) Then
                 ' Void rows are left out, which is how a void takes effect on balances.
                 sSQL = "select sum(debit) - sum(credit) as balance from gl_trx where account_code = " & account_code & " and co_id ='" & Replace(co_id, "'", "''") & "' and status <>'Void' "
             Else
@@ -312,7 +312,7 @@ Public Class GLLogic
             ' every ledger row.
             Dim jrnl As New clsjournal
             jrnl.journal_date = check_date
-            jrnl.status = GetStatus(Status.Normal)  ' Now charges can be made regardless of good funds as banks do pre-authorize deposits and they can be bounced too.
+            jrnl.status = IIf(ToVoid = True, GetStatus(Status.Void), GetStatus(Status.Normal))  ' Now charges can be made regardless of good funds as banks do pre-authorize deposits and they can be bounced too.
             jrnl.description = "Check for " & Format(amount, "currency") & " to " & payee.Trim()
             jrnl.origin = sOrigin
             jrnl.journal_type = GetJournalType(JournalType.Check)
@@ -359,7 +359,7 @@ Public Class GLLogic
             gl.journal_id = jrnl.journal_id
             gl.note = regis.operation & " : " & memo
             gl.operation = regis.operation
-            gl.status = GetStatus(Status.Normal)
+            gl.status = regis.check_status
             gl.t_date = check_date
             gl.reference = "check number: " & check_number & " journal entry #: " & jrnl.journal_id
             gl.InsertRecord(co_id, enteredby)
@@ -374,7 +374,7 @@ Public Class GLLogic
                 gl.journal_id = jrnl.journal_id
                 gl.note = oLine.description
                 gl.operation = regis.operation
-                gl.status = GetStatus(Status.Normal)
+                gl.status = regis.check_status
                 gl.t_date = check_date
                 gl.reference = oLine.reference
                 gl.InsertRecord(co_id, enteredby)
@@ -395,6 +395,7 @@ Public Class GLLogic
             Dim dp As New classDataLib(ConnectionString)
             Dim sSQL As String
             Dim dt As DataTable
+            Dim lastTried As Long = 0
             Do
                 sSQL = "select max(account_code) from account where account_type = '" & GetGL(GL.Asset) & "' and co_id = '" & Replace(co_id, "'", "''") & "'"
                 dt = dp.GetDataTable(sSQL)
@@ -409,6 +410,10 @@ Public Class GLLogic
                         newaccount_code = dt.Rows(0).Item(0) + 1
                     End If
                 End If
+                If newaccount_code <= lastTried Then
+                    newaccount_code = lastTried + 1
+                End If
+                lastTried = newaccount_code
                 sSQL = "select * from account where account_code = " & newaccount_code & " and co_id = '" & Replace(co_id, "'", "''") & "'"
                 dt = dp.GetDataTable(sSQL)
             Loop While dt.Rows.Count > 0
@@ -623,6 +628,7 @@ Public Class GLLogic
             gl.t_date = jrnl.journal_date
             gl.reference = "Beginning Balance Adj. Journal entry #: " & jrnl.journal_id
             gl.InsertRecord(co_id, enteredby)
+            Return True
         Catch ex As Exception
             Throw New Exception("GLLogic::AddBankOpeningBalance::", ex)
         End Try
@@ -1127,6 +1133,7 @@ Public Class GLLogic
             sSQL = sSQL & " and vendor.co_id = '" & Replace(co_id, "'", "''") & "'"
             sSQL = sSQL & " and (select sum(balance) from payable_line "
             sSQL = sSQL & " where payable_line.payable_id = payable.payable_id) > 0 "
+            sSQL = sSQL & " and payable.status <> 'Void'"
             Dim dt As DataTable = dp.GetDataTable(sSQL)
             Return dt
         Catch ex As Exception
@@ -1137,9 +1144,10 @@ Public Class GLLogic
     Public Function GetVendorBalance(ByVal co_id As String, ByVal vendor_id As String) As Decimal
         Try
             Dim dp As New classDataLib(ConnectionString)
-            ' Sums open balances over all of the vendor's payable lines. A vendor with none gives
-            ' a NULL sum, which is returned as 0.
+            ' Sums open balances over the vendor's payable lines, void bills left out. A vendor
+            ' with none gives a NULL sum, which is returned as 0.
             Dim sSQL As String = "select sum(balance) from payable_line where payable_line.vendor_id = '" & Replace(vendor_id, "'", "''") & "' and co_id ='" & Replace(co_id, "'", "''") & "'"
+            sSQL = sSQL & " and payable_id not in (select payable_id from payable where status = 'Void' and payable.co_id = payable_line.co_id)"
             Dim dt As DataTable = dp.GetDataTable(sSQL)
             If dt.Rows.Count < 1 Then
                 Return 0
@@ -1264,7 +1272,7 @@ Public Class GLLogic
     Private Function VoidCheckInvoicePaymentReversal(ByVal co_id As String, ByVal journal_id As String, ByVal enteredby As String) As Boolean
         Try
             Dim dp As New classDataLib(ConnectionString)
-            Dim sSQL As String = "select * from payable_line_payment where journal_id = '" & Replace(journal_id, "'", "''") & "' and co_id ='" & Replace(co_id, "'", "''") & "'"
+            Dim sSQL As String = "select * from payable_line_payment where journal_id = '" & Replace(journal_id, "'", "''") & "' and co_id ='" & Replace(co_id, "'", "''") & "' and isnull(status,'') <> 'Void'"
             Dim dt As DataTable = dp.GetDataTable(sSQL)
             ' A check that paid no bill has no payment rows, so there is nothing to reverse.
             If dt.Rows.Count < 1 Then
