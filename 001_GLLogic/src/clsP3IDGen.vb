@@ -26,12 +26,11 @@ Public Class clsP3IDGen
                 If sEntity = "site" Then
                     ' sEntity is used directly as the table name. Sequences are therefore kept per
                     ' table, even where two entities share a prefix.
-                    sql = "SELECT max(site_id) + 1 FROM " & sEntity & _
+                    sql = "SELECT ISNULL(max(site_id), 0) + 1 FROM " & sEntity & _
                       " WHERE co_id = '" & Replace(co_id, "'", "''") & "' "
                     dt = oData.GetDataTable(sql)
-                    ' When the company has no sites, max is NULL and this conversion throws. The
-                    ' inner Catch swallows it, and the method then returns a prefixed ID such as
-                    ' "ST20001" instead.
+                    ' When the company has no sites, max is NULL and ISNULL makes the first site
+                    ' number 1.
                     nID = dt.Rows(0).Item(0)
                     sReturn = nID
                     ' This returns before the Finally minimum is applied, so site numbers are not
@@ -48,7 +47,7 @@ Public Class clsP3IDGen
                               " WHERE co_id = '" & Replace(co_id, "'", "''") & "' AND Left(" & sIDField & "," & Len(sPrefix & site_id & "S") & ") = '" & sPrefix & site_id & "S" & "'"
                     Else
                         'MSS-318 - Remove 'S' as will reindex tenants in sites after update
-                        sql = "SELECT max(convert(int,right(" & sIDField & ",(len(" & sIDField & ") - 2)))) + 1 AS Total FROM " & sEntity & _
+                        sql = "SELECT max(CASE WHEN right(" & sIDField & ",(len(" & sIDField & ") - 2)) NOT LIKE '%[^0-9]%' THEN convert(int,right(" & sIDField & ",(len(" & sIDField & ") - 2))) END) + 1 AS Total FROM " & sEntity & _
                             " WHERE co_id = '" & Replace(co_id, "'", "''") & "' AND Left(" & sIDField & ",2) = '" & sPrefix & "'"
                     End If
 
@@ -62,15 +61,16 @@ Public Class clsP3IDGen
 
                 dt = oData.GetDataTable(sql)
 
-                nID = dt.Rows(0).Item("Total")
+                If Not IsDBNull(dt.Rows(0).Item("Total")) Then nID = dt.Rows(0).Item("Total")
                 Exit Try
 
             Catch ex As Exception
+                Throw
 
             Finally
 
-                ' The Finally runs after success, after a swallowed query error, and after an
-                ' empty or NULL max. In each of the failing cases nID is still 0, so the sequence
+                ' The Finally runs after success, after a query error (which is rethrown), and after
+                ' an empty or NULL max. For an empty or NULL max nID is still 0, so the sequence
                 ' restarts at 20001. Any computed value up to 20000 is lifted to 20001 too.
                 If nID < MinClientID Then
                     nID = MinClientID + 1
