@@ -210,7 +210,7 @@ Public Class clsaccount
             sSQL = sSQL & "'" & FixSQL(m_description, 35) & "',"
             sSQL = sSQL & "" & CStr(m_account_type_code) & ","
             sSQL = sSQL & "'" & FixSQL(m_account_type, 50) & "',"
-            sSQL = sSQL & "" & CStr(m_balance) & ","
+            sSQL = sSQL & "" & m_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 
             If active = True Then
                 sSQL = sSQL & -1 & ","
@@ -249,7 +249,7 @@ Public Class clsaccount
             'Select m_lastupdated from database to determine if the current record
             'is a new one (m_lastupdated will equal "" in this case) or if someone has
             'changed the record since we read it (so m_lastupdated <> "" and
-            'DateValue(lastupdated from db) > snapshot_time in this case.
+            'CDate(lastupdated from db) > snapshot_time in this case.
 
             sSQL = "SELECT lastupdated, lastuser_id FROM account "
 
@@ -268,7 +268,7 @@ Public Class clsaccount
 
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
 
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim ex As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" &
                                         dt.Rows(0).Item("lastuser_id") & "] since it was read! " &
@@ -286,7 +286,7 @@ Public Class clsaccount
             sSQL = sSQL & "description = '" & FixSQL(m_description, 35) & "',"
             sSQL = sSQL & "account_type_code = " & CStr(m_account_type_code) & "  ,"
             sSQL = sSQL & "account_type = '" & FixSQL(m_account_type, 50) & "',"
-            sSQL = sSQL & "balance = " & CStr(m_balance) & "  ,"
+            sSQL = sSQL & "balance = " & m_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
             If active = True Then
 
@@ -446,7 +446,7 @@ Public Class clsaccount
             Dim sSQL As String
 
             Try
-                sSQL = "SELECT max(convert(int,right(account_id,(len(account_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM account WHERE site_id = " & CStr(site_id) & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+                sSQL = "SELECT ISNULL(max(convert(int,right(account_id,(len(account_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM account WHERE site_id = " & CStr(site_id) & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
                 dt = clsData.GetDataTable(sSQL)
                 Return UCase(Trim(co_id) & Trim(CStr(site_id)) _
@@ -458,7 +458,7 @@ Public Class clsaccount
 
         Finally
 
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
 
         End Try
 
