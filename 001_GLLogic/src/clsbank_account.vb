@@ -339,7 +339,7 @@ Public Class clsbank_account
             strSQL = strSQL & "'" & FixSQL(Me.phone, 25) & "',"
             strSQL = strSQL & "'" & FixSQL(Me.fax, 25) & "',"
             strSQL = strSQL & "" & Me.last_check_num & ","
-            strSQL = strSQL & "" & Me.beg_balance & ","
+            strSQL = strSQL & "" & Me.beg_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(Me.balance_date, -1) & "',"
             strSQL = strSQL & "GETDATE(),"
             strSQL = strSQL & "'" & FixSQL(Me.enteredby, 15) & "',"
@@ -389,7 +389,7 @@ Public Class clsbank_account
 
             ' Now compare the updated dates - throw an error if anything is returned
             If Len(objDataTable.Rows(0)("lastupdated") & "") > 1 Then
-                If DateValue(objDataTable.Rows(0)("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                If CDate(objDataTable.Rows(0)("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     Dim er_type As New Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & objDataTable.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", er_type)
                 End If
@@ -415,7 +415,7 @@ Public Class clsbank_account
             strSQL = strSQL & "phone = '" & FixSQL(Me.phone, 25) & "',"
             strSQL = strSQL & "fax = '" & FixSQL(Me.fax, 25) & "',"
             strSQL = strSQL & "last_check_num = " & Me.last_check_num & "  ,"
-            strSQL = strSQL & "beg_balance = " & Me.beg_balance & "  ,"
+            strSQL = strSQL & "beg_balance = " & Me.beg_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "balance_date = '" & FixSQL(Me.balance_date, -1) & "',"
             strSQL = strSQL & "enteredby = '" & FixSQL(Me.enteredby, 15) & "',"
             strSQL = strSQL & "lastupdated = GETDATE(),"
@@ -561,7 +561,7 @@ Public Class clsbank_account
             Me.fax = objDataTable.Rows(0)("fax") & ""
             Me.last_check_num = IIf(IsDBNull(objDataTable.Rows(0)("last_check_num")), 0, objDataTable.Rows(0)("last_check_num"))
             Try
-                Me.beg_balance = IIf(IsDBNull(objDataTable.Rows(0)("beg_balance")), 0, Format(objDataTable.Rows(0)("beg_balance"), "C"))
+                Me.beg_balance = IIf(IsDBNull(objDataTable.Rows(0)("beg_balance")), 0, objDataTable.Rows(0)("beg_balance"))
             Catch ex As Exception
                 Me.beg_balance = 0
             End Try
