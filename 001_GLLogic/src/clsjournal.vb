@@ -3,8 +3,8 @@ Option Explicit On
 Imports P3DataLib
 
 ''' <summary>
-''' Journal header with its line items. Saves are refused when another user updated the row on a
-''' later day than it was read.
+''' Journal header with its line items. Saves are refused when another user updated the row
+''' after it was read.
 ''' </summary>
 Public Class clsjournal
 
@@ -268,8 +268,8 @@ Public Class clsjournal
 
 
     ''' <summary>
-    ''' Overwrites the stored header only if no other save landed on a later day than this
-    ''' object's read. A missing row throws rather than inserting.
+    ''' Overwrites the stored header only if no other save landed after this object's read. A
+    ''' missing row throws rather than inserting.
     ''' </summary>
     Public Sub UpdateRecord(ByVal co_id As String, ByVal user_id As String)
         Dim p3 As New classDataLib(ConnectionString)
@@ -295,11 +295,9 @@ Public Class clsjournal
             End If
             'Check if someelse has changed this record
             If Len(dRS.Rows(0)("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the calendar day, so a save is refused only when the
-                ' stored lastupdated falls on a later day than the read. For example, an entry
-                ' read at 09:00 and changed by someone else at 15:00 the same day still passes
-                ' this check.
-                If DateValue(dRS.Rows(0)("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                ' Date and time are both compared, so a save is refused when the stored
+                ' lastupdated is later than the read.
+                If CDate(dRS.Rows(0)("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     Dim ex As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & dRS.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -326,6 +324,13 @@ Public Class clsjournal
             strSQLCommand = strSQLCommand & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 
             p3.ExecuteSQL(strSQLCommand)
+
+            ' Take this save's own stamp as the new read time, so a later save from this
+            ' object is not refused because of it.
+            Dim oCmd As SqlClient.SqlCommand = p3.GetSQLCommand("SELECT lastupdated FROM journal WHERE journal_id = @journal_id AND co_id = @co_id")
+            oCmd.Parameters.AddWithValue("@journal_id", Me.journal_id)
+            oCmd.Parameters.AddWithValue("@co_id", co_id)
+            snapshot_time = oCmd.ExecuteScalar() & ""
 
             'Set the InDatabase flag to true to reflect the fact that this record can
             'now be found in the database, if it hadn't been saved before
@@ -501,7 +506,7 @@ Public Class clsjournal
     End Sub
 
     ''' <summary>
-    ''' Server time of the last GetRecord, kept as text and parsed with DateValue in
+    ''' Server time of the last GetRecord, kept as text and parsed with CDate in
     ''' UpdateRecord.
     ''' </summary>
     Private snapshot_time As String
