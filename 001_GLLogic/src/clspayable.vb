@@ -343,12 +343,12 @@ Public Class clspayable
             strSQL = strSQL & "" & m_account_code & ","
 
             strSQL = strSQL & "'" & FixSQL(m_invoice_number, 20) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_invoice_date, -1) & "',"
+            strSQL = strSQL & FixDate(m_invoice_date, -1) & ","
             strSQL = strSQL & "'" & FixSQL(m_status, 15) & "',"
-            strSQL = strSQL & "" & m_amount & ","
-            strSQL = strSQL & "'" & FixSQL(m_due_date, -1) & "',"
+            strSQL = strSQL & "" & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & FixDate(m_due_date, -1) & ","
             strSQL = strSQL & "'" & FixSQL(m_terms, 25) & "',"
-            strSQL = strSQL & "" & m_discount_amt & ","
+            strSQL = strSQL & "" & m_discount_amt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(m_description, 100) & "',"
 
             If For1099 Then
@@ -397,7 +397,7 @@ Public Class clspayable
             End If
 
             If (Len(dt.Rows(0).Item("lastupdated") & "") > 1) Then
-                If (DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time)) Then
+                If (CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time)) Then
                     Throw (New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception))
                 End If
             End If
@@ -417,12 +417,12 @@ Public Class clspayable
             strSQL = strSQL & "account_code = " & CStr(m_account_code) & "  ,"
 
             strSQL = strSQL & "invoice_number = '" & FixSQL(m_invoice_number, 20) & "',"
-            strSQL = strSQL & "invoice_date = '" & FixSQL(m_invoice_date, -1) & "',"
+            strSQL = strSQL & "invoice_date = " & FixDate(m_invoice_date, -1) & ","
             strSQL = strSQL & "status = '" & FixSQL(m_status, 15) & "',"
-            strSQL = strSQL & "amount = " & CStr(m_amount) & "  ,"
-            strSQL = strSQL & "due_date = '" & FixSQL(m_due_date, -1) & "',"
+            strSQL = strSQL & "amount = " & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "due_date = " & FixDate(m_due_date, -1) & ","
             strSQL = strSQL & "terms = '" & FixSQL(m_terms, 25) & "',"
-            strSQL = strSQL & "discount_amt = " & CStr(m_discount_amt) & "  ,"
+            strSQL = strSQL & "discount_amt = " & m_discount_amt.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "description = '" & FixSQL(m_description, 100) & "',"
 
             If For1099 Then
@@ -512,14 +512,14 @@ Public Class clspayable
             invoice_date = dt.Rows(0).Item("invoice_date") & ""
             status = dt.Rows(0).Item("status") & ""
             Try
-                amount = IIf(IsDBNull(dt.Rows(0).Item("amount")), 0, Format(dt.Rows(0).Item("amount"), "C"))
+                amount = IIf(IsDBNull(dt.Rows(0).Item("amount")), 0, dt.Rows(0).Item("amount"))
             Catch ex As Exception
                 amount = 0
             End Try
             due_date = dt.Rows(0).Item("due_date") & ""
             terms = dt.Rows(0).Item("terms") & ""
             Try
-                discount_amt = IIf(IsDBNull(dt.Rows(0).Item("discount_amt")), 0, Format(dt.Rows(0).Item("discount_amt"), "C"))
+                discount_amt = IIf(IsDBNull(dt.Rows(0).Item("discount_amt")), 0, dt.Rows(0).Item("discount_amt"))
             Catch ex As Exception
                 discount_amt = 0
             End Try
@@ -539,7 +539,7 @@ Public Class clspayable
             Throw (New Exception("clspayable::GetRecord::Error occured." & ex.ToString, ex))
 
         Finally
-            dt.Dispose()
+            If dt IsNot Nothing Then dt.Dispose()
 
         End Try
 
@@ -553,7 +553,7 @@ Public Class clspayable
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT max(convert(int,right(payable_id,(len(payable_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM payable WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT isnull(max(convert(int,right(payable_id,(len(payable_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM payable WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             dt = objDatalib.GetDataTable(strSQL)
 
@@ -563,7 +563,7 @@ Public Class clspayable
             Throw (New Exception("classpayable::Setpayable::Error occured." & ex.ToString, ex))
 
         Finally
-            dt.Dispose()
+            If dt IsNot Nothing Then dt.Dispose()
 
         End Try
 
