@@ -193,8 +193,8 @@ Public Class clspayable_line
             strSQL = strSQL & "'" & FixSQL(m_payable_id, 15) & "',"
             strSQL = strSQL & "'" & FixSQL(m_vendor_id, 15) & "',"
             strSQL = strSQL & "'" & FixSQL(co_id, 4) & "',"
-            strSQL = strSQL & "" & m_amount & ","
-            strSQL = strSQL & "" & m_balance & ","
+            strSQL = strSQL & "" & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_account_code & ","
             strSQL = strSQL & "GETDATE(),"
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
@@ -231,7 +231,7 @@ Public Class clspayable_line
             Else
                 'Check for changes
                 If Len(rsCheck.Rows(0)("lastupdated") & "") > 1 Then
-                    If DateValue(CStr(rsCheck.Rows(0)("lastupdated") & "")) > DateValue(snapshot_time) Then
+                    If CDate(CStr(rsCheck.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
                         Dim Ex As New System.Exception
                         Throw New System.Exception("Update_Record: This record has been changed by [" & rsCheck.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", Ex)
                     End If
@@ -242,8 +242,8 @@ Public Class clspayable_line
             strSQL = strSQL & "payable_line_id = '" & FixSQL(m_payable_line_id, 15) & "',"
             strSQL = strSQL & "payable_id = '" & FixSQL(m_payable_id, 15) & "',"
             strSQL = strSQL & "vendor_id = '" & FixSQL(m_vendor_id, 15) & "',"
-            strSQL = strSQL & "amount = " & m_amount & "  ,"
-            strSQL = strSQL & "balance = " & m_balance & "  ,"
+            strSQL = strSQL & "amount = " & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "balance = " & m_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "account_code = " & m_account_code & "  ,"
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 
@@ -314,12 +314,12 @@ Public Class clspayable_line
             vendor_id = rst.Rows(0)("vendor_id") & ""
             Me.co_id = rst.Rows(0)("co_id") & ""
             Try
-                amount = IIf(IsDBNull(rst.Rows(0)("amount")), 0, Format(rst.Rows(0)("amount"), "C"))
+                amount = IIf(IsDBNull(rst.Rows(0)("amount")), 0, rst.Rows(0)("amount"))
             Catch Ex As Exception
                 amount = 0
             End Try
             Try
-                balance = IIf(IsDBNull(rst.Rows(0)("balance")), 0, Format(rst.Rows(0)("balance"), "C"))
+                balance = IIf(IsDBNull(rst.Rows(0)("balance")), 0, rst.Rows(0)("balance"))
             Catch Ex As Exception
                 balance = 0
             End Try
