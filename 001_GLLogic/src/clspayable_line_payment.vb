@@ -229,7 +229,7 @@ Public Class clspayable_line_payment
 			SQL = SQL & "'" & FixSQL(m_journal_id, 15) & "',"
 			' Writes the co_id argument, not the co_id property.
 			SQL = SQL & "'" & FixSQL(co_id, 4) & "',"
-			SQL = SQL & "" & m_amount & ","
+			SQL = SQL & "" & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 			SQL = SQL & "'" & FixSQL(m_status, 50) & "',"
 			' Both timestamps come from the server clock, not the client.
 			SQL = SQL & "GETDATE(),"
@@ -272,9 +272,9 @@ Public Class clspayable_line_payment
 
 			' A row with no lastupdated value skips the check and is always saved.
 			If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-				' DateValue keeps only the calendar day. The save is refused only when the stored
-				' update falls on a later day than the read.
-				If DateValue(CStr(dt.Rows(0).Item("lastupdated") & "")) > DateValue(Me.snapshot_time) Then
+				' Both values are compared as full date and time. The save is refused when the stored
+				' update is later than the read.
+				If CDate(CStr(dt.Rows(0).Item("lastupdated") & "")) > CDate(Me.snapshot_time) Then
 					Dim newException As New System.Exception
 					Throw New System.Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", newException)
 				End If
@@ -287,7 +287,7 @@ Public Class clspayable_line_payment
 			SQL = SQL & "payable_line_payment_id = '" & FixSQL(m_payable_line_payment_id, 15) & "',"
 			SQL = SQL & "payable_line_id = '" & FixSQL(m_payable_line_id, 15) & "',"
 			SQL = SQL & "journal_id = '" & FixSQL(m_journal_id, 15) & "',"
-			SQL = SQL & "amount = " & m_amount & "  ,"
+			SQL = SQL & "amount = " & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 			SQL = SQL & "status = '" & FixSQL(m_status, 50) & "',"
 			SQL = SQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 			SQL = SQL & "lastupdated = GETDATE(),"
@@ -372,9 +372,9 @@ Public Class clspayable_line_payment
 			' Me is needed because the co_id parameter hides the property.
 			Me.co_id = dt.Rows(0).Item("co_id") & ""
 			Try
-				' A NULL amount loads as 0. A value that cannot be converted back from the
-				' currency text also falls back to 0 through the Catch.
-				amount = IIf(IsDBNull(dt.Rows(0).Item("amount")), 0, Format(dt.Rows(0).Item("amount"), "C"))
+				' A NULL amount loads as 0. A value that cannot be converted to Decimal also
+				' falls back to 0 through the Catch.
+				amount = If(IsDBNull(dt.Rows(0).Item("amount")), 0D, CDec(dt.Rows(0).Item("amount")))
 			Catch e As Exception
 				amount = 0
 			End Try
