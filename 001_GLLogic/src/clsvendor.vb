@@ -406,9 +406,9 @@ Public Class clsvendor
             sSQL = sSQL & "'" & FixSQL(m_cell_phone, 25) & "',"
             sSQL = sSQL & "'" & FixSQL(m_email, 150) & "',"
             sSQL = sSQL & "'" & FixSQL(m_vendor_type_id, 15) & "',"
-            sSQL = sSQL & "" & Me.m_amount & ","
+            sSQL = sSQL & "" & Me.m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             sSQL = sSQL & "" & Me.m_def_account & ","
-            sSQL = sSQL & "'" & FixSQL(m_some_date, -1) & "',"
+            sSQL = sSQL & FixDate(m_some_date, -1) & ","
             sSQL = sSQL & "'" & FixSQL(m_notes, 200) & "',"
             sSQL = sSQL & "GETDATE()" & ","
             sSQL = sSQL & "'" & FixSQL(m_enteredby, 15) & "',"
@@ -442,7 +442,7 @@ Public Class clsvendor
                 Throw New Exception("Update_Record: Record not found in database! ", PDX)
             End If
 
-            If Len(dt.Rows(0)("lastupdated") & "") > 1 AndAlso DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+            If Len(dt.Rows(0)("lastupdated") & "") > 1 AndAlso CDate(dt.Rows(0)("lastupdated") & "") > CDate(Me.snapshot_time) Then
                 Dim PDX As New Exception
                 Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", PDX)
             End If
@@ -463,9 +463,9 @@ Public Class clsvendor
             sSQL = sSQL & "cell_phone = '" & FixSQL(m_cell_phone, 25) & "',"
             sSQL = sSQL & "email = '" & FixSQL(m_email, 150) & "',"
             sSQL = sSQL & "vendor_type_id = '" & FixSQL(m_vendor_type_id, 15) & "',"
-            sSQL = sSQL & "amount = " & Me.m_amount & "  ,"
+            sSQL = sSQL & "amount = " & Me.m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             sSQL = sSQL & "def_account = " & Me.m_def_account & "  ,"
-            sSQL = sSQL & "some_date = '" & FixSQL(m_some_date, -1) & "',"
+            sSQL = sSQL & "some_date = " & FixDate(m_some_date, -1) & ","
             sSQL = sSQL & "notes = '" & FixSQL(m_notes, 200) & "',"
             sSQL = sSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             sSQL = sSQL & "lastupdated = GETDATE()" & ","
@@ -473,6 +473,10 @@ Public Class clsvendor
             sSQL = sSQL & " WHERE vendor_id = '" & Replace(vendor_id, "'", "''") & "'"
             sSQL = sSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
             oDataLib.ExecuteSQL(sSQL)
+            Dim oCmd As SqlClient.SqlCommand = oDataLib.GetSQLCommand("SELECT lastupdated FROM vendor WHERE vendor_id = @vendor_id AND co_id = @co_id")
+            oCmd.Parameters.AddWithValue("@vendor_id", vendor_id)
+            oCmd.Parameters.AddWithValue("@co_id", co_id)
+            snapshot_time = oCmd.ExecuteScalar() & ""
             InDatabase = True
         Catch e As Exception
             Throw (New Exception("classvendor::UpdateRecord::Error occured." & e.ToString(), e))
@@ -538,7 +542,7 @@ Public Class clsvendor
             email = dt.Rows(0)("email") & ""
             vendor_type_id = dt.Rows(0)("vendor_type_id") & ""
             Try
-                amount = IIf(IsDBNull(dt.Rows(0)("amount")), 0, Format(dt.Rows(0)("amount"), "C"))
+                amount = IIf(IsDBNull(dt.Rows(0)("amount")), 0, dt.Rows(0)("amount"))
             Catch e As Exception
                 amount = 0
             End Try
@@ -563,7 +567,7 @@ Public Class clsvendor
         Dim dt As DataTable
 
         Try
-            Dim sSQL As String = "SELECT max(convert(int,right(vendor_id,(len(vendor_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM vendor WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            Dim sSQL As String = "SELECT ISNULL(max(convert(int,right(vendor_id,(len(vendor_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM vendor WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = oDataLib.GetDataTable(sSQL)
             SetvendorID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
         Catch e As Exception
