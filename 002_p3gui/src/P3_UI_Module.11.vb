@@ -65,7 +65,7 @@ Partial Module P3_UI_Module
                 lvw.SubItems.Add(lvwsub)
 
                 lvwsub = New ListViewItem.ListViewSubItem
-                lvwsub.Text = Format(DR("Name") & "", "currency")
+                lvwsub.Text = DR("Name") & ""
                 lvw.SubItems.Add(lvwsub)
 
                 lvwsub = New ListViewItem.ListViewSubItem
@@ -77,6 +77,8 @@ Partial Module P3_UI_Module
 
         Catch ex
             ErrorMessage(ex, "LoadAllTenantsWithNoRentByMonth", "")
+        Finally
+            If DR IsNot Nothing Then DR.Close()
         End Try
     End Sub
 
@@ -93,7 +95,7 @@ Partial Module P3_UI_Module
         Try
 
             DB = New P3DataLib.classDataLib(ConnectionString)
-            strSQL = "exec P3_ui_eligible_for_rent_lease_by_month @co_id," & SiteID & ",'"
+            strSQL = "exec P3_ui_eligible_for_rent_lease_by_month @co_id," & SiteID & ",'" & Now.Month() & "/1/" & Now.Year() & "'"
 
             lvwControl.Items.Clear()
             lvwControl.MultiSelect = True
@@ -129,7 +131,7 @@ Partial Module P3_UI_Module
                 lvw.SubItems.Add(lvwsub)
 
                 lvwsub = New ListViewItem.ListViewSubItem
-                lvwsub.Text = Format(DR("Name") & "", "currency")
+                lvwsub.Text = DR("Name") & ""
                 lvw.SubItems.Add(lvwsub)
 
                 lvwsub = New ListViewItem.ListViewSubItem
@@ -141,13 +143,15 @@ Partial Module P3_UI_Module
 
         Catch ex
             ErrorMessage(ex, "LoadAllTenantsWithNoRentByMonth", "")
+        Finally
+            If DR IsNot Nothing Then DR.Close()
         End Try
     End Sub
 
 	Public Sub LoadPropertyList(ByVal lvwControl As ListView)
+		Dim DR As SqlDataReader
 		Try
 			Dim DB As New P3DataLib.classDataLib(ConnectionString)
-			Dim DR As SqlDataReader
 			Dim lvw As ListViewItem
 			Dim lvwsub As ListViewItem.ListViewSubItem
 			Dim SQLCmd As SqlCommand
@@ -199,6 +203,8 @@ Partial Module P3_UI_Module
 			Loop
 		Catch ex As Exception
 			ErrorMessage(ex, "LoadPropertyList", "")
+		Finally
+			If DR IsNot Nothing Then DR.Close()
 		End Try
 	End Sub
 
@@ -397,7 +403,7 @@ Partial Module P3_UI_Module
 
 
 		Catch ex As Exception
-
+			ErrorMessage(ex, "LeaseExpirationReminder", "")
 		End Try
 	End Sub
 
