@@ -1,5 +1,6 @@
 Imports P3Logic
 Imports P3DataLib
+Imports System.Text.RegularExpressions
 
 
 Partial Module P3_UI_Module
@@ -74,7 +75,7 @@ Partial Module P3_UI_Module
                                 End If
 
                             Catch Ex As Exception
-                                ' do nothing
+                                ErrorMessage(Ex, "CheckAllReminders_Inner", "")
                             End Try
                         Catch Ex As Exception
                             ErrorMessage(Ex, "CheckAllReminders_Inner", "")
@@ -152,10 +153,10 @@ Partial Module P3_UI_Module
                 ConnectionString)
             Dim clsP3BusLogic As New clsBusinessLogic
 
-            ' DATEDIFF(d, target_date, getdate()) is the whole days from target to now and is
-            ' negative for future targets. Example: a target 3 days ahead gives -3, which passes
+            ' DATEDIFF(d, getdate(), target_date) is the whole days from now to target and is
+            ' positive for future targets. Example: a target 3 days ahead gives 3, which passes
             ' the "< 5" test.
-            Dim strSQL As String = "select * from job,job_type where (target_date < getdate() or DATEDIFF(d,target_date,getdate()) < 5) and job.job_type_id = job_type.job_type_id and job_type.non_maint = 1 and job.job_status_code = " & JobStatusCode.OPEN & " and job.co_id = '" & SqlLiteralText(CoID) & "' and job.site_id = " & SiteID
+            Dim strSQL As String = "select * from job,job_type where (target_date < getdate() or DATEDIFF(d,getdate(),target_date) < 5) and job.job_type_id = job_type.job_type_id and job_type.non_maint = 1 and job.job_status_code = " & JobStatusCode.OPEN & " and job.co_id = '" & SqlLiteralText(CoID) & "' and job.site_id = " & SiteID
             Dim dt As DataTable = [myclass].GetDataTable(strSQL)
 
             If dt.Rows.Count < 1 Then
@@ -312,7 +313,8 @@ Partial Module P3_UI_Module
                 Try
                     data.ReadXml(packPath)
                 Catch ex As Exception
-                    ' An unreadable pack file skips the upgrade without any message.
+                    ' An unreadable pack file is reported and the upgrade is skipped.
+                    ErrorMessage(ex, "RunDBSQLPacks", "")
                     Exit Sub
                 End Try
 
@@ -338,11 +340,11 @@ Partial Module P3_UI_Module
                                 Try
                                     Try
 
-                                        ' Replace strips every uppercase "GO" in the text, not
-                                        ' only separator lines, so a pack must not use those
-                                        ' letters anywhere else. The whole pack then runs as one
-                                        ' batch.
-                                        [myClass].ExecuteSQL(Replace(dr("sql_text"), "GO", ""))
+                                        ' The text is split on lines holding only "GO", and each
+                                        ' non-empty batch runs in order.
+                                        For Each sqlBatch As String In Regex.Split(dr("sql_text") & "", "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+                                            If sqlBatch.Trim() <> "" Then [myClass].ExecuteSQL(sqlBatch)
+                                        Next
                                         ' db_version is raised right after each pack runs. If this
                                         ' step throws, the pack is logged with success 0 and the
                                         ' loop moves on. A later pack that succeeds lifts
