@@ -20,22 +20,22 @@ Partial Module P3_UI_Module
                 Dim sParams As String = ""
 
                 sParams = sParams & "REQ_CMD=REP_REQUEST&"
-                sParams = sParams & "AccountUserID=" & thisConfig.ts_id & "&"
-                sParams = sParams & "AccountPassword=" & thisConfig.ts_pwd & "&"
-                sParams = sParams & "ReportType=" & sReportType & "&"
-                sParams = sParams & "FirstName=" & myTenant.first_name & "&"
-                sParams = sParams & "LastName=" & myTenant.last_name & "&"
-                sParams = sParams & "MI=" & myTenant.mi & "&"
-                sParams = sParams & "CurrentAddress=" & myTenant.address & "&"
-                sParams = sParams & "CurrentCity=" & myTenant.city & "&"
-                sParams = sParams & "CurrentState=" & myTenant.state & "&"
-                sParams = sParams & "CurrentZip=" & myTenant.zip & "&"
-                sParams = sParams & "SSN=" & myTenant.ssn & "&"
-                sParams = sParams & "DOB=" & myTenant.dob & "&"
+                sParams = sParams & "AccountUserID=" & System.Web.HttpUtility.UrlEncode(thisConfig.ts_id & "") & "&"
+                sParams = sParams & "AccountPassword=" & System.Web.HttpUtility.UrlEncode(thisConfig.ts_pwd & "") & "&"
+                sParams = sParams & "ReportType=" & System.Web.HttpUtility.UrlEncode(sReportType & "") & "&"
+                sParams = sParams & "FirstName=" & System.Web.HttpUtility.UrlEncode(myTenant.first_name & "") & "&"
+                sParams = sParams & "LastName=" & System.Web.HttpUtility.UrlEncode(myTenant.last_name & "") & "&"
+                sParams = sParams & "MI=" & System.Web.HttpUtility.UrlEncode(myTenant.mi & "") & "&"
+                sParams = sParams & "CurrentAddress=" & System.Web.HttpUtility.UrlEncode(myTenant.address & "") & "&"
+                sParams = sParams & "CurrentCity=" & System.Web.HttpUtility.UrlEncode(myTenant.city & "") & "&"
+                sParams = sParams & "CurrentState=" & System.Web.HttpUtility.UrlEncode(myTenant.state & "") & "&"
+                sParams = sParams & "CurrentZip=" & System.Web.HttpUtility.UrlEncode(myTenant.zip & "") & "&"
+                sParams = sParams & "SSN=" & System.Web.HttpUtility.UrlEncode(myTenant.ssn & "") & "&"
+                sParams = sParams & "DOB=" & System.Web.HttpUtility.UrlEncode(myTenant.dob & "") & "&"
 
                 Dim ResultString As String
                 Try
-                    ResultString = readHtmlPage(ProviderURL, System.Web.HttpUtility.UrlEncode(sParams))
+                    ResultString = readHtmlPage(ProviderURL, sParams)
                 Catch ex As Exception
                     ResultString = GetHtmlPageSource(ProviderURL & "?" & sParams)
                 End Try
@@ -164,14 +164,19 @@ Partial Module P3_UI_Module
             Catch ex As Exception
                 Throw New Exception("TenantScreeningRequest_readXML::" & ex.Message, ex)
             Finally
-                sw.Close()
+                If sw IsNot Nothing Then sw.Close()
             End Try
         End If
 
         Dim resp As System.Net.HttpWebResponse = CType(req.GetResponse, System.Net.HttpWebResponse)
-        Dim strm As System.IO.StreamReader = New System.IO.StreamReader(resp.GetResponseStream)
-        result = strm.ReadToEnd()
-        strm.Close()
+        Dim strm As System.IO.StreamReader = Nothing
+        Try
+            strm = New System.IO.StreamReader(resp.GetResponseStream)
+            result = strm.ReadToEnd()
+        Finally
+            If strm IsNot Nothing Then strm.Close()
+            resp.Close()
+        End Try
         Return result
     End Function
 
@@ -215,9 +220,9 @@ Partial Module P3_UI_Module
     Public Function OpenTextFile(ByVal sFName As String) As String
         Dim myReturn As String
         Try
-            Dim fsRead As StreamReader
-            fsRead = File.OpenText(sFName)
-            myReturn = fsRead.ReadToEnd.ToString
+            Using fsRead As StreamReader = File.OpenText(sFName)
+                myReturn = fsRead.ReadToEnd.ToString
+            End Using
             'convert to string
 
 

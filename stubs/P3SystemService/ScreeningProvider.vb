@@ -3,7 +3,7 @@
 ' lets the program's RequestTenantScreeningReport (002_p3gui/src/P3_UI_Module.13.vb) run, and it holds
 ' no bureau records. It answers in the same process and on the same port as P3SystemService, on
 ' REQUEST_PATH, which GetScreeningProviderURL gives for the command REP_REQUEST. It takes the
-' program's POST, whose body is the whole REQ_CMD=…&AccountUserID=…& text URL-encoded once (readHtmlPage),
+' program's POST, whose body is the REQ_CMD=…&AccountUserID=…& text with each value URL-encoded (readHtmlPage),
 ' and its GET fallback with that text as the query (GetHtmlPageSource), and answers the XML that the
 ' program reads with DataSet.ReadXml: one row of return_code, return_message, credit_report_url
 ' (empty) and credit_report_data. The codes are the program's TSReturnCodes: 1000 with an HTML report
@@ -26,9 +26,9 @@ Module ScreeningProvider
             sent = context.Request.Url.Query.TrimStart("?"c)
         End If
         Dim values As New List(Of KeyValuePair(Of String, String))
-        For Each pair As String In Web.HttpUtility.UrlDecode(sent).Split("&"c)
+        For Each pair As String In sent.Split("&"c)
             Dim equals As Integer = pair.IndexOf("="c)
-            If equals > 0 Then values.Add(New KeyValuePair(Of String, String)(pair.Substring(0, equals), pair.Substring(equals + 1)))
+            If equals > 0 Then values.Add(New KeyValuePair(Of String, String)(Web.HttpUtility.UrlDecode(pair.Substring(0, equals)), Web.HttpUtility.UrlDecode(pair.Substring(equals + 1))))
         Next
         Record("ScreeningRequest " & context.Request.HttpMethod, values.Where(Function(v) v.Key <> "AccountPassword"))
 
