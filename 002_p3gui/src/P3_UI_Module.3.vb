@@ -421,6 +421,7 @@ Partial Module P3_UI_Module
             Catch exX As Exception
                 Dim exThis As Exception = exX
             End Try
+            fm.Dispose()
         End If
 
     End Sub
@@ -458,6 +459,7 @@ Partial Module P3_UI_Module
         Catch exX As Exception
             Dim exThis As Exception = exX
         End Try
+        fm.Dispose()
 
     End Sub
 
