@@ -311,7 +311,7 @@ Partial Module P3_UI_Module
     End Function
 
     ''' <summary>
-    ''' Returns True when the delete ran, False on a failed integrity check or an error, and Nothing
+    ''' Returns True when the delete ran, False on a failed integrity check, a protected site or an error, and Nothing
     ''' when a permission or entity check exits early.
     ''' </summary>
     Public Function DeleteEntity_by_Key(ByVal strKeyName As String, ByVal strEntity As String, ByVal strKeyValue As String, ByVal frmOwner As Form) As Object
@@ -361,6 +361,10 @@ Partial Module P3_UI_Module
                         ' statement.
                         strSQL = "DELETE FROM site WHERE site_id = " & strKeyValue & " and co_id = '" & Replace(CoID, "'", "''") & "'"
                         myDL.ExecuteSQL(strSQL)
+                    Else
+                        MsgBox("Cannot delete the company or default Site!", MsgBoxStyle.Critical, Application.ProductName)
+                        DeleteEntity_by_Key = False
+                        Exit Function
                     End If
 
                 ElseIf strEntity = "co_user" Then
