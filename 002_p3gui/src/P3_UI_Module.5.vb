@@ -52,7 +52,7 @@ Partial Module P3_UI_Module
             If MessageBox.Show("Delete the selected record(s). Are you sure ?", myForm.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly) = DialogResult.Yes Then
                 Dim myLVW As ListViewItem
                 Cursor.Current = Cursors.WaitCursor
-                ' An item that is both checked and selected goes through both loops.
+                ' An item that is both checked and selected is deleted only in the first loop.
                 If lvwControl.CheckedItems.Count > 0 Then
 
                     For Each myLVW In lvwControl.CheckedItems
@@ -61,7 +61,9 @@ Partial Module P3_UI_Module
                 End If
                 If lvwControl.SelectedItems.Count > 0 Then
                     For Each myLVW In lvwControl.SelectedItems
-                        DeleteEntity_by_Key(strKeyName, strEntity, myLVW.Tag, myForm)
+                        If Not lvwControl.CheckedItems.Contains(myLVW) Then
+                            DeleteEntity_by_Key(strKeyName, strEntity, myLVW.Tag, myForm)
+                        End If
                     Next
                 End If
                 ' Returns True once the user confirms, whatever each DeleteEntity_by_Key call
@@ -449,7 +451,7 @@ Partial Module P3_UI_Module
         Try
             ' Rows.Find needs a primary key on myDT. Without one it throws and the error is
             ' reported.
-            myDT.Rows.Find(strKeyName)
+            Nav_FindRecord_in_DT = myDT.Rows.Find(strKeyName)
         Catch ex As Exception
             UIErrorMessage(myForm, ex, "Nav_FindRecord_in_DT", "")
         End Try
