@@ -138,6 +138,8 @@ Partial Module P3_UI_Module
             ctlControl.SelectedIndex = 0
         Catch exc
             ErrorMessage(exc, "PopulateCombo")
+        Finally
+            If pRdr IsNot Nothing Then pRdr.Close()
         End Try
     End Sub
 
