@@ -19,6 +19,7 @@ Partial Module P3_UI_Module
     '' sSortField is the field you want sorted.
     '' strSQL is for those who want to pass a custom query to populate the tree. Not needed in the majority of applications.
     Sub LoadTreeNodes(ByVal ParentNode As TreeNode, ByVal pDispMember As String, ByVal pValMember As String, ByVal pTable As String, ByVal iImageIndex As P3Icons, Optional ByVal strSQL As String = "", Optional ByVal sSortField As String = "", Optional ByVal FirstItem As comboBlankEntries = comboBlankEntries.sNoBlankLine, Optional ByVal ctlControl As TreeView = Nothing)
+        Dim RdrId As SqlClient.SqlDataReader = Nothing
         Try
 
             Dim DataB As New P3DataLib.classDataLib(P3_UI_Module.ConnectionString)
@@ -33,8 +34,6 @@ Partial Module P3_UI_Module
             Dim VacantNode As TreeNode
             Dim ScreeningNode As TreeNode
             Dim AddNewNode As TreeNode
-
-            Dim RdrId As SqlClient.SqlDataReader
 
             ' Clearing first makes repeated calls rebuild the branch instead of appending
             ' duplicates.
@@ -188,6 +187,8 @@ Partial Module P3_UI_Module
             ' Any failure, including a missing column, is reported here and leaves the branch
             ' partly filled.
             ErrorMessage(ex, "LoadTreeNodes", "")
+        Finally
+            If Not RdrId Is Nothing Then RdrId.Close()
         End Try
     End Sub
 
