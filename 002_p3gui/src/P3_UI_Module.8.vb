@@ -504,7 +504,9 @@ Partial Module P3_UI_Module
          ' With StretchImage, the picture is scaled to exactly xSize by ySize, whatever its own
          ' proportions.
          thePictureBox.ClientSize = New Size(xSize, ySize)
+         Dim oldImage As System.Drawing.Image = thePictureBox.Image
          thePictureBox.Image = theImage
+         If Not oldImage Is Nothing Then oldImage.Dispose()
 
 
       Catch ex As Exception
