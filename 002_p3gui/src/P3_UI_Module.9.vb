@@ -90,7 +90,6 @@ Partial Module P3_UI_Module
                         lvsubitem.Text = rstuff(i) & ""
                         lvwitem.SubItems.Add(lvsubitem)
                     Next
-                    lvwitem.SubItems.Add(lvsubitem)
                     myForm.lvwProperty.Items.Add(lvwitem)
                     If myForm.ProgressBar1.Value + 1 <= myForm.ProgressBar1.Maximum Then myForm.ProgressBar1.Value += 1
                 End If
@@ -117,7 +116,6 @@ Partial Module P3_UI_Module
                         lvsubitem.Text = rstuff(i) & ""
                         lvwitem.SubItems.Add(lvsubitem)
                     Next
-                    lvwitem.SubItems.Add(lvsubitem)
                     myForm.lvwTenant.Items.Add(lvwitem)
                     If myForm.ProgressBar1.Value + 1 <= myForm.ProgressBar1.Maximum Then myForm.ProgressBar1.Value += 1
                 End If
