@@ -58,7 +58,7 @@ Public Class address_type
             ' display a status message on the bottom of the screen
             If Len(myaddress_type.address_type_id) > 1 Then
                 ' Here an id longer than one character counts as an existing record. The save test
-                ' uses a different length.
+                ' uses the same length.
                 StatusMessage("Viewing address_type record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -115,7 +115,7 @@ Public Class address_type
             ' Call a utility that can delete any record in an entity !
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
                 ' display a status message on the bottom of the screen
-                StatusMessage("Successfully saved address_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted address_type record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "address_type_cmdDelete_Click", "")
@@ -161,9 +161,9 @@ Public Class address_type
             If Not ValidateForm(Me) Then Exit Sub
             ' End the current edit !
             Me.BindingContext(myaddress_type).EndCurrentEdit()
-            ' An id shorter than 4 characters counts as a new record and is inserted. Any longer
-            ' id is updated in place, so a short stored key would be inserted again.
-            If myaddress_type.address_type_id.Length() < 4 Then
+            ' An id shorter than 2 characters counts as a new record and is inserted. Any longer
+            ' id is updated in place, matching the existing-record test used on load.
+            If myaddress_type.address_type_id.Length() < 2 Then
                 myaddress_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue swaps in a fresh business object and reloads it. The existing
                 ' bindings still point at the old instance, so Bind_Controls must follow.
