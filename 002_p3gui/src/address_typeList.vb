@@ -11,6 +11,8 @@ Public Class address_typeList
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        lvwColumnSorter = New ListViewColumnSorter()
+        Me.lvwaddress_type.ListViewItemSorter = lvwColumnSorter
 
     End Sub
 
