@@ -55,8 +55,10 @@ Partial Public Class amenityList
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
-            If ListView_DeleteEntity(lvwamenity, Me, strKeyName, strEntity) Then LoadMainListView()
-            StatusMessage("Record was deleted.", Me)
+            If ListView_DeleteEntity(lvwamenity, Me, strKeyName, strEntity) Then
+                LoadMainListView()
+                StatusMessage("Record was deleted.", Me)
+            End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "amenityList_Load", "")
         Finally
