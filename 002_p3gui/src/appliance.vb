@@ -204,7 +204,7 @@ Partial Public Class appliance
             ' Deletion uses strKeyName and strKeyValue, and strKeyValue is only set through
             ' KeyValue. The status message appears only when the delete returns True.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved appliance record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted appliance record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -310,9 +310,9 @@ Partial Public Class appliance
             '****************************************************************
             'save or insert?
             '****************************************************************
-            If myappliance.appliance_id.Length < 4 Then
-                ' An appliance_id shorter than 4 characters is taken as not yet stored, so the
-                ' record is inserted rather than updated.
+            If myappliance.appliance_id.Length < 2 Then
+                ' An appliance_id shorter than 2 characters is taken as not yet stored, so the
+                ' record is inserted rather than updated, matching the test used on load.
                 myappliance.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue replaces myappliance with a freshly loaded instance.
                 ' Bind_Controls must follow, or the controls stay bound to the discarded object
