@@ -6,6 +6,7 @@ Public Class applianceList
     Public strKeyName2 As String = ""
     Public strEntity As String = "appliance"
     Private lvwColumnSorter As ListViewColumnSorter
+    Private blnSkipNextActivate As Boolean = False
 
     Public Sub New()
 
@@ -124,6 +125,7 @@ Public Class applianceList
                 lblTotal.Text = lvwappliance.Items.Count & " record(s)"
 
             Catch ex As Exception
+                blnSkipNextActivate = True
                 UIErrorMessage(Me, ex, "applianceList_Load", "")
             End Try
 
@@ -189,7 +191,11 @@ Public Class applianceList
         Try
             ' Activated fires each time the form regains focus, such as after a detail or new
             ' screen closes, so the list reloads and shows those changes. Each activation runs the
-            ' full query again.
+            ' full query again, except the activation that follows a failed load's error dialog.
+            If blnSkipNextActivate Then
+                blnSkipNextActivate = False
+                Exit Sub
+            End If
             Me.cmdRefresh.PerformClick()
         Catch ex As Exception
             UIErrorMessage(Me, ex, "Form_Activated", "")
