@@ -62,8 +62,8 @@ Public Class appliance_type
             Bind_Controls()
 
             'Set the caption for the form
-            If Len(myappliance_type.appliance_type_id) > 1 Then
-                ' Shown only when the id has two or more characters. Len returns 0 for Nothing, so
+            If Len(myappliance_type.appliance_type_id) > 0 Then
+                ' Shown only when the id has one or more characters. Len returns 0 for Nothing, so
                 ' an unloaded record shows the new-record prompt.
                 StatusMessage("Viewing appliance_type record with reference [" & strKeyValue & "]", Me)
             Else
@@ -125,7 +125,7 @@ Public Class appliance_type
         Try
             ' The status line is written only when the delete call returns True.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved appliance_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted appliance_type record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -189,10 +189,9 @@ Public Class appliance_type
             'current control before saving 
             BindingContext(myappliance_type).EndCurrentEdit()
 
-            ' An id shorter than 4 characters is treated as new and inserted. For example, an
-            ' empty id gives length 0 and an insert, while an id of "ABCD" gives length 4 and an
-            ' update.
-            If myappliance_type.appliance_type_id.Length < 4 Then
+            ' A record with no key value loaded is treated as new and inserted. A record loaded
+            ' through KeyValue, or already inserted here, is updated.
+            If Len(strKeyValue) = 0 Then
                 myappliance_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Reassigning KeyValue reloads the inserted record into a new object, which is why
                 ' Bind_Controls follows.
