@@ -232,11 +232,11 @@ Public Class bank_account
             mybank_account.check_type = CLng(GetComboKey(CType(cboCheckType.SelectedItem, String)))
 
 
-            ' An id shorter than 4 characters counts as a new account. The GL account type passed
+            ' A record not yet in the database counts as a new account. The GL account type passed
             ' below is the first 15 characters of the selected item, trimmed. For example, "Money
             ' Market" plus three padding spaces gives "Money Market". A label longer than 15
             ' characters would be cut.
-            If mybank_account.bank_account_id.Length < 4 Then
+            If Not mybank_account.InDatabase Then
                 ' create a new general ledger account as the bank account and insert the record into the database
                 mybank_account.balance_date = txtBalanceDate.Text
 
