@@ -119,7 +119,7 @@ Public Class co_user
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                P3_UI_Module.StatusMessage("Successfully saved co_user record with reference [" & strKeyValue & "]", Me)
+                P3_UI_Module.StatusMessage("Successfully deleted co_user record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             P3_UI_Module.UIErrorMessage(Me, ex, "co_user_cmdDelete_Click", "")
@@ -311,8 +311,8 @@ Public Class co_user
             Cursor.Current = Cursors.WaitCursor
             Dim myConnection As New P3DataLib.classDataLib(P3_UI_Module.ConnectionString)
             Dim currentSite As String
-            ' Errors while parsing the item or writing the permission are caught here and are not
-            ' shown to the user.
+            ' Errors while parsing the item or writing the permission are caught here, shown to
+            ' the user, and the item keeps its previous check state.
             Try
                 ' The site id is the text before the first "-" in the list item, trimmed and
                 ' converted to a number. For example, "12 - Main Office" has its dash at position
@@ -340,7 +340,8 @@ Public Class co_user
                 End If
                 mySitePermission = Nothing
             Catch ex As Exception
-
+                e.NewValue = e.CurrentValue
+                P3_UI_Module.UIErrorMessage(Me, ex, "lstSites_ItemCheck", "")
             End Try
 
         Catch ex As Exception
