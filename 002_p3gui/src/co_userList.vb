@@ -10,6 +10,7 @@ Public Class co_userList
     Public strKeyName2 As String = ""       ' leave this guy blank if it is not required
     Public strEntity As String = "co_user"                  ' entity module associated with the  window
     Private lvwColumnSorter As ListViewColumnSorter
+    Private blnSkipActivateReload As Boolean = False   ' set when a load error dialog has been shown
   
     ' ********************************************************************************************
     ' Properties 
@@ -158,6 +159,7 @@ Public Class co_userList
             lblTotal.Text = lvwco_user.Items.Count & " record(s)"
 
         Catch ex As Exception
+            blnSkipActivateReload = True
             Call UIErrorMessage(Me, ex, "co_userList_Load", "")
 
         Finally
@@ -238,10 +240,15 @@ Public Class co_userList
 
     ''' <summary>
     ''' Every time the form is activated, the list is reloaded, so changes made in a detail or
-    ''' new-login window appear when focus returns here.
+    ''' new-login window appear when focus returns here. The activation that follows a load error
+    ''' dialog does not reload.
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
+            If blnSkipActivateReload Then
+                blnSkipActivateReload = False
+                Exit Sub
+            End If
             Me.cmdRefresh.PerformClick()
         Catch ex As Exception
             Call UIErrorMessage(Me, ex, "Form_Activated", "")
