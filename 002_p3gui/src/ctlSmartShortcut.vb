@@ -25,12 +25,12 @@ Public Class ctlSmartShortcut
             ' the window.
             Dim frmNew As New frmSearch
             ' FindForm() returns Nothing until the control is placed on a form; the resulting
-            ' exception is swallowed, so the click does nothing. If the host form is not an MDI
-            ' child, MdiParent is Nothing and the window opens top-level.
+            ' exception is reported to the user and the window is not opened. If the host form is
+            ' not an MDI child, MdiParent is Nothing and the window opens top-level.
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub lnkManageRentPosting_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkManageRentPosting.LinkClicked
@@ -39,7 +39,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub lnkPreferences_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -48,7 +48,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
@@ -60,7 +60,7 @@ Public Class ctlSmartShortcut
             frmLease.MdiParent = Me.FindForm().MdiParent
             frmLease.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub lnkNewProperty_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkNewProperty.LinkClicked
@@ -69,7 +69,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub lnkNewTenant_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkNewTenant.LinkClicked
@@ -78,7 +78,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -90,7 +90,7 @@ Public Class ctlSmartShortcut
             frmTrans.MdiParent = Me.FindForm().MdiParent
             frmTrans.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -100,7 +100,7 @@ Public Class ctlSmartShortcut
             cb.MdiParent = Me.FindForm().MdiParent
             cb.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -110,7 +110,7 @@ Public Class ctlSmartShortcut
             frmNewBill.MdiParent = Me.FindForm().MdiParent
             frmNewBill.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -120,7 +120,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -130,7 +130,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -140,7 +140,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -150,7 +150,7 @@ Public Class ctlSmartShortcut
             frmNew.MdiParent = Me.FindForm().MdiParent
             frmNew.Show()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
