@@ -109,7 +109,7 @@ Partial Class frmBankRecon
         Me.GroupBox1.Size = New System.Drawing.Size(680, 152)
         Me.GroupBox1.TabIndex = 4
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Checks & Payments"
+        Me.GroupBox1.Text = "Checks && Payments"
         '
         'GroupBox2
         '
