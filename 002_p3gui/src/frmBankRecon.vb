@@ -39,7 +39,7 @@ Public Class frmBankRecon
             If Now.AddMonths(-1).Year <> Now.Year Then
                 txtDate.Value = CDate("1/1/" & Now.Year)
             Else
-                txtDate.Value = CDate(Now.AddMonths(-1).Month & "/1/" & Now.Year)
+                txtDate.Value = New Date(Now.Year, Now.AddMonths(-1).Month, 1)
             End If
 
             PopulateCombo(cboBankAccount, "bank_account_id", "account_name", "bank_account", "", comboBlankEntries.sAddNewAndNoneStrings, "", "")
@@ -211,10 +211,8 @@ Public Class frmBankRecon
             txtEndBalance.Text = Format(myGL.GLAccountBalance(CoID, myBank.account_code, ""), "c")
             Dim iBegBal As Decimal = 0
             Try
-                ' A label that is not above zero or cannot be parsed counts as 0.
-                If CDec(txtBegBalance.Text) > 0 Then
-                    iBegBal = CDec(txtBegBalance.Text)
-                End If
+                ' A label that cannot be parsed counts as 0.
+                iBegBal = CDec(txtBegBalance.Text)
             Catch ex As Exception
             End Try
             ' Beginning balance plus cleared deposits minus cleared checks: 1,000 + 250 − 400 =
@@ -229,7 +227,7 @@ Public Class frmBankRecon
                 If CDec(txtSBalance.Value) > 0 Then
                     ' Absolute gap between the statement and cleared balances: statement 900
                     ' against cleared 850 shows 50.
-                    txtDifference.Text = Format(Math.Abs(Math.Abs(txtSBalance.Value) - Math.Abs((iBegBal + iCDeposit) - iCAmount)), "currency")
+                    txtDifference.Text = Format(Math.Abs(CDec(txtSBalance.Value) - ((iBegBal + iCDeposit) - iCAmount)), "currency")
                 Else
                     txtDifference.Text = "??"
                 End If
