@@ -172,10 +172,12 @@ Public Class frmEnterBills
                 If Len(fgExpense(e.Row, fgExpense.Cols.Count - 1)) < 1 Then
                     fgExpense(e.Row, fgExpense.Cols.Count - 1) = 0
                 End If
-                ' On the first line, the amount defaults to the bill amount and the cursor moves
-                ' to the amount column.
+                ' On the first line, an amount of 0 defaults to the bill amount and the cursor
+                ' moves to the amount column.
                 If e.Row = 1 Then
-                    fgExpense(e.Row, fgExpense.Cols.Count - 1) = txtAmount.Value
+                    If CDec(fgExpense(e.Row, fgExpense.Cols.Count - 1)) = 0 Then
+                        fgExpense(e.Row, fgExpense.Cols.Count - 1) = txtAmount.Value
+                    End If
                     fgExpense.Col = fgExpense.Cols.Count - 1
                 End If
             End If
@@ -186,9 +188,8 @@ Public Class frmEnterBills
 
     Private Sub cmdClearRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearRow.Click
         Try
-            ' Row 0 is the fixed header. Row 1 is never removed by this button, and choosing it
-            ' shows the prompt instead.
-            If Me.fgExpense.Row > 1 Then
+            ' Row 0 is the fixed header. With no data row selected, the prompt is shown instead.
+            If Me.fgExpense.Row >= Me.fgExpense.Rows.Fixed Then
                 Me.fgExpense.RemoveItem(Me.fgExpense.Row)
                 SetTotals()
             Else
@@ -316,13 +317,14 @@ Public Class frmEnterBills
             If MsgBox("Void Bill with Voucher # " & myPayable.journal_id & ", are you sure?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Application.ProductName) = MsgBoxResult.Yes Then
 
 
-                ' The bill is reloaded only after a successful void.
+                ' The bill is reloaded after a successful void or after an error.
                 If myGL.VoidInvoice(P3_UI_Module.CoID, myPayable.payable_id, P3_UI_Module.thisUser.user_id) Then
                     LoadPayable()
                 End If
             End If
         Catch oExcept As Exception
-
+            UIErrorMessage(Me, oExcept, "cmdVoidJournal_Click", "")
+            LoadPayable()
         End Try
     End Sub
 
