@@ -127,11 +127,10 @@ Public Class frmGDeposit
 
     ''' <summary>
     ''' ItemCheck is raised before the item's Checked state changes, so CheckedItems here still
-    ''' holds the old selection; the MouseUp and SelectedIndexChanged handlers recompute once the
-    ''' change has landed.
+    ''' holds the old selection; the recompute is posted so it runs once the change has landed.
     ''' </summary>
     Private Sub lvwPayments_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lvwPayments.ItemCheck
-        CalculateTotals()
+        Me.BeginInvoke(New MethodInvoker(AddressOf CalculateTotals))
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
@@ -198,8 +197,21 @@ Public Class frmGDeposit
     ''' </summary>
     Private Sub frmGDeposit_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
+            Dim sBank As String = GetComboKey(cboBank.SelectedItem)
+            Dim checkedIds As New System.Collections.Generic.List(Of String)
+            For Each cli As System.Windows.Forms.ListViewItem In lvwPayments.CheckedItems
+                checkedIds.Add(cli.Text)
+            Next
             PopulateCombo(cboBank, "bank_account_id", "account_name", "bank_account", "", comboBlankEntries.sAddNewAndNoneStrings, "", "")
+            If Len(sBank) > 0 Then
+                SetComboItem(cboBank, sBank)
+            End If
             LoadList()
+            For Each cli As System.Windows.Forms.ListViewItem In lvwPayments.Items
+                If checkedIds.Contains(cli.Text) Then
+                    cli.Checked = True
+                End If
+            Next
             CalculateTotals()
         Catch ex As Exception
 
@@ -269,7 +281,7 @@ Public Class frmGDeposit
                     ' from the form controls.
                     ctrans.deposit_date = creg.check_date
                     If ctrans.effect = "N" Then
-                        ctrans.journal_id = newJ.journal_id
+                        ctrans.journal_id = creg.journal_id
                     Else
                         ctrans.journal_id = creg.journal_id
                     End If
