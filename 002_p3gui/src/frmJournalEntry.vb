@@ -159,7 +159,7 @@ Public Class frmJournalEntry
 
 	Private Sub cmdClearRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearRow.Click
 		Try
-			If fgExpense.Row > 1 Then
+			If fgExpense.Row >= fgExpense.Rows.Fixed Then
 				fgExpense.RemoveItem(fgExpense.Row)
 				SetTotals()
 			Else
@@ -261,6 +261,7 @@ Public Class frmJournalEntry
 			txtJDate.Value = CDate(Now.ToShortDateString)
 			txtID.Text = myJournal.journal_id
 			txtMemo.Text = ""
+			txtRef.Text = ""
 			txtDebits.Text = ""
 			txtCredits.Text = ""
 			Try
@@ -344,7 +345,7 @@ Public Class frmJournalEntry
 				End If
 			End If
 		Catch ex As Exception
-
+			UIErrorMessage(Me, ex, "cmdVoidJournal_Click", "")
 		End Try
 	End Sub
 	Public Sub LoadJournal()
