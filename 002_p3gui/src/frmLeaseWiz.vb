@@ -246,7 +246,7 @@ Public Class frmLeaseWiz
 
             Try
                 If CDec(Me.txtRent.Text) < 1 Then
-
+                    MsgBox("Rent amount cannot be zero!", MsgBoxStyle.Critical)
                     Exit Sub
 
                 End If
@@ -406,10 +406,26 @@ Public Class frmLeaseWiz
     Private Sub chkAllProp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAllProp.CheckedChanged
 
         Dim sSQL As String
+        Dim sKey As String = ""
 
-        ' Replaces the unleased-only list with all rentable properties.
-        sSQL = "exec p3_ui_get_rentable_properties '" & Replace(CoID, "'", "''") & "'," & SiteID
+        If cboProperty.SelectedIndex > 1 Then sKey = GetComboKey(cboProperty.SelectedItem)
+
+        ' Switches between the unleased-only list and all rentable properties.
+        If chkAllProp.Checked Then
+            sSQL = "exec p3_ui_get_rentable_properties '" & Replace(CoID, "'", "''") & "'," & SiteID
+        Else
+            sSQL = "exec p3_ui_get_properties_with_no_lease '" & Replace(CoID, "'", "''") & "'," & SiteID
+        End If
         Call PopulateCombo(cboProperty, "property_id", "p_name", "property", sSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
+        If Len(sKey) > 0 Then
+            iLoading = True
+            Try
+                SetComboItem(cboProperty, sKey)
+            Catch ex As Exception
+
+            End Try
+            iLoading = False
+        End If
 
     End Sub
 
@@ -639,7 +655,7 @@ Public Class frmLeaseWiz
                     Me.lblProrate.Visible = True
                     Me.txtPAmount.Visible = True
                     Me.chkProrate.Enabled = True
-                    SetProperProrate()
+                    If sender IsNot Me.txtPAmount Then SetProperProrate()
                 Else
                     Me.txtPAmount.Text = 0
                     Me.lblProrate.Visible = False
@@ -669,7 +685,7 @@ Public Class frmLeaseWiz
         If Me.chkChangeRent.Checked Then
             Me.txtRent.Enabled = True
         Else
-            If cboProperty.SelectedItem = "< Manually set Move-out Date >" Then Exit Sub
+            If cboLeaseType.SelectedItem = "< Manually set Move-out Date >" Then Exit Sub
 
             Try
                 If Val(Me.txtRent.Text) <= 0 Then
@@ -707,13 +723,14 @@ Public Class frmLeaseWiz
             lIndex = 0
 
             If CBool(Me.cboTenant.Visible) Then
-                ' The earlier selection is put back by position, not by key. It matches the same
-                ' record only if the refreshed list keeps its order.
+                ' The earlier selection is put back by its key.
                 lIndex = cboTenant.SelectedIndex
+                Dim sTenKey As String = ""
+                If lIndex > 1 Then sTenKey = GetComboKey(cboTenant.SelectedItem)
                 Call PopulateCombo(cboTenant, "tenant_id", "t_name", "tenant", sSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
                 Try
-                    If lIndex > 1 And cboTenant.SelectedItem <> "< Add New >" Then
-                        cboTenant.SelectedIndex = lIndex
+                    If Len(sTenKey) > 0 Then
+                        SetComboItem(cboTenant, sTenKey)
                     End If
                 Catch ex As Exception
 
@@ -722,11 +739,13 @@ Public Class frmLeaseWiz
             End If
 
             lIndex = cboCosigner.SelectedIndex
+            Dim sCosKey As String = ""
+            If lIndex > 1 Then sCosKey = GetComboKey(cboCosigner.SelectedItem)
             sSQL = "exec p3_ui_get_tenant_all  '" & Replace(CoID, "'", "''") & "'," & SiteID
             Call PopulateCombo(cboCosigner, "tenant_id", "t_name", "tenant", sSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
             Try
-                If lIndex > 1 And cboCosigner.SelectedItem <> "< Add New >" Then
-                    cboCosigner.SelectedIndex = lIndex
+                If Len(sCosKey) > 0 Then
+                    SetComboItem(cboCosigner, sCosKey)
                 End If
             Catch ex As Exception
 
@@ -854,13 +873,13 @@ Public Class frmLeaseWiz
             Dim dTM As Decimal
 
             Try
-                dPM = myBus.GetPropertyMonthlyRent(GetComboKey(Me.cboProperty.SelectedItem), CoID, SiteID)
+                dPM = myBus.GetPropertyMonthlyRent(RentPropertyKey(), CoID, SiteID)
             Catch ex As Exception
 
             End Try
 
             Try
-                dPA = myBus.GetPropertyAmenityCharges(GetComboKey(Me.cboProperty.SelectedItem), CoID, SiteID)
+                dPA = myBus.GetPropertyAmenityCharges(RentPropertyKey(), CoID, SiteID)
             Catch ex As Exception
 
             End Try
@@ -888,9 +907,14 @@ Public Class frmLeaseWiz
         ' The deposit label is filled in its own Try so that a rent failure does not leave it
         ' unset.
         Try
-            lblDep.Text = Format(myBus.GetPropertyDepositAmt(GetComboKey(Me.cboProperty.SelectedItem), CoID, SiteID), "CURRENCY")
+            lblDep.Text = Format(myBus.GetPropertyDepositAmt(RentPropertyKey(), CoID, SiteID), "CURRENCY")
         Catch ex As Exception
 
         End Try
     End Sub
+
+    Private Function RentPropertyKey() As String
+        If Len(property_id) > 0 Then Return property_id
+        Return GetComboKey(Me.cboProperty.SelectedItem)
+    End Function
 End Class
