@@ -87,7 +87,7 @@ Public Class frmLookup
                                  blnBldHeaders, "trans_id", "trans_id")
             End Select
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "frmLookup_Load", "")
         End Try
     End Sub
     ''' <summary>
