@@ -43,10 +43,11 @@ Public Class frmMailMerge
 
             ' Single quotes in CoID are doubled so it stays one string literal in the exec call.
             strSQL = "exec p3_ui_get_tenant_all_for_mailmerge '" & Replace(CoID, "'", "''") & "'," & SiteID
-            ' Errors here are caught without a message, so a failed load leaves the list empty.
+            ' Errors here are reported to the user; a failed load leaves the list empty.
             LoadListView(lvwTenant, strSQL, P3ImageList, 14, 0, False, "tenant_id", "", "", False)
 
         Catch ex As Exception
+            UIErrorMessage(Me, ex, "LoadTenants", "")
         End Try
 
     End Sub
@@ -102,7 +103,7 @@ Public Class frmMailMerge
             Next
 
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "cmdAllOnlease_Click", "")
         End Try
     End Sub
 
@@ -141,7 +142,7 @@ Public Class frmMailMerge
                 ' IsDate keeps CDate from throwing on a blank or bad dob; those tenants are
                 ' unticked.
                 If isDate(objTenant.dob) Then
-                    If CDate(objTenant.dob).Year & "-" & CDate(objTenant.dob).Month = Now.Year & "-" & Now.Month Then
+                    If CDate(objTenant.dob).Month = Now.Month Then
                         my_item.Checked = True
                     Else
                         my_item.Checked = False
@@ -152,6 +153,7 @@ Public Class frmMailMerge
             Next
 
         Catch ex As Exception
+            UIErrorMessage(Me, ex, "cmdBirthdaysThisMonth_Click", "")
         End Try
 
     End Sub
