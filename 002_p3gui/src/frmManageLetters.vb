@@ -68,14 +68,15 @@ Public Class frmManageLetters
                 ' without a separator, so it must already end with one.
                 If Not IO.File.Exists(LTR_FOLDER & sDescr & ".rtf") Then
                     Try
-                        With New RichTextBox
-                            .Text = ""
-                            .SaveFile(LTR_FOLDER & sDescr & ".rtf", RichTextBoxStreamType.RichText)
-                        End With
+                        Using rtb As New RichTextBox
+                            rtb.Text = ""
+                            rtb.SaveFile(LTR_FOLDER & sDescr & ".rtf", RichTextBoxStreamType.RichText)
+                        End Using
                     Catch eX As Exception
                         MsgBox("Error [" & eX.Message & "] occured while creating file: " & vbNewLine & LTR_FOLDER & sDescr & ".rtf", MsgBoxStyle.Exclamation, Application.ProductName)
+                        Exit Sub
                     End Try
-                    ' Reached whether or not SaveFile succeeded.
+                    ' Reached only when SaveFile succeeded.
                     Dim newL As New clsletter
                     newL.description = sDescr
                     newL.filename = LTR_FOLDER & sDescr & ".rtf"
@@ -93,6 +94,7 @@ Public Class frmManageLetters
 
 
         Catch eX As Exception
+            UIErrorMessage(Me, eX, "cmdNew_Click", "")
         End Try
 
     End Sub
@@ -113,7 +115,7 @@ Public Class frmManageLetters
                 Dim clsL As New clsletter
                 clsL.letter_id = lvwLetter.SelectedItems(0).Text
                 clsL.GetRecord(CoID, "")
-                If clsL.InDatabase And MsgBox("Permanently delete the selected letter?", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, Application.ProductName) = MsgBoxResult.Yes Then
+                If clsL.InDatabase AndAlso MsgBox("Permanently delete the selected letter?", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, Application.ProductName) = MsgBoxResult.Yes Then
                     Try
                         ' File.Delete does not throw for a missing file and other errors are
                         ' ignored, so the record is removed either way.
