@@ -76,7 +76,7 @@ Public Class frmNewJobActivity
                 Exit Sub
             End If
 
-            txtAddedCost.Text.Replace("$", "")
+            txtAddedCost.Text = txtAddedCost.Text.Replace("$", "")
             ' Empty text fails IsNumeric, so the cost box needs a value; it starts at "0".
             If Not IsNumeric(txtAddedCost.Text) Then
                 MsgBox("Invalid Added cost field!", MsgBoxStyle.Critical, Application.ProductName)
