@@ -55,7 +55,7 @@ Partial Public Class frmPayBills
     Private Sub cmdSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectAll.Click
         Try
             Dim i As Integer
-            For i = 1 To Me.fgExpense.Rows.Count
+            For i = 1 To Me.fgExpense.Rows.Count - 1
                 Me.fgExpense.Item(i, 1) = True
             Next
         Catch ex As Exception
@@ -65,7 +65,7 @@ Partial Public Class frmPayBills
     Private Sub cmdSelectNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectNone.Click
         Try
             Dim i As Integer
-            For i = 1 To Me.fgExpense.Rows.Count
+            For i = 1 To Me.fgExpense.Rows.Count - 1
                 Me.fgExpense.Item(i, 1) = False
             Next
         Catch ex As Exception
@@ -212,10 +212,12 @@ Partial Public Class frmPayBills
                     Vendor.GetRecord(P3_UI_Module.CoID, P3_UI_Module.thisUser.user_id)
 
                     ' Bills are posted one call at a time. If a call throws, earlier calls are not
-                    ' undone here, and the grid is not reloaded. The date goes through
-                    ' ToShortDateString and CDate so only the date part is passed. The vendor
+                    ' undone here, but their rows are unticked so a retry does not pay them twice.
+                    ' The date goes through ToShortDateString and CDate so only the date part is
+                    ' passed. The vendor
                     ' address is built as three lines: address, city, then state and zip.
                     myGL.PayInvoice(P3_UI_Module.CoID, oPayable.payable_id, BankAccount.bank_account_id, BankAccount.account_code, 0, CDate(Me.txtDate.Value.ToShortDateString), CheckItem.amount, myGL.CheckAmountToWords(CheckItem.amount), Vendor.company_name, Vendor.address & vbCrLf & Vendor.city & vbCrLf & Vendor.state & " " & Vendor.zip, Vendor.vendor_id, 0, "Vendor", "Bill Pay", P3_UI_Module.thisUser.user_id, Me.optPrint.Checked)
+                    Me.fgExpense.Item(i, 1) = False
                 End If
             Next
 
@@ -245,8 +247,12 @@ Partial Public Class frmPayBills
             ' Size the grid to the bills
             Me.fgExpense.Rows.Count = dt.Rows.Count + 1
             ' Only columns 2 to 6 are written here. Any Pay tick or pay amount already in a row is
-            ' left as it was.
+            ' left as it was, unless the row now holds a different bill.
             For Each row In dt.Rows
+                If CStr(Me.fgExpense.GetData(i, 3)) <> CStr(row.Item("payable_id")) Then
+                    Me.fgExpense.Item(i, 1) = False
+                    Me.fgExpense.Item(i, Me.fgExpense.Cols.Count - 1) = 0
+                End If
 
                 Me.fgExpense.Item(i, 2) = row.Item("due_date")
                 Me.fgExpense.Item(i, 3) = row.Item("payable_id")
