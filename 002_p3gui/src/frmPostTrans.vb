@@ -737,7 +737,7 @@ Public Class frmPostTrans
             myTenant.tenant_id = P3_UI_Module.GetComboKey(cboTenant.SelectedItem)
             P3_UI_Module.PrintTenantReceipt(Me.MdiParent, myTenant)
         Catch ex As Exception
-
+            P3_UI_Module.UIErrorMessage(Me, ex, "post_trans:PrintStatement", "")
         End Try
     End Sub
 
