@@ -122,7 +122,7 @@ CleanUp:
     Private Sub cmdSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectAll.Click
         Try
             Dim irow As Integer
-            For irow = 1 To fgExpense.Rows.Count Step 1
+            For irow = 1 To fgExpense.Rows.Count - 1 Step 1
                 fgExpense(irow, 1) = True
             Next
         Catch ex As Exception
@@ -133,7 +133,7 @@ CleanUp:
     Private Sub cmdSelectNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectNone.Click
         Try
             Dim irow As Integer
-            For irow = 1 To fgExpense.Rows.Count Step 1
+            For irow = 1 To fgExpense.Rows.Count - 1 Step 1
                 fgExpense(irow, 1) = False
             Next
         Catch ex As Exception
@@ -181,7 +181,7 @@ CleanUp:
     Private Sub cmdMarkAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMarkAll.Click
         Try
             Dim irow As Integer
-            For irow = 1 To fgExpense.Rows.Count Step 1
+            For irow = 1 To fgExpense.Rows.Count - 1 Step 1
                 ' Setting column 4 here raises CellChanged, which saves the printed state of each
                 ' selected row.
                 If fgExpense(irow, 1) Then
