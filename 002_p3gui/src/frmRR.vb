@@ -106,8 +106,8 @@ Partial Public Class frmRR
 
             dt = Nothing
 
-            ' Every reload blanks the summary and hides the payment group. last_tenant_id is left
-            ' as it is.
+            ' Every reload blanks the summary and hides the payment group. ClearSummary also
+            ' resets last_tenant_id.
             Call ClearSummary()
             Me.Text = "Rent-Roll: (" & lvwRR.Items.Count & ") Leases."
 
@@ -138,8 +138,8 @@ Partial Public Class frmRR
                 grpPayment.Visible = True
 
                 ' Exit Sub inside Try still runs Finally, so the cursor is reset. The payment
-                ' group is shown before this check, so reselecting the cached tenant re-shows it
-                ' after a reload has hidden it. The summary labels are not refilled in that case.
+                ' group is shown before this check, so it is visible for the cached tenant too.
+                ' The summary labels are not refilled in that case.
                 If last_tenant_id = sID Then Exit Sub
 
                 grpSummary.Text = "TenantGlance(tm) for: " _
@@ -468,9 +468,7 @@ Partial Public Class frmRR
                 ' Len of Nothing is 0, so no reselection is tried when nothing was selected before
                 ' the reload.
                 If Len(strCurrentID) > 0 Then SetSelectedIndex(strCurrentID)
-                ' The reselection above fires SelectedIndexChanged, which returns early for the
-                ' cached tenant and leaves the labels blank after ClearSummary. That is why the
-                ' summary is reloaded directly here.
+                ' The summary for the reselected row is also reloaded directly here.
                 If lvwRR.SelectedItems.Count > 0 Then
                     If lvwRR.SelectedItems.Count > 0 Then
                         strCurrentID = lvwRR.SelectedItems(0).Tag
@@ -505,6 +503,8 @@ Partial Public Class frmRR
         txtPropID.Text = ""
         txtRent.Text = ""
         txtUnitCode.Text = ""
+        ' The labels are blank, so the next selection must reload the summary.
+        last_tenant_id = Nothing
         ' The payment group is visible only while a row is selected.
         grpPayment.Visible = False
     End Sub
