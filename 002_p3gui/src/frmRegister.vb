@@ -13,7 +13,7 @@ Public Class frmRegister
         Try
             ReDim ColWidths(fgExpense.Cols.Count)
             Dim iCtr As Integer
-            For iCtr = 1 To fgExpense.Cols.Count
+            For iCtr = 1 To fgExpense.Cols.Count - 1
                 ColWidths(iCtr) = fgExpense.Cols(iCtr).Width
             Next
 
@@ -90,7 +90,7 @@ Public Class frmRegister
                 Dim iCtr As Integer
                 ' A new DataSource rebuilds the columns, so the saved designer widths are
                 ' reapplied here.
-                For iCtr = 1 To fgExpense.Cols.Count
+                For iCtr = 1 To fgExpense.Cols.Count - 1
                     fgExpense.Cols(iCtr).Width = ColWidths(iCtr)
                 Next iCtr
             Catch ex As Exception
@@ -107,7 +107,7 @@ Public Class frmRegister
 
             txtBankBal.Text = Format(myGL.GLAccountBalance(CoID, GetComboKey(cboBankAccount.SelectedItem), ""), "c")
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "ReloadRegister", "")
         End Try
     End Sub
 
@@ -180,7 +180,7 @@ Public Class frmRegister
             End If
 
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "cmdJournal_Click", "")
         End Try
 
     End Sub
@@ -194,7 +194,7 @@ Public Class frmRegister
                 MsgBox("Please select a valid row to view!", MsgBoxStyle.Exclamation, Application.ProductName)
             End If
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "cmdCheck_Click", "")
         End Try
     End Sub
 
