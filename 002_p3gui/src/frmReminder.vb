@@ -277,7 +277,7 @@ Public Class frmReminder
             End If
 
         Catch ex As Exception
-
+            Call P3_UI_Module.UIErrorMessage(Me, ex, "lvwjob_SelectedIndexChanged", "")
         End Try
 
     End Sub
@@ -408,8 +408,9 @@ Public Class frmReminder
 
             Catch ex As Exception
                 ' A failure partway leaves earlier leases charged and their references removed.
-                ' The refresh shows only the leases still outstanding, and no message is shown.
+                ' The refresh shows only the leases still outstanding, and the error is then shown.
                 cmdRefresh.PerformClick()
+                Call P3_UI_Module.UIErrorMessage(Me, ex, "cmdPostSelectedRent_Click", "")
                 Exit Sub
             End Try
 
