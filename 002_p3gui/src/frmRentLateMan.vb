@@ -28,6 +28,7 @@ Public Class frmRentLateMan
             LoadAllTenantsWithNoRentByMonth(lvwRent, GetComboKey(cboMonth.SelectedItem))
             txtCount.Text = "(" & lvwRent.Items.Count & ") Lease(s) with Unposted Rent for select period. "
         Catch ex As Exception
+            UIErrorMessage(Me, ex, "frmRentLateMan_Load", "")
         Finally
             ' Cleared in Finally so later month changes still reload the list even if the load
             ' above failed.
@@ -109,6 +110,7 @@ Public Class frmRentLateMan
                 End Try
                 ' Reloading drops the leases just posted, since only unposted ones are listed.
                 LoadAllTenantsWithNoRentByMonth(lvwRent, GetComboKey(cboMonth.SelectedItem))
+                txtCount.Text = "(" & lvwRent.Items.Count & ") Lease(s) with Unposted Rent for select period. "
             End If
 
         Catch ex As Exception
