@@ -112,7 +112,7 @@ Partial Public Class frmSystemPref
             End If
 
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "m_company_Load", "")
         Finally
 
             Cursor.Current = Cursors.Default
@@ -577,7 +577,7 @@ Partial Public Class frmSystemPref
             siteEdt.callForm = Me
             siteEdt.Show()
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "cmdNewSite_Click", "")
         End Try
 
 
@@ -682,8 +682,8 @@ Partial Public Class frmSystemPref
 
             View_Entity_Details(Me.lvwUser, Me, "user_id", "co_user", Me.MdiParent, "")
 
-        Catch
-
+        Catch ex As Exception
+            UIErrorMessage(Me, ex, "cmdDetails_Click", "")
         End Try
 
     End Sub
