@@ -543,8 +543,8 @@ Public Class frmCheckbook
 
     Private Sub cmdClearRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearRow.Click
         Try
-            ' Row 1 is never removed. RemoveItem shortens the grid by one row.
-            If fgExpense.Row > 1 Then
+            ' Any data row below the fixed header can be removed. RemoveItem shortens the grid by one row.
+            If fgExpense.Row >= fgExpense.Rows.Fixed Then
                 fgExpense.RemoveItem(fgExpense.Row)
             End If
         Catch ex As Exception
@@ -682,7 +682,7 @@ Public Class frmCheckbook
                 End If
             End If
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "cmdVoidCheck_Click", "")
         End Try
     End Sub
 
@@ -721,8 +721,9 @@ Public Class frmCheckbook
         Try
             ' Only a saved register is written here. A new check passes the flag through
             ' SubmitCheck.
+            If iLoading Then Return
             If myRegister.InDatabase Then
-                myRegister.to_print = True
+                myRegister.to_print = chkPrintCheck.Checked
                 myRegister.UpdateRecord(CoID, thisUser.user_id)
             End If
         Catch ex As Exception
