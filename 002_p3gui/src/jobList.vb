@@ -174,11 +174,11 @@ Public Class jobList
             ssql = ssql & sWhere
 
             Try 'check for date
-                ' Assigning the DateTime to a String formats it with the current culture. The
+                ' The DateTime is formatted in a culture-independent form. The
                 ' result is embedded as a literal that the database must parse. A failure here
                 ' shows the message and leaves the list as it was.
-                sFrom = dtStart.Value
-                sTo = txtTo.Value
+                sFrom = dtStart.Value.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
+                sTo = txtTo.Value.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
                 ssql = ssql & " and job.creationdate >= '" & sFrom & "'"
                 ssql = ssql & " and job.creationdate <= '" & sTo & "'"
@@ -333,7 +333,7 @@ Public Class jobList
             End If
 
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "jobList_cmdPrint_Click", "")
         End Try
     End Sub
     Private Sub TabControl1_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectionChanged
