@@ -197,6 +197,7 @@
         Me.txtcomment.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.txtcomment.Location = New System.Drawing.Point(152, 128)
         Me.txtcomment.MaxLength = 2147483647
+        Me.txtcomment.Multiline = True
         Me.txtcomment.Name = "txtcomment"
         Me.txtcomment.ScrollBars = System.Windows.Forms.ScrollBars.Both
         Me.txtcomment.Size = New System.Drawing.Size(352, 136)
