@@ -12,6 +12,7 @@ Public Class job_activityList
     Public strEntity As String = "job_activity"
 
     Private lvwColumnSorter As ListViewColumnSorter
+    Private mblnLoadFailed As Boolean = False
 
     Public Sub New()
         MyBase.New()
@@ -142,9 +143,11 @@ Public Class job_activityList
 
             'Update total no. records
             lblTotal.Text = lvwjob_activity.Items.Count & " record(s)"
+            mblnLoadFailed = False
 
         Catch ex As Exception
 
+            mblnLoadFailed = True
             UIErrorMessage(Me, ex, "job_activityList_Load", "")
 
         Finally
@@ -220,11 +223,12 @@ Public Class job_activityList
     End Sub
 
     ''' <summary>
-    ''' Runs a refresh every time the form is activated, so the list reloads when focus returns from
-    ''' a detail or new-record screen.
+    ''' Runs a refresh when the form is activated, so the list reloads when focus returns from
+    ''' a detail or new-record screen. After a failed load, only the Refresh button reloads.
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
+            If mblnLoadFailed Then Exit Sub
             cmdRefresh.PerformClick()
         Catch ex As Exception
             UIErrorMessage(Me, ex, "Form_Activated", "")
