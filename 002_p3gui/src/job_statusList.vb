@@ -8,6 +8,8 @@ Partial Public Class job_statusList
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        lvwColumnSorter = New ListViewColumnSorter()
+        Me.lvwjob_status.ListViewItemSorter = lvwColumnSorter
     End Sub
 
     Public Property KeyName() As String
