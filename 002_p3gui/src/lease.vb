@@ -121,6 +121,7 @@ Public Class lease
             ' An empty cosigner_id means no cosigner, and the button is disabled.
             If mylease.cosigner_id.Length > 0 Then
                 cmdCosigner.Text = mylease.cosigner_id & "-" & myBus.GetTenantNameByTenantID(mylease.cosigner_id, SiteID, CoID)
+                cmdCosigner.Enabled = True
                 lblCo.Enabled = True
             Else
                 cmdCosigner.Enabled = False
@@ -373,7 +374,7 @@ Public Class lease
             End If
 
             'Check to see if a new rent amount has been entered.
-            txtNewRent.Text.Replace("$", "")
+            txtNewRent.Text = txtNewRent.Text.Replace("$", "")
             ' IsNumeric runs first so CDec below cannot throw on text. Zero and negative rents are
             ' rejected.
             If Not IsNumeric(txtNewRent.Text) Then
@@ -415,6 +416,7 @@ Public Class lease
             View_Entity_Details(Nothing, Me, "tenant_id", "tenant", MdiParent, mylease.cosigner_id)
 
         Catch ex As Exception
+            UIErrorMessage(Me, ex, "cmdCosigner_Click", "")
         End Try
     End Sub
 
