@@ -12,6 +12,7 @@ Public Class lease_statusList
     Public strKeyName As String = "lease_status_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "lease_status"
+    Private mblnLoadFailed As Boolean = False
 
     Public Property KeyName() As String
         Get
@@ -76,7 +77,9 @@ Public Class lease_statusList
             ' match, e.g. "0 record(s)".
             lblTotal.Text = rsTemp.Rows(0).Item("Total") & " record(s)"
             rsTemp = Nothing
+            mblnLoadFailed = False
         Catch ex As Exception
+            mblnLoadFailed = True
             UIErrorMessage(Me, ex, "lease_statusList_Load", "")
         Finally
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -120,9 +123,11 @@ Public Class lease_statusList
 
     ''' <summary>
     ''' Runs on every activation, so the list and count reload whenever the form regains focus,
-    ''' including after another window over it closes.
+    ''' including after another window over it closes, unless the last load failed; then
+    ''' the Refresh button reloads.
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If mblnLoadFailed Then Exit Sub
         Try
             cmdRefresh.PerformClick()
         Catch ex As Exception
