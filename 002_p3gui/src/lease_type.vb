@@ -55,8 +55,8 @@ Partial Class lease_type
 
             'Bind Controls
             Bind_Controls()
-            ' An id of 0 or 1 character gets the new-record prompt instead of the viewing message.
-            If Len(mylease_type.lease_type_id) > 1 Then
+            ' An empty id gets the new-record prompt instead of the viewing message.
+            If Len(mylease_type.lease_type_id) > 0 Then
                 StatusMessage("Viewing lease_type record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -115,7 +115,7 @@ Partial Class lease_type
         Try
             ' The status message is shown only when the delete helper returns True.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved lease_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted lease_type record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "lease_type_cmdDelete_Click", "")
@@ -178,9 +178,9 @@ Partial Class lease_type
             ' Pushes any pending text box edits into mylease_type before the id check and the
             ' insert or update, so a field still being edited is not lost.
             Me.BindingContext(mylease_type).EndCurrentEdit()
-            ' Ids shorter than 4 characters count as new records and are inserted; longer ids are
-            ' updated. An empty id on a blank form takes the insert branch.
-            If mylease_type.lease_type_id.Length < 4 Then
+            ' A form opened without a key holds a new record, which is inserted; a form opened
+            ' on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
 
                 'insert new record
                 mylease_type.InsertRecord(CoID, SiteID, thisUser.user_id)
