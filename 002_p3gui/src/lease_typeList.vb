@@ -6,6 +6,8 @@ Public Class lease_typeList
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        lvwColumnSorter = New ListViewColumnSorter()
+        lvwlease_type.ListViewItemSorter = lvwColumnSorter
     End Sub
 
     ''' <summary>
