@@ -219,7 +219,7 @@ Partial Public Class owner
             LoadNotes()
             LoadRecurringCharges()
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "owner_Activated", "")
         End Try
     End Sub
 
