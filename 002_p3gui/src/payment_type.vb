@@ -33,9 +33,9 @@ Public Class payment_type
             Standard_Form_Load_Formatting(Me, strEntity)
             Bind_Controls()
 
-            ' An id longer than one character counts as an existing record. Anything shorter gets
+            ' An id that is not empty counts as an existing record. An empty one gets
             ' the new-record prompt.
-            If Len(mypayment_type.payment_type_id) > 1 Then
+            If Len(mypayment_type.payment_type_id) > 0 Then
                 StatusMessage("Viewing payment_type record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -91,7 +91,7 @@ Public Class payment_type
             ' The status message appears only when the helper reports success. A false return
             ' leaves the status unchanged.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved payment_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted payment_type record with reference [" & strKeyValue & "]", Me)
             End If
         Catch eX As Exception
             UIErrorMessage(Me, eX, "payment_type_cmdDelete_Click", "")
@@ -144,9 +144,9 @@ Public Class payment_type
             ' reads its fields.
             Me.BindingContext(mypayment_type).EndCurrentEdit()
 
-            ' An id shorter than 4 characters, including an empty one, is treated as not yet
-            ' stored, so it is inserted. Longer ids are updated.
-            If mypayment_type.payment_type_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted. A
+            ' form opened on a record updates it.
+            If Len(strKeyValue) = 0 Then
 
                 mypayment_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' This reloads a fresh object under the new id. Bind_Controls must follow, or the
