@@ -20,6 +20,8 @@ Public Class payment_typeList
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        lvwColumnSorter = New ListViewColumnSorter()
+        Me.lvwpayment_type.ListViewItemSorter = lvwColumnSorter
 
     End Sub
 
