@@ -41,7 +41,7 @@ Public Class priority_type
             Bind_Controls()
 
             ' Len treats Nothing as 0, so an unset identifier shows the new-record prompt.
-            If Len(Me.mypriority_type.priority_type_id) > 1 Then
+            If Len(Me.mypriority_type.priority_type_id) > 0 Then
                 StatusMessage("Viewing priority_type record with reference [" + strKeyValue + "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -104,7 +104,7 @@ Public Class priority_type
                 Exit Sub
             End If
 
-            StatusMessage("Successfully saved priority_type record with reference [" + strKeyValue + "]", Me)
+            StatusMessage("Successfully deleted priority_type record with reference [" + strKeyValue + "]", Me)
 
             Exit Try
 
@@ -172,9 +172,9 @@ Public Class priority_type
             ' last edited value would not be sent to the insert or update.
             Me.BindingContext(mypriority_type).EndCurrentEdit()
 
-            ' An identifier shorter than four characters is taken as a new record and inserted;
-            ' anything longer is updated. A blank identifier (length 0) always inserts.
-            If Me.mypriority_type.priority_type_id.Length < 4 Then
+            ' A form with no key value holds a new record, which is inserted; a record loaded
+            ' under a key value is updated.
+            If Len(strKeyValue) = 0 Then
                 mypriority_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue reloads the record under the newly assigned identifier, so the
                 ' controls are rebound right after.
