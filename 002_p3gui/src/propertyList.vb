@@ -230,7 +230,7 @@ Public Class propertyList
             ' and does not block it.
             frm.Show()
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "propertyList_cmdSearch_Click", "")
 
         End Try
     End Sub
