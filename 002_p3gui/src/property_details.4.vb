@@ -597,7 +597,7 @@ Partial Public Class property_details
         'ColumnHeader8
         '
         Me.ColumnHeader8.Text = "Rent"
-        Me.ColumnHeader8.Width = 750
+        Me.ColumnHeader8.Width = 75
         '
         'tbpUnits
         '
