@@ -218,7 +218,7 @@ Partial Public Class property_details
             Next
             txtOverDue.Text = Format(over_due, "Currency")
             txtBalance.Text = Format(balance, "Currency")
-            txtNSFs.Text = Format(nsfs, "Currency")
+            txtNSFs.Text = CStr(nsfs)
             txtDeposits.Text = Format(dep_amt, "Currency")
 
         Catch myException As Exception
