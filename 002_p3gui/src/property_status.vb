@@ -45,9 +45,9 @@ Public Class property_status
             Cursor.Current = Cursors.WaitCursor
             Call Standard_Form_Load_Formatting(Me, strEntity)
             Call Bind_Controls()
-            ' An id of one character or fewer is treated as no record, so the screen opens in
+            ' An empty id is treated as no record, so the screen opens in
             ' new-record mode.
-            If Len(myproperty_status.property_status_id) > 1 Then
+            If Len(myproperty_status.property_status_id) > 0 Then
                 Call StatusMessage("Viewing property_status record with reference [" & strKeyValue & "]", Me)
             Else
                 Call StatusMessage("Please enter the new record.", Me)
@@ -97,7 +97,7 @@ Public Class property_status
     Private Sub cmdDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                Call StatusMessage("Successfully saved property_status record with reference [" & strKeyValue & "]", Me)
+                Call StatusMessage("Successfully deleted property_status record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             Call UIErrorMessage(Me, ex, "property_status_cmdDelete_Click", "")
@@ -141,9 +141,9 @@ Public Class property_status
             ' Pushes the pending edit of the focused text box into the object. Without this, the
             ' last typed value would not be written.
             Me.BindingContext(myproperty_status).EndCurrentEdit()
-            ' Ids shorter than four characters are inserted as new records. Longer ids are updated
-            ' in place.
-            If myproperty_status.property_status_id.Length < 4 Then
+            ' A form opened without a key holds a new record, which is inserted. A form opened
+            ' on a record updates it in place.
+            If Len(strKeyValue) = 0 Then
                 Call myproperty_status.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Reloads the record under the id assigned by the insert. Because this swaps the
                 ' object, the controls must be rebound next.
