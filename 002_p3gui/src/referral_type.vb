@@ -43,7 +43,7 @@ Public Class referral_type
             Bind_Controls()
 
             ' Len gives 0 for an empty or Nothing id, so such a record is reported as a new entry.
-            If Len(myreferral_type.referral_type_id) > 1 Then
+            If Len(myreferral_type.referral_type_id) > 0 Then
 
                 StatusMessage("Viewing referral_type record with reference [" & strKeyValue & "]", Me)
 
@@ -98,7 +98,7 @@ Public Class referral_type
 
             ' The status line is shown only when the delete call returns True.
             If FormDetail_DeleteEntity(Me, Me.strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved referral_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted referral_type record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As System.Exception
             UIErrorMessage(Me, ex, "referral_type_cmdDelete_Click", "")
@@ -159,10 +159,9 @@ Public Class referral_type
             ' reads it.
             Me.BindingContext(myreferral_type).EndCurrentEdit()
 
-            ' An id shorter than four characters is treated as a record not yet stored, so it is
-            ' inserted; a blank new entry (length 0) always takes this branch, and any longer id
-            ' is updated in place.
-            If myreferral_type.referral_type_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myreferral_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Assigning the key reloads the new record into a new object, so Bind_Controls
                 ' must follow or the screen keeps showing the old instance.
