@@ -43,8 +43,8 @@ Public Class relationship
 
 			With myrelationship
 				' Len returns 0 for Nothing, so an unset id shows the new-record message. An id of
-				' two or more characters is reported as an existing record.
-				If Len(.relationship_id) > 1 Then
+				' one or more characters is reported as an existing record.
+				If Len(.relationship_id) > 0 Then
 					StatusMessage("Viewing relationship record with reference [" & strKeyValue & "]", Me)
 				Else
 					StatusMessage("Please enter the new record.", Me)
@@ -99,7 +99,7 @@ Public Class relationship
 		Try
 			' The status message is shown only when the delete call returns True.
 			If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-				StatusMessage("Successfully saved relationship record with reference [" & strKeyValue & "]", Me)
+				StatusMessage("Successfully deleted relationship record with reference [" & strKeyValue & "]", Me)
 			End If
 
 		Catch ex As Exception
@@ -151,9 +151,9 @@ Public Class relationship
 			BindingContext(myrelationship).EndCurrentEdit()
 
 			With myrelationship
-				' Ids shorter than four characters are treated as unsaved and inserted; an empty
-				' id (length 0) inserts, while "ABCD" (length 4) updates.
-				If .relationship_id.Length < 4 Then
+				' A form with no key value loaded holds an unsaved record and inserts it; a form
+				' opened on an existing key updates that record.
+				If Len(strKeyValue) = 0 Then
 					.InsertRecord(CoID, SiteID, thisUser.user_id)
 					' Setting KeyValue replaces myrelationship with a freshly loaded instance, so
 					' the existing bindings still point at the old object until Bind_Controls runs
