@@ -56,7 +56,7 @@ Public Class siteList
         ' Returns True when the statement runs, and False after the error has been reported.
         Try
             Dim oData As New P3DataLib.classDataLib(ConnectionString)
-            Dim sSQL As String = "DELETE FROM " & strEntity & " WHERE " & pKeyName & " = " & pKeyValue & " and co_id = '" & Replace(CoID, "'", "''") & "'"
+            Dim sSQL As String = "DELETE FROM " & strEntity & " WHERE " & pKeyName & " = '" & Replace(pKeyValue, "'", "''") & "' and co_id = '" & Replace(CoID, "'", "''") & "'"
             oData.ExecuteSQL(sSQL)
             oData = Nothing
             Return True
