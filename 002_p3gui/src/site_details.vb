@@ -32,9 +32,9 @@ Partial Public Class site
 
             Me.ActiveControl = txtdescription
 
-            ' The copy-from site picker is shown only when site_id is 1 or less. A new record
+            ' The copy-from site picker is shown only when site_id is below 1. A new record
             ' (site_id below 1) must choose a source site before it can be saved.
-            If mysite.site_id > 1 Then
+            If mysite.site_id > 0 Then
                 cboSite.Visible = False
                 lblSite.Visible = False
                 StatusMessage("Viewing site record with reference [" & strKeyValue & "]", Me)
@@ -118,7 +118,7 @@ Partial Public Class site
     Private Sub cmdDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved site record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted site record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "site_cmdDelete_Click", "")
