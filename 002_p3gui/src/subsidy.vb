@@ -45,9 +45,9 @@ Public Class subsidy
             Standard_Form_Load_Formatting(Me, strEntity)
             Call Bind_Controls()
 
-            ' A key longer than one character is treated as an existing record. Otherwise the form
+            ' A key that is not empty is treated as an existing record. Otherwise the form
             ' is in new-record mode.
-            If Len(mysubsidy.subsidy_id) > 1 Then
+            If Len(mysubsidy.subsidy_id) > 0 Then
                 StatusMessage("Viewing subsidy record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -101,7 +101,7 @@ Public Class subsidy
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved subsidy record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted subsidy record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -146,9 +146,9 @@ Public Class subsidy
                 ' Commits the pending edit from the bound controls into mysubsidy before it is
                 ' written. Without this, the value still being typed may not reach the record.
                 Me.BindingContext(mysubsidy).EndCurrentEdit()
-                ' A subsidy_id shorter than four characters is taken as a record not yet stored
-                ' and is inserted. Any longer id is updated in place.
-                If mysubsidy.subsidy_id.Length < 4 Then
+                ' A form opened without a key holds a record not yet stored, so it is inserted; a
+                ' form opened on a record, whatever the length of its id, updates it.
+                If Len(strKeyValue) = 0 Then
                     mysubsidy.InsertRecord(CoID, SiteID, thisUser.user_id)
                     ' Setting KeyValue replaces mysubsidy with a new instance loaded by the new
                     ' id. The controls are still bound to the old instance, so they must be
