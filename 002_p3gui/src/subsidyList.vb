@@ -158,6 +158,10 @@ Public Class subsidyList
     End Sub
 
     Private Sub lvwsubsidy_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvwsubsidy.ColumnClick
+        If lvwColumnSorter Is Nothing Then
+            lvwColumnSorter = New ListViewColumnSorter()
+            Me.lvwsubsidy.ListViewItemSorter = lvwColumnSorter
+        End If
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwColumnSorter.SortColumn) Then
             ' Reverse the current sort direction for this column.
