@@ -4,6 +4,7 @@ Public Class task_statusList
     Public strKeyName As String = "task_status_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "task_status"
+    Private bActivatedRefresh As Boolean = False
 
     Property KeyName() As String
         Get
@@ -124,12 +125,17 @@ Public Class task_statusList
     ''' active show up on return.
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        ' Activation caused by closing a dialog raised during this refresh is skipped.
+        If bActivatedRefresh Then Exit Sub
+        bActivatedRefresh = True
         Try
             ' PerformClick raises Click only while cmdRefresh can be selected, so disabling or
             ' hiding that button also stops the refresh on activation.
             cmdRefresh.PerformClick()
         Catch ex As Exception
             UIErrorMessage(Me, ex, "Form_Activated", "")
+        Finally
+            bActivatedRefresh = False
         End Try
     End Sub
 
