@@ -153,9 +153,9 @@ Partial Public Class tenant
             Me.tabInner.TabPages(0).Show()
             Me.tabInner.TabPages(0).Refresh()
 
-            ' An id of length 0 or 1 takes the new-record branch, while the fill methods only
+            ' An empty id takes the new-record branch, matching the fill methods, which only
             ' require a length above 0.
-            If Len(mytenant.tenant_id) > 1 Then
+            If Len(mytenant.tenant_id) > 0 Then
                 fillTenantLedger(mytenant.tenant_id)
                 fillServiceCalls(mytenant.tenant_id)
                 ' The title carries the tenant's name so separate tenant windows can be told
