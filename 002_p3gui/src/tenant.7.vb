@@ -5,6 +5,10 @@ Partial Public Class tenant
         Try
             Dim squery As String
             Dim myData As New P3DataLib.classDataLib(P3_UI_Module.ConnectionString)
+            If lvwRecurringCharges.SelectedItems.Count < 1 Then
+                MsgBox("Please select the recurring charge to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
 
             squery = "DELETE FROM recurring_charge where recurring_charge_id ='" & Replace(CStr(lvwRecurringCharges.SelectedItems(0).Tag), "'", "''") & "' and tenant_id = '" & Replace(KeyValue, "'", "''") & "' "
             squery &= " and site_id = " & SiteID & " and co_id ='" & Replace(CoID, "'", "''") & "'"
@@ -80,7 +84,7 @@ Partial Public Class tenant
             myform.MdiParent = Me.MdiParent
             myform.Show()
         Catch ex As Exception
-
+            P3_UI_Module.UIErrorMessage(Me, ex, "cmdLeaseDetails_Click", "")
         End Try
     End Sub
 
@@ -97,7 +101,9 @@ Partial Public Class tenant
                     mytenant.GetRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
                 End If
             Catch ex As Exception
+                P3_UI_Module.UIErrorMessage(Me, ex, "tenant_Activated", "")
                 Me.Close()
+                Exit Sub
             End Try
 
             sSQL = "select tenant_id,(first_name + ' ' + last_name + ' (' + tenant_id + ')') as t_name from tenant where tenant_status_code <> 105 and site_id = " & P3_UI_Module.SiteID & " and co_id = '" & Replace(P3_UI_Module.CoID, "'", "''") & "' order by tenant.last_name"
@@ -158,7 +164,7 @@ Partial Public Class tenant
             End If
 
         Catch ex As Exception
-
+            P3_UI_Module.UIErrorMessage(Me, ex, "tenant_Activated", "")
         Finally
             iLoading = False
         End Try
@@ -335,7 +341,7 @@ Partial Public Class tenant
         Try
             P3_UI_Module.View_Entity_Details(Me.lvwServiceCalls, Me, "job_id", "job", Me.MdiParent, "")
         Catch ex As Exception
-
+            P3_UI_Module.UIErrorMessage(Me, ex, "cmdServiceCallsDetail_Click", "")
         End Try
     End Sub
 
