@@ -5,6 +5,7 @@ Public Class tenant_activityList
     Public strKeyName2 As String = ""
     Public strEntity As String = "tenant_activity"
     Private lvwColumnSorter As ListViewColumnSorter
+    Private bLoadFailed As Boolean = False
 
 
     Public Sub New()
@@ -100,6 +101,7 @@ Public Class tenant_activityList
         Dim strSQL As String
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+            bLoadFailed = False
             objData = New classDataLib(ConnectionString)
 
 
@@ -111,6 +113,7 @@ Public Class tenant_activityList
             ' The count is read after loading, so 12 rows shows "12 record(s)".
             lblTotal.Text = lvwtenant_activity.Items.Count & " record(s)"
         Catch ex As Exception
+            bLoadFailed = True
             UIErrorMessage(Me, ex, "tenant_activityList_Load", "")
         Finally
             Cursor.Current = Cursors.Default
@@ -175,7 +178,8 @@ Public Class tenant_activityList
         Try
             ' Activated fires each time the form regains focus, so the list reloads after a detail
             ' or new-record screen closes. Any sort order chosen by clicking headers is reapplied
-            ' by the sorter after the reload.
+            ' by the sorter after the reload. After a failed load, only the Refresh button reloads.
+            If bLoadFailed Then Exit Sub
             cmdRefresh.PerformClick()
         Catch ex As Exception
             UIErrorMessage(Me, ex, "Form_Activated", "")
