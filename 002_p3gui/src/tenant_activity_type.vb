@@ -39,9 +39,9 @@ Public Class tenant_activity_type
 
             Call Bind_Controls()
 
-            ' An id longer than one character is treated as an existing record. An empty or
-            ' one-character id shows the new-record prompt.
-            If Len(mytenant_activity_type.tenant_activity_type_id) > 1 Then
+            ' An id that is not empty is treated as an existing record. An empty
+            ' id shows the new-record prompt.
+            If Len(mytenant_activity_type.tenant_activity_type_id) > 0 Then
                 P3_UI_Module.StatusMessage("Viewing tenant_activity_type record with reference [" & strKeyValue & "]", Me)
             Else
                 P3_UI_Module.StatusMessage("Please enter the new record.", Me)
@@ -92,7 +92,7 @@ Public Class tenant_activity_type
         Try
             ' The status message is shown only when the delete helper returns True.
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                P3_UI_Module.StatusMessage("Successfully saved tenant_activity_type record with reference [" & strKeyValue & "]", Me)
+                P3_UI_Module.StatusMessage("Successfully deleted tenant_activity_type record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -143,9 +143,9 @@ Public Class tenant_activity_type
             ' Pending control edits must be committed into the object before the id check and the
             ' insert or update read it.
             Me.BindingContext(mytenant_activity_type).EndCurrentEdit()
-            ' An id shorter than four characters, including an empty one, is handled as a new
-            ' record and inserted. Anything longer is updated.
-            If mytenant_activity_type.tenant_activity_type_id.Length < 4 Then
+            ' A form opened without a key holds a new record, which is inserted. A form opened
+            ' on a record updates it.
+            If Len(strKeyValue) = 0 Then
                 'insert 
                 mytenant_activity_type.InsertRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
                 ' Reassigning KeyValue reloads the record under its new id and replaces the
