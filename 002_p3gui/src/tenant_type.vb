@@ -54,9 +54,9 @@ Public Class tenant_type
             Standard_Form_Load_Formatting(Me, strEntity)
             ' bind fields 
             Bind_Controls()
-            ' Len returns 0 for Nothing, so an unset id, and also a one-character id, shows the
+            ' Len returns 0 for Nothing, so an unset or empty id shows the
             ' new-record message.
-            If Len(mytenant_type.tenant_type_id) > 1 Then
+            If Len(mytenant_type.tenant_type_id) > 0 Then
                 StatusMessage("Viewing tenant_type record with reference [" & Me.strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -106,7 +106,7 @@ Public Class tenant_type
             ' The status message is shown only when the helper returns True. A False result leaves
             ' the screen unchanged.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved tenant_type record with reference [" & Me.strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted tenant_type record with reference [" & Me.strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "tenant_type_cmdDelete_Click", "")
@@ -147,8 +147,8 @@ Public Class tenant_type
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ' An id shorter than 4 characters is treated as unsaved and inserted. Anything longer is
-        ' updated. Any exception from either call lands in the Catch, leaving the form on the
+        ' A form opened without a key holds an unsaved record, which is inserted. A form opened
+        ' on a record updates it. Any exception from either call lands in the Catch, leaving the form on the
         ' unsaved object.
         Try
             ' standard template code - do not change
@@ -157,7 +157,7 @@ Public Class tenant_type
             ' end the current edit of the bindings and update the details object
             Me.BindingContext(mytenant_type).EndCurrentEdit()
             ' form specific code - to change
-            If mytenant_type.tenant_type_id.Length < 4 Then
+            If Len(strKeyValue) = 0 Then
                 ' insert the new record
                 mytenant_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue swaps in a new mytenant_type, and the existing bindings still
