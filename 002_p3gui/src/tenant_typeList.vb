@@ -26,6 +26,8 @@ Public Class tenant_typeList
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        lvwColumnSorter = New ListViewColumnSorter()
+        Me.lvwtenant_type.ListViewItemSorter = lvwColumnSorter
 
     End Sub
 
