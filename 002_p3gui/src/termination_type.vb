@@ -50,9 +50,9 @@ Public Class termination_type
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             Standard_Form_Load_Formatting(Me, strEntity)
             Bind_Controls()
-            ' An id longer than one character is taken as an existing record. Anything shorter
+            ' An id that is not empty is taken as an existing record. An empty one
             ' shows the new-record prompt instead.
-            If Len(mytermination_type.termination_type_id) > 1 Then
+            If Len(mytermination_type.termination_type_id) > 0 Then
                 StatusMessage("Viewing termination_type record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -105,7 +105,7 @@ Public Class termination_type
         Try
             ' strKeyName and strKeyValue together identify the row for the shared delete helper.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved termination_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted termination_type record with reference [" & strKeyValue & "]", Me)
             End If
         Catch myException As System.Exception
             UIErrorMessage(Me, myException, "termination_type_cmdDelete_Click", "")
@@ -152,9 +152,9 @@ Public Class termination_type
             ' This pushes any edit still pending in the focused control into mytermination_type,
             ' so the value typed last is not lost.
             BindingContext.Item(mytermination_type).EndCurrentEdit()
-            ' An id under four characters is treated as not yet stored, so the record is inserted.
-            ' For example, an empty id inserts, while an id of four or more characters updates.
-            If mytermination_type.termination_type_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted. A
+            ' form opened on a record updates it.
+            If Len(strKeyValue) = 0 Then
                 mytermination_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Assigning KeyValue swaps in a reloaded object, so the controls must be rebound
                 ' to it.
