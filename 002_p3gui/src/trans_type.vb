@@ -45,9 +45,8 @@ Public Class trans_type
             'Bind the User Controls
             Bind_Controls()
 
-            ' An id of one character or less counts as a new record here, while cmdSave treats
-            ' anything under four characters as new.
-            If Len(mytrans_type.trans_type_id) > 1 Then
+            ' An empty id counts as a new record here, as a form without a key does in cmdSave.
+            If Len(mytrans_type.trans_type_id) > 0 Then
                 Me.grpEffect.Enabled = False
                 Me.txtaccount_code.Enabled = False
                 Me.txttrans_code.Enabled = False
@@ -125,7 +124,7 @@ Public Class trans_type
         Try
             ' Delete is keyed on strKeyValue, which is set only through KeyValue, so it stays
             ' empty for a record that has never been saved.
-            If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then StatusMessage("Successfully saved trans_type record with reference [" & strKeyValue & "]", Me)
+            If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then StatusMessage("Successfully deleted trans_type record with reference [" & strKeyValue & "]", Me)
         Catch myex As Exception
             UIErrorMessage(Me, myex, "trans_type_cmdDelete_Click", "")
         Finally
@@ -181,7 +180,7 @@ Public Class trans_type
             ' Only new records pass this check. A record that exists is just updated, so its code,
             ' account and effect are never checked or changed on that path, which is why Load
             ' locks those controls.
-            If mytrans_type.trans_type_id.Length < 4 Or Not mytrans_type.InDatabase Then
+            If Len(strKeyValue) = 0 Or Not mytrans_type.InDatabase Then
                 Try
                     ' IsNumeric has already passed, but CLng can still overflow on a very long
                     ' number, and a fraction is rounded. The Catch turns any conversion failure
