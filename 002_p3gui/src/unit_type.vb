@@ -46,7 +46,7 @@ Public Class unit_type : Inherits clsP3DetailForm
             Call Bind_Controls()
 
             'Record specific
-            If Len(myunit_type.unit_type_id) > 1 Then
+            If Len(myunit_type.unit_type_id) > 0 Then
                 Call StatusMessage("Viewing unit_type record with reference [" & strKeyValue & "]", Me)
             Else
                 Call StatusMessage("Please enter the new record.", Me)
@@ -156,10 +156,9 @@ Public Class unit_type : Inherits clsP3DetailForm
             'End current edit.
             Me.BindingContext(myunit_type).EndCurrentEdit()
 
-            ' Ids shorter than 4 characters, including the empty id of a fresh record, are
-            ' inserted as new; longer ids update the existing row. For example, "" is inserted and
-            ' "1234" is updated.
-            If myunit_type.unit_type_id.Length < 4 Then
+            ' A form that has no key yet holds a new record, which is inserted; a form opened
+            ' with a key updates the existing row.
+            If String.IsNullOrEmpty(strKeyValue) Then
                 'Add new.
                 myunit_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue replaces myunit_type with a fresh instance loaded from the
