@@ -58,9 +58,9 @@ Partial Public Class vendor
             fgExpense.AllowEditing = False
             fgExpense.FocusRect = FocusRectEnum.None
 
-            ' A vendor id of zero or one character is treated as a new record. The tabs stay
+            ' An empty vendor id is treated as a new record. The tabs stay
             ' hidden because bills and notes are looked up by a saved vendor id.
-            If Len(myvendor.vendor_id) > 1 Then
+            If Len(myvendor.vendor_id) > 0 Then
                 tabInner.Visible = True
 
                 StatusMessage("Viewing vendor record with reference [" & strKeyValue & "]", Me)
@@ -147,7 +147,7 @@ Partial Public Class vendor
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved vendor record with reference" & " [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted vendor record with reference" & " [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "vendor_cmdDelete_Click", "")
@@ -233,9 +233,9 @@ Partial Public Class vendor
             ' The vendor type combo is not data bound, so its key is copied across by hand before
             ' saving.
             myvendor.vendor_type_id = GetComboKey(CType(cboVendorType.SelectedItem, String))
-            ' An id shorter than four characters, or a record not yet in the database, is
-            ' inserted. Anything else is updated.
-            If myvendor.vendor_id.Length < 4 Or Not myvendor.InDatabase Then
+            ' A form opened without a key, or a record not yet in the database, is inserted.
+            ' Anything else is updated.
+            If Len(strKeyValue) = 0 Or Not myvendor.InDatabase Then
                 myvendor.InsertRecord(CoID, thisUser.user_id)
                 ' Setting KeyValue reloads the vendor into a new object, so the controls must be
                 ' bound again to that object.
@@ -366,6 +366,10 @@ Partial Public Class vendor
         Try
             Dim myData As New classDataLib(ConnectionString)
             Dim strSQL As String
+            If lvwNotes.SelectedItems.Count < 1 Then
+                MsgBox("Please select the note to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
             ' The delete also matches vendor, site and company, so only a note belonging to this
             ' vendor in this company and site is removed.
             strSQL = "DELETE FROM notes where notes_id ='" & Replace(CStr(lvwNotes.SelectedItems(0).Tag), "'", "''") & "' and vendor_id = '" & Replace(Me.KeyValue, "'", "''") & "' "
@@ -390,6 +394,10 @@ Partial Public Class vendor
         Try
             Dim myData As New classDataLib(ConnectionString)
             Dim strSQL As String
+            If lvwRecurringCharges.SelectedItems.Count < 1 Then
+                MsgBox("Please select the recurring charge to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
             strSQL = "DELETE FROM recurring_charge where recurring_charge_id ='" & Replace(CStr(lvwRecurringCharges.SelectedItems(0).Tag), "'", "''") & "' and vendor_id = '" & Replace(Me.KeyValue, "'", "''") & "' "
             strSQL = strSQL & " and site_id = " & SiteID & " and co_id ='" & Replace(CoID, "'", "''") & "'"
             myData.ExecuteSQL(strSQL)
