@@ -13,6 +13,7 @@ Partial Public Class vendor
             LoadNotes()
             LoadRecurringCharges()
         Catch ex As Exception
+            UIErrorMessage(Me, ex, "vendor_Activated", "")
 
         End Try
 	End Sub
@@ -58,6 +59,7 @@ Partial Public Class vendor
 				MsgBox("Please select a valid row to view!", MsgBoxStyle.Exclamation, Application.ProductName)
 			End If
 		Catch ex As Exception
+			UIErrorMessage(Me, ex, "cmdBilldetail_Click", "")
 
 		End Try
 	End Sub
