@@ -250,6 +250,7 @@ Partial Public Class vendor_typeList
     Public strKeyName As String = "vendor_type_id"
     Public strKeyName2 As String = ""
     Public strEntity As String = "vendor_type"
+    Private blnDeleting As Boolean = False
     ''' <summary>
     ''' The setter ignores an empty or Nothing value and keeps the previous key name, so KeyName
     ''' is never empty.
@@ -277,12 +278,14 @@ Partial Public Class vendor_typeList
         Try
             ' Only a Yes answer deletes. The list is reloaded only when ListView_DeleteEntity
             ' returns True; otherwise the current rows stay as they are.
+            blnDeleting = True
             If MsgBox("Delete selected record (s) are you sure?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 If ListView_DeleteEntity(lvwvendor_type, Me, strKeyName, strEntity) Then LoadMainListView()
             End If
         Catch excpt As Exception
             UIErrorMessage(Me, excpt, "vendor_typeList_Load", "")
         Finally
+            blnDeleting = False
             Cursor.Current = Cursors.Default
         End Try
     End Sub
@@ -350,13 +353,13 @@ Partial Public Class vendor_typeList
         Form_KeyPress_Handler(Me, sender, e)
     End Sub
     ''' <summary>
-    ''' Each time this window becomes active it reloads the list, so vendor types added, edited
+    ''' Each time this window becomes active, except while a delete is in progress, it reloads the list, so vendor types added, edited
     ''' or deleted in another window show here when focus returns. Errors are reported rather
     ''' than raised from the event.
     ''' </summary>
     Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
-            cmdRefresh.PerformClick()
+            If Not blnDeleting Then cmdRefresh.PerformClick()
         Catch excpt As Exception
             UIErrorMessage(Me, excpt, "Form_Activated", "")
         End Try
