@@ -71,13 +71,13 @@ Public Class classDataLib
                     Exit Do
                 Catch ex As Exception
                     ' There are up to five attempts in total, each after the first on a fresh
-                    ' SqlConnection. After the fifth failure only ConnectionFailure is raised and
-                    ' nothing is thrown, so callers go on with an unopened connection.
+                    ' SqlConnection. After the fifth failure ConnectionFailure is raised and the
+                    ' open error is thrown to the caller.
                     If iTries < 5 Then
                         _mainConnection = New SqlConnection
                     Else
                         RaiseEvent ConnectionFailure(ex.Message)
-                        Exit Do
+                        Throw New Exception("classDataLib::CheckConnection --> " & ex.Message, ex)
                     End If
                 End Try
             Loop
