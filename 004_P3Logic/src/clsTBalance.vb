@@ -26,8 +26,9 @@ Public Class clsTBalance
         Dim objBl As clsBusinessLogic
 
         co_id = strco_id
+        tenant_id = strtenant_id
 
-        If Len(Me.tenant_id) < 2 Or Len(Me.co_id) < 2 Or Len(site_id) < 1 Then
+        If Len(Me.tenant_id) < 2 Or Len(Me.co_id) < 2 Or site_id < 1 Then
             Dim e As New System.Exception
             Throw New System.Exception("clsTBalance::GetData::Required parameters are missing!", e)
         End If
