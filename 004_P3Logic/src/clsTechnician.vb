@@ -163,7 +163,7 @@ Public Class clstechnician
         Dim objDB As New classDataLib(basLogic.ConnectionString)
         Dim strSQL As String
         Try
-            If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+            If (site_id < 1) Or (Len(co_id) < 1) Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -211,7 +211,7 @@ Public Class clstechnician
         Dim dTbl As DataTable
         Dim strSQL As String
         Try
-            If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+            If (site_id < 1) Or (Len(co_id) < 1) Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -226,7 +226,7 @@ Public Class clstechnician
                 Throw New System.Exception("Update_Record: Record not found in database! ", e)
             End If
             If Len(CStr(dTbl.Rows(0).Item("lastupdated") & "")) > 1 Then
-                If DateValue(CStr(dTbl.Rows(0).Item("lastupdated") & "")) > DateValue(Me.snapshot_time) Then
+                If CDate(CStr(dTbl.Rows(0).Item("lastupdated") & "")) > CDate(Me.snapshot_time) Then
                     Dim e As New System.Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dTbl.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                 End If
@@ -257,7 +257,7 @@ Public Class clstechnician
         Dim objDB As New classDataLib(basLogic.ConnectionString)
         Dim strSQL As String
         Try
-            If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+            If (site_id < 1) Or (Len(co_id) < 1) Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -277,7 +277,7 @@ Public Class clstechnician
         Dim objDB As New classDataLib(basLogic.ConnectionString)
         Dim dTbl As DataTable
         Try
-            If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+            If (site_id < 1) Or (Len(co_id) < 1) Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", e)
             End If
@@ -315,7 +315,7 @@ Public Class clstechnician
         Dim dTbl As DataTable
         Dim strSQL As String
         Try
-            strSQL = "SELECT max(convert(int,right(technician_id,(len(technician_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM technician WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(technician_id,(len(technician_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM technician WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dTbl = objDB.GetDataTable(strSQL)
             SettechnicianID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(CStr(dTbl.Rows(0).Item("Total") & "")))
         Catch ex As Exception
