@@ -125,7 +125,7 @@ Public Class clsaccount_type
         Dim SQL As String
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -166,7 +166,7 @@ Public Class clsaccount_type
         Dim SQL As String, myTable As DataTable
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -182,7 +182,7 @@ Public Class clsaccount_type
                 Throw New Exception("Update_Record: Record not found in database! ", New Exception())
             Else
                 If Len(myTable.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(myTable.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(myTable.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Throw New Exception("Update_Record: This record has been changed by [" & myTable.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception())
                     End If
                 End If
@@ -218,7 +218,7 @@ Public Class clsaccount_type
         Dim SQL As String
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -265,7 +265,7 @@ Public Class clsaccount_type
         Dim SQL As String, myTable As DataTable = Nothing
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Get_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -312,7 +312,7 @@ Public Class clsaccount_type
 
         Try
             ' Create SQL statement 
-            SQL = "SELECT max(convert(int,right(account_type_id,(len(account_type_id) - len(co_id + site_id))))) + 1 AS Total FROM account_type WHERE site_id = " & site_id & " AND co_id = '" & FixSQL(co_id) & "'"
+            SQL = "SELECT ISNULL(max(convert(int,right(account_type_id,(len(account_type_id) - len(co_id + convert(varchar(20), site_id)))))) + 1, 1) AS Total FROM account_type WHERE site_id = " & site_id & " AND co_id = '" & FixSQL(co_id) & "'"
             myTable = myData.GetDataTable(SQL)
 
             ' Build the new ID 
