@@ -262,7 +262,7 @@ Public Class clsaddress_history
         Dim strSQL As String
         db = New classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception)
             End If
             ' A blank address_id gets a new ID from clsP3IDGen for this company and site before
@@ -335,7 +335,7 @@ Public Class clsaddress_history
         Dim dt As DataTable
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception)
             End If
 
@@ -356,7 +356,7 @@ Public Class clsaddress_history
             If Len(dt.Rows(0)("lastupdated") & "") > 1 Then
                 ' Both times come from the database's GETDATE(): one when the row was last saved,
                 ' one when it was read into this object.
-                If DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & _
                                                 "] since it was read! Changes cannot be saved.", New System.Exception)
 
@@ -407,7 +407,7 @@ Public Class clsaddress_history
         Dim db As classDataLib = New classDataLib(ConnectionString)
         Dim strSQL As String
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception)
             End If
             strSQL = "DELETE FROM  address_history"
@@ -437,7 +437,7 @@ Public Class clsaddress_history
         Dim strSQL As String
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New System.Exception)
             End If
             ' GETDATE() is read in the same query as the row, so the snapshot is on the same clock
