@@ -123,14 +123,14 @@ Public Class clsaddress_type
     End Property
 
     ''' <summary>
-    ''' Doubles single quotes so the value can sit inside a quoted SQL literal, then trims it. If
-    ''' iLen is above zero, it cuts the result to that many characters. For example, "O'Brien" with
-    ''' 15 gives "O''Brien".
+    ''' Trims the value and doubles single quotes so it can sit inside a quoted SQL literal. If
+    ''' iLen is above zero, the trimmed value is cut to that many characters before the quotes are
+    ''' doubled. For example, "O'Brien" with 15 gives "O''Brien".
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
 
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
         End If
@@ -154,7 +154,7 @@ Public Class clsaddress_type
         Dim dlib As New classDataLib(ConnectionString)
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex1 As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex1)
 
@@ -210,7 +210,7 @@ Public Class clsaddress_type
         Dim dlib As New classDataLib(ConnectionString)
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex1 As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex1)
 
@@ -229,10 +229,10 @@ Public Class clsaddress_type
 
                 'Check if record was changed during processing
                 If Len(obj.Rows(0).Item("lastupdated") & "") > 1 Then
-                    ' DateValue keeps only the calendar date, so the stored lastupdated and the
-                    ' snapshot taken by GetRecord are compared by day, not by time of day. Both
+                    ' CDate keeps the time of day, so the stored lastupdated and the snapshot
+                    ' taken by GetRecord are compared by date and time. Both
                     ' values come from the server's GETDATE(), so they share one clock.
-                    If DateValue(obj.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(obj.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
 
                         Dim ex1 As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & obj.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex1)
@@ -272,7 +272,7 @@ Public Class clsaddress_type
         Dim dlib As New classDataLib(ConnectionString)
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex1 As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex1)
 
@@ -300,7 +300,7 @@ Public Class clsaddress_type
 
         Try
             Dim cmd As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex1 As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex1)
 
