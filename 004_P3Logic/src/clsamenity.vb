@@ -135,10 +135,10 @@ Public Class clsamenity
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 
         If iLen > 0 Then
-            ' Quotes are doubled before trimming and cutting, so each quote counts twice against
-            ' iLen. For example, FixSQL(" O'Neil ", 4) gives "O''N". An iLen of 0 or less means no
+            ' Quotes are doubled after trimming and cutting, so each quote counts once against
+            ' iLen. For example, FixSQL(" O'Neil ", 4) gives "O''Ne". An iLen of 0 or less means no
             ' cut.
-            FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -160,7 +160,7 @@ Public Class clsamenity
         Dim dbDataLib As New classDataLib(ConnectionString)
         Dim strSQL As String
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
+            If site_id = 0 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
             ' An ID that was already set is kept as is. Only an empty one is generated.
@@ -186,7 +186,7 @@ Public Class clsamenity
             strSQL = strSQL & "'" & FixSQL(co_id, 4) & "',"
             strSQL = strSQL & "" & CStr(site_id) & ","
             strSQL = strSQL & "'" & FixSQL(m_description, 25) & "',"
-            strSQL = strSQL & "" & CStr(monthly_cost) & ","
+            strSQL = strSQL & "" & monthly_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             ' creationdate and lastupdated are both taken from the database server at insert time.
             strSQL = strSQL & "GETDATE(),"
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
@@ -204,7 +204,7 @@ Public Class clsamenity
         Dim rst As DataTable
         Dim strSQL As String
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
+            If site_id = 0 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
             'check for concurrency...
@@ -218,10 +218,10 @@ Public Class clsamenity
             If rst.Rows.Count < 1 Then
                 Throw New Exception("Update_Record: Record not found in database! ", New Exception)
             ElseIf Len(rst.Rows(0).Item("lastupdated") & "") > 1 Then
-                ' Both timestamps go through DateValue, so only their calendar dates are compared.
+                ' Both timestamps go through CDate, so their full date and time are compared.
                 ' snapshot_time must already be set by GetRecord, or the conversion fails and the
                 ' update is refused.
-                If DateValue(rst.Rows(0).Item("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                If CDate(rst.Rows(0).Item("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     Throw New Exception("Update_Record: This record has been changed by [" & rst.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception)
                 End If
             End If
@@ -231,7 +231,7 @@ Public Class clsamenity
             strSQL = "UPDATE amenity SET "
             strSQL = strSQL & "amenity_id = '" & FixSQL(m_amenity_id, 15) & "',"
             strSQL = strSQL & "description = '" & FixSQL(m_description, 25) & "',"
-            strSQL = strSQL & "monthly_cost = " & CStr(monthly_cost) & "  ,"
+            strSQL = strSQL & "monthly_cost = " & monthly_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "lastupdated = GETDATE(),"
             strSQL = strSQL & "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -255,7 +255,7 @@ Public Class clsamenity
         Dim dbDataLib As New classDataLib(ConnectionString)
         Dim strSQL As String
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
+            If site_id = 0 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
             strSQL = "DELETE FROM  amenity"
@@ -277,7 +277,7 @@ Public Class clsamenity
         Dim rst As DataTable
         Dim strSQL As String = ""
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
+            If site_id = 0 Or Len(co_id) < 1 Then 'domain restrictions are mandatory, cannot be empty...
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception)
             End If
             ' snapshot_time comes from the database server's GETDATE(), the same clock that stamps
@@ -302,7 +302,7 @@ Public Class clsamenity
                 Try
                     ' A null cost, or any value that cannot be turned back into a Decimal, leaves
                     ' the cost at 0 instead of failing the whole read.
-                    monthly_cost = IIf(IsDBNull(rst.Rows(0).Item("monthly_cost")), 0, Format(rst.Rows(0).Item("monthly_cost"), "C"))
+                    monthly_cost = IIf(IsDBNull(rst.Rows(0).Item("monthly_cost")), 0, rst.Rows(0).Item("monthly_cost"))
                 Catch ex As Exception
                     monthly_cost = 0
                 End Try
