@@ -297,7 +297,7 @@ Public Class clsappliance
 		Dim strSQL As String
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id < 1 Or Len(co_id) < 1 Then
 				Dim myNewException As New System.Exception()
 				Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", myNewException)
 			End If
@@ -340,16 +340,16 @@ Public Class clsappliance
 			strSQL &= "'" & FixSQL(m_appliance_type_id, 15) & "',"
 			strSQL &= "'" & FixSQL(m_brand_id, 15) & "',"
 			strSQL &= "'" & FixSQL(m_model, 25) & "',"
-			strSQL &= "" & m_scrap_value & ","
+			strSQL &= "" & m_scrap_value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 			strSQL &= "" & m_useful_life & ","
 			strSQL &= "'" & FixSQL(m_property_id, 15) & "',"
 			strSQL &= "'" & FixSQL(m_serial_number, 25) & "',"
 			strSQL &= "'" & FixSQL(m_warranty_exp, -1) & "',"
 			strSQL &= "'" & FixSQL(m_purchase_date, -1) & "',"
 			strSQL &= "'" & FixSQL(m_comment, 250) & "',"
-			strSQL &= "" & m_cost & ","
-			strSQL &= "" & m_replacement_cost & ","
-			strSQL &= "" & m_market_value & ","
+			strSQL &= "" & m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+			strSQL &= "" & m_replacement_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+			strSQL &= "" & m_market_value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 			strSQL &= "'" & FixSQL(m_purchased_from, 25) & "',"
 			strSQL &= "'" & FixSQL(m_install_date, -1) & "',"
 			strSQL &= "GETDATE(),"
@@ -372,7 +372,7 @@ Public Class clsappliance
 		Dim tblData As DataTable
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id < 1 Or Len(co_id) < 1 Then
 				Dim myNewException As New System.Exception()
 				Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", myNewException)
 			End If
@@ -390,7 +390,7 @@ Public Class clsappliance
 			End If
 
 			If Len(tblData.Rows(0).Item("lastupdated") & "") > 1 Then
-				If DateValue(tblData.Rows(0).Item("lastupdated") & "") > (DateValue(snapshot_time)) Then
+				If CDate(tblData.Rows(0).Item("lastupdated") & "") > (CDate(snapshot_time)) Then
 					Dim myNewException As New System.Exception()
 					Throw New System.Exception("Update_Record: This record has been changed by [" & tblData.Rows(0).Item("lastuser_id") & _
 					"] since it was read! Changes cannot be saved.", myNewException)
@@ -402,16 +402,16 @@ Public Class clsappliance
 			strSQL &= "appliance_type_id = '" & FixSQL(m_appliance_type_id, 15) & "',"
 			strSQL &= "brand_id = '" & FixSQL(m_brand_id, 15) & "',"
 			strSQL &= "model = '" & FixSQL(m_model, 25) & "',"
-			strSQL &= "scrap_value = " & m_scrap_value & "  ,"
+			strSQL &= "scrap_value = " & m_scrap_value.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 			strSQL &= "useful_life = " & m_useful_life & "  ,"
 			strSQL &= "property_id = '" & FixSQL(m_property_id, 15) & "',"
 			strSQL &= "serial_number = '" & FixSQL(m_serial_number, 25) & "',"
 			strSQL &= "warranty_exp = '" & FixSQL(m_warranty_exp, -1) & "',"
 			strSQL &= "purchase_date = '" & FixSQL(m_purchase_date, -1) & "',"
 			strSQL &= "comment = '" & FixSQL(m_comment, 250) & "',"
-			strSQL &= "cost = " & m_cost & "  ,"
-			strSQL &= "replacement_cost = " & m_replacement_cost & "  ,"
-			strSQL &= "market_value = " & m_market_value & "  ,"
+			strSQL &= "cost = " & m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+			strSQL &= "replacement_cost = " & m_replacement_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+			strSQL &= "market_value = " & m_market_value.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 			strSQL &= "purchased_from = '" & FixSQL(m_purchased_from, 25) & "',"
 			strSQL &= "install_date = '" & FixSQL(m_install_date, -1) & "',"
 			strSQL &= "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
@@ -437,7 +437,7 @@ Public Class clsappliance
 		Dim strSQL As String
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id < 1 Or Len(co_id) < 1 Then
 				Dim myNewException As New System.Exception()
 				Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", myNewException)
 			End If
@@ -466,7 +466,7 @@ Public Class clsappliance
 		Try
 
 
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id < 1 Or Len(co_id) < 1 Then
 				Dim myNewException As New System.Exception()
 				Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", myNewException)
 			End If
@@ -490,7 +490,7 @@ Public Class clsappliance
 			brand_id = tblData.Rows(0).Item("brand_id") & ""
 			model = tblData.Rows(0).Item("model") & ""
 			Try
-				scrap_value = IIf(IsDBNull(tblData.Rows(0).Item("scrap_value")), 0, Format(tblData.Rows(0).Item("scrap_value"), "C"))
+				scrap_value = IIf(IsDBNull(tblData.Rows(0).Item("scrap_value")), 0, tblData.Rows(0).Item("scrap_value"))
 			Catch myException As System.Exception
 				scrap_value = 0
 			End Try
@@ -501,17 +501,17 @@ Public Class clsappliance
 			purchase_date = tblData.Rows(0).Item("purchase_date") & ""
 			comment = tblData.Rows(0).Item("comment") & ""
 			Try
-				cost = IIf(IsDBNull(tblData.Rows(0).Item("cost")), 0, Format(tblData.Rows(0).Item("cost"), "C"))
+				cost = IIf(IsDBNull(tblData.Rows(0).Item("cost")), 0, tblData.Rows(0).Item("cost"))
 			Catch myException As System.Exception
 				cost = 0
 			End Try
 			Try
-				replacement_cost = IIf(IsDBNull(tblData.Rows(0).Item("replacement_cost")), 0, Format(tblData.Rows(0).Item("replacement_cost"), "C"))
+				replacement_cost = IIf(IsDBNull(tblData.Rows(0).Item("replacement_cost")), 0, tblData.Rows(0).Item("replacement_cost"))
 			Catch myException As System.Exception
 				replacement_cost = 0
 			End Try
 			Try
-				market_value = IIf(IsDBNull(tblData.Rows(0).Item("market_value")), 0, Format(tblData.Rows(0).Item("market_value"), "C"))
+				market_value = IIf(IsDBNull(tblData.Rows(0).Item("market_value")), 0, tblData.Rows(0).Item("market_value"))
 			Catch myException As System.Exception
 				market_value = 0
 			End Try
@@ -539,7 +539,7 @@ Public Class clsappliance
 
 
 		Try
-			strSQL = "SELECT max(convert(int,right(appliance_id,(len(appliance_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM appliance WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strSQL = "SELECT ISNULL(max(convert(int,right(appliance_id,(len(appliance_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM appliance WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
 			tblData = objDatalib.GetDataTable(strSQL)
 
