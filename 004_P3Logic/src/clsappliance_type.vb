@@ -121,7 +121,7 @@ Public Class clsappliance_type
     Public Sub InsertRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim data As New classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex2 As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex2)
             End If
@@ -161,7 +161,7 @@ Public Class clsappliance_type
     Public Sub UpdateRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim data As New classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex2 As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex2)
             End If
@@ -176,7 +176,7 @@ Public Class clsappliance_type
                 Throw New System.Exception("Update_Record: Record not found in database! ", ex2)
             Else
                 If Len(dtTemp.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(dtTemp.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(dtTemp.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim ex2 As New System.Exception
                         Throw New System.Exception("Update_Record: This record has been changed by [" & dtTemp.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex2)
                     End If
@@ -195,6 +195,7 @@ Public Class clsappliance_type
             strSQL = strSQL + " AND co_id = '" + Replace(co_id, "'", "''") + "' "
             strSQL = strSQL + " AND site_id = " & site_id & " "
             data.ExecuteSQL(strSQL)
+            snapshot_time = data.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
             'NOW RESET InDatabase flag so that INSERT/UPDATE can now be done
             InDatabase = True
         Catch exErr As Exception
@@ -206,7 +207,7 @@ Public Class clsappliance_type
     Public Sub DeleteRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim data As New classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex2 As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex2)
             End If
@@ -226,7 +227,7 @@ Public Class clsappliance_type
         Dim data As New classDataLib(ConnectionString)
         Dim dtTemp As DataTable = Nothing
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex2 As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex2)
             End If
@@ -255,7 +256,7 @@ Public Class clsappliance_type
         Catch exErr As Exception
             Throw New System.Exception("clsappliance_type::GetRecord::Error occured." & exErr.ToString, exErr)
         Finally
-            dtTemp.Dispose()
+            If dtTemp IsNot Nothing Then dtTemp.Dispose()
         End Try
     End Sub
     Public Function Setappliance_typeID(ByVal co_id As String, ByVal site_id As Long) As String
@@ -269,7 +270,7 @@ Public Class clsappliance_type
         Catch exErr As Exception
             Throw New System.Exception("classappliance_type::Setappliance_type::Error occured." & exErr.ToString, exErr)
         Finally
-            dtTemp.Dispose()
+            If dtTemp IsNot Nothing Then dtTemp.Dispose()
         End Try
     End Function
 End Class
