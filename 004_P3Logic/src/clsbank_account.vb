@@ -324,7 +324,7 @@ Public Class clsbank_account
 			SqlText = SqlText & "'" & FixSQL(m_fax, 25) & "',"
 			SqlText = SqlText & "" & m_last_check_num & ","
 			SqlText = SqlText & "" & m_check_type & ","
-			SqlText = SqlText & "" & m_beg_balance & ","
+			SqlText = SqlText & "" & m_beg_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 			SqlText = SqlText & "'" & FixSQL(m_balance_date, -1) & "',"
 			SqlText = SqlText & "GETDATE(),"
 			SqlText = SqlText & "'" & FixSQL(m_enteredby, 15) & "',"
@@ -353,7 +353,7 @@ Public Class clsbank_account
 				Dim myErr As New System.Exception
 				Throw New System.Exception("Update_Record: Record not found in database! ", myErr)
 			ElseIf Len(rst.Rows(0).Item("lastupdated") & "") > 1 Then 
-				If DateValue(rst.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+				If CDate(rst.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
 					Dim myErr As New System.Exception
 					Throw New System.Exception("Update_Record: This record has been changed by [" & rst.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", myErr)
 				End If
@@ -375,7 +375,7 @@ Public Class clsbank_account
 			SqlText = SqlText & "fax = '" & FixSQL(m_fax, 25) & "',"
 			SqlText = SqlText & "last_check_num = " & m_last_check_num & "  ,"
 			SqlText = SqlText & "check_type = " & m_check_type & "  ,"
-			SqlText = SqlText & "beg_balance = " & m_beg_balance & "  ,"
+			SqlText = SqlText & "beg_balance = " & m_beg_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 			SqlText = SqlText & "balance_date = '" & FixSQL(m_balance_date, -1) & "',"
 			SqlText = SqlText & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 			SqlText = SqlText & "lastupdated = GETDATE(),"
@@ -446,7 +446,7 @@ Public Class clsbank_account
 			last_check_num = IIf(IsDBNull(rst.Rows(0).Item("last_check_num")), 0, rst.Rows(0).Item("last_check_num"))
 			check_type = IIf(IsDBNull(rst.Rows(0).Item("check_type")), 0, rst.Rows(0).Item("check_type"))
 			Try 
-				beg_balance = IIf(IsDBNull(rst.Rows(0).Item("beg_balance")), 0, Format(rst.Rows(0).Item("beg_balance"), "C"))
+				beg_balance = IIf(IsDBNull(rst.Rows(0).Item("beg_balance")), 0, rst.Rows(0).Item("beg_balance"))
 			Catch ex As System.Exception
 				beg_balance = 0
 			End Try 
