@@ -169,6 +169,7 @@ Public Class clsbrand
             cmdTmp = cmdTmp & "'" & FixSQL(user_id, 15) & "'"
 
             dbDataLayer.ExecuteSQL(cmdTmp)
+            snapshot_time = dbDataLayer.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
         Catch ex As Exception
             Throw New Exception("classbrand::InsertRecord::Error occured." & ex.ToString, ex)
         End Try
@@ -202,7 +203,7 @@ Public Class clsbrand
 
             ' If so simply report that the record was changed by another user
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim e As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                 End If
@@ -220,6 +221,7 @@ Public Class clsbrand
             cmdTmp = cmdTmp & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 
             dbDataLayer.ExecuteSQL(cmdTmp)
+            snapshot_time = dbDataLayer.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
             InDatabase = True
         Catch ex As Exception
             Throw New Exception("classbrand::UpdateRecord::Error occured." & ex.ToString, ex)
