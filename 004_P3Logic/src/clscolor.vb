@@ -160,7 +160,7 @@ Public Class clscolor
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -210,7 +210,7 @@ Public Class clscolor
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -228,10 +228,10 @@ Public Class clscolor
             ' A NULL lastupdated becomes "" and skips the comparison, so a never-stamped row can
             ' always be saved.
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the date part, so this check throws only when the stored
-                ' lastupdated falls on a later calendar day than snapshot_time. Both values come
+                ' CDate keeps both the date and the time, so this check throws when the stored
+                ' lastupdated is later than snapshot_time. Both values come
                 ' from the server's GETDATE(), so the client's clock plays no part.
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception)
                 End If
             End If
@@ -264,7 +264,7 @@ Public Class clscolor
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -288,7 +288,7 @@ Public Class clscolor
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception)
             End If
 
