@@ -637,7 +637,7 @@ Public Class clsjob
         Try
 
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw (New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception))
             End If
 
@@ -710,10 +710,10 @@ Public Class clsjob
             SQL += "'" & FixSQL(Me.m_property_id, 15) & "',"
             SQL += "'" & FixSQL(Me.m_lease_id, 15) & "',"
             SQL += "'" & FixSQL(Me.m_description, 255) & "',"
-            SQL += "'" & FixSQL(Me.m_target_date, -1) & "',"
-            SQL += "'" & FixSQL(Me.m_date_resolved, -1) & "',"
+            SQL += FixDate(Me.m_target_date, -1) & ","
+            SQL += FixDate(Me.m_date_resolved, -1) & ","
             SQL += "'" & FixSQL(Me.m_reference, 50) & "',"
-            SQL += "" & Me.m_cost & ","
+            SQL += "" & Me.m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL += "'" & FixSQL(Me.m_custom1, 50) & "',"
             SQL += "'" & FixSQL(Me.m_custom2, 50) & "',"
             SQL += "'" & FixSQL(Me.m_custom3, 50) & "',"
@@ -745,12 +745,12 @@ Public Class clsjob
             Else
                 SQL += CInt(0) & ","
             End If
-            SQL += "" & Me.m_custom_money & ","
-            SQL += "" & Me.m_custom_money1 & ","
-            SQL += "" & Me.m_custom_money2 & ","
-            SQL += "" & Me.m_custom_money3 & ","
-            SQL += "" & Me.m_custom_money4 & ","
-            SQL += "'" & FixSQL(Me.m_custom_date, -1) & "',"
+            SQL += "" & Me.m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL += "" & Me.m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL += "" & Me.m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL += "" & Me.m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL += "" & Me.m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL += FixDate(Me.m_custom_date, -1) & ","
             SQL += "GETDATE(),"
             SQL += "'" & FixSQL(Me.m_enteredby, 15) & "',"
             SQL += "GETDATE(),"
@@ -774,7 +774,7 @@ Public Class clsjob
         Try
             'don't allow table to be written to without a site/co
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw (New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception))
             End If
 
@@ -791,7 +791,7 @@ Public Class clsjob
                 'This is bad.. someone has likely deleted this record!
                 Throw (New Exception("Update_Record: Record not found in database! ", New Exception))
             Else
-                If (Len(tData.Rows(0)("lastupdated") & "") > 1) AndAlso DateValue(tData.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If (Len(tData.Rows(0)("lastupdated") & "") > 1) AndAlso CDate(tData.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw (New Exception("Update_Record: This record has been changed by [" & tData.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception))
                 End If
             End If
@@ -814,10 +814,10 @@ Public Class clsjob
             SQL += "property_id = '" & FixSQL(Me.m_property_id, 15) & "',"
             SQL += "lease_id = '" & FixSQL(Me.m_lease_id, 15) & "',"
             SQL += "description = '" & FixSQL(Me.m_description, 255) & "',"
-            SQL += "target_date = '" & FixSQL(Me.m_target_date, -1) & "',"
-            SQL += "date_resolved = '" & FixSQL(Me.m_date_resolved, -1) & "',"
+            SQL += "target_date = " & FixDate(Me.m_target_date, -1) & ","
+            SQL += "date_resolved = " & FixDate(Me.m_date_resolved, -1) & ","
             SQL += "reference = '" & FixSQL(Me.m_reference, 50) & "',"
-            SQL += "cost = " & Me.m_cost & "  ,"
+            SQL += "cost = " & Me.m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL += "custom1 = '" & FixSQL(Me.m_custom1, 50) & "',"
             SQL += "custom2 = '" & FixSQL(Me.m_custom2, 50) & "',"
             SQL += "custom3 = '" & FixSQL(Me.m_custom3, 50) & "',"
@@ -849,12 +849,12 @@ Public Class clsjob
             Else
                 SQL += "custom_bit3 = 0   ,"
             End If
-            SQL += "custom_money = " & Me.m_custom_money & "  ,"
-            SQL += "custom_money1 = " & Me.m_custom_money1 & "  ,"
-            SQL += "custom_money2 = " & Me.m_custom_money2 & "  ,"
-            SQL += "custom_money3 = " & Me.m_custom_money3 & "  ,"
-            SQL += "custom_money4 = " & Me.m_custom_money4 & "  ,"
-            SQL += "custom_date = '" & FixSQL(Me.m_custom_date, -1) & "',"
+            SQL += "custom_money = " & Me.m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL += "custom_money1 = " & Me.m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL += "custom_money2 = " & Me.m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL += "custom_money3 = " & Me.m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL += "custom_money4 = " & Me.m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL += "custom_date = " & FixDate(Me.m_custom_date, -1) & ","
             SQL += "enteredby = '" & FixSQL(Me.m_enteredby, 15) & "',"
             SQL += "lastupdated = GETDATE(),"
             SQL += "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -878,7 +878,7 @@ Public Class clsjob
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw (New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception))
             End If
             SQL = "DELETE FROM  job"
@@ -905,7 +905,7 @@ Public Class clsjob
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw (New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception))
             End If
 
@@ -941,7 +941,7 @@ Public Class clsjob
             date_resolved = tData.Rows(0)("date_resolved") & ""
             reference = tData.Rows(0)("reference") & ""
             Try
-                cost = IIf(IsDBNull(tData.Rows(0)("cost")), 0, Format(tData.Rows(0)("cost"), "C"))
+                cost = IIf(IsDBNull(tData.Rows(0)("cost")), 0, tData.Rows(0)("cost"))
             Catch ex As Exception
                 cost = 0
             End Try
@@ -960,27 +960,27 @@ Public Class clsjob
             custom_bit2 = IIf(IsDBNull(tData.Rows(0)("custom_bit2")), 0, tData.Rows(0)("custom_bit2"))
             custom_bit3 = IIf(IsDBNull(tData.Rows(0)("custom_bit3")), 0, tData.Rows(0)("custom_bit3"))
             Try
-                custom_money = IIf(IsDBNull(tData.Rows(0)("custom_money")), 0, Format(tData.Rows(0)("custom_money"), "C"))
+                custom_money = IIf(IsDBNull(tData.Rows(0)("custom_money")), 0, tData.Rows(0)("custom_money"))
             Catch ex As Exception
                 custom_money = 0
             End Try
             Try
-                custom_money1 = IIf(IsDBNull(tData.Rows(0)("custom_money1")), 0, Format(tData.Rows(0)("custom_money1"), "C"))
+                custom_money1 = IIf(IsDBNull(tData.Rows(0)("custom_money1")), 0, tData.Rows(0)("custom_money1"))
             Catch ex As Exception
                 custom_money1 = 0
             End Try
             Try
-                custom_money2 = IIf(IsDBNull(tData.Rows(0)("custom_money2")), 0, Format(tData.Rows(0)("custom_money2"), "C"))
+                custom_money2 = IIf(IsDBNull(tData.Rows(0)("custom_money2")), 0, tData.Rows(0)("custom_money2"))
             Catch ex As Exception
                 custom_money2 = 0
             End Try
             Try
-                custom_money3 = IIf(IsDBNull(tData.Rows(0)("custom_money3")), 0, Format(tData.Rows(0)("custom_money3"), "C"))
+                custom_money3 = IIf(IsDBNull(tData.Rows(0)("custom_money3")), 0, tData.Rows(0)("custom_money3"))
             Catch ex As Exception
                 custom_money3 = 0
             End Try
             Try
-                custom_money4 = IIf(IsDBNull(tData.Rows(0)("custom_money4")), 0, Format(tData.Rows(0)("custom_money4"), "C"))
+                custom_money4 = IIf(IsDBNull(tData.Rows(0)("custom_money4")), 0, tData.Rows(0)("custom_money4"))
             Catch ex As Exception
                 custom_money4 = 0
             End Try
