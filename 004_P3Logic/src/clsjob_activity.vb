@@ -171,7 +171,7 @@ Public Class clsjob_activity
 	Public Sub InsertRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
 		Dim mcLib As New classDataLib(basLogic.ConnectionString)
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim inner As New Exception
 				Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", inner)
 
@@ -206,7 +206,7 @@ Public Class clsjob_activity
             strSQL = strSQL & "'" & FixSQL(m_technician_id, 15) & "',"
             strSQL = strSQL & "'" & FixSQL(m_vendor_id, 15) & "',"
 			strSQL = strSQL & "'" & FixSQL(m_comment, Integer.MaxValue) & "',"
-			strSQL = strSQL & "" & m_cost & ","
+			strSQL = strSQL & "" & m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
 			strSQL = strSQL & "GETDATE(),"
 			strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
 			strSQL = strSQL & "GETDATE(),"
@@ -221,7 +221,7 @@ Public Class clsjob_activity
 	Public Sub UpdateRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
 		Dim mcLib As New classDataLib(basLogic.ConnectionString)
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim inner As New Exception
 				Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", inner)
 			End If
@@ -240,7 +240,7 @@ Public Class clsjob_activity
 				Throw New Exception("Update_Record: Record not found in database! ", inner)
 			Else
 				If Len(dt.Rows(0)("lastupdated") & "") > 1 Then
-					If DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+					If CDate(dt.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
 						Dim inner As New Exception
 						Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", inner)
 					End If
@@ -255,7 +255,7 @@ Public Class clsjob_activity
 			strSQL = strSQL & "technician_id = '" & FixSQL(m_technician_id, 15) & "',"
 			strSQL = strSQL & "vendor_id = '" & FixSQL(m_vendor_id, 15) & "',"
 			strSQL = strSQL & "comment = '" & FixSQL(m_comment, Integer.MaxValue) & "',"
-			strSQL = strSQL & "cost = " & m_cost & "  ,"
+			strSQL = strSQL & "cost = " & m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 			strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 
 			strSQL = strSQL & "lastupdated = " & "GETDATE()" & ","
@@ -276,7 +276,7 @@ Public Class clsjob_activity
 	Public Sub DeleteRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
 		Dim mcLib As New classDataLib(basLogic.ConnectionString)
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim inner As New Exception
 				Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", inner)
 			End If
@@ -298,7 +298,7 @@ Public Class clsjob_activity
 		Dim mcLib As New classDataLib(basLogic.ConnectionString)
 		Dim dt As DataTable
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim inner As New Exception
 				Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", inner)
 			End If
@@ -325,7 +325,7 @@ Public Class clsjob_activity
 			comment = dt.Rows(0)("comment") & ""
 
 			Try
-				cost = IIf(IsDBNull(dt.Rows(0)("cost")), 0, Format(dt.Rows(0)("cost"), "C"))
+				cost = IIf(IsDBNull(dt.Rows(0)("cost")), 0, dt.Rows(0)("cost"))
 			Catch ex As Exception
 				cost = 0
 			End Try
