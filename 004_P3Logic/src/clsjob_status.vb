@@ -141,7 +141,7 @@ Public Class clsjob_status
 
         Try
             'DOMAIN Security Restrictions
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim MyException As New System.Exception()
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ",
                      MyException)
@@ -194,7 +194,7 @@ Public Class clsjob_status
             '---------------------------------------------------
             'DOMAIN Security Restrictions
             '---------------------------------------------------     
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim MyException As New System.Exception()
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ",
                      MyException)
@@ -214,7 +214,7 @@ Public Class clsjob_status
                 'Check to see if another user has changed the record. 
                 'If so, throw an error back to client and do not save the record!
                 If Len(objRS.Rows(0)("lastupdated") & "") > 1 Then
-                    If DateValue(CStr(objRS.Rows(0)("lastupdated") & "")) > DateValue(snapshot_time) Then
+                    If CDate(CStr(objRS.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
                         Dim MyException As New System.Exception()
                         Throw New System.Exception("Update_Record: This record has been changed by [" & objRS.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.",
                             MyException)
@@ -252,7 +252,7 @@ Public Class clsjob_status
 
         Try
             'DOMAIN Security Restrictions
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then 'Domain restrictions must be present to proceed!
+            If site_id < 1 Or Len(co_id) < 1 Then 'Domain restrictions must be present to proceed!
                 Dim MyException As New System.Exception()
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ",
                      MyException)
@@ -284,7 +284,7 @@ Public Class clsjob_status
             '---------------------------------------------------
             'DOMAIN Security Restrictions
             '--------------------------- ------------------------      
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then 'Domain restrictions must be present to proceed!
+            If site_id < 1 Or Len(co_id) < 1 Then 'Domain restrictions must be present to proceed!
                 Dim MyException As New System.Exception()
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ",
                      MyException)
