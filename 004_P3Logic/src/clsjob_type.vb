@@ -208,7 +208,7 @@ Public Class clsjob_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -247,7 +247,7 @@ Public Class clsjob_type
                 strSQL += "" & CShort(0) & ","
             End If
             strSQL += "'" & FixSQL(m_description, 50) & "',"
-            strSQL += "" & m_cost & ","
+            strSQL += "" & m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL += "GETDATE(),"
             strSQL += "'" & FixSQL(m_enteredby, 15) & "',"
             strSQL += "GETDATE(),"
@@ -269,7 +269,7 @@ Public Class clsjob_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -287,7 +287,7 @@ Public Class clsjob_type
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
                 ' The update is refused when the stored lastupdated is later than snapshot_time.
                 ' GetRecord must run first so that snapshot_time holds the read time.
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception)
                 End If
             End If
@@ -303,7 +303,7 @@ Public Class clsjob_type
                 strSQL += "non_maint = " & CShort(0) & "   ,"
             End If
             strSQL += "description = '" & FixSQL(m_description, 50) & "',"
-            strSQL += "cost = " & m_cost & "  ,"
+            strSQL += "cost = " & m_cost.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             ' enteredby is written back from the loaded value, so the original author is kept;
             ' only lastuser_id takes the current user.
             strSQL += "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
@@ -332,7 +332,7 @@ Public Class clsjob_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -355,7 +355,7 @@ Public Class clsjob_type
         Dim strSQL As String
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception)
             End If
 
@@ -385,9 +385,9 @@ Public Class clsjob_type
             non_maint = IIf(IsDBNull(dt.Rows(0).Item("non_maint")), 0, dt.Rows(0).Item("non_maint"))
             description = dt.Rows(0).Item("description") & ""
             Try
-                ' If the currency-formatted text cannot be turned back into a Decimal, the inner
+                ' If the stored value cannot be turned into a Decimal, the inner
                 ' Catch leaves cost at 0 instead of failing the whole read.
-                cost = IIf(IsDBNull(dt.Rows(0).Item("cost")), 0, Format(dt.Rows(0).Item("cost"), "C"))
+                cost = IIf(IsDBNull(dt.Rows(0).Item("cost")), 0, dt.Rows(0).Item("cost"))
             Catch excep As Exception
                 cost = 0.0
             End Try
