@@ -623,7 +623,7 @@ Public Class clslease
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -701,14 +701,14 @@ Public Class clslease
             strQuery = strQuery & "" & CStr(m_lease_status_code) & ","
             strQuery = strQuery & "'" & FixSQL(m_reason_id, 15) & "',"
             strQuery = strQuery & "'" & FixSQL(m_cosigner_id, 15) & "',"
-            strQuery = strQuery & "" & CStr(m_deposit) & ","
-            strQuery = strQuery & "" & CStr(m_balance_forward) & ","
+            strQuery = strQuery & "" & m_deposit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strQuery = strQuery & "" & m_balance_forward.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strQuery = strQuery & "'" & FixSQL(m_move_in, -1) & "',"
             strQuery = strQuery & "'" & FixSQL(m_move_out, -1) & "',"
-            strQuery = strQuery & "" & CStr(m_rent) & ","
+            strQuery = strQuery & "" & m_rent.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strQuery = strQuery & "'" & FixSQL(m_termination_id, 15) & "',"
             strQuery = strQuery & "" & CStr(m_termination_code) & ","
-            strQuery = strQuery & "" & CStr(m_subsized_rent) & ","
+            strQuery = strQuery & "" & m_subsized_rent.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strQuery = strQuery & "'" & FixSQL(m_subsidy_id, 15) & "',"
             strQuery = strQuery & "'" & FixSQL(m_billing_frequency, 15) & "',"
             strQuery = strQuery & "'" & FixSQL(m_last_billing_date, -1) & "',"
@@ -743,11 +743,11 @@ Public Class clslease
             Else
                 strQuery = strQuery & CStr(0) & ","
             End If
-            strQuery = strQuery & "" & CStr(m_custom_money) & ","
-            strQuery = strQuery & "" & CStr(m_custom_money1) & ","
-            strQuery = strQuery & "" & CStr(m_custom_money2) & ","
-            strQuery = strQuery & "" & CStr(m_custom_money3) & ","
-            strQuery = strQuery & "" & CStr(m_custom_money4) & ","
+            strQuery = strQuery & "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strQuery = strQuery & "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strQuery = strQuery & "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strQuery = strQuery & "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strQuery = strQuery & "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strQuery = strQuery & "'" & FixSQL(m_custom_date, -1) & "',"
             strQuery = strQuery & "'" & FixSQL(m_custom_date1, -1) & "',"
             strQuery = strQuery & "'" & FixSQL(m_custom_date2, -1) & "',"
@@ -760,6 +760,9 @@ Public Class clslease
             strQuery = strQuery & "'" & FixSQL(user_id, 15) & "'"
 
             objData.ExecuteSQL(strQuery)
+
+            snapshot_time = objData.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
+            InDatabase = True
 
         Catch ex As Exception
             Throw New Exception("classlease::InsertRecord::Error occured." & ex.ToString, ex)
@@ -774,7 +777,7 @@ Public Class clslease
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -793,7 +796,7 @@ Public Class clslease
                 Throw New Exception("Update_Record: Record not found in database! ", e)
             Else
                 If Len(dtData.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(dtData.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(dtData.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim e As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & dtData.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                     End If
@@ -813,14 +816,14 @@ Public Class clslease
             strQuery = strQuery & "lease_status_code = " & CStr(m_lease_status_code) & "  ,"
             strQuery = strQuery & "reason_id = '" & FixSQL(m_reason_id, 15) & "',"
             strQuery = strQuery & "cosigner_id = '" & FixSQL(m_cosigner_id, 15) & "',"
-            strQuery = strQuery & "deposit = " & CStr(m_deposit) & "  ,"
-            strQuery = strQuery & "balance_forward = " & CStr(m_balance_forward) & "  ,"
+            strQuery = strQuery & "deposit = " & m_deposit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strQuery = strQuery & "balance_forward = " & m_balance_forward.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strQuery = strQuery & "move_in = '" & FixSQL(m_move_in, -1) & "',"
             strQuery = strQuery & "move_out = '" & FixSQL(m_move_out, -1) & "',"
-            strQuery = strQuery & "rent = " & CStr(m_rent) & "  ,"
+            strQuery = strQuery & "rent = " & m_rent.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strQuery = strQuery & "termination_id = '" & FixSQL(m_termination_id, 15) & "',"
             strQuery = strQuery & "termination_code = " & CStr(m_termination_code) & "  ,"
-            strQuery = strQuery & "subsized_rent = " & CStr(m_subsized_rent) & "  ,"
+            strQuery = strQuery & "subsized_rent = " & m_subsized_rent.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strQuery = strQuery & "subsidy_id = '" & FixSQL(m_subsidy_id, 15) & "',"
             strQuery = strQuery & "billing_frequency = '" & FixSQL(m_billing_frequency, 15) & "',"
             strQuery = strQuery & "last_billing_date = '" & FixSQL(m_last_billing_date, -1) & "',"
@@ -855,11 +858,11 @@ Public Class clslease
             Else
                 strQuery = strQuery & "custom_bit3 = 0   ,"
             End If
-            strQuery = strQuery & "custom_money = " & CStr(m_custom_money) & "  ,"
-            strQuery = strQuery & "custom_money1 = " & CStr(m_custom_money1) & "  ,"
-            strQuery = strQuery & "custom_money2 = " & CStr(m_custom_money2) & "  ,"
-            strQuery = strQuery & "custom_money3 = " & CStr(m_custom_money3) & "  ,"
-            strQuery = strQuery & "custom_money4 = " & CStr(m_custom_money4) & "  ,"
+            strQuery = strQuery & "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strQuery = strQuery & "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strQuery = strQuery & "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strQuery = strQuery & "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strQuery = strQuery & "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strQuery = strQuery & "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
             strQuery = strQuery & "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
             strQuery = strQuery & "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
@@ -876,6 +879,7 @@ Public Class clslease
 
             objData.ExecuteSQL(strQuery)
 
+            snapshot_time = objData.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
             InDatabase = True
 
         Catch ex As Exception
@@ -891,7 +895,7 @@ Public Class clslease
         Dim strQuery As String
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -918,7 +922,7 @@ Public Class clslease
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", e)
             End If
@@ -949,26 +953,26 @@ Public Class clslease
             reason_id = dtData.Rows(0).Item("reason_id") & ""
             cosigner_id = dtData.Rows(0).Item("cosigner_id") & ""
             Try
-                deposit = IIf(IsDBNull(dtData.Rows(0).Item("deposit")), 0, Format(dtData.Rows(0).Item("deposit"), "C"))
+                deposit = IIf(IsDBNull(dtData.Rows(0).Item("deposit")), 0, dtData.Rows(0).Item("deposit"))
             Catch ex As Exception
                 deposit = 0
             End Try
             Try
-                balance_forward = IIf(IsDBNull(dtData.Rows(0).Item("balance_forward")), 0, Format(dtData.Rows(0).Item("balance_forward"), "C"))
+                balance_forward = IIf(IsDBNull(dtData.Rows(0).Item("balance_forward")), 0, dtData.Rows(0).Item("balance_forward"))
             Catch ex As Exception
                 balance_forward = 0
             End Try
             move_in = dtData.Rows(0).Item("move_in") & ""
             move_out = dtData.Rows(0).Item("move_out") & ""
             Try
-                rent = IIf(IsDBNull(dtData.Rows(0).Item("rent")), 0, Format(dtData.Rows(0).Item("rent"), "C"))
+                rent = IIf(IsDBNull(dtData.Rows(0).Item("rent")), 0, dtData.Rows(0).Item("rent"))
             Catch ex As Exception
                 rent = 0
             End Try
             termination_id = dtData.Rows(0).Item("termination_id") & ""
             termination_code = IIf(IsDBNull(dtData.Rows(0).Item("termination_code")), 0, dtData.Rows(0).Item("termination_code"))
             Try
-                subsized_rent = IIf(IsDBNull(dtData.Rows(0).Item("subsized_rent")), 0, Format(dtData.Rows(0).Item("subsized_rent"), "C"))
+                subsized_rent = IIf(IsDBNull(dtData.Rows(0).Item("subsized_rent")), 0, dtData.Rows(0).Item("subsized_rent"))
             Catch ex As Exception
                 subsized_rent = 0
             End Try
@@ -991,27 +995,27 @@ Public Class clslease
             custom_bit2 = IIf(IsDBNull(dtData.Rows(0).Item("custom_bit2")), 0, dtData.Rows(0).Item("custom_bit2"))
             custom_bit3 = IIf(IsDBNull(dtData.Rows(0).Item("custom_bit3")), 0, dtData.Rows(0).Item("custom_bit3"))
             Try
-                custom_money = IIf(IsDBNull(dtData.Rows(0).Item("custom_money")), 0, Format(dtData.Rows(0).Item("custom_money"), "C"))
+                custom_money = IIf(IsDBNull(dtData.Rows(0).Item("custom_money")), 0, dtData.Rows(0).Item("custom_money"))
             Catch ex As Exception
                 custom_money = 0
             End Try
             Try
-                custom_money1 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money1")), 0, Format(dtData.Rows(0).Item("custom_money1"), "C"))
+                custom_money1 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money1")), 0, dtData.Rows(0).Item("custom_money1"))
             Catch ex As Exception
                 custom_money1 = 0
             End Try
             Try
-                custom_money2 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money2")), 0, Format(dtData.Rows(0).Item("custom_money2"), "C"))
+                custom_money2 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money2")), 0, dtData.Rows(0).Item("custom_money2"))
             Catch ex As Exception
                 custom_money2 = 0
             End Try
             Try
-                custom_money3 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money3")), 0, Format(dtData.Rows(0).Item("custom_money3"), "C"))
+                custom_money3 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money3")), 0, dtData.Rows(0).Item("custom_money3"))
             Catch ex As Exception
                 custom_money3 = 0
             End Try
             Try
-                custom_money4 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money4")), 0, Format(dtData.Rows(0).Item("custom_money4"), "C"))
+                custom_money4 = IIf(IsDBNull(dtData.Rows(0).Item("custom_money4")), 0, dtData.Rows(0).Item("custom_money4"))
             Catch ex As Exception
                 custom_money4 = 0
             End Try
