@@ -166,7 +166,7 @@ Public Class clslease_status
         Try
 
             'DOMAIN LIMITS....
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 ' An empty co_id is rejected before any SQL is built.
                 Dim ex As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
@@ -237,7 +237,7 @@ Public Class clslease_status
 
 
             'DOMAIN LIMITS....
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -256,10 +256,9 @@ Public Class clslease_status
             ' If lastupdated is NULL, it reads back as "" and the changed-since-read check is
             ' skipped.
             If Len(rsTemp.Rows(0).Item("lastupdated") & "") > 1 Then
-                ' DateValue drops the time of day on both sides. So the update is refused only
-                ' when the stored lastupdated falls on a later calendar day than snapshot_time. A
-                ' change made earlier the same day is not caught.
-                If DateValue(rsTemp.Rows(0).Item("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                ' CDate keeps the time of day on both sides. So the update is refused when the
+                ' stored lastupdated is later than snapshot_time, including later the same day.
+                If CDate(rsTemp.Rows(0).Item("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     Dim ex As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & rsTemp.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -315,7 +314,7 @@ Public Class clslease_status
 
 
             'DOMAIN LIMITS....
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -357,7 +356,7 @@ Public Class clslease_status
 
 
             'DOMAIN LIMITS....
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
