@@ -156,7 +156,7 @@ Public Class clslease_tenant
         Dim objDL As P3DataLib.classDataLib
         objDL = New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception())
             End If
 
@@ -215,7 +215,7 @@ Public Class clslease_tenant
         objDL = New P3DataLib.classDataLib(ConnectionString)
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception())
             End If
 
@@ -229,7 +229,7 @@ Public Class clslease_tenant
             dt = objDL.GetDataTable(sSQL)
             If dt.Rows.Count < 1 Then Throw New System.Exception("Update_Record: Record not found in database! ", New System.Exception())
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New System.Exception())
                 End If
             End If
@@ -278,7 +278,7 @@ Public Class clslease_tenant
         Dim objDL As P3DataLib.classDataLib
         objDL = New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception())
             End If
 
@@ -301,7 +301,7 @@ Public Class clslease_tenant
         Dim dt As DataTable
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New System.Exception())
             End If
 
@@ -344,7 +344,7 @@ Public Class clslease_tenant
         Dim objDL As P3DataLib.classDataLib
         objDL = New P3DataLib.classDataLib(ConnectionString)
         Try
-            sSQL = "SELECT max(convert(int,right(lease_id,(len(lease_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM lease_tenant " & _
+            sSQL = "SELECT isnull(max(convert(int,right(lease_id,(len(lease_id) - len(co_id + convert(varchar(15),site_id)))))),0) + 1 AS Total FROM lease_tenant " & _
                 "WHERE site_id = " & CStr(site_id) & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = objDL.GetDataTable(sSQL)
             Return (UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0).Item("Total") & "")))
