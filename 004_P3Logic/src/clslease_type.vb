@@ -153,7 +153,7 @@ Public Class clslease_type
         Try
             Dim SQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -181,8 +181,8 @@ Public Class clslease_type
             SQL = SQL & "'" & FixSQL(co_id, 4) & "',"
             SQL = SQL & "" & site_id & ","
             SQL = SQL & "'" & FixSQL(m_description, 35) & "',"
-            SQL = SQL & "" & m_number_of_months & ","
-            SQL = SQL & "" & m_rent_surcharge & ","
+            SQL = SQL & "" & m_number_of_months.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL = SQL & "" & m_rent_surcharge.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL = SQL & "GETDATE(),"
             SQL = SQL & "'" & FixSQL(user_id, 15) & "',"
             SQL = SQL & "GETDATE(),"
@@ -206,7 +206,7 @@ Public Class clslease_type
             Dim dt As DataTable
             Dim SQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -223,7 +223,7 @@ Public Class clslease_type
             End If
 
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim e As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                 End If
@@ -234,8 +234,8 @@ Public Class clslease_type
             SQL = "UPDATE lease_type SET "
             SQL = SQL & "lease_type_id = '" & FixSQL(m_lease_type_id, 15) & "',"
             SQL = SQL & "description = '" & FixSQL(m_description, 35) & "',"
-            SQL = SQL & "number_of_months = " & m_number_of_months & "  ,"
-            SQL = SQL & "rent_surcharge = " & m_rent_surcharge & "  ,"
+            SQL = SQL & "number_of_months = " & m_number_of_months.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL = SQL & "rent_surcharge = " & m_rent_surcharge.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL = SQL & "lastupdated = GETDATE(),"
             SQL = SQL & "lastuser_id = '" & FixSQL(user_id, 15) & "',"
             SQL = SQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "'"
@@ -264,7 +264,7 @@ Public Class clslease_type
         Try
             Dim SQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -294,7 +294,7 @@ Public Class clslease_type
         Try
             Dim SQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", e)
             End If
@@ -315,12 +315,12 @@ Public Class clslease_type
             Me.site_id = IIf(IsDBNull(DT.Rows(0).Item("site_id")), 0, DT.Rows(0).Item("site_id"))
             Me.description = DT.Rows(0).Item("description") & ""
             Try
-                Me.number_of_months = IIf(IsDBNull(DT.Rows(0).Item("number_of_months")), 0, Format(DT.Rows(0).Item("number_of_months"), "C"))
+                Me.number_of_months = IIf(IsDBNull(DT.Rows(0).Item("number_of_months")), 0, DT.Rows(0).Item("number_of_months"))
             Catch ex As Exception
                 Me.number_of_months = 0
             End Try
             Try
-                Me.rent_surcharge = IIf(IsDBNull(DT.Rows(0).Item("rent_surcharge")), 0, Format(DT.Rows(0).Item("rent_surcharge"), "C"))
+                Me.rent_surcharge = IIf(IsDBNull(DT.Rows(0).Item("rent_surcharge")), 0, DT.Rows(0).Item("rent_surcharge"))
             Catch ex As Exception
                 Me.rent_surcharge = 0
             End Try
