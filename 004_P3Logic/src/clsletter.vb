@@ -210,7 +210,7 @@ Public Class clsletter
 			If Len(dtTemp.Rows(0)("lastupdated") & "") > 1 Then
 				' Both sides come from the server's GETDATE(), so client clock skew does not
 				' affect the comparison.
-				If DateValue(dtTemp.Rows(0)("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+				If CDate(dtTemp.Rows(0)("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     Dim exSD As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & dtTemp.Rows(0)("lastuser_id") & "] " & "since it was read! Changes cannot be saved.", exSD)
 				End If
