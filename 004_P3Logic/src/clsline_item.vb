@@ -187,7 +187,7 @@ Public Class clsline_item
                 Throw New Exception("Update_Record: Record not found in database! ", ex)
             Else
                 If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim ex As New Exception
                         Throw New Exception("Update_Record: " & "This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! " & "Changes cannot be saved.", ex)
                     End If
@@ -262,7 +262,7 @@ Public Class clsline_item
         Catch ex As Exception
             Throw New Exception("clsline_item::GetRecord::Error occured." & ex.ToString, ex)
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Sub
 
@@ -272,7 +272,7 @@ Public Class clsline_item
 
         Dim strSQL As String
         Try
-            strSQL = "SELECT max(convert(int,right(line_item_id,(len(line_item_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM line_item " _
+            strSQL = "SELECT ISNULL(max(convert(int,right(line_item_id,(len(line_item_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM line_item " _
             & "WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = db.GetDataTable(strSQL)
             Return UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0).Item("Total") & ""))
@@ -280,7 +280,7 @@ Public Class clsline_item
         Catch ex As Exception
             Throw New Exception("classline_item::Setline_item::Error occured." & ex.ToString, ex)
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Function
 
