@@ -239,7 +239,7 @@ Public Class clsnotes
 				Throw New Exception("Update_Record: Record not found in database! ", ex)
 			End If
 			If Len(rsRecord.Rows(0)("lastupdated") & "") > 1 Then
-				If DateValue(rsRecord.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+				If CDate(rsRecord.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
 					Dim ex As New Exception
 					Throw New Exception("Update_Record: This record has been changed by [" & rsRecord.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
 				End If
@@ -340,7 +340,7 @@ Public Class clsnotes
 		Dim gl As New classDataLib(ConnectionString)
 		Dim sSQL As String
 		Try
-			sSQL = "SELECT max(convert(int,right(notes_id,(len(notes_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM notes WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			sSQL = "SELECT isnull(max(convert(int,right(notes_id,(len(notes_id) - len(co_id + convert(varchar(15),site_id)))))),0) + 1 AS Total FROM notes WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			rs = gl.GetDataTable(sSQL)
 			SetnotesID = UCase(Trim(co_id) & Trim(site_id) & Trim(CStr(rs.Rows(0)("Total") & "")))
 		Catch ex As Exception
