@@ -127,6 +127,10 @@ Public Class clsoccupant
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
             FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            ' A cut that splits a doubled quote leaves an odd run of trailing quotes; drop the lone one.
+            If (Len(FixSQL) - Len(FixSQL.TrimEnd("'"c))) Mod 2 = 1 Then
+                FixSQL = Left(FixSQL, Len(FixSQL) - 1)
+            End If
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -229,7 +233,7 @@ Public Class clsoccupant
 
             ' A NULL lastupdated reads as an empty string, so rows with no stamp skip the check.
             If Len(ldtbMyTable.Rows(0)("lastupdated") & "") > 1 Then
-                If DateValue(ldtbMyTable.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(ldtbMyTable.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim myException As New Exception
                     ' The message names the user who made the conflicting save.
                     Throw New Exception("Update_Record: This record has been changed by [" & ldtbMyTable.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", myException)
@@ -352,7 +356,7 @@ Public Class clsoccupant
             ' Every stored id for the site must end in an integer, or the convert fails and the
             ' call throws. With no rows, max gives NULL and Total reads as empty, so the result is
             ' just co_id and site_id.
-            strSQL = "SELECT max(convert(int,right(occupant_id,(len(occupant_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM occupant WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(occupant_id,(len(occupant_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM occupant WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             ldtbMyTable = lobjDataLib.GetDataTable(strSQL)
 
