@@ -820,7 +820,7 @@ Public Class clsowner
             SQL = SQL & "'" & FixSQL(m_email, 150) & "',"
             SQL = SQL & "'" & FixSQL(m_tax_id, 50) & "',"
             SQL = SQL & "'" & FixSQL(m_ssn, 15) & "',"
-            SQL = SQL & "'" & FixSQL(m_dob, -1) & "',"
+            SQL = SQL & FixDate(m_dob, -1) & ","
             SQL = SQL & "'" & FixSQL(m_salutation, 15) & "',"
             SQL = SQL & "" & m_num_of_properties & ","
             SQL = SQL & "'" & FixSQL(m_payee_name, 70) & "',"
@@ -830,9 +830,9 @@ Public Class clsowner
             SQL = SQL & "'" & FixSQL(m_payee_state, 2) & "',"
             SQL = SQL & "'" & FixSQL(m_payee_zip, 11) & "',"
             SQL = SQL & "'" & FixSQL(m_check_memo, 25) & "',"
-            SQL = SQL & "'" & FixSQL(m_contract_start, -1) & "',"
-            SQL = SQL & "'" & FixSQL(m_contract_end, -1) & "',"
-            SQL = SQL & "" & m_owner_reserve & ","
+            SQL = SQL & FixDate(m_contract_start, -1) & ","
+            SQL = SQL & FixDate(m_contract_end, -1) & ","
+            SQL = SQL & "" & m_owner_reserve.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL = SQL & "'" & FixSQL(m_fiscal_year_begin, -1) & "',"
             SQL = SQL & "'" & FixSQL(m_custom1, 50) & "',"
             SQL = SQL & "'" & FixSQL(m_custom2, 50) & "',"
@@ -864,17 +864,17 @@ Public Class clsowner
             Else
                 SQL = SQL & CStr(0) & ","
             End If
-            SQL = SQL & "" & m_custom_money & ","
-            SQL = SQL & "" & m_custom_money1 & ","
-            SQL = SQL & "" & m_custom_money2 & ","
-            SQL = SQL & "" & m_custom_money3 & ","
-            SQL = SQL & "" & m_custom_money4 & ","
-            SQL = SQL & "'" & FixSQL(m_custom_date, -1) & "',"
-            SQL = SQL & "'" & FixSQL(m_custom_date1, -1) & "',"
-            SQL = SQL & "'" & FixSQL(m_custom_date2, -1) & "',"
-            SQL = SQL & "'" & FixSQL(m_custom_date3, -1) & "',"
-            SQL = SQL & "'" & FixSQL(m_custom_date4, -1) & "',"
-            SQL = SQL & "'" & FixSQL(m_custom_date5, -1) & "',"
+            SQL = SQL & "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL = SQL & "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL = SQL & "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL = SQL & "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL = SQL & "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL = SQL & FixDate(m_custom_date, -1) & ","
+            SQL = SQL & FixDate(m_custom_date1, -1) & ","
+            SQL = SQL & FixDate(m_custom_date2, -1) & ","
+            SQL = SQL & FixDate(m_custom_date3, -1) & ","
+            SQL = SQL & FixDate(m_custom_date4, -1) & ","
+            SQL = SQL & FixDate(m_custom_date5, -1) & ","
             SQL = SQL + "GETDATE(),"
             SQL = SQL & "'" & FixSQL(m_enteredby, 15) & "',"
             SQL = SQL + "GETDATE(),"
@@ -917,7 +917,7 @@ Public Class clsowner
                 Throw New System.Exception("Update_Record: Record not found in database! ", New Exception) 'E_INVALID_DATA
             Else
                 If Len(CStr((nDS.Rows(0)("lastupdated") & ""))) > 1 Then
-                    If DateValue(nDS.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then ' if dates are the same, dont care.
+                    If CDate(nDS.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then ' compared to the second.
                         Throw New System.Exception("Update_Record: This record has been changed by [" & nDS.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception) 'E_INVALID_DATA
                     End If
                 End If
@@ -962,7 +962,7 @@ Public Class clsowner
 
             SQL = SQL & "ssn = '" & FixSQL(m_ssn, 15) & "',"
 
-            SQL = SQL & "dob = '" & FixSQL(m_dob, -1) & "',"
+            SQL = SQL & "dob = " & FixDate(m_dob, -1) & ","
 
             SQL = SQL & "salutation = '" & FixSQL(m_salutation, 15) & "',"
 
@@ -982,11 +982,11 @@ Public Class clsowner
 
             SQL = SQL & "check_memo = '" & FixSQL(m_check_memo, 25) & "',"
 
-            SQL = SQL & "contract_start = '" & FixSQL(m_contract_start, -1) & "',"
+            SQL = SQL & "contract_start = " & FixDate(m_contract_start, -1) & ","
 
-            SQL = SQL & "contract_end = '" & FixSQL(m_contract_end, -1) & "',"
+            SQL = SQL & "contract_end = " & FixDate(m_contract_end, -1) & ","
 
-            SQL = SQL & "owner_reserve = " & m_owner_reserve & "  ,"
+            SQL = SQL & "owner_reserve = " & m_owner_reserve.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
             SQL = SQL & "fiscal_year_begin = '" & FixSQL(m_fiscal_year_begin, -1) & "',"
 
@@ -1030,27 +1030,27 @@ Public Class clsowner
             Else
                 SQL = SQL & "custom_bit3 = 0   ,"
             End If
-            SQL = SQL & "custom_money = " & m_custom_money & "  ,"
+            SQL = SQL & "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
-            SQL = SQL & "custom_money1 = " & m_custom_money1 & "  ,"
+            SQL = SQL & "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
-            SQL = SQL & "custom_money2 = " & m_custom_money2 & "  ,"
+            SQL = SQL & "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
-            SQL = SQL & "custom_money3 = " & m_custom_money3 & "  ,"
+            SQL = SQL & "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
-            SQL = SQL & "custom_money4 = " & m_custom_money4 & "  ,"
+            SQL = SQL & "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
-            SQL = SQL & "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
+            SQL = SQL & "custom_date = " & FixDate(m_custom_date, -1) & ","
 
-            SQL = SQL & "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
+            SQL = SQL & "custom_date1 = " & FixDate(m_custom_date1, -1) & ","
 
-            SQL = SQL & "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
+            SQL = SQL & "custom_date2 = " & FixDate(m_custom_date2, -1) & ","
 
-            SQL = SQL & "custom_date3 = '" & FixSQL(m_custom_date3, -1) & "',"
+            SQL = SQL & "custom_date3 = " & FixDate(m_custom_date3, -1) & ","
 
-            SQL = SQL & "custom_date4 = '" & FixSQL(m_custom_date4, -1) & "',"
+            SQL = SQL & "custom_date4 = " & FixDate(m_custom_date4, -1) & ","
 
-            SQL = SQL & "custom_date5 = '" & FixSQL(m_custom_date5, -1) & "',"
+            SQL = SQL & "custom_date5 = " & FixDate(m_custom_date5, -1) & ","
 
             SQL = SQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 
@@ -1064,6 +1064,9 @@ Public Class clsowner
             clsDL.ExecuteSQL(SQL)
 
             InDatabase = True
+
+            nDS = clsDL.GetDataTable("SELECT GETDATE() AS snapshot_time")
+            snapshot_time = nDS.Rows(0)("snapshot_time") & ""
 
         Catch ex As Exception
 
@@ -1296,7 +1299,7 @@ Public Class clsowner
 
         Try
 
-            SQL = "SELECT max(convert(int,right(owner_id,(len(owner_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM owner WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQL = "SELECT ISNULL(max(convert(int,right(owner_id,(len(owner_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM owner WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             nDS = clsDL.GetDataTable(SQL)
 
