@@ -124,7 +124,9 @@ Public Class clsowner_type
             ' Quotes are doubled before the cut to iLen. A doubled quote therefore counts as two
             ' characters: "O'Neil" becomes "O''Neil", which is 7 characters long. An iLen of 0 or
             ' less means no cut.
-            FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Dim strCut As String = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            If (Len(strCut) - Len(strCut.TrimEnd("'"c))) Mod 2 = 1 Then strCut = Left(strCut, Len(strCut) - 1)
+            FixSQL = strCut
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -214,7 +216,7 @@ Public Class clsowner_type
                 ' Compares the stored lastupdated with the server time saved by GetRecord, so
                 ' GetRecord must run on this instance before any update. When lastupdated is empty
                 ' in the table, this check is skipped.
-                If DateValue(odata.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(odata.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New Exception("Update_Record: This record has been changed by [" & odata.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception())
                 End If
             End If
@@ -306,7 +308,7 @@ Public Class clsowner_type
         Catch ex As Exception
             Throw New Exception("clsowner_type::GetRecord::Error occured." & ex.ToString, ex)
         Finally
-            odata.Dispose()
+            If odata IsNot Nothing Then odata.Dispose()
         End Try
     End Sub
     Public Function Setowner_typeID(ByVal co_id As String, ByVal site_id As Long) As String
@@ -319,13 +321,13 @@ Public Class clsowner_type
             ' "AB3" is 3 characters long, so the suffixes are 1 and 2 and the result is "AB33".
             ' With no rows for the company and site, MAX gives NULL and the result is the bare
             ' prefix "AB3".
-            strSQL = "SELECT max(convert(int,right(owner_type_id,(len(owner_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM owner_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(owner_type_id,(len(owner_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM owner_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             odata = oDataLib.GetDataTable(strSQL)
             Setowner_typeID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(CStr(odata.Rows(0).Item("Total") & "")))
         Catch ex As Exception
             Throw New Exception("classowner_type::Setowner_type::Error occured." & ex.ToString, ex)
         Finally
-            odata.Dispose()
+            If odata IsNot Nothing Then odata.Dispose()
         End Try
     End Function
 End Class
