@@ -295,8 +295,8 @@ Public Class clsp_manager
             strSQL += "'" & FixSQL(m_cell_phone, 25) & "',"
             strSQL += "'" & FixSQL(m_email, 150) & "',"
             strSQL += "" & m_fee_basis & ","
-            strSQL += "" & m_fee_percentage & ","
-            strSQL += "" & m_flat_fee & ","
+            strSQL += "" & m_fee_percentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL += "" & m_flat_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL += "GETDATE(),"
             strSQL += "'" & FixSQL(m_enteredby, 15) & "',"
             strSQL += "GETDATE(),"
@@ -328,7 +328,7 @@ Public Class clsp_manager
             End If
 
             If Len(rstData.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(rstData.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(rstData.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New System.Exception("Update_Record: This record has been changed by [" & rstData.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", err)
                 End If
             End If
@@ -348,8 +348,8 @@ Public Class clsp_manager
             strSQL += "cell_phone = '" & FixSQL(m_cell_phone, 25) & "',"
             strSQL += "email = '" & FixSQL(m_email, 150) & "',"
             strSQL += "fee_basis = " & m_fee_basis & "  ,"
-            strSQL += "fee_percentage = " & m_fee_percentage & "  ,"
-            strSQL += "flat_fee = " & m_flat_fee & "  ,"
+            strSQL += "fee_percentage = " & m_fee_percentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL += "flat_fee = " & m_flat_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL += "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL += "lastupdated = GETDATE(),"
             strSQL += "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -429,7 +429,7 @@ Public Class clsp_manager
             email = rstData.Rows(0).Item("email") & ""
             fee_basis = IIf(IsDBNull(rstData.Rows(0).Item("fee_basis")), 0, rstData.Rows(0).Item("fee_basis"))
             Try
-                fee_percentage = IIf(IsDBNull(rstData.Rows(0).Item("fee_percentage")), 0, Format(rstData.Rows(0).Item("fee_percentage"), "C"))
+                fee_percentage = IIf(IsDBNull(rstData.Rows(0).Item("fee_percentage")), 0, rstData.Rows(0).Item("fee_percentage"))
             Catch excpt As Exception
                 fee_percentage = 0.0
             End Try
@@ -457,7 +457,7 @@ Public Class clsp_manager
         Dim dbData As New classDataLib(ConnectionString)
         Dim strSQL As String
         Try
-            strSQL = "SELECT max(convert(int,right(p_manager_id,(len(p_manager_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM p_manager WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(p_manager_id,(len(p_manager_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM p_manager WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rstLocal = dbData.GetDataTable(strSQL)
 
             Setp_managerID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(rstLocal.Rows(0).Item("Total") & ""))
