@@ -262,7 +262,7 @@ Public Class clsparking_garage
             Else
 
                 If Len(rs.Rows(0)("lastupdated") & "") > 1 Then
-                    If DateValue(rs.Rows(0)("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                    If CDate(rs.Rows(0)("lastupdated") & "") > CDate(Me.snapshot_time) Then
                         Dim e As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & rs.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                     End If
@@ -393,7 +393,7 @@ Public Class clsparking_garage
             'SQL statement to retrieve the highest garage number for this domain
             'Add the next number in line for this domain
             'Build the string
-            strSQL = "SELECT max(convert(int,right(parking_garage_id,(len(parking_garage_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM parking_garage WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(parking_garage_id,(len(parking_garage_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM parking_garage WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rs = dl.GetDataTable(strSQL)
 
             'Add the next number in line for this domain
