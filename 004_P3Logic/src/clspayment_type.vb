@@ -164,6 +164,10 @@ Public Class clspayment_type
             strSQL = strSQL & "GETDATE(),"
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 10) & "'"
             mobjDataLib.ExecuteSQL(strSQL)
+            Dim dtSnap As DataTable = mobjDataLib.GetDataTable("SELECT GETDATE() AS snapshot_time")
+            snapshot_time = dtSnap.Rows(0).Item("snapshot_time") & ""
+            dtSnap.Dispose()
+            InDatabase = True
         Catch eX As Exception
             Throw New Exception("classpayment_type::InsertRecord::Error occured." & eX.ToString, eX)
 
@@ -190,7 +194,7 @@ Public Class clspayment_type
                 Throw New Exception("Update_Record: Record not found in database! ", ex)
             Else
                 If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim ex As Exception = New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                     End If
@@ -278,7 +282,7 @@ Public Class clspayment_type
         Dim dt As DataTable = Nothing
         Dim mobjDataLib As P3DataLib.classDataLib = New P3DataLib.classDataLib(ConnectionString)
         Try
-            Dim strSQL As String = "SELECT max(convert(int,right(payment_type_id,(len(payment_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM payment_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            Dim strSQL As String = "SELECT ISNULL(max(convert(int,right(payment_type_id,(len(payment_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM payment_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = mobjDataLib.GetDataTable(strSQL)
             Setpayment_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0).Item("Total") & ""))
         Catch eX As Exception
