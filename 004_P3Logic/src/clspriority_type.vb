@@ -120,7 +120,7 @@ Public Class clspriority_type
 	Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 
 		If iLen > 0 Then
-			FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+			FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
 		Else
 			FixSQL = Trim(Replace(strIn, "'", "''"))
 		End If
@@ -223,10 +223,9 @@ Public Class clspriority_type
 			' Empty when lastupdated is NULL, since DBNull joined with an empty string gives an
 			' empty string; the concurrency check is then skipped.
 			If Len(rsTemp.Rows(0).Item("lastupdated") & "") > 1 Then
-				' DateValue keeps only the date part of each value, so this compares calendar
-				' days. A save is refused only when the stored lastupdated falls on a later day
-				' than the read recorded in snapshot_time.
-				If DateValue(rsTemp.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+				' CDate keeps both the date and time of each value. A save is refused when the
+				' stored lastupdated is later than the read recorded in snapshot_time.
+				If CDate(rsTemp.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
 					Dim tmp_err As New Exception
 					Throw New Exception("Update_Record: This record has been changed by [" & rsTemp.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", tmp_err)
 				End If
@@ -344,7 +343,7 @@ Public Class clspriority_type
 			' The co_id and site_id prefix is stripped and the numeric remainder's maximum plus
 			' one is taken. For example, with co_id AB and site_id 3, ids AB31 and AB32 give
 			' suffixes 1 and 2, so Total is 3. With no matching rows, MAX gives NULL.
-			strSQL = "SELECT max(convert(int,right(priority_type_id,(len(priority_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM priority_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strSQL = "SELECT ISNULL(max(convert(int,right(priority_type_id,(len(priority_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM priority_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			rsTemp = DataLib.GetDataTable(strSQL)
 			' A NULL Total becomes an empty string here, so the result is then only co_id followed
 			' by site_id.
