@@ -1076,17 +1076,17 @@ Public Class clsproperty
             strSQL = strSQL & "'" & FixSQL(m_city, 30) & "',"
             strSQL = strSQL & "'" & FixSQL(m_state, 2) & "',"
             strSQL = strSQL & "'" & FixSQL(m_zip, 11) & "',"
-            strSQL = strSQL & "" & m_bedrooms & ","
-            strSQL = strSQL & "" & m_bathrooms & ","
-            strSQL = strSQL & "" & m_square_footage & ","
+            strSQL = strSQL & "" & m_bedrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_bathrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_square_footage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(m_fiscal_year_start, -1) & "',"
             strSQL = strSQL & "" & m_year_built & ","
             strSQL = strSQL & "" & m_grace_days & ","
             strSQL = strSQL & "" & m_late_fee_basis & ","
-            strSQL = strSQL & "" & m_late_fee & ","
-            strSQL = strSQL & "" & m_daily_late_fee & ","
-            strSQL = strSQL & "" & m_deposit_amount & ","
-            strSQL = strSQL & "" & m_rent & ","
+            strSQL = strSQL & "" & m_late_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_daily_late_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_deposit_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_rent.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(m_color_id, 15) & "',"
             strSQL = strSQL & "'" & FixSQL(m_property_status_id, 15) & "',"
             strSQL = strSQL & "" & m_property_status_code & ","
@@ -1131,17 +1131,17 @@ Public Class clsproperty
             Else
                 strSQL = strSQL & CStr(0) & ","
             End If
-            strSQL = strSQL & "" & m_custom_money & ","
-            strSQL = strSQL & "" & m_custom_money1 & ","
-            strSQL = strSQL & "" & m_custom_money2 & ","
-            strSQL = strSQL & "" & m_custom_money3 & ","
-            strSQL = strSQL & "" & m_custom_money4 & ","
-            strSQL = strSQL & "'" & FixSQL(m_custom_date, -1) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_custom_date1, -1) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_custom_date2, -1) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_custom_date3, -1) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_custom_date4, -1) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_custom_date5, -1) & "',"
+            strSQL = strSQL & "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & FixDate(m_custom_date, -1) & ","
+            strSQL = strSQL & FixDate(m_custom_date1, -1) & ","
+            strSQL = strSQL & FixDate(m_custom_date2, -1) & ","
+            strSQL = strSQL & FixDate(m_custom_date3, -1) & ","
+            strSQL = strSQL & FixDate(m_custom_date4, -1) & ","
+            strSQL = strSQL & FixDate(m_custom_date5, -1) & ","
             strSQL = strSQL & "GETDATE(),"
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "GETDATE(),"
@@ -1151,6 +1151,8 @@ Public Class clsproperty
 			
 			
 			_Data.ExecuteSQL(strSQL)
+			Me.snapshot_time = _Data.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
+			Me.InDatabase = True
 		Catch ex As Exception
 			
 			Throw New Exception("classproperty::InsertRecord::Error occured." & ex.ToString, ex)
@@ -1194,7 +1196,7 @@ Public Class clsproperty
 				Else
 					'record found in database
 					If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-						If Date.Compare(DateValue(dt.Rows(0).Item("lastupdated") & ""), DateValue(snapshot_time)) > 0 Then
+						If Date.Compare(CDate(dt.Rows(0).Item("lastupdated") & ""), CDate(snapshot_time)) > 0 Then
 							Dim ex As New Exception
 							Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
 						End If
@@ -1217,17 +1219,17 @@ Public Class clsproperty
 				strSQL = strSQL & "city = '" & FixSQL(m_city, 30) & "',"
 				strSQL = strSQL & "state = '" & FixSQL(m_state, 2) & "',"
 				strSQL = strSQL & "zip = '" & FixSQL(m_zip, 11) & "',"
-				strSQL = strSQL & "bedrooms = " & m_bedrooms & "  ,"
-				strSQL = strSQL & "bathrooms = " & m_bathrooms & "  ,"
-				strSQL = strSQL & "square_footage = " & m_square_footage & "  ,"
+				strSQL = strSQL & "bedrooms = " & m_bedrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "bathrooms = " & m_bathrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "square_footage = " & m_square_footage.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 				strSQL = strSQL & "fiscal_year_start = '" & FixSQL(m_fiscal_year_start, -1) & "',"
 				strSQL = strSQL & "year_built = " & m_year_built & "  ,"
 				strSQL = strSQL & "grace_days = " & m_grace_days & "  ,"
 				strSQL = strSQL & "late_fee_basis = " & m_late_fee_basis & "  ,"
-				strSQL = strSQL & "late_fee = " & m_late_fee & "  ,"
-				strSQL = strSQL & "daily_late_fee = " & m_daily_late_fee & "  ,"
-				strSQL = strSQL & "deposit_amount = " & m_deposit_amount & "  ,"
-				strSQL = strSQL & "rent = " & m_rent & "  ,"
+				strSQL = strSQL & "late_fee = " & m_late_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "daily_late_fee = " & m_daily_late_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "deposit_amount = " & m_deposit_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "rent = " & m_rent.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 				strSQL = strSQL & "color_id = '" & FixSQL(m_color_id, 15) & "',"
 				strSQL = strSQL & "property_status_id = '" & FixSQL(m_property_status_id, 15) & "',"
 				strSQL = strSQL & "property_status_code = " & m_property_status_code & "  ,"
@@ -1272,17 +1274,17 @@ Public Class clsproperty
 				Else
 					strSQL = strSQL & "custom_bit3 = 0   ,"
 				End If
-				strSQL = strSQL & "custom_money = " & m_custom_money & "  ,"
-				strSQL = strSQL & "custom_money1 = " & m_custom_money1 & "  ,"
-				strSQL = strSQL & "custom_money2 = " & m_custom_money2 & "  ,"
-				strSQL = strSQL & "custom_money3 = " & m_custom_money3 & "  ,"
-				strSQL = strSQL & "custom_money4 = " & m_custom_money4 & "  ,"
-				strSQL = strSQL & "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
-				strSQL = strSQL & "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
-				strSQL = strSQL & "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
-				strSQL = strSQL & "custom_date3 = '" & FixSQL(m_custom_date3, -1) & "',"
-				strSQL = strSQL & "custom_date4 = '" & FixSQL(m_custom_date4, -1) & "',"
-				strSQL = strSQL & "custom_date5 = '" & FixSQL(m_custom_date5, -1) & "',"
+				strSQL = strSQL & "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+				strSQL = strSQL & "custom_date = " & FixDate(m_custom_date, -1) & ","
+				strSQL = strSQL & "custom_date1 = " & FixDate(m_custom_date1, -1) & ","
+				strSQL = strSQL & "custom_date2 = " & FixDate(m_custom_date2, -1) & ","
+				strSQL = strSQL & "custom_date3 = " & FixDate(m_custom_date3, -1) & ","
+				strSQL = strSQL & "custom_date4 = " & FixDate(m_custom_date4, -1) & ","
+				strSQL = strSQL & "custom_date5 = " & FixDate(m_custom_date5, -1) & ","
 				strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 				strSQL = strSQL & "lastupdated = GETDATE(),"
 				strSQL = strSQL & "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -1292,6 +1294,7 @@ Public Class clsproperty
 				
 				
 				_Data.ExecuteSQL(strSQL)
+				Me.snapshot_time = _Data.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
 				Me.InDatabase = True
 			End If
 		Catch ex As Exception
@@ -1560,7 +1563,7 @@ Public Class clsproperty
 		
 		Try
 			
-			strSql = "SELECT max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total " & "FROM property " & "WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strSql = "SELECT ISNULL(max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total " & "FROM property " & "WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			
 			dtTotal = _Data.GetDataTable(strSql)
 			
