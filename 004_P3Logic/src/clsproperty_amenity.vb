@@ -129,7 +129,7 @@ Public Class clsproperty_amenity
 
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         End If
 
         Return Trim(Replace(strIn, "'", "''"))
@@ -225,7 +225,7 @@ Public Class clsproperty_amenity
             If Len(dR.Rows(0).Item("lastupdated") & "") > 1 Then
                 ' snapshot_time is only set by GetRecord, so GetRecord must run on this object
                 ' before UpdateRecord.
-                If DateValue(dR.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dR.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim myTemp As New System.Exception
 
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dR.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", myTemp)
@@ -356,7 +356,7 @@ Public Class clsproperty_amenity
             ' 3 and a highest id of "AB37", the suffix 7 gives a Total of 8. Any suffix in this
             ' company and site that is not a whole number makes the convert fail and the call
             ' throw.
-            sSQL = "SELECT max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM property_amenity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            sSQL = "SELECT ISNULL(max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_amenity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dR = cDL.GetDataTable(sSQL)
             ' With no rows, MAX is NULL, so Total is empty and the result is only the prefix, such
             ' as "AB3".
@@ -364,7 +364,7 @@ Public Class clsproperty_amenity
         Catch MyException As Exception
             Throw New System.Exception("classproperty_amenity::Setproperty_amenity::Error occured." & MyException.ToString, MyException)
         Finally
-            dR.Dispose()
+            If dR IsNot Nothing Then dR.Dispose()
         End Try
     End Function
 
