@@ -164,12 +164,12 @@ Public Class clsproperty_appliance
 	End Property
 	
 	''' <summary>
-	''' Doubles single quotes, then trims, then cuts to iLen characters. An iLen of zero or less
-	''' means no cut. Example: FixSQL(" O'Neil ", 4) gives "O''N".
+	''' Trims, then cuts to iLen characters, then doubles single quotes. An iLen of zero or less
+	''' means no cut. Example: FixSQL(" O'Neil ", 4) gives "O''Ne".
 	''' </summary>
 	Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 		If iLen > 0 Then
-			FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+			FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
 		Else
 			FixSQL = Trim(Replace(strIn, "'", "''"))
 		End If
@@ -287,9 +287,9 @@ Public Class clsproperty_appliance
 			
 			' A lastupdated that is null or empty skips the check.
 			If Len(db_P3.Rows(0).Item("lastupdated") & "") > 1 Then
-				' snapshot_time is set only by GetRecord, so it must have run first. DateValue
-				' drops the time of day, so the two values are compared by calendar date only.
-				If DateValue(db_P3.Rows(0).Item("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+				' snapshot_time is set only by GetRecord, so it must have run first. The two
+				' values are compared by date and time of day.
+				If CDate(db_P3.Rows(0).Item("lastupdated") & "") > CDate(Me.snapshot_time) Then
 					Throw New Exception("Update_Record: This record has been changed by [" & db_P3.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception())
 				End If
 			End If
@@ -446,7 +446,7 @@ Public Class clsproperty_appliance
 		Try
 			
 			'get the next number
-			SQL = "SELECT max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM property_appliance WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			SQL = "SELECT ISNULL(max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_appliance WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			
 			db_P3 = dao.GetDataTable(SQL)
 			
