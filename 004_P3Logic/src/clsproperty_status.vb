@@ -160,7 +160,7 @@ Public Class clsproperty_status
         Try
             Dim SQLString As String
             ' Len(co_id) is below 1 when co_id is empty or Nothing.
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
             ' An empty identifier is filled in before the insert, which raises
@@ -195,6 +195,7 @@ Public Class clsproperty_status
             SQLString = SQLString & "GETDATE(),"
             SQLString = SQLString & "'" & FixSQL(user_id, 15) & "'"
             classLib.ExecuteSQL(SQLString)
+            InDatabase = True
         Catch ex As Exception
             ' The wrapped message includes the full text of the inner exception, which is also
             ' kept as InnerException.
@@ -208,7 +209,7 @@ Public Class clsproperty_status
         Dim ds As DataTable
         Try
             Dim SQLString As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
             SQLString = "SELECT lastupdated, lastuser_id FROM property_status "
@@ -222,10 +223,10 @@ Public Class clsproperty_status
                 ' An empty or NULL lastupdated skips the check, so such a row can always be saved
                 ' over.
                 If Len(ds.Rows.Item(0)("lastupdated") & "") > 1 Then
-                    ' DateValue keeps only the date part, so the check compares calendar days.
+                    ' CDate keeps both the date and the time, so the check compares full timestamps.
                     ' snapshot_time is set only by GetRecord, so GetRecord must run on this object
                     ' before UpdateRecord when the stored row has a lastupdated value.
-                    If DateValue(ds.Rows.Item(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(ds.Rows.Item(0)("lastupdated") & "") > CDate(snapshot_time) Then
                         Throw New Exception("Update_Record: This record has been changed by [" & ds.Rows.Item(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception)
                     End If
                 End If
@@ -257,7 +258,7 @@ Public Class clsproperty_status
         Dim classLib As New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim SQLString As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
             SQLString = "DELETE FROM  property_status"
@@ -277,7 +278,7 @@ Public Class clsproperty_status
         Dim ds As DataTable = Nothing
         Try
             Dim SQLString As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception)
             End If
             ' The snapshot time comes from the database clock in the same query, so UpdateRecord
@@ -325,7 +326,7 @@ Public Class clsproperty_status
             ' so this strips that prefix, reads the rest as an integer and adds one to the
             ' highest. For example, co_id "AB" and site_id 3 with rows "AB31" and "AB312" give 13,
             ' returned as "AB313". Every suffix must convert to int or the query fails.
-            sqlstring = "SELECT max(convert(int,right(property_status_id,(len(property_status_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM property_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            sqlstring = "SELECT ISNULL(max(convert(int,right(property_status_id,(len(property_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             ds = classlib.GetDataTable(sqlstring)
             ' With no rows for the company and unit, MAX is NULL, Total becomes an empty string
             ' and the result is only the prefix, such as "AB3".
