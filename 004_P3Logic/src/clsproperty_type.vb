@@ -141,9 +141,9 @@ Public Class clsproperty_type
     Dim snapshot_time As String
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            ' Doubles single quotes and trims, then cuts to iLen characters. An iLen of 0 or less
+            ' Trims and cuts to iLen characters, then doubles single quotes. An iLen of 0 or less
             ' means no cut.
-            FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -235,7 +235,7 @@ Public Class clsproperty_type
             If Len(dt.Rows(0)("lastupdated") & "") > 1 Then
                 ' snapshot_time is set only by GetRecord, so UpdateRecord expects GetRecord to
                 ' have run on this instance first.
-                If DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim loError As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", loError)
                 End If
@@ -344,7 +344,7 @@ Public Class clsproperty_type
             ' Strips the co_id plus site_id prefix off each stored ID, reads the rest as an int
             ' and adds 1. For example, co_id "AB", site_id 3 and existing IDs "AB31" and "AB37"
             ' give "AB38". A suffix that is not numeric makes the convert fail.
-            sqlstr = "SELECT max(convert(int,right(property_type_id,(len(property_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM property_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            sqlstr = "SELECT ISNULL(max(convert(int,right(property_type_id,(len(property_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = dl.GetDataTable(sqlstr)
             ' With no rows for this company and site, max() is NULL, so Total is NULL and the
             ' result is only the prefix. The whole ID, prefix included, is upper-cased.
