@@ -133,13 +133,13 @@ Public Class clsreason_type
     End Property
 
     ''' <summary>
-    ''' Doubles apostrophes, trims, then cuts to iLen characters. An iLen of 0 or less keeps the
-    ''' full length. The cut comes after doubling, so "O'Neil" with iLen 4 gives "O''N".
+    ''' Trims, cuts to iLen characters, then doubles apostrophes. An iLen of 0 or less keeps the
+    ''' full length. The cut comes before doubling, so "O'Neil" with iLen 4 gives "O''Ne".
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         'doubles apostrophes to guard against SQL injection attacks
         If iLen > 0 Then
-            Return Microsoft.VisualBasic.Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Microsoft.VisualBasic.Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
         End If
@@ -231,9 +231,9 @@ Public Class clsreason_type
 
             'check if the record has been updated since it was loaded into the UI
             If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the date. A change is refused only when lastupdated falls
-                ' on a later day than the snapshot.
-                If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                ' CDate keeps the date and time. A change is refused when lastupdated is later
+                ' than the snapshot.
+                If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     'the record in the database was changed after this instance was snapshotted
                     Dim ex As New System.Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
@@ -338,7 +338,7 @@ Public Class clsreason_type
         Try
             ' Every id for this company and site must have an integer suffix after the prefix, or
             ' the convert fails and the method throws.
-            strSQL = "SELECT max(convert(int,right(reason_type_id,(len(reason_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM reason_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(reason_type_id,(len(reason_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM reason_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = dl.GetDataTable(strSQL)
             ' MAX over no rows yields one row holding NULL. That becomes "", so the first id for a
             ' company and site is the bare prefix, e.g. "AB3".
