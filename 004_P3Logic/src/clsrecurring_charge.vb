@@ -231,12 +231,12 @@ Public Class clsrecurring_charge
 
     ''' <summary>
     ''' This doubles single quotes and trims. It cuts to iLen only when iLen &gt; 0; zero or a
-    ''' negative value means no cut. The cut comes after doubling, so for "O'Neil" with iLen 4 the
-    ''' result is "O''N".
+    ''' negative value means no cut. The cut comes before doubling, so for "O'Neil" with iLen 4 the
+    ''' result is "O''Ne".
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
         End If
@@ -260,7 +260,7 @@ Public Class clsrecurring_charge
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -306,7 +306,7 @@ Public Class clsrecurring_charge
             SQLString = SQLString & "'" & FixSQL(m_trans_type_id, 15) & "',"
             SQLString = SQLString & "" & m_trans_code & ","
             SQLString = SQLString & "" & m_billing_frequency & ","
-            SQLString = SQLString & "" & m_amount & ","
+            SQLString = SQLString & "" & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             ' Dates go in as quoted text, so an empty date is written as '' rather than NULL.
             SQLString = SQLString & "'" & FixSQL(m_expiration_date, -1) & "',"
             SQLString = SQLString & "'" & FixSQL(m_last_trans_date, -1) & "',"
@@ -362,9 +362,9 @@ Public Class clsrecurring_charge
 
             ' A NULL lastupdated reads as "" and skips the concurrency check entirely.
             If Len(rsTemp.Rows(0)("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the date part, so this compares calendar days. An update by
-                ' someone else later on the same day as the snapshot does not raise this error.
-                If DateValue(rsTemp.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                ' CDate keeps the time part, so this compares full timestamps. An update by
+                ' someone else after the snapshot raises this error.
+                If CDate(rsTemp.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim e As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & rsTemp.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                 End If
@@ -381,7 +381,7 @@ Public Class clsrecurring_charge
             SQLString = SQLString & "trans_type_id = '" & FixSQL(m_trans_type_id, 15) & "',"
             SQLString = SQLString & "trans_code = " & m_trans_code & "  ,"
             SQLString = SQLString & "billing_frequency = " & m_billing_frequency & "  ,"
-            SQLString = SQLString & "amount = " & m_amount & "  ,"
+            SQLString = SQLString & "amount = " & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQLString = SQLString & "expiration_date = '" & FixSQL(m_expiration_date, -1) & "',"
             SQLString = SQLString & "last_trans_date = '" & FixSQL(m_last_trans_date, -1) & "',"
             SQLString = SQLString & "next_trans_date = '" & FixSQL(m_next_trans_date, -1) & "',"
@@ -460,7 +460,7 @@ Public Class clsrecurring_charge
                 Throw New Exception("Record not found in database! " & vbCrLf & vbCrLf & "SQL -> " & SQLString, e)
             End If
 
-            ' This is kept as a string and parsed back with DateValue in UpdateRecord.
+            ' This is kept as a string and parsed back with CDate in UpdateRecord.
             snapshot_time = rsTemp.Rows(0)("snapshot_time") & ""
             ' Loading goes through the property setters, so every _Changed event fires once per
             ' field during GetRecord.
@@ -473,10 +473,9 @@ Public Class clsrecurring_charge
             trans_code = IIf(IsDBNull(rsTemp.Rows(0)("trans_code")), 0, rsTemp.Rows(0)("trans_code"))
             billing_frequency = IIf(IsDBNull(rsTemp.Rows(0)("billing_frequency")), 0, rsTemp.Rows(0)("billing_frequency"))
             Try
-                ' IIf evaluates both branches before choosing. The amount is formatted as currency
-                ' text and then converted back to Decimal. Any failure in that chain leaves amount
-                ' at 0.
-                amount = IIf(IsDBNull(rsTemp.Rows(0)("amount")), 0, Format(rsTemp.Rows(0)("amount"), "C"))
+                ' IIf evaluates both branches before choosing. The stored amount is converted to
+                ' Decimal. Any failure in that chain leaves amount at 0.
+                amount = IIf(IsDBNull(rsTemp.Rows(0)("amount")), 0, rsTemp.Rows(0)("amount"))
             Catch ex As Exception
                 amount = 0
             End Try
@@ -497,7 +496,7 @@ Public Class clsrecurring_charge
         Catch ex As Exception
             Throw New Exception("clsrecurring_charge::GetRecord::Error occured." & ex.ToString, ex)
         Finally
-            rsTemp.Dispose()
+            If rsTemp IsNot Nothing Then rsTemp.Dispose()
         End Try
 
 
@@ -516,7 +515,7 @@ Public Class clsrecurring_charge
             ' length from each stored id, converts the remainder to int, and adds 1 to the
             ' maximum. For example, with co_id "AB" and site_id 3, the ids AB31 and AB32 give 2 +
             ' 1 = 3, and the new id is "AB33".
-            SQLString = "SELECT max(convert(int,right(recurring_charge_id,(len(recurring_charge_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM recurring_charge WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQLString = "SELECT ISNULL(max(convert(int,right(recurring_charge_id,(len(recurring_charge_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM recurring_charge WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rsTemp = GetDB.GetDataTable(SQLString)
             ' When no rows match, max() returns NULL and Total reads as "", so the result is only
             ' co_id followed by site_id. The whole value is upper-cased.
@@ -524,7 +523,7 @@ Public Class clsrecurring_charge
         Catch ex As Exception
             Throw New Exception("classrecurring_charge::Setrecurring_charge::Error occured." & ex.ToString, ex)
         Finally
-            rsTemp.Dispose()
+            If rsTemp IsNot Nothing Then rsTemp.Dispose()
         End Try
 
     End Function
