@@ -115,12 +115,12 @@ Public Class clsreferral_type
     End Property
 
     ''' <summary>
-    ''' Quotes are doubled before trimming and cutting, so iLen counts the doubled quotes. "a'bc"
-    ''' with iLen 4 becomes "a''b". An iLen of zero or less means no cut.
+    ''' Quotes are doubled after trimming and cutting, so iLen counts the original characters. "a'bc"
+    ''' with iLen 4 becomes "a''bc". An iLen of zero or less means no cut.
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -213,7 +213,7 @@ Public Class clsreferral_type
             Else
                 ' Update the record
                 If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(dt.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim err As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", err)
                     End If
@@ -323,7 +323,7 @@ Public Class clsreferral_type
             ' one. For co_id "AB", site 12 and an existing "AB127", the prefix "AB12" is 4
             ' characters, so right(…, 5 - 4) gives "7" and the result is "AB128". With no rows,
             ' max is NULL, NULL + 1 stays NULL, and the result is only the prefix.
-            strSQL = "SELECT max(convert(int,right(referral_type_id,(len(referral_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM referral_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(referral_type_id,(len(referral_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM referral_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = clsDL.GetDataTable(strSQL)
             ' The whole id is upper-cased, including the numeric tail.
             Return UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0).Item("Total") & ""))
