@@ -121,7 +121,7 @@ Public Class clsrelationship
         Try
             Dim SQLIns As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -179,7 +179,7 @@ Public Class clsrelationship
                 Throw New Exception("Update_Record: Record not found in database! ", ex)
             End If
             If Len(tmpTTable.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(tmpTTable.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(tmpTTable.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim ex As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & tmpTTable.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -278,7 +278,7 @@ Public Class clsrelationship
         tmpData = New classDataLib(ConnectionString)
         Try
             Dim SQLGet As String
-            SQLGet = "SELECT max(convert(int,right(relationship_id,(len(relationship_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM relationship WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQLGet = "SELECT ISNULL(max(convert(int,right(relationship_id,(len(relationship_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM relationship WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             tmpTTable = tmpData.GetDataTable(SQLGet)
             SetrelationshipID = UCase(Trim(co_id) & Trim(site_id) & Trim(tmpTTable.Rows(0).Item("Total") & ""))
         Catch ex As Exception
