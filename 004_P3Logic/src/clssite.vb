@@ -379,11 +379,9 @@ Public Class clssite
 
          ' Check to see if row has been updated (changed) since last SELECT
          If CStr(CStr(r.Rows(0)("lastupdated") & "")).Length > 1 Then
-            ' Only the calendar date is compared, since DateValue drops the time of day. If
-            ' another save comes later on the same day as the read, say at 14:00 after a 10:00
-            ' read, the two dates are equal and the update goes ahead. Only a change on a later
-            ' day stops it.
-            If DateValue(CStr(r.Rows(0)("lastupdated") & "")) > DateValue(snapshot_time) Then
+            ' The full date and time of day are compared, so a save made after the read, even
+            ' later on the same day, stops the update.
+            If CDate(CStr(r.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
                Dim p3ex As New Exception
                Throw New Exception("Update_Record: This record has been changed by [" & r.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", p3ex)
             End If
@@ -440,7 +438,7 @@ Public Class clssite
          End If
 
          strSQL = "DELETE FROM  site"
-         strSQL = strSQL & " WHERE site_id = '" & m_site_id & "'"
+         strSQL = strSQL & " WHERE site_id = '" & site_id & "'"
          strSQL = strSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
          strSQL = strSQL & " AND site_id = " & site_id & " "
 
@@ -509,7 +507,7 @@ Public Class clssite
          ' columns become "" through the & "".
          With Me
             snapshot_time = CStr(r.Rows(0)("snapshot_time") & "")
-            site_id = CLng(IIf(IsDBNull(r.Rows(0)("site_id")), 0, r.Rows(0)("site_id")))
+            .site_id = CLng(IIf(IsDBNull(r.Rows(0)("site_id")), 0, r.Rows(0)("site_id")))
             .co_id = CStr(r.Rows(0)("co_id") & "")
             .description = CStr(r.Rows(0)("description") & "")
             .address1 = CStr(r.Rows(0)("address1") & "")
