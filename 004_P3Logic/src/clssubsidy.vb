@@ -67,8 +67,8 @@ Public Class clssubsidy
             LocalSQLToExcecute += "'" & FixSQL(co_id, 4) & "',"
             LocalSQLToExcecute += "" & site_id & ","
             LocalSQLToExcecute += "'" & FixSQL(m_subsidy_type, 15) & "',"
-            LocalSQLToExcecute += "" & m_subsidy_amount & ","
-            LocalSQLToExcecute += "" & m_subsidy_percent & ","
+            LocalSQLToExcecute += "" & m_subsidy_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            LocalSQLToExcecute += "" & m_subsidy_percent.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             LocalSQLToExcecute += "GETDATE(),"
             LocalSQLToExcecute += "'" & FixSQL(m_enteredby, 15) & "',"
             LocalSQLToExcecute += "GETDATE(),"
@@ -104,7 +104,7 @@ Public Class clssubsidy
             Else
                 'DO OPTIMISTIC CONCURRENCY CHECK
                 If Len(dt.Rows(0)("lastupdated") & "") > 1 Then
-                    If DateValue(CStr(dt.Rows(0)("lastupdated") & "")) > DateValue(snapshot_time) Then
+                    If CDate(CStr(dt.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
                         Dim ex As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                     End If
@@ -115,8 +115,8 @@ Public Class clssubsidy
             strSQL = "UPDATE subsidy SET "
             strSQL = strSQL & "subsidy_id = '" & FixSQL(m_subsidy_id, 15) & "',"
             strSQL = strSQL & "subsidy_type = '" & FixSQL(m_subsidy_type, 15) & "',"
-            strSQL = strSQL & "subsidy_amount = " & m_subsidy_amount & "  ,"
-            strSQL = strSQL & "subsidy_percent = " & m_subsidy_percent & "  ,"
+            strSQL = strSQL & "subsidy_amount = " & m_subsidy_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "subsidy_percent = " & m_subsidy_percent.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "lastupdated = GETDATE(),"
             strSQL = strSQL & "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -178,13 +178,13 @@ Public Class clssubsidy
             subsidy_type = CStr(dt.Rows(0)("subsidy_type") & "")
 
             Try
-                subsidy_amount = CDec(IIf(IsDBNull(dt.Rows(0)("subsidy_amount")), 0, Format(dt.Rows(0)("subsidy_amount"), "C")))
+                subsidy_amount = CDec(IIf(IsDBNull(dt.Rows(0)("subsidy_amount")), 0, dt.Rows(0)("subsidy_amount")))
             Catch ex As Exception
                 subsidy_amount = 0
             End Try
 
             Try
-                subsidy_percent = CDec(IIf(IsDBNull(dt.Rows(0)("subsidy_percent")), 0, Format(dt.Rows(0)("subsidy_percent"), "C")))
+                subsidy_percent = CDec(IIf(IsDBNull(dt.Rows(0)("subsidy_percent")), 0, dt.Rows(0)("subsidy_percent")))
             Catch ex As Exception
                 subsidy_percent = 0
             End Try
@@ -209,7 +209,7 @@ Public Class clssubsidy
         Dim strSQL As String
         Dim DbObj As New P3DataLib.classDataLib(ConnectionString)
         Try
-            strSQL = "SELECT max(convert(int,right(subsidy_id,(len(subsidy_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM subsidy WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(subsidy_id,(len(subsidy_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM subsidy WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = DbObj.GetDataTable(strSQL)
             Return UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(CStr(dt.Rows(0)("Total") & "")))
         Catch ex As Exception
