@@ -198,7 +198,7 @@ Public Class clstask_reference
             End If
 
             If Len(rst.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(rst.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(rst.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim ex As New System.Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & rst.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -319,7 +319,7 @@ Public Class clstask_reference
 
         Try
             'Get the Last count and add 1 for next unique_id  
-            strsql = "SELECT max(convert(int,right(unique_id,(len(unique_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total " & _
+            strsql = "SELECT ISNULL(max(convert(int,right(unique_id,(len(unique_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total " & _
             "FROM task_reference WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             rst = cmd.GetDataTable(strsql)
