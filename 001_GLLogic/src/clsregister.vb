@@ -345,7 +345,7 @@ Public Class clsregister
             If print_status = True Then sSQL = sSQL & -1 & "," Else sSQL = sSQL & 0 & ","
             sSQL = sSQL & "'" & FixSQL(m_check_status, 15) & "',"
             If to_print = True Then sSQL = sSQL & -1 & "," Else sSQL = sSQL & 0 & ","
-            sSQL = sSQL & "" & m_amount & ","
+            sSQL = sSQL & "" & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             ' A length of -1 means check_date is trimmed but never truncated. An empty date is
             ' stored as an empty string.
             sSQL = sSQL & "'" & FixSQL(m_check_date, -1) & "',"
@@ -390,9 +390,9 @@ Public Class clsregister
             ' A NULL or empty lastupdated turns into "" here, and the conflict check is skipped
             ' for rows that were never stamped.
             If Len(oDataTable.Rows(0).Item("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the calendar date. A save counts as a conflict only when
-                ' its lastupdated falls on a later day than the snapshot.
-                If DateValue(oDataTable.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                ' Date and time are both compared. A save counts as a conflict when its
+                ' lastupdated is later than the snapshot.
+                If CDate(oDataTable.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim myErr As New Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & oDataTable.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", myErr)
                 End If
@@ -418,7 +418,7 @@ Public Class clsregister
             Else
                 sSQL = sSQL & "to_print = 0   ,"
             End If
-            sSQL = sSQL & "amount = " & m_amount & "  ,"
+            sSQL = sSQL & "amount = " & m_amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             sSQL = sSQL & "check_date = '" & FixSQL(m_check_date, -1) & "',"
             sSQL = sSQL & "payee = '" & FixSQL(m_payee, 50) & "',"
             sSQL = sSQL & "check_number = '" & FixSQL(m_check_number, 15) & "',"
@@ -435,6 +435,12 @@ Public Class clsregister
             sSQL = sSQL & " WHERE register_id = '" & Replace(register_id, "'", "''") & "'"
             sSQL = sSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
             My_P3DataLib.ExecuteSQL(sSQL)
+            ' This save's own stamp becomes the snapshot, so a later save from this object is
+            ' not refused because of it.
+            Dim oCmd As SqlClient.SqlCommand = My_P3DataLib.GetSQLCommand("SELECT lastupdated FROM register WHERE register_id = @register_id AND co_id = @co_id")
+            oCmd.Parameters.AddWithValue("@register_id", register_id)
+            oCmd.Parameters.AddWithValue("@co_id", co_id)
+            snapshot_time = oCmd.ExecuteScalar() & ""
             InDatabase = True
         Catch myErr As Exception
             Throw New System.Exception("classregister::UpdateRecord::Error occured." & myErr.ToString(), myErr)
@@ -498,10 +504,9 @@ Public Class clsregister
             check_status = oDataTable.Rows(0).Item("check_status") & ""
             to_print = IIf(IsDBNull(oDataTable.Rows(0).Item("to_print")), 0, oDataTable.Rows(0).Item("to_print"))
             Try
-                ' The amount goes through a currency-formatted string before conversion back to
-                ' Decimal. Any failure in that conversion loads 0 instead of aborting the whole
+                ' Any failure in the conversion to Decimal loads 0 instead of aborting the whole
                 ' read.
-                amount = IIf(IsDBNull(oDataTable.Rows(0).Item("amount")), 0, Format(oDataTable.Rows(0).Item("amount"), "C"))
+                amount = IIf(IsDBNull(oDataTable.Rows(0).Item("amount")), 0, oDataTable.Rows(0).Item("amount"))
             Catch ex As Exception
                 amount = 0
             End Try
