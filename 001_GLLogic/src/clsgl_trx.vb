@@ -267,13 +267,13 @@ Private snapshot_time As String
             strSQL = strSQL & "'" & FixSQL(m_t_date, -1) & "',"
             strSQL = strSQL & "'" & FixSQL(m_journal_id, 15) & "',"
             strSQL = strSQL & "" & m_account_code & ","
-            strSQL = strSQL & "" & m_debit & ","
-            strSQL = strSQL & "" & m_credit & ","
+            strSQL = strSQL & "" & m_debit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_credit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(m_status, 15) & "',"
             strSQL = strSQL & "'" & FixSQL(m_operation, 50) & "',"
             strSQL = strSQL & "'" & FixSQL(m_note, 100) & "',"
             strSQL = strSQL & "'" & FixSQL(m_currency, 3) & "',"
-            strSQL = strSQL & "" & m_exchange_rate & ","
+            strSQL = strSQL & "" & m_exchange_rate.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(m_reference, 50) & "',"
             strSQL = strSQL & "GETDATE()" & ","
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
@@ -303,7 +303,7 @@ Private snapshot_time As String
             If ds.Rows.Count < 1 Then
                 Dim ex2 As New Exception
                 Throw New Exception("Update_Record: Record not found in database! ", ex2)
-            ElseIf Len(ds.Rows(0)("lastupdated") & "") > 1 AndAlso DateValue(CStr(ds.Rows(0)("lastupdated") & "")) > DateValue(snapshot_time) Then
+            ElseIf Len(ds.Rows(0)("lastupdated") & "") > 1 AndAlso CDate(CStr(ds.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
                 Dim ex3 As New Exception
                 Throw New Exception("Update_Record: This record has been changed by [" & ds.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex3)
             End If
@@ -315,13 +315,13 @@ Private snapshot_time As String
             strSQL = strSQL & "t_date = '" & FixSQL(m_t_date, -1) & "',"
             strSQL = strSQL & "journal_id = '" & FixSQL(m_journal_id, 15) & "',"
             strSQL = strSQL & "account_code = " & m_account_code & "  ,"
-            strSQL = strSQL & "debit = " & m_debit & "  ,"
-            strSQL = strSQL & "credit = " & m_credit & "  ,"
+            strSQL = strSQL & "debit = " & m_debit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "credit = " & m_credit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "status = '" & FixSQL(m_status, 15) & "',"
             strSQL = strSQL & "operation = '" & FixSQL(m_operation, 50) & "',"
             strSQL = strSQL & "note = '" & FixSQL(m_note, 100) & "',"
             strSQL = strSQL & "currency = '" & FixSQL(m_currency, 3) & "',"
-            strSQL = strSQL & "exchange_rate = " & m_exchange_rate & "  ,"
+            strSQL = strSQL & "exchange_rate = " & m_exchange_rate.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "reference = '" & FixSQL(m_reference, 50) & "',"
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "lastupdated = GETDATE()" & ","
@@ -405,12 +405,12 @@ Private snapshot_time As String
                     Me.account_code = 0
                 End Try
                 Try
-                    Me.debit = IIf(IsDBNull(ds.Rows(0)("debit")), 0, Format(ds.Rows(0)("debit"), "C"))
+                    Me.debit = IIf(IsDBNull(ds.Rows(0)("debit")), 0, ds.Rows(0)("debit"))
                 Catch mye2 As Exception
                     Me.debit = 0
                 End Try
                 Try
-                    Me.credit = IIf(IsDBNull(ds.Rows(0)("credit")), 0, Format(ds.Rows(0)("credit"), "C"))
+                    Me.credit = IIf(IsDBNull(ds.Rows(0)("credit")), 0, ds.Rows(0)("credit"))
                 Catch mye3 As Exception
                     Me.credit = 0
                 End Try
@@ -419,7 +419,7 @@ Private snapshot_time As String
                 Me.note = ds.Rows(0)("note") & ""
                 Me.currency = ds.Rows(0)("currency") & ""
                 Try
-                    Me.exchange_rate = IIf(IsDBNull(ds.Rows(0)("exchange_rate")), 0, Format(ds.Rows(0)("exchange_rate"), "C"))
+                    Me.exchange_rate = IIf(IsDBNull(ds.Rows(0)("exchange_rate")), 0, ds.Rows(0)("exchange_rate"))
                 Catch mye4 As Exception
                     Me.exchange_rate = 0
                 End Try
