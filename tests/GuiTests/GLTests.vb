@@ -428,6 +428,22 @@ Public Class GLTests
         Assert.Equal(1000D, CDec(reg.Rows(0)("Balance")))
         Assert.Equal(0D, CDec(reg.Rows(1)("Balance")))
         Assert.Equal(1000D, gl.GLAccountBalance(co, bank.account_code))
+
+        ' A second void of the check puts nothing back twice; the bill's expense is a debit
+        ' balance; a voided bill is no longer owed.
+        gl.VoidRegisterItem(co, check, Registered.UserID)
+        Assert.Equal(500D, gl.GetVendorBalance(co, vendor.vendor_id))
+        Assert.Equal(500D, gl.GLAccountBalance(co, 6031))
+        gl.VoidInvoice(co, id, Registered.UserID)
+        Assert.Equal(0, gl.GetBillsDueDT(co).Rows.Count)
+        Assert.Equal(0D, gl.GetVendorBalance(co, vendor.vendor_id))
+
+        ' The code above the highest asset code, taken by an account of another type, is skipped.
+        Dim taken As New GLLogic.clsaccount With {.account_code = bank.account_code + 1, .account_type = "Liability", .description = "Loan"}
+        taken.InsertRecord(co, Registered.UserID)
+        Dim made As Threading.Tasks.Task(Of Long) = Threading.Tasks.Task.Run(Function() gl.NewBankAccountGLAccount(co, "Savings", "Reserve", Registered.UserID))
+        Assert.True(made.Wait(30000))
+        Assert.Equal(bank.account_code + 2, made.Result)
     End Sub
 
 End Class
