@@ -146,6 +146,19 @@ Public Class DataLibTests
         Assert.Equal(45.25D, Assert.IsType(Of Decimal)(db.GetDataTable("EXEC p3_ui_get_tenant_list '" & co & "',1").Rows(0)("Balance")))
         Dim accounts As DataTable = db.GetDataTable("select account_id, account_type, account_code as [Account Code], Description, property3.dbo.GLAccount_balance(co_id,account_code) as [Balance] from account where co_id ='" & co & "' and account_code = " & bank)
         Assert.Equal(379.5D, Assert.IsType(Of Decimal)(accounts.Rows(0)("Balance")))
+
+        ' Where the decimal separator is a comma, a check's amounts still reach the ledger.
+        Dim before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim comma As Globalization.CultureInfo = CType(before.Clone(), Globalization.CultureInfo)
+        comma.NumberFormat.NumberDecimalSeparator = ","
+        comma.NumberFormat.NumberGroupSeparator = "."
+        Threading.Thread.CurrentThread.CurrentCulture = comma
+        Try
+            gl.SubmitCheck(co, "BA1", bank, 102, #1/6/2024#, 10.25D, "", "Bob", "", "V1", 1, "vendor", "paint", "ann", True, False, New Collection From {New GLLogic.clsCheckItems With {.account_code = 6031, .amount = 10.25D}})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
+        Assert.Equal(369.25D, gl.GLAccountBalance(co, bank))
     End Sub
 
     <Fact>
