@@ -68,6 +68,9 @@ Public Class ReminderTests
         Assert.Empty(Tasks(f))
         Assert.False(P3_UI_Module.DueReminders())
         Assert.Equal(200L, CLng(Registered.Sql("SELECT job_status_code FROM job WHERE description = 'Call about the pet'").Rows(0)(0)))
+        ' Open again, but due in three months: not due yet.
+        Registered.Sql("UPDATE job SET job_status_code = 100, target_date = '" & Today.AddMonths(3).ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture) & "' WHERE description = 'Call about the pet'")
+        Assert.False(P3_UI_Module.DueReminders())
         f.Close()
     End Sub
 
