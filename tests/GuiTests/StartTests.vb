@@ -102,6 +102,29 @@ Public Class StartTests
         Assert.Equal("North", P3_UI_Module.sSiteName)
     End Sub
 
+    ''' <summary>
+    ''' A P3SQLPack.xml beside the program, with a pack above the database's version, is run by Main's
+    ''' RunDBSQLPacks: its batches split on the GO lines, run as written, and the version raised to it.
+    ''' </summary>
+    <Fact>
+    Public Sub SqlPackBesideTheProgramIsRunAndRaisesTheVersion()
+        Registered.Install()
+        Dialogs.Watch()
+        Dim pack As New DataSet("P3SQLPack")
+        pack.Tables.Add("sql_pack").Columns.AddRange({New DataColumn("sql_pack_id", GetType(Long)), New DataColumn("sql_text")})
+        pack.Tables(0).Rows.Add(7, "CREATE TABLE pack_tier (name varchar(20))" & vbCrLf & "GO" & vbCrLf & "INSERT INTO pack_tier (name) VALUES ('GOLD')")
+        Dim file As String = IO.Path.Combine(Application.StartupPath, "P3SQLPack.xml")
+        pack.WriteXml(file)
+        Try
+            RunDBSQLPacks()
+        Finally
+            IO.File.Delete(file)
+        End Try
+        Assert.Empty(Dialogs.Seen)
+        Assert.Equal("GOLD", Registered.Scalar("SELECT name FROM pack_tier"))
+        Assert.Equal(7L, GetP3DBversion())
+    End Sub
+
 End Class
 
 ''' <summary>
