@@ -414,4 +414,20 @@ Public Class PropertyTests
         Shown("Delete record [" & id & "] are you sure?")
     End Sub
 
+    ''' <summary>A property selected in the property list (a list without check boxes) is deleted by its Delete.</summary>
+    <Fact>
+    Public Sub PropertySelectedInTheListIsDeleted()
+        Dim f = SavedRental("ELM")
+        Dim id = f.KeyValue
+        f.cmdAll.PerformClick()
+        Dialogs.Pump()
+        Dim list = Child(Of propertyList)()
+        SelectRow(list.lvwproperty, id)
+        list.cmdDelete.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal(0, CInt(Registered.Scalar("SELECT COUNT(*) FROM property")))
+        Assert.DoesNotContain(id, Tags(list.lvwproperty))
+        Shown("Delete the selected record(s). Are you sure ?")
+    End Sub
+
 End Class
