@@ -194,7 +194,7 @@ Public Class amenity
             'Save our data to our dataset
             Me.BindingContext(myamenity).EndCurrentEdit()
 
-            If myamenity.amenity_id.Length < 4 Then
+            If myamenity.amenity_id.Length < 2 Then
                 myamenity.InsertRecord(p3_gui.P3_UI_Module.CoID, p3_gui.P3_UI_Module.SiteID, p3_gui.P3_UI_Module.thisUser.user_id)
                 KeyValue = myamenity.amenity_id
 
