@@ -154,9 +154,9 @@ Public Class brand
             ' Pushes the pending edit from the focused control into mybrand, or the last typed
             ' value would not reach the insert or update.
             Me.BindingContext(mybrand).EndCurrentEdit()
-            ' Ids shorter than four characters count as not yet saved, so an empty id inserts and
-            ' any longer id updates.
-            If mybrand.brand_id.Length < 4 Then
+            ' Ids shorter than two characters count as not yet saved, so an empty id inserts and
+            ' any longer id updates, matching the test used on load.
+            If mybrand.brand_id.Length < 2 Then
                 mybrand.InsertRecord(CoID, thisUser.user_id)
                 ' The key is set before rebinding because the setter swaps in a new mybrand that
                 ' the controls are not yet bound to.
