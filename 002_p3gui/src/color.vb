@@ -80,7 +80,7 @@ Public Class color
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved color record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted color record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "color_cmdDelete_Click", "")
@@ -127,9 +127,9 @@ Public Class color
             ' Pushes pending control edits into mycolor so the insert or update sees the text just
             ' typed.
             BindingContext(mycolor).EndCurrentEdit()
-            ' An id shorter than 4 characters is treated as a new record and inserted; any longer
-            ' id is updated in place.
-            If mycolor.color_id.Length < 4 Then
+            ' An id shorter than 2 characters is treated as a new record and inserted; any longer
+            ' id is updated in place, matching the test used on load.
+            If mycolor.color_id.Length < 2 Then
                 mycolor.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue replaces mycolor with a new object, so the controls are still
                 ' bound to the old one until Bind_Controls runs again.
