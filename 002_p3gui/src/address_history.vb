@@ -92,7 +92,7 @@ Public Class address_history
         Try
             ' The status message appears only when the delete call returns True.
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                P3_UI_Module.StatusMessage("Successfully saved address_history record with reference [" & strKeyValue & "]", Me)
+                P3_UI_Module.StatusMessage("Successfully deleted address_history record with reference [" & strKeyValue & "]", Me)
             End If
         Catch myex As Exception
             P3_UI_Module.UIErrorMessage(Me, myex, "address_history_cmdDelete_Click", "")
@@ -141,9 +141,9 @@ Public Class address_history
             ' Pushes pending control edits into myaddress_history so the insert or update sees
             ' what was typed.
             Me.BindingContext(Me.myaddress_history).EndCurrentEdit()
-            ' An address_id shorter than 4 characters is treated as a new record. "123" is
-            ' inserted, while "1234" is updated.
-            If myaddress_history.address_id.Length < 4 Then
+            ' An address_id shorter than 2 characters is treated as a new record. "" is
+            ' inserted, while "12" is updated.
+            If myaddress_history.address_id.Length < 2 Then
                 myaddress_history.InsertRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
                 ' The setter builds a new record object, so Bind_Controls must follow. Without it,
                 ' the controls stay bound to the discarded instance.
