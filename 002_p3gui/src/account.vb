@@ -232,9 +232,9 @@ Public Class account
                         Exit Sub
                     End If
             End Select
-            ' An id shorter than four characters takes the insert path. Uniqueness of the code is
+            ' An account not yet in the database takes the insert path. Uniqueness of the code is
             ' only checked here, not on update.
-            If myaccount.account_id.Length < 4 Then
+            If Not myaccount.InDatabase Then
                 If Not myBus.AccountCodeDoesNotExist(txtaccount_code.Text, SiteID, CoID) Then
                     MsgBox("The specified account code exists in the database. Please specify a unique account code!", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, Application.ProductName)
                     Exit Sub
