@@ -39,7 +39,8 @@ Public Class appliance_typeList
                 Load_Co_ID()
             End If
 
-
+            lvwColumnSorter = New ListViewColumnSorter()
+            Me.lvwappliance_type.ListViewItemSorter = lvwColumnSorter
             LoadMainListView()
         Catch ex As Exception
             UIErrorMessage(Me, ex, "appliance_typeList_Load", "")
