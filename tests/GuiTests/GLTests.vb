@@ -247,7 +247,49 @@ Public Class GLTests
         Assert.Contains("@register_id = " & CStr(reg("register_id")), shown)
         Assert.Equal(1002L, CLng(Registered.Scalar("SELECT check_number FROM register WHERE register_id = '" & CStr(reg("register_id")) & "' AND co_id = '" & P3_UI_Module.CoID & "'")))
         viewer.Close()
+        print.cmdMarkAll.PerformClick()
+        Dialogs.Pump()
         print.Close()
+        Dim toPrint As String = "SELECT to_print FROM register WHERE register_id = '" & CStr(reg("register_id")) & "' AND co_id = '" & P3_UI_Module.CoID & "'"
+        Assert.False(CBool(Registered.Scalar(toPrint)))
+
+        ' Opening the printed check to look at it leaves it off the print queue.
+        Dim opened As New frmCheckbook
+        opened.KeyValue = CStr(reg("register_id"))
+        opened.Show()
+        Dialogs.Pump()
+        Assert.False(opened.chkPrintCheck.Checked)
+        Assert.False(CBool(Registered.Scalar(toPrint)))
+        opened.Close()
+    End Sub
+
+    <Fact>
+    Public Sub StoredBankAccountWithAShortIdIsUpdatedInPlace()
+        Registered.Install()
+        NewBank()
+        Dim co As String = P3_UI_Module.CoID
+        Registered.Sql("UPDATE bank_account SET bank_account_id = 'BA1' WHERE co_id = '" & co & "'")
+        Dim accounts As Integer = Registered.Sql("SELECT account_code FROM account WHERE co_id = '" & co & "'").Rows.Count
+        Dialogs.Watch()
+
+        Dim bank As New bank_account
+        bank.KeyValue = "BA1"
+        bank.Show()
+        Dialogs.Pump()
+        bank.txtbank_name.Text = "Second Bank"
+        bank.txtaccount_number.Text = "12345"
+        bank.txtaddress.Text = "1 Main St"
+        bank.txtcity.Text = "Springfield"
+        bank.txtzip.Text = "12345"
+        bank.txtrouting_number.Text = "011000015"
+        bank.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        Dim rows As DataTable = Registered.Sql("SELECT bank_account_id, bank_name FROM bank_account WHERE co_id = '" & co & "'")
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal("Second Bank", rows.Rows(0)("bank_name"))
+        Assert.Equal(accounts, Registered.Sql("SELECT account_code FROM account WHERE co_id = '" & co & "'").Rows.Count)
+        bank.Close()
     End Sub
 
     <Fact>
@@ -302,6 +344,47 @@ Public Class GLTests
         Assert.Equal(Format(650D, "currency"), recon.txtClearedBal.Text)
         Assert.Equal(Format(0D, "currency"), recon.txtDifference.Text)
         recon.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ReconciliationOfAnOverdrawnAccountStartsFromItsNegativeBalance()
+        Registered.Install()
+        Dim bank As GLLogic.clsbank_account = NewBank()
+        Dim gl As New GLLogic.GLLogic
+        gl.AddJournalEntry(P3_UI_Module.CoID, "Bank fee", Now.AddMonths(-3), Registered.UserID, Lines(bank.account_code, 0D, 300D, 6031, 300D, 0D))
+        gl.AddBankDeposit(P3_UI_Module.CoID, bank.bank_account_id, bank.account_code, Now, 500D, 500D, 0D, Registered.UserID)
+        Dialogs.Watch()
+
+        Dim recon As New frmBankRecon
+        recon.Show()
+        Dialogs.Pump()
+        recon.txtSBalance.Text = "200"
+        Choose(recon.cboBankAccount, "Operating")
+        Assert.Equal(Format(200D, "currency"), recon.txtClearedBal.Text)
+        Assert.Equal(Format(0D, "currency"), recon.txtDifference.Text)
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        recon.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DepositedSecurityDepositIsLinkedToTheDepositsJournal()
+        Registered.Install()
+        Dim bank As GLLogic.clsbank_account = NewBank()
+        Dim bus As New P3Logic.clsBusinessLogic
+        Dim t As P3Logic.clstenant = NewTenant(bus)
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, t.tenant_id, CStr(P3Logic.clsBusinessLogic.P3TransType.Security_Deposit_Liability), "CH", 500D, Now, "78", "deposit", "", "", Registered.UserID, "", "", "")
+        Dialogs.Watch(DialogResult.No)
+
+        Dim dep As New frmGDeposit
+        dep.Show()
+        Dialogs.Pump()
+        Choose(dep.cboBank, "Operating")
+        dep.cmdAll.PerformClick()
+        dep.cmdMakeDeposit.PerformClick()
+        Dialogs.Pump()
+        Assert.True(Dialogs.Seen.Count = 1, String.Join("|", Dialogs.Seen))
+        Dim journal As String = CStr(Registered.Scalar("SELECT journal_id FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code))
+        Assert.Equal(journal, CStr(Registered.Scalar("SELECT journal_id FROM trans WHERE co_id = '" & P3_UI_Module.CoID & "' AND deposited = 1")))
     End Sub
 
     Private Shared Function NewTenant(ByVal bus As P3Logic.clsBusinessLogic) As P3Logic.clstenant
