@@ -41,6 +41,28 @@ Public Class RecordScreenTests
         Screens.Walk(entity, listForm, "", field, value)
     End Sub
 
+    <Fact>
+    Public Sub AddressTypeListIsSortedByTheColumnClicked()
+        Registered.Install()
+        For Each row As String() In {New String() {"AT1", "Zeta"}, New String() {"AT2", "Alpha"}}
+            Registered.Sql("INSERT INTO address_type (address_type_id, co_id, site_id, description) VALUES ('" & row(0) & "', '" & P3_UI_Module.CoID & "', 1, '" & row(1) & "')")
+        Next
+        Dialogs.Watch()
+        Dim list As New address_typeList
+        list.Show()
+        Dialogs.Pump()
+        Dim lvw As ListView = list.lvwaddress_type
+        Dim col As Integer = lvw.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).ToList().FindIndex(Function(s) s.Text = "Zeta" OrElse s.Text = "Alpha")
+        Dim shown As Func(Of String()) = Function() lvw.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(col).Text).Where(Function(s) s = "Zeta" OrElse s = "Alpha").ToArray()
+        Dim click As Reflection.MethodInfo = GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        click.Invoke(lvw, {New ColumnClickEventArgs(col)})
+        Assert.Equal({"Alpha", "Zeta"}, shown())
+        click.Invoke(lvw, {New ColumnClickEventArgs(col)})
+        Assert.Equal({"Zeta", "Alpha"}, shown())
+        Assert.True(Dialogs.Seen.Count = 0, String.Join("|", Dialogs.Seen))
+        list.Close()
+    End Sub
+
     ''' <summary>
     ''' The records of people, accounts and things: entity, list form, rows they refer to (SQL, {co}
     ''' for the company), what else the new record is given, the text field changed and a value,
