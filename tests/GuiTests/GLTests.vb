@@ -96,15 +96,19 @@ Public Class GLTests
 
         je.fgExpense.Row = 3
         je.cmdClearRow.PerformClick()
+        je.txtRef.Text = "R-1"
         je.cmdSave.PerformClick()
         Dialogs.Pump()
         Assert.True(Dialogs.Seen.Count = 2, String.Join("|", Dialogs.Seen))
+        ' The form is reset for the next entry, which must not carry this one's reference.
+        Assert.Equal("", je.txtRef.Text)
         Dim rows As DataTable = Registered.Sql("SELECT account_code, debit, credit, journal_id FROM gl_trx WHERE co_id = '" & P3_UI_Module.CoID & "' ORDER BY account_code")
         Assert.Equal(2, rows.Rows.Count)
         Assert.Equal(1006L, CLng(rows.Rows(0)("account_code")))
         Assert.Equal(100D, CDec(rows.Rows(0)("debit")))
         Assert.Equal(100D, CDec(rows.Rows(1)("credit")))
         Assert.Equal("Accrue rent", Registered.Scalar("SELECT description FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & CStr(rows.Rows(0)("journal_id")) & "'"))
+        Assert.Equal("R-1", Registered.Scalar("SELECT reference FROM journal WHERE co_id = '" & P3_UI_Module.CoID & "' AND journal_id = '" & CStr(rows.Rows(0)("journal_id")) & "'"))
         je.Close()
     End Sub
 
