@@ -196,6 +196,23 @@ Public Class GLTests
         Assert.Equal(1, pay.fgExpense.Rows.Count)
         Assert.Equal(300D, CDec(Registered.Scalar("SELECT SUM(amount) FROM register WHERE co_id = '" & P3_UI_Module.CoID & "' AND account_code = " & bank.account_code)))
         Assert.Equal(-300D, New GLLogic.GLLogic().GLAccountBalance(P3_UI_Module.CoID, bank.account_code))
+
+        ' Two more bills; the first is ticked, then paid elsewhere: back in the window, the next bill on its line is not ticked.
+        Dim gl As New GLLogic.GLLogic
+        For Each amount As Decimal In {40D, 60D}
+            Dim items As New Collection
+            items.Add(New GLLogic.clsCheckItems With {.account_code = 6031, .amount = amount, .description = "Pipes"})
+            gl.SubmitInvoice(P3_UI_Module.CoID, vendor.vendor_id, Today, Today, amount, "INV-" & amount, "", "", False, Registered.UserID, items)
+        Next
+        WorkOrderTests.Activated(pay)
+        pay.fgExpense.Row = 1
+        pay.fgExpense.Col = 1
+        pay.fgExpense.StartEditing()
+        Assert.Equal(40D, CDec(pay.fgExpense(1, 7)))
+        gl.PayInvoice(P3_UI_Module.CoID, CStr(pay.fgExpense(1, 3)), bank.bank_account_id, bank.account_code, 0, Today, 40D, "Forty", "Acme Plumbing", "", vendor.vendor_id, 0, "Vendor", "Bill Pay", Registered.UserID, False)
+        WorkOrderTests.Activated(pay)
+        Assert.Equal(60D, CDec(pay.fgExpense(1, 6)))
+        Assert.False(CBool(pay.fgExpense(1, 1)))
         pay.Close()
     End Sub
 
