@@ -278,12 +278,14 @@ Public Class PropertyTests
     <Fact>
     Public Sub LeaseIsAddedFromTheUnitAndOpened()
         Dim f = SavedRental("BIRCH")
+        Registered.Sql("UPDATE property SET rent = 850 WHERE property_id = '" & f.KeyValue & "'")
         f.TabControl2.SelectedTab = f.tbpLeases
         f.cmdAddNewlease.PerformClick()
         Dialogs.Pump()
         Dim wizard = Child(Of frmLeaseWiz)()
         Assert.Equal(f.KeyValue, wizard.property_id)
         Assert.False(wizard.cboProperty.Visible)
+        Assert.Equal(850D, CDec(wizard.txtRent.Text))
         Dim leaseId = Lease(f.KeyValue, "Lane")
 
         f = Reopen(f, wizard)
