@@ -146,6 +146,9 @@ Public Class TenantTests
         Assert.Equal(800D, CDec(row.SubItems(6).Text.Replace("$", "")))
         row.Selected = True
         Assert.Equal(800D, CDec(rr.txtBalance.Text.Replace("$", "")))
+        rr.cmdRefresh.PerformClick()
+        rr.lvwRR.Items(0).Selected = True
+        Assert.Equal(800D, CDec(rr.txtBalance.Text.Replace("$", "")))
     End Sub
 
     ''' <summary>The values are drawn, not only held: a label shorter than its font's line shows nothing under Mono.</summary>
