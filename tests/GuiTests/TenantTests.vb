@@ -358,6 +358,11 @@ Public Class TenantTests
         Said()
         Dim merged As String = Application.OpenForms.OfType(Of frmP3Editor).Single().rtbLetter.Text
         Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged)
+
+        Registered.Sql("UPDATE tenant SET dob = DATEADD(year, -30, GETDATE()) WHERE tenant_id = '" & id & "'")
+        merge.cmdDeSelectAll.PerformClick()
+        merge.cmdBirthdaysThisMonth.PerformClick()
+        Assert.True(merge.lvwTenant.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = id).Checked)
     End Sub
 
     ''' <summary>Both vehicles' colours, chosen from those a new install is seeded with, stay after Save and reopen.</summary>
