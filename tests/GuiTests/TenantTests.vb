@@ -423,12 +423,17 @@ Public Class TenantTests
         WizardButton(wiz.WizardControl1, "Next >").PerformClick()
         wiz.txtDeposit.Text = "500"
         wiz.txtBF.Text = "120"
+        ' The cosigner stays the one chosen after Add New makes a tenant whose name sorts first.
+        SetComboItem(wiz.cboCosigner, occupantID)
+        NewTenant("Al", "Abbot").Close()
+        WorkOrderTests.Activated(wiz)
         WizardButton(wiz.WizardControl1, "Finish").PerformClick()
         Dialogs.Pump()
 
         Said("Create tenant lease with the following properties:", "Lease was created successfully!")
         Dim lease As DataRow = Registered.Sql("SELECT * FROM lease WHERE tenant_id = '" & id & "'").Rows(0)
         Assert.Equal(units(0), CStr(lease("property_id")))
+        Assert.Equal(occupantID, CStr(lease("cosigner_id")))
         Assert.Equal(950D, CDec(lease("rent")))
         Assert.Equal(500D, CDec(lease("deposit")))
         Assert.Equal(Today.AddDays(-3), CDate(lease("move_in")))
