@@ -80,9 +80,9 @@ Public Class job
             '-- Bind the controls to the business class.
             Bind_Controls()
 
-            ' A job_id longer than one character is shown as an existing record with its activity.
+            ' A job_id that is not empty is shown as an existing record with its activity.
             ' Otherwise the form is set up for a new entry.
-            If Len(myjob.job_id) > 1 Then
+            If Len(myjob.job_id) > 0 Then
                 StatusMessage("Viewing job record with reference [" & strKeyValue & "]", Me)
 
                 Me.LoadActivity()
@@ -230,7 +230,7 @@ Public Class job
         Try
 
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved job record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted job record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "job_cmdDelete_Click", "")
@@ -325,9 +325,9 @@ Public Class job
             myjob.job_status_id = myBus.GetJobStatusIDByCode(myjob.job_status_code, SiteID, CoID)
 
             myjob.appliance_id = GetComboKey(cboAppliance.SelectedItem)
-            ' A job_id shorter than four characters is treated as new and inserted; anything
-            ' longer is updated.
-            If myjob.job_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 'new
                 myjob.InsertRecord(CoID, SiteID, thisUser.user_id)
                 KeyValue = myjob.job_id
@@ -618,7 +618,7 @@ cboVendor.TextChanged, _
         Try
             PrintWorkOrderTicket(MdiParent, myjob)
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "job_cmdPrint_Click", "")
         End Try
     End Sub
 
@@ -652,7 +652,9 @@ cboVendor.TextChanged, _
                     myjob.GetRecord(CoID, SiteID, "")
                 End If
             Catch ex As Exception
+                UIErrorMessage(Me, ex, "job_Activated", "")
                 Me.Close()
+                Exit Sub
             End Try
             Try
                 ' The total is recalculated on every activation, so costs added from the activity
@@ -663,50 +665,56 @@ cboVendor.TextChanged, _
             End Try
 
             ' Each list is repopulated so newly added entries appear, and the old selection is
-            ' then restored by position only. Index 0 (< none >) of the tenant and property lists is not
-            ' restored, nor indexes 0 and 1 (< Add New >, < none >) of the technician and vendor lists.
+            ' then restored by its key, as an added entry can move it. Index 0 (< none >) of the
+            ' tenant and property lists is not restored, nor indexes 0 and 1 (< Add New >,
+            ' < none >) of the technician and vendor lists.
             Dim iIndex As Long = 0
+            Dim sKey As String
             Dim strsql As String
 
             iIndex = Me.cboTenant.SelectedIndex
+            sKey = If(iIndex > 0, GetComboKey(cboTenant.SelectedItem), "")
             strsql = "exec p3_ui_get_tenant_with_lease '" & Replace(CoID, "'", "''") & "'," & SiteID
             PopulateCombo(cboTenant, "tenant_id", "t_name", "tenant", strsql, comboBlankEntries.sNoneString, "", "")
             Try
-                If iIndex > 0 And cboTenant.SelectedItem <> "< Add New >" Then Me.cboTenant.SelectedIndex = iIndex
+                If Len(sKey) > 0 Then SetComboItem(cboTenant, sKey)
             Catch ex As Exception
 
             End Try
 
 
             iIndex = Me.cboproperty.SelectedIndex
+            sKey = If(iIndex > 0, GetComboKey(cboproperty.SelectedItem), "")
             strsql = "exec p3_ui_get_properties_all '" & Replace(CoID, "'", "''") & "'," & SiteID
             PopulateCombo(cboproperty, "property_id", "property_code", "property", strsql, comboBlankEntries.sNoneString, "", "")
             Try
-                If iIndex > 0 And cboproperty.SelectedItem <> "< Add New >" Then Me.cboproperty.SelectedIndex = iIndex
+                If Len(sKey) > 0 Then SetComboItem(cboproperty, sKey)
             Catch ex As Exception
 
             End Try
 
             iIndex = Me.cboTechnician.SelectedIndex
+            sKey = If(iIndex > 1, GetComboKey(cboTechnician.SelectedItem), "")
             strsql = "exec p3_ui_get_technician_all '" & Replace(CoID, "'", "''") & "'," & SiteID
             PopulateCombo(cboTechnician, "technician_id", "t_name", "technician", strsql, comboBlankEntries.sAddNewAndNoneStrings, "", "")
             Try
-                If iIndex > 1 And cboTechnician.SelectedItem <> "< Add New >" Then Me.cboTechnician.SelectedIndex = iIndex
+                If Len(sKey) > 0 Then SetComboItem(cboTechnician, sKey)
             Catch ex As Exception
 
             End Try
             iIndex = Me.cboVendor.SelectedIndex
+            sKey = If(iIndex > 1, GetComboKey(cboVendor.SelectedItem), "")
             strsql = "exec p3_ui_get_vendor_all '" & Replace(CoID, "'", "''") & "'," & SiteID
             PopulateCombo(cboVendor, "vendor_id", "t_name", "vendor", strsql, comboBlankEntries.sAddNewAndNoneStrings, "", "")
             Try
-                If iIndex > 1 And cboVendor.SelectedItem <> "< Add New >" Then Me.cboVendor.SelectedIndex = iIndex
+                If Len(sKey) > 0 Then SetComboItem(cboVendor, sKey)
             Catch ex As Exception
 
             End Try
 
             Me.LoadActivity()
         Catch ex As Exception
-
+            UIErrorMessage(Me, ex, "job_Activated", "")
         Finally
             iLoading = False
         End Try
