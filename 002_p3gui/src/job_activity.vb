@@ -64,8 +64,8 @@ Public Class job_activity
 
             Bind_Controls()
 
-            ' An id of zero or one character is shown as a new record; anything longer is viewed.
-            If Len(myjob_activity.job_activity_id) > 1 Then
+            ' An empty id is shown as a new record; any other is viewed.
+            If Len(myjob_activity.job_activity_id) > 0 Then
                 ' edit phase
                 StatusMessage("Viewing job_activity record with reference [" & strKeyValue & "]", Me)
             Else
@@ -132,7 +132,7 @@ Public Class job_activity
 
             ' The status line is written only when the delete call returns True.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved job_activity record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted job_activity record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -188,9 +188,9 @@ Public Class job_activity
             ' Pushes any pending control edits into the entity before it is written.
             Me.BindingContext(myjob_activity).EndCurrentEdit()
 
-            ' An id shorter than four characters is taken as an unsaved record and inserted; any
-            ' longer id is updated in place.
-            If (myjob_activity.job_activity_id.Length < 4) Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myjob_activity.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Going through KeyValue reloads the new record under its assigned id, which is
                 ' why the controls are rebound next.
