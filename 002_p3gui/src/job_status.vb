@@ -47,7 +47,7 @@ Public Class job_status
             Bind_Controls()
 
             'Status Message
-            If Len(myjob_status.job_status_id) > 1 Then
+            If Len(myjob_status.job_status_id) > 0 Then
                 P3_UI_Module.StatusMessage("Viewing job_status record with reference [" & strKeyValue & "]", Me)
             Else
                 P3_UI_Module.StatusMessage("Please enter the new record.", Me)
@@ -101,7 +101,7 @@ Public Class job_status
         Try
             ' The status message is shown only when the helper reports the delete went through.
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                P3_UI_Module.StatusMessage("Successfully saved job_status record with reference [" & strKeyValue & "]", Me)
+                P3_UI_Module.StatusMessage("Successfully deleted job_status record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -155,9 +155,9 @@ Public Class job_status
             ' Pushes text still pending in the bound controls into myjob_status, so the id check
             ' and the save see the latest values.
             Me.BindingContext(myjob_status).EndCurrentEdit()
-            ' An id shorter than four characters means the record has not been stored yet, so it
-            ' is inserted. Any longer id is updated in place.
-            If myjob_status.job_status_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myjob_status.InsertRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
                 ' Reassigning the key reloads the inserted record into a new object. Bind_Controls
                 ' must follow, or the controls would still edit the discarded object.
