@@ -36,8 +36,8 @@ Inherits clsP3DetailForm
             P3_UI_Module.Standard_Form_Load_Formatting(Me, strEntity)
 
             Call Bind_Controls()
-            ' An id of one character or fewer is shown as a new record.
-            If Len(myjob_type.job_type_id) > 1 Then
+            ' An empty id is shown as a new record.
+            If Len(myjob_type.job_type_id) > 0 Then
                 StatusMessage("Viewing job_type record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -98,7 +98,7 @@ Inherits clsP3DetailForm
             ' The record is deleted by strKeyValue, which is only set through KeyValue, not from
             ' the bound id field.
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved job_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted job_type record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -148,9 +148,9 @@ Inherits clsP3DetailForm
             ' last typed value is included in the insert or update.
             Me.BindingContext(myjob_type).EndCurrentEdit()
 
-            ' An id shorter than four characters is treated as unsaved and inserted. Any longer id
-            ' is updated.
-            If myjob_type.job_type_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myjob_type.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Reassigning KeyValue reloads the record under its new id as a fresh object, so
                 ' the controls must be rebound to it.
