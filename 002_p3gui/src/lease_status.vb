@@ -42,9 +42,9 @@ Public Class lease_status
             Standard_Form_Load_Formatting(Me, strEntity)
             Bind_Controls()
 
-            ' An id of one character or less shows the new-record prompt instead of the viewing
+            ' An empty id shows the new-record prompt instead of the viewing
             ' message.
-            If Len(mylease_status.lease_status_id) > 1 Then
+            If Len(mylease_status.lease_status_id) > 0 Then
                 StatusMessage("Viewing lease_status record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -95,7 +95,7 @@ Public Class lease_status
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved lease_status record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted lease_status record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "lease_status_cmdDelete_Click", "")
@@ -145,9 +145,9 @@ Public Class lease_status
             ' the last field typed into would not be saved.
             Me.BindingContext(mylease_status).EndCurrentEdit()
 
-            ' An id shorter than four characters is taken to mean the record has never been
-            ' stored, so it is inserted. Otherwise the existing row is updated.
-            If mylease_status.lease_status_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 mylease_status.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue replaces mylease_status with a freshly fetched object, so the
                 ' controls must be rebound to the new instance straight after.
