@@ -46,8 +46,8 @@ Public Class p_manager
 
             Bind_Controls()
 
-            ' A record id of zero or one character is shown as a new entry.
-            If Len(myp_manager.p_manager_id) > 1 Then
+            ' An empty record id is shown as a new entry.
+            If Len(myp_manager.p_manager_id) > 0 Then
                 P3_UI_Module.StatusMessage("Viewing p_manager record with reference [" & strKeyValue & "]", Me)
 
             Else
@@ -116,7 +116,7 @@ Public Class p_manager
         Try
             ' The status message is shown only when the shared delete routine reports success.
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                P3_UI_Module.StatusMessage("Successfully saved p_manager record with reference [" & strKeyValue & "]", Me)
+                P3_UI_Module.StatusMessage("Successfully deleted p_manager record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "p_manager_cmdDelete_Click", "")
@@ -168,9 +168,9 @@ Public Class p_manager
             ' Commits the pending edit of the focused control into myp_manager. Without it, the
             ' last typed value can be missed by the insert or update.
             Me.BindingContext(myp_manager).EndCurrentEdit()
-            ' An id shorter than four characters is treated as a record not yet stored, so it is
-            ' inserted. Any longer id is updated in place.
-            If myp_manager.p_manager_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myp_manager.InsertRecord(CoID, thisUser.user_id)
                 ' Setting KeyValue replaces myp_manager with a new instance and reloads it. The
                 ' controls are still bound to the old instance, so Bind_Controls must run right
