@@ -33,9 +33,9 @@ Public Class parking_garage
             Standard_Form_Load_Formatting(Me, strEntity)
             Bind_Controls()
 
-            ' An id longer than one character is treated as an existing record for the status
+            ' An id that is not empty is treated as an existing record for the status
             ' message.
-            If Len(myparking_garage.parking_garage_id) > 1 Then
+            If Len(myparking_garage.parking_garage_id) > 0 Then
                 StatusMessage("Viewing parking_garage record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -85,7 +85,7 @@ Public Class parking_garage
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved parking_garage record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted parking_garage record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "parking_garage_cmdDelete_Click", "")
@@ -132,9 +132,9 @@ Public Class parking_garage
             ' Pushes pending edits from the focused control into myparking_garage, so the last
             ' field typed is part of the insert or update.
             Me.BindingContext(myparking_garage).EndCurrentEdit()
-            ' An id shorter than 4 characters, including an empty one, counts as an unsaved record
-            ' and is inserted; anything longer is updated.
-            If myparking_garage.parking_garage_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myparking_garage.InsertRecord(CoID, SiteID, thisUser.user_id) 'adds the new record, request the new iD instantly
                 ' Setting KeyValue replaces myparking_garage with a fresh instance loaded by id,
                 ' so the controls still point at the old object until Bind_Controls rebinds them.
