@@ -77,7 +77,7 @@ Public Class property_type
             Bind_Controls()
             ' Len returns 0 for Nothing, so a form opened without a key shows the new-record
             ' prompt.
-            If Len(myproperty_type.property_type_id) > 1 Then
+            If Len(myproperty_type.property_type_id) > 0 Then
 
                 StatusMessage("Viewing property_type record with reference [" & strKeyValue & "]", Me)
             Else
@@ -161,7 +161,7 @@ Public Class property_type
 
             ' The status message is shown only when the delete helper returns True.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved property_type record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted property_type record with reference [" & strKeyValue & "]", Me)
             End If
 
 
@@ -242,9 +242,9 @@ Public Class property_type
             ' without it the last edit would not be saved.
             Me.BindingContext(myproperty_type).EndCurrentEdit()
 
-            ' Ids shorter than 4 characters are treated as not yet stored and go through
-            ' InsertRecord; anything longer is updated in place.
-            If myproperty_type.property_type_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 'Its a new record
                 myproperty_type.InsertRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, thisUser.user_id)
                 ' Setting KeyValue replaces myproperty_type with a fresh object loaded by
