@@ -49,9 +49,9 @@ Public Class recurring_charge
             ' Controls are bound before the history query, so the fields show even if loading the
             ' list fails.
             Bind_Controls()
-            ' An id longer than 1 character means an existing record whose history can be listed.
+            ' An id that is not empty means an existing record whose history can be listed.
             ' Otherwise the form is treated as a blank new entry.
-            If Len(myrecurring_charge.recurring_charge_id) > 1 Then
+            If Len(myrecurring_charge.recurring_charge_id) > 0 Then
                 'load recurring trans history
                 sSQL = "exec p3_ui_get_recurring_offsprings '" & Replace(myrecurring_charge.recurring_charge_id, "'", "''") & "','" & Replace(CoID, "'", "''") & "'," & SiteID
                 LoadListView(lvwPayments, sSQL, P3ImageList, 13, 0, False, "trans_id", "", "trans", False)
@@ -118,7 +118,7 @@ Public Class recurring_charge
         Try
             ' The status message is shown only when the delete helper returns True.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) = True Then
-                StatusMessage("Successfully saved recurring_charge record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted recurring_charge record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "recurring_charge_cmdDelete_Click", "")
@@ -165,9 +165,9 @@ Public Class recurring_charge
             ' so the insert or update does not miss the last change.
             Me.BindingContext(myrecurring_charge).EndCurrentEdit()
 
-            ' Ids shorter than 4 characters, including an empty one, count as not yet stored and
-            ' are inserted. Anything longer is updated.
-            If myrecurring_charge.recurring_charge_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myrecurring_charge.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Going through KeyValue rather than the field reloads the newly inserted record
                 ' under its new id. Bind_Controls then points the controls at that object.
