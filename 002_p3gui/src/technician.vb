@@ -42,8 +42,8 @@ Public Class technician
             Bind_Controls()
 
             ' Len returns 0 for Nothing, so a fresh object with no id shows the new-record prompt.
-            ' Any id longer than one character counts as an existing record here.
-            If (Len(mytechnician.technician_id) > 1) Then
+            ' Any id that is not empty counts as an existing record here.
+            If (Len(mytechnician.technician_id) > 0) Then
                 StatusMessage("Viewing technician record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -154,9 +154,9 @@ Public Class technician
             Me.BindingContext(Me.mytechnician).EndCurrentEdit()
 
             '' save the header record
-            If mytechnician.technician_id.Length < 4 Then
-                ' An id shorter than 4 characters is treated as unsaved and inserted. Anything
-                ' longer is updated in place.
+            If Len(strKeyValue) = 0 Then
+                ' A form opened without a key holds a record not yet stored, so it is inserted; a
+                ' form opened on a record, whatever the length of its id, updates it.
                 mytechnician.InsertRecord(CoID, SiteID, thisUser.user_id)
 
                 ' Reloads the record under the id assigned by the insert. The rebind that follows
