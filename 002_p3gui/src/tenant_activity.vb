@@ -44,9 +44,9 @@ Public Class tenant_activity
 
       Standard_Form_Load_Formatting(Me, strEntity)
       Bind_Controls()
-      ' An id longer than one character is shown as an existing record. Anything shorter is
+      ' An id that is not empty is shown as an existing record. An empty one is
       ' treated as a blank entry.
-      If Len(mytenant_activity.tenant_activity_id) > 1 Then
+      If Len(mytenant_activity.tenant_activity_id) > 0 Then
         StatusMessage("Viewing tenant_activity record with reference [" & strKeyValue & "]", Me)
       Else
         StatusMessage("Please enter the new record.", Me)
@@ -142,9 +142,9 @@ Public Class tenant_activity
       ' This pushes pending control edits into the object before it is written. Without it, the
       ' field being edited may not be saved.
       Me.BindingContext(mytenant_activity).EndCurrentEdit()
-      ' An id shorter than 4 characters counts as unsaved, so the record is inserted. The id is
-      ' then read back through KeyValue, which reloads the object and needs rebinding.
-      If mytenant_activity.tenant_activity_id.Length < 4 Then
+      ' A form opened without a key holds a record not yet stored, so it is inserted; a
+      ' form opened on a record, whatever the length of its id, updates it.
+      If Len(strKeyValue) = 0 Then
         mytenant_activity.InsertRecord(CoID, SiteID, thisUser.user_id)
         KeyValue = mytenant_activity.tenant_activity_id
         Bind_Controls()
