@@ -62,8 +62,8 @@ Public Class tenant_status
             '-- Bind form controls to business objects
             Bind_Controls()
 
-            ' An id of zero or one character is treated as a new record.
-            If Len(mytenant_status.tenant_status_id) > 1 Then
+            ' An empty id is treated as a new record.
+            If Len(mytenant_status.tenant_status_id) > 0 Then
                 StatusMessage("Viewing tenant_status record with reference [" + strKeyValue + "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
@@ -130,7 +130,7 @@ Public Class tenant_status
         Try
             ' The status message appears only when the delete helper returns True.
             if FormDetail_DeleteEntity(me, strEntity,strKeyName,strKeyValue) then
-            StatusMessage("Successfully saved tenant_status record with reference [" + strKeyValue + "]", Me)
+            StatusMessage("Successfully deleted tenant_status record with reference [" + strKeyValue + "]", Me)
             End If
 
         Catch ex As Exception
@@ -192,9 +192,9 @@ Public Class tenant_status
             Me.BindingContext(mytenant_status).EndCurrentEdit()
 
             '-- -------------------------------------------------
-            If mytenant_status.tenant_status_id.Length < 4 Then
-                ' An id shorter than four characters means the record has not been stored yet, so
-                ' it is inserted rather than updated.
+            If Len(strKeyValue) = 0 Then
+                ' A form opened without a key holds a record not yet stored, so it is inserted; a
+                ' form opened on a record, whatever the length of its id, updates it.
                 mytenant_status.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue creates and reloads a fresh object under the new id.
                 KeyValue = mytenant_status.tenant_status_id ' -- so the form can bind
