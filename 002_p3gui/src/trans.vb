@@ -34,7 +34,7 @@ Partial Public Class trans
             Standard_Form_Load_Formatting(Me, strEntity)
             Bind_Controls() 'bind controls to clstrans
             'Load the trans line itemdistribution
-            If Len(mytrans.trans_id) > 1 Then
+            If Len(mytrans.trans_id) > 0 Then
 
                 ' Single quotes are doubled so the ids can sit inside quoted literals, e.g. O'Neil
                 ' becomes O''Neil; SiteID is joined unquoted.
@@ -131,7 +131,7 @@ Partial Public Class trans
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved trans record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted trans record with reference [" & strKeyValue & "]", Me)
             End If
         Catch exp As Exception
             UIErrorMessage(Me, exp, "trans_cmdDelete_Click", "")
@@ -182,9 +182,9 @@ Partial Public Class trans
             ' Pending edits in the bound text boxes are pushed into mytrans before it is written.
             Me.BindingContext(mytrans).EndCurrentEdit()
 
-            ' Ids shorter than four characters are treated as a new record and inserted; longer
-            ' ones are updated.
-            If mytrans.trans_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 mytrans.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' Setting KeyValue reloads the new record into a fresh object, so the controls
                 ' must be rebound right after.
