@@ -43,7 +43,7 @@ Public Class vendor_type
 
             ' Len returns 0 for Nothing, so an unset id shows the new-record prompt instead of
             ' failing.
-            If Len(myvendor_type.vendor_type_id) > 1 Then
+            If Len(myvendor_type.vendor_type_id) > 0 Then
                 ' Record on Screen 
                 P3_UI_Module.StatusMessage("Viewing vendor_type record with reference [" & strKeyValue & "]", Me)
             Else
@@ -97,7 +97,7 @@ Public Class vendor_type
         Try
 
             If P3_UI_Module.FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                P3_UI_Module.StatusMessage("Successfully saved vendor_type record with reference [" & strKeyValue & "]", Me)
+                P3_UI_Module.StatusMessage("Successfully deleted vendor_type record with reference [" & strKeyValue & "]", Me)
             End If
 
         Catch ex As Exception
@@ -145,9 +145,9 @@ Public Class vendor_type
             ' just typed is included in the insert or update.
             Me.BindingContext.Item(myvendor_type).EndCurrentEdit()
 
-            ' Ids shorter than 4 characters are treated as unsaved, so Save inserts; any longer id
-            ' updates the existing record.
-            If myvendor_type.vendor_type_id.Length < 4 Then
+            ' A form opened without a key holds a record not yet stored, so it is inserted; a
+            ' form opened on a record, whatever the length of its id, updates it.
+            If Len(strKeyValue) = 0 Then
                 myvendor_type.InsertRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
                 ' Setting KeyValue swaps in a new business object reloaded from the store. The
                 ' controls are still bound to the old object, so Bind_Controls must follow.
