@@ -11,6 +11,8 @@ Partial Public Class tenant_activity_typeList
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        lvwColumnSorter = New ListViewColumnSorter()
+        Me.lvwtenant_activity_type.ListViewItemSorter = lvwColumnSorter
 
     End Sub
 
