@@ -107,7 +107,7 @@ Public Class property_amenity
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                StatusMessage("Successfully saved property_amenity record with reference [" & strKeyValue & "]", Me)
+                StatusMessage("Successfully deleted property_amenity record with reference [" & strKeyValue & "]", Me)
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "property_amenity_cmdDelete_Click", "")
