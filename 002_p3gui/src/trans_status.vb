@@ -68,7 +68,7 @@ Public Class trans_status
             ' call the auto formatting options for the graphic look on the screen.
             Bind_Controls()
             ' load controls data
-            If Len(mytrans_status.trans_status_id) > 1 Then
+            If Len(mytrans_status.trans_status_id) > 0 Then
                 ' Reached only when the id has two or more characters. Len returns 0 for Nothing,
                 ' so an unloaded record shows the new-record prompt.
                 Call StatusMessage("Viewing trans_status record with reference [" & strKeyValue & "]", Me)
@@ -138,7 +138,7 @@ Public Class trans_status
             ' Deletes by strKeyValue, the key last given to KeyValue, not by the id currently
             ' bound on the form.
             If FormDetail_DeleteEntity(Me, strEntity, strKeyName, strKeyValue) Then
-                Call StatusMessage("Successfully saved trans_status record with reference [" & strKeyValue & "]", Me)
+                Call StatusMessage("Successfully deleted trans_status record with reference [" & strKeyValue & "]", Me)
             End If
 
 
