@@ -59,9 +59,9 @@ Partial Public Class owner
             cmdLedgerPrint.ImageList = p3_gui.P3ImageList
             cmdLedgerPrint.ImageIndex = 27
 
-            ' An owner_id longer than one character is treated as an existing record. Anything
-            ' shorter is a new record, whose ledger, notes and recurring charges are not loaded.
-            If myOwner.owner_id.Length > 1 Then
+            ' An owner_id that is not empty is treated as an existing record. An empty one
+            ' is a new record, whose ledger, notes and recurring charges are not loaded.
+            If myOwner.owner_id.Length > 0 Then
                 Me.Text = "Owner Details (" & myOwner.first_name & " " & myOwner.last_name & ")"
                 Call fillOwnerLedger()
                 Call LoadNotes()
@@ -154,7 +154,7 @@ Partial Public Class owner
             Call SetFieldBindings(txtlastupdated, myOwner, "lastupdated", "lastupdated", "text")
             Call SetFieldBindings(txtlastuser_id, myOwner, "lastuser_id", "lastuser_id", "text")
 
-            If myOwner.owner_id.Length > 1 Then
+            If myOwner.owner_id.Length > 0 Then
                 Me.cboOwnerType.Visible = False
                 Me.txtOwnerType.Visible = True
                 ' Existing owners show the type name as a read-only label. The type can only be
@@ -230,7 +230,7 @@ Partial Public Class owner
             Me.BindingContext(myOwner).EndCurrentEdit()
 
             'check for inserts first to validate the Owner ID entries...
-            If myOwner.owner_type_id.Length < 4 Or myOwner.InDatabase = False Then
+            If Len(strKeyValue) = 0 Or myOwner.InDatabase = False Then
                 'if it's an insert then validate new record entries
                 If cboOwnerType.SelectedIndex < 1 Then
                     MsgBox("Please select the Owner Type!", MsgBoxStyle.Exclamation, Application.ProductName)
@@ -247,7 +247,7 @@ Partial Public Class owner
                     Me.KeyValue = .owner_id
                     Call Bind_Controls()
                 End With
-            ElseIf myOwner.owner_id.Length > 1 Then
+            ElseIf myOwner.owner_id.Length > 0 Then
                 'normal update.....
                 myOwner.UpdateRecord(CoID, thisUser.user_id)
             End If
@@ -338,8 +338,11 @@ Partial Public Class owner
         Try
             Dim myDBLogic As New P3DataLib.classDataLib(ConnectionString)
             Dim strSQL As String
-            ' With nothing selected, SelectedItems(0) throws, and the handler below reports it.
-            ' The delete is also limited to this owner, site and company, so a note belonging to
+            If lvwNotes.SelectedItems.Count < 1 Then
+                MsgBox("Please select the note to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
+            ' The delete is limited to this owner, site and company, so a note belonging to
             ' someone else cannot be removed from here.
             strSQL = "DELETE FROM notes where notes_id ='" & Replace(CStr(Me.lvwNotes.SelectedItems(0).Tag), "'", "''") & "' and owner_id = '" & Replace(Me.KeyValue, "'", "''") & "' "
             strSQL = strSQL & " and site_id = " & SiteID & " and co_id ='" & Replace(CoID, "'", "''") & "'"
@@ -362,8 +365,11 @@ Partial Public Class owner
         Try
             Dim myDBLogic As New P3DataLib.classDataLib(ConnectionString)
             Dim strSQL As String
-            ' Same rule as removing a note. A selection is required, and the row must belong to
-            ' this owner, site and company.
+            If lvwRecurringCharges.SelectedItems.Count < 1 Then
+                MsgBox("Please select the recurring charge to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
+            ' Same rule as removing a note: the row must belong to this owner, site and company.
             strSQL = "DELETE FROM recurring_charge where recurring_charge_id ='" & Replace(CStr(Me.lvwRecurringCharges.SelectedItems(0).Tag), "'", "''") & "' and owner_id = '" & Replace(Me.KeyValue, "'", "''") & "' "
             strSQL = strSQL & " and site_id = " & SiteID & " and co_id ='" & Replace(CoID, "'", "''") & "'"
 
