@@ -305,9 +305,9 @@ Partial Public Class tenant
     ''' </summary>
     Function LoadTSummary(ByVal tenant_id As String)
         Try
-            ' An id shorter than two characters loads nothing and leaves the summary labels as
+            ' An empty id loads nothing and leaves the summary labels as
             ' they were.
-            If Len(tenant_id) > 1 Then
+            If Len(tenant_id) > 0 Then
                 Dim tBalance As New P3Logic.clsTBalance
                 Me.Cursor = Cursors.WaitCursor
                 tBalance.tenant_id = tenant_id
@@ -397,8 +397,11 @@ Partial Public Class tenant
         Try
             Dim myAccess As New P3DataLib.classDataLib(ConnectionString)
             Dim strSQL As String
-            ' Reads the first selected row; with nothing selected this throws, and the Catch below
-            ' reports it.
+            If lvwOccupants.SelectedItems.Count < 1 Then
+                MsgBox("Please select the occupant to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
+            ' Reads the first selected row.
             strSQL = "DELETE FROM occupant " & _
                        " where tenant_id ='" & Replace(KeyValue, "'", "''") & "' and occupant_id = '" & Replace(CStr(lvwOccupants.SelectedItems(0).Tag), "'", "''") & "' "
             ' Site and company filters restrict the delete to the current site and company.
@@ -455,6 +458,10 @@ Partial Public Class tenant
         Try
             Dim myAccess As New P3DataLib.classDataLib(ConnectionString)
             Dim strSQL As String
+            If lvwNotes.SelectedItems.Count < 1 Then
+                MsgBox("Please select the note to remove!", MsgBoxStyle.Information, Application.ProductName)
+                Exit Sub
+            End If
             ' The delete also matches on tenant_id, so a notes_id that belongs to another tenant
             ' removes nothing.
             strSQL = "DELETE FROM notes" & _
