@@ -208,6 +208,7 @@ Partial Public Class tenantList
             f.MdiParent = Me.MdiParent
             f.Show()
         Catch ex As Exception
+            UIErrorMessage(Me, ex, "tenantList_cmdSearch_Click", "")
         End Try
     End Sub
 End Class
