@@ -409,6 +409,7 @@ Partial Class job
         Me.txtdescription.AutoSize = False
         Me.txtdescription.Location = New System.Drawing.Point(8, 16)
         Me.txtdescription.MaxLength = 255
+        Me.txtdescription.Multiline = True
         Me.txtdescription.Name = "txtdescription"
         Me.txtdescription.ScrollBars = System.Windows.Forms.ScrollBars.Both
         Me.txtdescription.Size = New System.Drawing.Size(440, 112)
