@@ -339,6 +339,42 @@ Public Class RecordScreenTests
         mdi.Close()
     End Sub
 
+    ''' <summary>
+    ''' A lookup stored under an id of one character opens from its list as that record, and a
+    ''' change saves onto it: no second record is added.
+    ''' </summary>
+    <Theory>
+    <InlineData("lease_type", "lease_typeList", "txtdescription")>
+    <InlineData("payment_type", "payment_typeList", "txtdescription")>
+    <InlineData("property_status", "property_statusList", "txtdescription")>
+    <InlineData("tenant_activity_type", "tenant_activity_typeList", "txtdescription")>
+    <InlineData("tenant_type", "tenant_typeList", "txtdescription")>
+    <InlineData("termination_type", "termination_typeList", "txtDescription")>
+    <InlineData("job_status", "job_statusList", "txtDescription")>
+    <InlineData("job_type", "job_typeList", "txtdescription")>
+    <InlineData("lease_status", "lease_statusList", "txtdescription")>
+    <InlineData("referral_type", "referral_typeList", "txtdescription")>
+    <InlineData("vendor_type", "vendor_typeList", "txtvendor_type")>
+    Public Sub LookupWithAOneCharacterIdIsChangedNotAddedAgain(ByVal entity As String, ByVal listForm As String, ByVal field As String)
+        Registered.Install()
+        Dialogs.Watch(DialogResult.Yes)
+        Dim keyColumn As String = entity & "_id"
+        Registered.Sql("INSERT INTO " & entity & " (" & keyColumn & ", co_id, site_id, " & field.Substring(3) & ") VALUES ('A', '" & P3_UI_Module.CoID & "', 1, 'Old')")
+        Dim before As Integer = Screens.Keys(entity, keyColumn).Count
+        Dim mdi As New P3Mdi
+        mdi.Show()
+        Dim list As Form = Screens.OpenList(mdi, listForm)
+        Screens.Select(list, entity, "A")
+        Dim detail As Form = Screens.Click(mdi, list, "cmdDetail")
+        Assert.Equal("Old", Screens.Text(detail, field))
+        Screens.Type(detail, field, "New")
+        Screens.Click(mdi, detail, "cmdSave")
+        Screens.NoMessage()
+        Assert.Equal(before, Screens.Keys(entity, keyColumn).Count)
+        Assert.Equal("New", CStr(Registered.Sql("SELECT " & field.Substring(3) & " FROM " & entity & Screens.Where(keyColumn, "A")).Rows(0)(0)))
+        mdi.Close()
+    End Sub
+
 End Class
 
 ''' <summary>Drives the program's list and detail forms as a user does.</summary>
