@@ -154,4 +154,72 @@ Public Class WorkOrderTests
         wo.Close()
     End Sub
 
+    ''' <summary>
+    ''' A technician added while a work order is open, whose name sorts before the one picked,
+    ''' leaves the pick as it was when the user returns to the order and saves it.
+    ''' </summary>
+    <Fact>
+    Public Sub WorkOrderKeepsItsTechnicianWhenOneSortingBeforeIsAdded()
+        Registered.Install()
+        Dialogs.Watch()
+        Dim zed As New clstechnician
+        zed.first_name = "Zed"
+        zed.last_name = "Zulu"
+        zed.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Dim wo As New job
+        wo.Show()
+        Dialogs.Pump()
+        wo.cboTaskType.SelectedIndex = 1
+        P3_UI_Module.SetComboItem(wo.cboTechnician, zed.technician_id)
+        wo.txtdescription.Text = "Gutter blocked"
+        Dim abe As New clstechnician
+        abe.first_name = "Abe"
+        abe.last_name = "Able"
+        abe.InsertRecord(P3_UI_Module.CoID, 1, Registered.UserID)
+        Activated(wo)
+        wo.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.Empty(Dialogs.Seen)
+        Assert.Equal(zed.technician_id, Registered.Sql("SELECT technician_id FROM job WHERE job_id = '" & wo.myjob.job_id & "'").Rows(0)(0))
+        wo.Close()
+    End Sub
+
+    ''' <summary>
+    ''' On a workstation whose dates read day first, the work order list finds a job made between
+    ''' the chosen dates.
+    ''' </summary>
+    <Fact>
+    Public Sub JobListFindsAJobBetweenTheChosenDatesOnADayFirstWorkstation()
+        Registered.Install()
+        Dialogs.Watch()
+        Dim wo As New job
+        wo.Show()
+        Dialogs.Pump()
+        wo.cboTaskType.SelectedIndex = 1
+        wo.txtdescription.Text = "Broken step"
+        wo.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Dim jobID As String = wo.myjob.job_id
+        wo.Close()
+        ' Made on 5 March; the list is asked for 4 to 6 March, which read month first would be
+        ' 3 April to 3 June.
+        Registered.Sql("UPDATE job SET creationdate = '2026-03-05 10:00:00.000' WHERE job_id = '" & jobID & "'")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Dim list As New jobList
+            list.Show()
+            Dialogs.Pump()
+            list.dtStart.Value = New Date(2026, 3, 4)
+            list.txtTo.Value = New Date(2026, 3, 6)
+            list.cmdRefresh.PerformClick()
+            Dialogs.Pump()
+            Assert.Empty(Dialogs.Seen)
+            Assert.Equal({jobID}, list.lvwjob.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)))
+            list.Close()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
 End Class
