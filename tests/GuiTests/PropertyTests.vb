@@ -432,4 +432,21 @@ Public Class PropertyTests
         Shown("Delete the selected record(s). Are you sure ?")
     End Sub
 
+    ''' <summary>A unit type picked by its name is stored by its key and shown by name when the property is opened again.</summary>
+    <Fact>
+    Public Sub UnitTypeChosenByNameIsKeptAndShownOnReopen()
+        Start()
+        Dim f = OpenProperty()
+        f.txtPropertyCode.Text = "ASH"
+        f.txtAddress.Text = "3 Ash Rd"
+        Pick(f.cboPropertyType, "Single Rental")
+        Pick(f.cboUnitType, "House")
+        f.cmdSave.PerformClick()
+        Dim id As String = CStr(Registered.Scalar("SELECT property_id FROM property WHERE property_code = 'ASH'"))
+        Assert.Equal("UT0S20002", Registered.Scalar("SELECT unit_type_id FROM property WHERE property_id = '" & id & "'"))
+        f = Reopen(f)
+        Assert.StartsWith("House", CStr(f.cboUnitType.SelectedItem))
+        Shown()
+    End Sub
+
 End Class
