@@ -198,7 +198,7 @@ Public Class clsco_user
   Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 
     If iLen > 0 Then
-      Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+      Return Replace(Left(Trim(strIn), iLen), "'", "''")
     Else
       Return Trim(Replace(strIn, "'", "''"))
     End If
@@ -296,7 +296,7 @@ Public Class clsco_user
       ElseIf Len(dt.Rows(0)("lastupdated") & "") > 1 Then
 
         'record found, check for date/time stamp
-        If DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+        If CDate(dt.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
           Dim ex As New Exception
           Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
         End If
@@ -333,6 +333,7 @@ Public Class clsco_user
       strSQL = strSQL & " WHERE user_id = '" & Replace(Me.user_id, "'", "''") & "'"
       strSQL = strSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
       db.ExecuteSQL(strSQL)
+      snapshot_time = db.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0)("snapshot_time") & ""
 
       InDatabase = True 'if not true before, it is now
 
@@ -424,7 +425,7 @@ Public Class clsco_user
     Catch ex As Exception
       Throw New Exception("clsco_user::GetRecord::Error occured." & ex.ToString, ex)
     Finally
-      dt.Dispose()
+      If dt IsNot Nothing Then dt.Dispose()
     End Try
 
   End Sub
@@ -446,7 +447,7 @@ Public Class clsco_user
     Catch ex As Exception
       Throw New Exception("classco_user::Setco_user::Error occured." & ex.ToString, ex)
     Finally
-      dt.Dispose()
+      If dt IsNot Nothing Then dt.Dispose()
     End Try
 
   End Function
