@@ -731,10 +731,10 @@ Public Class clsm_company
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            ' Quotes are doubled before the text is trimmed and cut, so the limit counts each
-            ' doubled quote as two characters. For example, O'Neil with a limit of 4 becomes O''N.
+            ' The text is trimmed and cut before quotes are doubled, so the limit counts each
+            ' quote once. For example, O'Neil with a limit of 4 becomes O''Ne.
             ' A limit of zero or less means no cut at all.
-            FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
+            FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -899,11 +899,11 @@ Public Class clsm_company
             Else
                 sSQL &= CStr(0) & ","
             End If
-            sSQL &= "" & CStr(m_custom_money) & ","
-            sSQL &= "" & CStr(m_custom_money1) & ","
-            sSQL &= "" & CStr(m_custom_money2) & ","
-            sSQL &= "" & CStr(m_custom_money3) & ","
-            sSQL &= "" & CStr(m_custom_money4) & ","
+            sSQL &= "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            sSQL &= "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            sSQL &= "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            sSQL &= "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            sSQL &= "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             sSQL &= "'" & FixSQL(m_custom_date, -1) & "',"
             sSQL &= "'" & FixSQL(m_custom_date1, -1) & "',"
             sSQL &= "'" & FixSQL(m_custom_date2, -1) & "',"
@@ -956,12 +956,12 @@ Public Class clsm_company
                 Dim ex As New System.Exception
                 Throw New System.Exception("Update_Record: Record not found in database! ", ex)
             End If
-            ' Both sides go through DateValue, which keeps only the calendar date, so this test
-            ' asks whether the row was last saved on a later day than the day GetRecord read it.
+            ' Both sides go through CDate, which keeps the date and the time, so this test asks
+            ' whether the row was last saved after GetRecord read it.
             ' When lastupdated is null in the row it arrives here as an empty string, the Len test
-            ' is false and the check is skipped; AndAlso keeps DateValue from ever seeing that
+            ' is false and the check is skipped; AndAlso keeps CDate from ever seeing that
             ' empty string.
-            If Len(rsTemp.Rows(0).Item("lastupdated") & "") > 1 AndAlso DateValue(rsTemp.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+            If Len(rsTemp.Rows(0).Item("lastupdated") & "") > 1 AndAlso CDate(rsTemp.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                 ' The record was changed by another user since it was read
                 Dim ex As New System.Exception
                 Throw New System.Exception("Update_Record: This record has been changed by [" & rsTemp.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
@@ -1033,11 +1033,11 @@ Public Class clsm_company
             Else
                 sSQL &= "custom_bit3 = 0   ,"
             End If
-            sSQL &= "custom_money = " & CStr(m_custom_money) & "  ,"
-            sSQL &= "custom_money1 = " & CStr(m_custom_money1) & "  ,"
-            sSQL &= "custom_money2 = " & CStr(m_custom_money2) & "  ,"
-            sSQL &= "custom_money3 = " & CStr(m_custom_money3) & "  ,"
-            sSQL &= "custom_money4 = " & CStr(m_custom_money4) & "  ,"
+            sSQL &= "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            sSQL &= "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            sSQL &= "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            sSQL &= "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            sSQL &= "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             sSQL &= "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
             sSQL &= "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
             sSQL &= "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
