@@ -173,4 +173,13 @@ Public Class DataLibTests
         Assert.Equal(2627, CType(twice.InnerException, SqlException).Number)
     End Sub
 
+    ' No server listens on the port: after its tries the open error itself reaches the caller,
+    ' not a later complaint about an unopened connection.
+    <Fact>
+    Public Sub UnreachableServerReachesTheCallerAsTheOpenError()
+        Dim db As New classDataLib("server=127.0.0.1,1;initial catalog=p3;user id=sa;password=p3;Connect Timeout=2;")
+        Dim failed As Exception = Assert.Throws(Of Exception)(Function() db.ExecuteSQL("UPDATE property SET rent = 0 WHERE co_id = '" & co & "'"))
+        Assert.IsType(Of SqlException)(failed.InnerException.InnerException)
+    End Sub
+
 End Class
