@@ -162,4 +162,25 @@ Public Class DatabaseTests
         Assert.Equal(0, Run("exec p3_ui_get_property_leases '" & co & "',1,'" & unit1 & "'").Rows.Count)
     End Sub
 
+    ' Two users have the same lease open. The other saves a new rent a moment later the same day;
+    ' this user's save is then refused, and the other's rent stays.
+    <Fact>
+    Public Sub ChangeSavedByAnotherUserLaterTheSameDayIsNotOverwritten()
+        Dim p As clsproperty = NewUnit("S1", "S1-101", 900D)
+        Dim t As clstenant = NewTenant("Gil", "Hart")
+        bus.CreateLease(co, 1, t.tenant_id, p.property_id, "", 900D, 0D, 0D, 0D, #1/1/2024#, #12/31/2030#, User, 0D, "")
+        Dim leaseID As String = bus.GetTenantLeaseIDByTenantID(t.tenant_id, 1, co)
+        Dim mine As New clslease With {.lease_id = leaseID}
+        mine.GetRecord(co, 1, User)
+        Dim theirs As New clslease With {.lease_id = leaseID}
+        theirs.GetRecord(co, 1, "other")
+
+        Threading.Thread.Sleep(1100)
+        theirs.rent = 950D
+        theirs.UpdateRecord(co, 1, "other")
+        mine.rent = 925D
+        Assert.Throws(Of Exception)(Sub() mine.UpdateRecord(co, 1, User))
+        Assert.Equal(950D, CDec(Run("SELECT rent FROM lease WHERE lease_id = '" & leaseID & "'").Rows(0)(0)))
+    End Sub
+
 End Class
