@@ -351,7 +351,11 @@ Public Class TenantTests
         merge.Show()
         Dialogs.Pump()
         merge.cboLetter.SelectedIndex = 1
-        merge.lvwTenant.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = id).Checked = True
+        ' The tenant owes rent past its due date, so All Late picks the tenant.
+        bus.ProcessTrans(P3_UI_Module.CoID, 1, id, "9001", "", 950D, Today, "", "rent", units(0), bus.GetTenantLeaseIDByTenantID(id, 1, P3_UI_Module.CoID), Registered.UserID, "", "", Today.Month & "/1/" & Today.Year)
+        Registered.Sql("UPDATE trans SET due_date = DATEADD(day, -1, GETDATE()) WHERE trans_code = 9001")
+        merge.cmdAllLate.PerformClick()
+        Assert.True(merge.lvwTenant.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = id).Checked)
         merge.cmdMailmerge.PerformClick()
         Dialogs.Pump()
 
