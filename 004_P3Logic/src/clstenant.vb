@@ -1124,11 +1124,11 @@ Public Class clstenant
             strSQL1 = strSQL1 & "'" & FixSQL(m_ssn, 11) & "',"
             strSQL1 = strSQL1 & "'" & FixSQL(m_dl_number, 25) & "',"
             strSQL1 = strSQL1 & "'" & FixSQL(m_dll_state, 2) & "',"
-            strSQL1 = strSQL1 & "'" & FixSQL(m_dob, -1) & "',"
+            strSQL1 = strSQL1 & FixDate(m_dob, -1) & ","
             strSQL1 = strSQL1 & "'" & FixSQL(m_license_plate, 15) & "',"
             strSQL1 = strSQL1 & "'" & FixSQL(m_occupation, 25) & "',"
             strSQL1 = strSQL1 & "'" & FixSQL(m_employer, 50) & "',"
-            strSQL1 = strSQL1 & "" & m_annual_income & ","
+            strSQL1 = strSQL1 & "" & m_annual_income.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL1 = strSQL1 & "'" & FixSQL(m_work_address1, 60) & "',"
             strSQL1 = strSQL1 & "'" & FixSQL(m_work_address2, 40) & "',"
             strSQL1 = strSQL1 & "'" & FixSQL(m_work_city, 40) & "',"
@@ -1189,17 +1189,17 @@ Public Class clstenant
             Else
                 strSQL1 = strSQL1 & CInt(0) & ","
             End If
-            strSQL1 = strSQL1 & "" & m_custom_money & ","
-            strSQL1 = strSQL1 & "" & m_custom_money1 & ","
-            strSQL1 = strSQL1 & "" & m_custom_money2 & ","
-            strSQL1 = strSQL1 & "" & m_custom_money3 & ","
-            strSQL1 = strSQL1 & "" & m_custom_money4 & ","
-            strSQL1 = strSQL1 & "'" & FixSQL(m_custom_date, -1) & "',"
-            strSQL1 = strSQL1 & "'" & FixSQL(m_custom_date1, -1) & "',"
-            strSQL1 = strSQL1 & "'" & FixSQL(m_custom_date2, -1) & "',"
-            strSQL1 = strSQL1 & "'" & FixSQL(m_custom_date3, -1) & "',"
-            strSQL1 = strSQL1 & "'" & FixSQL(m_custom_date4, -1) & "',"
-            strSQL1 = strSQL1 & "'" & FixSQL(m_custom_date5, -1) & "',"
+            strSQL1 = strSQL1 & "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL1 = strSQL1 & "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL1 = strSQL1 & "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL1 = strSQL1 & "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL1 = strSQL1 & "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL1 = strSQL1 & FixDate(m_custom_date, -1) & ","
+            strSQL1 = strSQL1 & FixDate(m_custom_date1, -1) & ","
+            strSQL1 = strSQL1 & FixDate(m_custom_date2, -1) & ","
+            strSQL1 = strSQL1 & FixDate(m_custom_date3, -1) & ","
+            strSQL1 = strSQL1 & FixDate(m_custom_date4, -1) & ","
+            strSQL1 = strSQL1 & FixDate(m_custom_date5, -1) & ","
             strSQL1 = strSQL1 + "GETDATE(),"
             strSQL1 = strSQL1 & "'" & FixSQL(m_enteredby, 15) & "',"
             strSQL1 = strSQL1 + "GETDATE(),"
@@ -1250,7 +1250,7 @@ Public Class clstenant
             Else
 
                 If Len(myData.Rows(0).Item("lastupdated") & "") > 1 Then
-                    If DateValue(myData.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                    If CDate(myData.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim exUR As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & myData.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", exUR)
                     End If
@@ -1279,11 +1279,11 @@ Public Class clstenant
             strSQL = strSQL & "ssn = '" & FixSQL(m_ssn, 11) & "',"
             strSQL = strSQL & "dl_number = '" & FixSQL(m_dl_number, 25) & "',"
             strSQL = strSQL & "dll_state = '" & FixSQL(m_dll_state, 2) & "',"
-            strSQL = strSQL & "dob = '" & FixSQL(m_dob, -1) & "',"
+            strSQL = strSQL & "dob = " & FixDate(m_dob, -1) & ","
             strSQL = strSQL & "license_plate = '" & FixSQL(m_license_plate, 15) & "',"
             strSQL = strSQL & "occupation = '" & FixSQL(m_occupation, 25) & "',"
             strSQL = strSQL & "employer = '" & FixSQL(m_employer, 50) & "',"
-            strSQL = strSQL & "annual_income = " & m_annual_income & "  ,"
+            strSQL = strSQL & "annual_income = " & m_annual_income.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "work_address1 = '" & FixSQL(m_work_address1, 60) & "',"
             strSQL = strSQL & "work_address2 = '" & FixSQL(m_work_address2, 40) & "',"
             strSQL = strSQL & "work_city = '" & FixSQL(m_work_city, 40) & "',"
@@ -1344,17 +1344,17 @@ Public Class clstenant
             Else
                 strSQL = strSQL & "custom_bit3 = 0   ,"
             End If
-            strSQL = strSQL & "custom_money = " & m_custom_money & "  ,"
-            strSQL = strSQL & "custom_money1 = " & m_custom_money1 & "  ,"
-            strSQL = strSQL & "custom_money2 = " & m_custom_money2 & "  ,"
-            strSQL = strSQL & "custom_money3 = " & m_custom_money3 & "  ,"
-            strSQL = strSQL & "custom_money4 = " & m_custom_money4 & "  ,"
-            strSQL = strSQL & "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
-            strSQL = strSQL & "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
-            strSQL = strSQL & "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
-            strSQL = strSQL & "custom_date3 = '" & FixSQL(m_custom_date3, -1) & "',"
-            strSQL = strSQL & "custom_date4 = '" & FixSQL(m_custom_date4, -1) & "',"
-            strSQL = strSQL & "custom_date5 = '" & FixSQL(m_custom_date5, -1) & "',"
+            strSQL = strSQL & "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "custom_date = " & FixDate(m_custom_date, -1) & ","
+            strSQL = strSQL & "custom_date1 = " & FixDate(m_custom_date1, -1) & ","
+            strSQL = strSQL & "custom_date2 = " & FixDate(m_custom_date2, -1) & ","
+            strSQL = strSQL & "custom_date3 = " & FixDate(m_custom_date3, -1) & ","
+            strSQL = strSQL & "custom_date4 = " & FixDate(m_custom_date4, -1) & ","
+            strSQL = strSQL & "custom_date5 = " & FixDate(m_custom_date5, -1) & ","
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL + "lastupdated = GETDATE(),"
             strSQL = strSQL & "lastuser_id = '" & FixSQL(user_id, 15) & "',"
@@ -1364,6 +1364,7 @@ Public Class clstenant
             strSQL = strSQL & " AND site_id = " & site_id & " "
             data.ExecuteSQL(strSQL)
             InDatabase = True
+            snapshot_time = data.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
             ' Exit with no error
             Exit Sub
         Catch exErr As Exception
@@ -1567,7 +1568,7 @@ Public Class clstenant
         Dim data As New classDataLib(ConnectionString)
         Dim strSQL As String
         Try
-            strSQL = "SELECT max(convert(int,right(tenant_id,(len(tenant_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM tenant WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(tenant_id,(len(tenant_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM tenant WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             myData = data.GetDataTable(strSQL)
             SettenantID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(myData.Rows(0).Item("Total") & ""))
             Exit Function
