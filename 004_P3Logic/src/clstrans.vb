@@ -836,9 +836,9 @@ Public Class clstrans
             strSQL = strSQL + "'" + FixSQL(m_trans_type_id, 15) + "',"
             strSQL = strSQL & "" & m_trans_code & ","
             strSQL = strSQL + "'" + FixSQL(m_effect, 1) + "',"
-            strSQL = strSQL & "" & m_debit & ","
-            strSQL = strSQL & "" & m_credit & ","
-            strSQL = strSQL & "" & m_balance & ","
+            strSQL = strSQL & "" & m_debit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_credit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL + "'" + FixSQL(m_payment_type_id, 15) + "',"
             strSQL = strSQL + "'" + FixSQL(m_payment_code, 2) + "',"
             strSQL = strSQL + "'" + FixSQL(m_status_id, 15) + "',"
@@ -856,8 +856,8 @@ Public Class clstrans
             strSQL = strSQL + "'" + FixSQL(m_deposit_batch_id, 15) + "',"
             strSQL = strSQL + "'" + FixSQL(m_last_late_fee_date, -1) + "',"
             strSQL = strSQL + "'" + FixSQL(m_late_fee_count, -1) + "',"
-            strSQL = strSQL & "" & m_total_late_fees & ","
-            strSQL = strSQL & "" & m_running_balance & ","
+            strSQL = strSQL & "" & m_total_late_fees.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_running_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL + "'" + FixSQL(m_terms, 25) + "',"
             If paid Then
                 strSQL = strSQL & CStr(CInt(-1)) & ","
@@ -894,11 +894,11 @@ Public Class clstrans
             Else
                 strSQL = strSQL & CStr(CInt(0)) & ","
             End If
-            strSQL = strSQL & "" & m_custom_money & ","
-            strSQL = strSQL & "" & m_custom_money1 & ","
-            strSQL = strSQL & "" & m_custom_money2 & ","
-            strSQL = strSQL & "" & m_custom_money3 & ","
-            strSQL = strSQL & "" & m_custom_money4 & ","
+            strSQL = strSQL & "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL + "'" + FixSQL(m_custom_date, -1) + "',"
             strSQL = strSQL + "'" + FixSQL(m_custom_date1, -1) + "',"
             strSQL = strSQL + "'" + FixSQL(m_custom_date2, -1) + "',"
@@ -940,7 +940,7 @@ Public Class clstrans
             End If
             '
             If Len(rs.Rows(0)("lastupdated") & "") > 1 Then
-                If DateValue(rs.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(rs.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim ex As New System.Exception()
                     Throw New System.Exception("Update_Record: This record has been changed by [" & rs.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -962,9 +962,9 @@ Public Class clstrans
             strSQL = strSQL + "trans_type_id = '" + FixSQL(m_trans_type_id, 15) & "',"
             strSQL = strSQL + "trans_code = " & m_trans_code & "  ,"
             strSQL = strSQL + "effect = '" + FixSQL(m_effect, 1) & "',"
-            strSQL = strSQL + "debit = " & m_debit & "  ,"
-            strSQL = strSQL + "credit = " & m_credit & "  ,"
-            strSQL = strSQL + "balance = " & m_balance & "  ,"
+            strSQL = strSQL + "debit = " & m_debit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "credit = " & m_credit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "balance = " & m_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL + "payment_type_id = '" + FixSQL(m_payment_type_id, 15) & "',"
             strSQL = strSQL + "payment_code = '" + FixSQL(m_payment_code, 2) & "',"
             strSQL = strSQL + "status_id = '" + FixSQL(m_status_id, 15) & "',"
@@ -982,8 +982,8 @@ Public Class clstrans
             strSQL = strSQL + "deposit_batch_id = '" + FixSQL(m_deposit_batch_id, 15) & "',"
             strSQL = strSQL + "last_late_fee_date = '" + FixSQL(m_last_late_fee_date, -1) & "',"
             strSQL = strSQL + "late_fee_count = '" + FixSQL(m_late_fee_count, -1) & "',"
-            strSQL = strSQL + "total_late_fees = " & m_total_late_fees & "  ,"
-            strSQL = strSQL + "running_balance = " & m_running_balance & "  ,"
+            strSQL = strSQL + "total_late_fees = " & m_total_late_fees.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "running_balance = " & m_running_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL + "terms = '" + FixSQL(m_terms, 25) & "',"
             If paid Then
                 strSQL = strSQL + "paid = -1  ,"
@@ -1020,11 +1020,11 @@ Public Class clstrans
             Else
                 strSQL = strSQL + "custom_bit3 = 0   ,"
             End If
-            strSQL = strSQL + "custom_money = " & m_custom_money & "  ,"
-            strSQL = strSQL + "custom_money1 = " & m_custom_money1 & "  ,"
-            strSQL = strSQL + "custom_money2 = " & m_custom_money2 & "  ,"
-            strSQL = strSQL + "custom_money3 = " & m_custom_money3 & "  ,"
-            strSQL = strSQL + "custom_money4 = " & m_custom_money4 & "  ,"
+            strSQL = strSQL + "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL + "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL + "custom_date = '" + FixSQL(m_custom_date, -1) & "',"
             strSQL = strSQL + "custom_date1 = '" + FixSQL(m_custom_date1, -1) & "',"
             strSQL = strSQL + "custom_date2 = '" + FixSQL(m_custom_date2, -1) & "',"
@@ -1040,6 +1040,7 @@ Public Class clstrans
             cDataLib.ExecuteSQL(strSQL)
             '
             InDatabase = True
+            snapshot_time = cDataLib.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0)("snapshot_time") & ""
             Exit Sub
 
         Catch ex As Exception
@@ -1209,7 +1210,7 @@ Public Class clstrans
         Catch ex As Exception
             Throw New System.Exception("clstrans::GetRecord::Error occured." & ex.ToString, ex)
         Finally
-            rs.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
         End Try
 
     End Sub
@@ -1220,13 +1221,13 @@ Public Class clstrans
 
         Dim cDataLib As New classDataLib(P3Logic.basLogic.ConnectionString)
         Try
-            strSQL = "SELECT max(convert(int,right(trans_id,(len(trans_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM trans WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(trans_id,(len(trans_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM trans WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rs = cDataLib.GetDataTable(strSQL)
             SettransID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(rs.Rows(0)("Total") & ""))
         Catch ex As Exception
             Throw New System.Exception("classtrans::Settrans::Error occured." & ex.ToString, ex)
         Finally
-            rs.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
         End Try
     End Function
 
