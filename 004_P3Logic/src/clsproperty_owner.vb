@@ -212,9 +212,9 @@ Public Class clsproperty_owner
             strSQL = strSQL & "'" & FixSQL(co_id, 4) & "',"
             strSQL = strSQL & "" & site_id & ","
             strSQL = strSQL & "" & m_fee_basis & ","
-            strSQL = strSQL & "" & m_fee_percentage & ","
-            strSQL = strSQL & "" & m_flat_fee & ","
-            strSQL = strSQL & "" & m_ownership_perc & ","
+            strSQL = strSQL & "" & m_fee_percentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_flat_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            strSQL = strSQL & "" & m_ownership_perc.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             ' creationdate and lastupdated are both set on the server at insert time.
             strSQL = strSQL & "" & "GETDATE()" & ","
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
@@ -251,11 +251,10 @@ Public Class clsproperty_owner
                 ' A NULL lastupdated reads as "", so a row that has never been stamped skips the
                 ' concurrency check.
                 If Len(dt.Rows(0)("lastupdated") & "") > 1 Then
-                    ' DateValue keeps only the date part, so this stops the save only when the
-                    ' stored lastupdated falls on a later calendar day than the read. A change
-                    ' made later on the same day is not caught. snapshot_time is set only by
-                    ' GetRecord, so GetRecord must run before this.
-                    If DateValue(CStr(dt.Rows(0)("lastupdated") & "")) > DateValue(snapshot_time) Then
+                    ' CDate keeps the date and time, so this stops the save when the stored
+                    ' lastupdated is later than the read. snapshot_time is set by GetRecord and
+                    ' UpdateRecord, so one of them must run before this.
+                    If CDate(CStr(dt.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
                         Dim eX As New Exception
                         Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", eX)
                     End If
@@ -267,9 +266,9 @@ Public Class clsproperty_owner
             strSQL = strSQL & "owner_id = '" & FixSQL(m_owner_id, 15) & "',"
             strSQL = strSQL & "property_id = '" & FixSQL(m_property_id, 15) & "',"
             strSQL = strSQL & "fee_basis = " & m_fee_basis & "  ,"
-            strSQL = strSQL & "fee_percentage = " & m_fee_percentage & "  ,"
-            strSQL = strSQL & "flat_fee = " & m_flat_fee & "  ,"
-            strSQL = strSQL & "ownership_perc = " & m_ownership_perc & "  ,"
+            strSQL = strSQL & "fee_percentage = " & m_fee_percentage.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "flat_fee = " & m_flat_fee.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            strSQL = strSQL & "ownership_perc = " & m_ownership_perc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             ' creationdate is left as it is, while enteredby is rewritten from the current field.
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "lastupdated = GETDATE()" & ","
@@ -284,6 +283,7 @@ Public Class clsproperty_owner
             ' InsertRecord does not set InDatabase; only GetRecord and UpdateRecord mark the
             ' object as stored.
             InDatabase = True
+            snapshot_time = DataLib.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0)("snapshot_time") & ""
         Catch eX As Exception
             Throw New Exception("classproperty_owner::UpdateRecord::Error occured." & eX.ToString, eX)
         Finally
@@ -391,7 +391,7 @@ Public Class clsproperty_owner
             ' whatever follows that prefix, taken as an int, plus one. For example, co_id "AB",
             ' site_id 7 and a highest owner_id of "AB712" give right("AB712", 5 - 3) = "12", so
             ' Total is 13.
-            strSQL = "SELECT max(convert(int,right(owner_id,(len(owner_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total " & _
+            strSQL = "SELECT ISNULL(max(convert(int,right(owner_id,(len(owner_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total " & _
                      "FROM property_owner WHERE site_id = " & site_id & " AND co_id = '" & FixSQL(co_id, 0) & "'"
             dt = DataLib.GetDataTable(strSQL)
             ' With no rows for this company and site, Total is NULL and reads as "", so the result
