@@ -121,7 +121,7 @@ Public Class clssite_permission
 
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
         End If
@@ -198,7 +198,7 @@ Public Class clssite_permission
 
             If Len(dtData.Rows(0).Item("lastupdated") & "") > 1 Then
                 'Only check if there was a time stamp in the db
-                If DateValue(dtData.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dtData.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim ex As New System.Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & dtData.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -325,7 +325,7 @@ Public Class clssite_permission
         Dim objDataLib As New P3DataLib.classDataLib(basLogic.ConnectionString)
         Try
             Dim strSQL As String
-            strSQL = "SELECT max(convert(int,right(user_id,(len(user_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM site_permission WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(user_id,(len(user_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM site_permission WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             'Get a DataTable returned in data
             dtData = objDataLib.GetDataTable(strSQL)
 
