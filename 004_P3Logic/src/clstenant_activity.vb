@@ -216,7 +216,7 @@ Public Class clstenant_activity
                 Dim err As New Exception
                 Throw New Exception("Update_Record: Record not found in database! ", err)
             End If
-            If Len(CStr(rsData.Rows(0).Item("lastupdated") & "")) > 1 AndAlso DateValue(CStr(rsData.Rows(0).Item("lastupdated") & "")) > DateValue(snapshot_time) Then
+            If Len(CStr(rsData.Rows(0).Item("lastupdated") & "")) > 1 AndAlso CDate(CStr(rsData.Rows(0).Item("lastupdated") & "")) > CDate(snapshot_time) Then
                 Dim err As New Exception
                 Throw New Exception("Update_Record: This record has been changed by [" & rsData.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", err)
             End If
@@ -321,7 +321,7 @@ Public Class clstenant_activity
         Dim objDataClass As New classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            strSQL = "SELECT max(convert(int,right(tenant_activity_id,(len(tenant_activity_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM tenant_activity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(tenant_activity_id,(len(tenant_activity_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM tenant_activity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             rsCount = objDataClass.GetDataTable(strSQL)
 
