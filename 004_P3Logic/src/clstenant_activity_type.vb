@@ -113,13 +113,13 @@ Public Class clstenant_activity_type
         End Set
     End Property
     ''' <summary>
-    ''' Quotes are doubled before trimming and cutting. For example, FixSQL(" ab'c ", 4) gives
-    ''' "ab''". An iLen of zero or less means no cut.
+    ''' Quotes are doubled after trimming and cutting. For example, FixSQL(" ab'c ", 4) gives
+    ''' "ab''c". An iLen of zero or less means no cut.
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 
         If iLen > 0 Then
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
 
@@ -228,9 +228,9 @@ Public Class clstenant_activity_type
 
             ' A NULL or empty lastupdated skips the conflict check.
             If Len(LclRS.Rows(0)!lastupdated & "") > 1 Then
-                ' DateValue drops the time of day. Only a lastupdated on a later calendar day than
-                ' the read counts as a change by someone else.
-                If DateValue(LclRS.Rows(0)!lastupdated & "") > DateValue(snapshot_time) Then
+                ' CDate keeps the time of day. A lastupdated later than the read counts as a change
+                ' by someone else.
+                If CDate(LclRS.Rows(0)!lastupdated & "") > CDate(snapshot_time) Then
                     Dim E As New System.Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & LclRS.Rows(0)!lastuser_id & "] since it was read! Changes cannot be saved.", E)
                 End If
@@ -350,7 +350,7 @@ Public Class clstenant_activity_type
             ' largest number plus one is returned. Example: co_id "AB", site_id 12 and ids
             ' "AB121", "AB127" give a prefix of length 4, numbers 1 and 7, and a result of 8. A
             ' suffix that is not a number makes the convert fail, so the call throws.
-            strSQL = "SELECT max(convert(int,right(tenant_activity_type_id,(len(tenant_activity_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM tenant_activity_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(tenant_activity_type_id,(len(tenant_activity_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM tenant_activity_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             LclRS = LclDB.GetDataTable(strSQL)
             ' With no rows, MAX is NULL and Total is empty. The result is then just the prefix,
             ' for example "AB12".
