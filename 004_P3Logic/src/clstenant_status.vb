@@ -122,14 +122,14 @@ Public Class clstenant_status
         End Set
     End Property
     ''' <summary>
-    ''' Single quotes are doubled so the value stays one SQL string literal. Then the value is
-    ''' trimmed and cut to iLen characters, and an iLen of 0 or less means no cut. For example, "
+    ''' The value is trimmed and cut to iLen characters, and an iLen of 0 or less means no cut.
+    ''' Then single quotes are doubled so the value stays one SQL string literal. For example, "
     ''' O'Neil " becomes "O''Neil".
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 
         If iLen > 0 Then
-            FixSQL = VB.Left(Trim(Replace(strIn, "'", "''")), iLen)
+            FixSQL = Replace(VB.Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -220,7 +220,7 @@ Public Class clstenant_status
             End If
 
             ' This is an optimistic concurrency check. It needs snapshot_time from an earlier
-            ' GetRecord on this object. If GetRecord was never called, DateValue cannot read the
+            ' GetRecord on this object. If GetRecord was never called, CDate cannot read the
             ' value and the update fails.
             cmdstring = "SELECT lastupdated, lastuser_id FROM tenant_status "
             cmdstring = cmdstring & " WHERE tenant_status_id = '" & Replace(tenant_status_id, "'", "''") & "'"
@@ -231,7 +231,7 @@ Public Class clstenant_status
             If dt.Rows.Count < 1 Then
                 Throw New Exception("Update_Record: Record not found in database! ", New Exception())
             ElseIf Len(dt.Rows(0)("lastupdated") & "") > 1 Then
-                If DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception())
                 End If
             End If
@@ -367,7 +367,7 @@ Public Class clstenant_status
             ' "AB32", the suffix length is 4 - 3 = 1, so the maximum is 2 and the result is
             ' "AB33". Any id there whose suffix is not an integer makes the convert fail, and the
             ' error comes back wrapped.
-            cmdstring = "SELECT max(convert(int,right(tenant_status_id,(len(tenant_status_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total " & _
+            cmdstring = "SELECT ISNULL(max(convert(int,right(tenant_status_id,(len(tenant_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total " & _
                         "FROM tenant_status " & _
                         "WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = dc.GetDataTable(cmdstring)
