@@ -120,7 +120,7 @@ Public Class clstenant_type
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         ' Fixes inconsistencies in SQL syntax problems
         If iLen > 0 Then
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
         End If
@@ -283,9 +283,9 @@ Public Class clstenant_type
             ' A null or empty lastupdated skips the check, so such a row can always be
             ' overwritten.
             If Len(dt.Rows(0)("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the date part, so the save is refused only when the stored
-                ' lastupdated falls on a later day than snapshot_time.
-                If DateValue(dt.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                ' CDate keeps the date and time, so the save is refused when the stored
+                ' lastupdated is later than snapshot_time.
+                If CDate(dt.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim ex As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex)
                 End If
@@ -416,7 +416,7 @@ Public Class clstenant_type
             ' rest is read as an int, and the highest plus one is returned. For example, co_id
             ' "AB", site_id 12 and ids "AB121" and "AB127" give suffixes 1 and 7, so Total is 8. A
             ' suffix that is not numeric makes the convert fail.
-            sSql = "SELECT max(convert(int,right(tenant_type_id,(len(tenant_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM tenant_type WHERE site_id = @key_site_id AND co_id = @key_co_id"
+            sSql = "SELECT ISNULL(max(convert(int,right(tenant_type_id,(len(tenant_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM tenant_type WHERE site_id = @key_site_id AND co_id = @key_co_id"
             dt = GetTable(sSql, _
                 Param("@key_site_id", site_id), _
                 Param("@key_co_id", co_id))
