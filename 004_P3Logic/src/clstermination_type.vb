@@ -233,9 +233,9 @@ Public Class clstermination_type
             'CHECK LOCK TIME
             If Len(mytable.Rows(0).Item("lastupdated") & "") > 1 Then
 
-                ' DateValue keeps only the date part. A row is rejected only when it was last
-                ' updated on a later calendar day than the snapshot.
-                If DateValue(mytable.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                ' CDate keeps the date and time. A row is rejected when it was last updated
+                ' after the snapshot.
+                If CDate(mytable.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim err As New Exception
                     Throw New Exception("Update_Record: This record has been changed by [" & mytable.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", err)
                 End If
@@ -357,7 +357,7 @@ Public Class clstermination_type
 
             ' A code whose suffix is not numeric makes the int conversion fail, and the error is
             ' rethrown below. With no rows for the site, MAX gives NULL.
-            mySQL = "SELECT max(convert(int,right(termination_type_id,(len(termination_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM termination_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            mySQL = "SELECT ISNULL(max(convert(int,right(termination_type_id,(len(termination_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM termination_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             mytable = p3Data.GetDataTable(mySQL)
 
