@@ -259,9 +259,9 @@ Public Class clstrans_status
 			Else
 				' Check audit info to see if record has changed since retrieved
 				If Len(myData.Rows(0).Item("lastupdated") & "") > 1 Then
-					' DateValue keeps only the calendar date, so this check trips only when the
-					' stored lastupdated is on a later day than snapshot_time.
-					If DateValue(myData.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+					' CDate keeps the date and time, so this check trips when the stored
+					' lastupdated is later than snapshot_time.
+					If CDate(myData.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
 						' Record changed by another user since retrieved!
 						Throw New Exception("Update_Record: This record has been changed by [" & myData.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception)
 					End If
@@ -385,7 +385,7 @@ Public Class clstrans_status
 			' highest plus one. For example, co_id "AB", site_id 12 and id "AB127" give prefix
 			' length 4 and tail 7, so Total is 8. A tail that is not numeric makes the convert
 			' fail and the call throws.
-			strSQL = "SELECT max(convert(int,right(trans_status_id,(len(trans_status_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM trans_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strSQL = "SELECT ISNULL(max(convert(int,right(trans_status_id,(len(trans_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM trans_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			' Get next sequence #
 			myData = oData.GetDataTable(strSQL)
 			' When the company and site have no rows, max() is NULL and Total becomes "", so the
