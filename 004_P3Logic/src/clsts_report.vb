@@ -275,7 +275,7 @@ Public Class clsts_report
 				Throw New System.Exception("Update_Record: Record not found in database! ", MyException)
 			End If
 			If Len(objDataTmp.Rows(0).Item("lastupdated") & "") > 1 Then
-				If DateValue(objDataTmp.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+				If CDate(objDataTmp.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
 					Dim MyException As New System.Exception
 					Throw New System.Exception("Update_Record: This record has been changed by [" & objDataTmp.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", MyException)
 				End If
@@ -385,7 +385,7 @@ Public Class clsts_report
 			
 			Dim strSQL As String
 			
-			strSQL = "SELECT max(convert(int,right(ts_report_id,(len(ts_report_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM ts_report WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strSQL = "SELECT ISNULL(max(convert(int,right(ts_report_id,(len(ts_report_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM ts_report WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			objDataTmp = objData.GetDataTable(strSQL)
 			Return UCase(Trim(co_id) & Trim(site_id) & Trim(objDataTmp.Rows(0).Item("Total") & ""))
 			
