@@ -199,7 +199,7 @@ Public Class clsvendor_type
             End If
 
             If Len(thisDatatable.Rows(0)("lastupdated") & "") > 1 Then
-                If DateValue(thisDatatable.Rows(0)("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(thisDatatable.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                     Throw New System.Exception("Update_Record: This record has been changed by [" & thisDatatable.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", New System.Exception())
                 End If
             End If
@@ -292,7 +292,7 @@ Public Class clsvendor_type
         Dim dbData As New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            strSQL = "SELECT max(convert(int,right(vendor_type_id,(len(vendor_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM vendor_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(vendor_type_id,(len(vendor_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM vendor_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             thisDatatable = dbData.GetDataTable(strSQL)
             Setvendor_typeID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim("" & thisDatatable.Rows(0)("Total")))
         Catch ex As Exception
