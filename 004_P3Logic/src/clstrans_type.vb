@@ -588,7 +588,7 @@ Public Class clstrans_type
             SQL &= "" & m_trans_code & ","
             SQL &= "'" & FixSQL(m_description, 35) & "',"
             SQL &= "'" & FixSQL(m_effect, 1) & "',"
-            SQL &= "" & m_charge_per_unit & ","
+            SQL &= "" & m_charge_per_unit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL &= "" & m_due_days & ","
             If apply_late_fees = True Then
                 SQL &= -1 & ","
@@ -630,11 +630,11 @@ Public Class clstrans_type
             Else
                 SQL &= 0 & ","
             End If
-            SQL &= "" & m_custom_money & ","
-            SQL &= "" & m_custom_money1 & ","
-            SQL &= "" & m_custom_money2 & ","
-            SQL &= "" & m_custom_money3 & ","
-            SQL &= "" & m_custom_money4 & ","
+            SQL &= "" & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL &= "" & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL &= "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL &= "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
+            SQL &= "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL &= "'" & FixSQL(m_custom_date, -1) & "',"
             SQL &= "'" & FixSQL(m_custom_date1, -1) & "',"
             SQL &= "'" & FixSQL(m_custom_date2, -1) & "',"
@@ -685,7 +685,7 @@ Public Class clstrans_type
 
             'check if the file has been updated in the meantime
             If Len(objDT.Rows(0).Item("lastupdated") & "") > 1 Then
-                If DateValue(objDT.Rows(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(objDT.Rows(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim e As New System.Exception
                     Throw New System.Exception("Update_Record: This record has been changed by [" & objDT.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", e)
                 End If
@@ -700,7 +700,7 @@ Public Class clstrans_type
             SQL &= "trans_code = " & m_trans_code & "  ,"
             SQL &= "description = '" & FixSQL(m_description, 35) & "',"
             SQL &= "effect = '" & FixSQL(m_effect, 1) & "',"
-            SQL &= "charge_per_unit = " & m_charge_per_unit & "  ,"
+            SQL &= "charge_per_unit = " & m_charge_per_unit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL &= "due_days = " & m_due_days & "  ,"
             If apply_late_fees = True Then
                 SQL &= "apply_late_fees = -1  ,"
@@ -742,11 +742,11 @@ Public Class clstrans_type
             Else
                 SQL &= "custom_bit3 = 0   ,"
             End If
-            SQL &= "custom_money = " & m_custom_money & "  ,"
-            SQL &= "custom_money1 = " & m_custom_money1 & "  ,"
-            SQL &= "custom_money2 = " & m_custom_money2 & "  ,"
-            SQL &= "custom_money3 = " & m_custom_money3 & "  ,"
-            SQL &= "custom_money4 = " & m_custom_money4 & "  ,"
+            SQL &= "custom_money = " & m_custom_money.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL &= "custom_money1 = " & m_custom_money1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL &= "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL &= "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
+            SQL &= "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL &= "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
             SQL &= "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
             SQL &= "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
@@ -906,7 +906,7 @@ Public Class clstrans_type
         Dim objDT As System.Data.DataTable
         Dim SQL As String
         Try
-            SQL = "SELECT max(convert(int,right(trans_type_id,(len(trans_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM trans_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQL = "SELECT ISNULL(max(convert(int,right(trans_type_id,(len(trans_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM trans_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             objDT = objData.GetDataTable(SQL)
             Settrans_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim((objDT.Rows(0).Item("Total") & "")))
         Catch ex As Exception
