@@ -272,13 +272,13 @@ Public Class clsunit_type
         Dim dt As DataTable
         Dim DataLib As New classDataLib(ConnectionString)
         Try
-            strSQL = "SELECT max(convert(int,right(unit_type_id,(len(unit_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM unit_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(unit_type_id,(len(unit_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM unit_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = DataLib.GetDataTable(strSQL)
             Return UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0).Item("Total") & ""))
         Catch ex As System.Exception
             Throw New System.Exception("classunit_type::Setunit_type::Error occured." & ex.ToString, ex)
         Finally
-            dt.Dispose()
+            If dt IsNot Nothing Then dt.Dispose()
         End Try
     End Function
 #End Region
