@@ -449,4 +449,27 @@ Public Class PropertyTests
         Shown()
     End Sub
 
+    <Fact>
+    Public Sub SaveOverAnotherUsersLaterSaveOfTheSameDayIsRefused()
+        Dim f = SavedRental("PINE")
+        Dim id = f.KeyValue
+        f.txtCity.Text = "Pineville"
+        f.cmdSave.PerformClick()
+        ' Another user reads the property and saves it a moment later, on the same day.
+        Threading.Thread.Sleep(1100)
+        Dim other As New clsproperty With {.property_id = id}
+        other.GetRecord(CoID, SiteID, "bob")
+        other.zip = "12345"
+        other.UpdateRecord(CoID, SiteID, "bob")
+
+        f.txtCity.Text = "Pinetown"
+        f.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Dim row = Registered.Sql("SELECT city, zip FROM property WHERE property_id = '" & id & "'").Rows(0)
+        Assert.Equal("Pineville", row("city"))
+        Assert.Equal("12345", row("zip"))
+        Assert.StartsWith("The system indicates that the record has already been changed.", Dialogs.Seen.Single())
+        Main.Close()
+    End Sub
+
 End Class
