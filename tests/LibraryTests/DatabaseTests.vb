@@ -183,4 +183,17 @@ Public Class DatabaseTests
         Assert.Equal(950D, CDec(Run("SELECT rent FROM lease WHERE lease_id = '" & leaseID & "'").Rows(0)(0)))
     End Sub
 
+    <Fact>
+    Public Sub UnitRentWithCentsIsSavedUnderACommaDecimalCulture()
+        Dim was As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim unit As clsproperty
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            unit = NewUnit("ELM", "ELM-1", 850.5D)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.Equal(850.5D, CDec(Run("SELECT rent FROM property WHERE property_id = '" & unit.property_id & "' AND co_id = '" & co & "'").Rows(0)(0)))
+    End Sub
+
 End Class
