@@ -1584,14 +1584,14 @@ CREATE TABLE task_status (
 );
 GO
 
--- Balance of one GL account, as GLLogic.GLAccountBalance computes it: Asset and Equity are
+-- Balance of one GL account, as GLLogic.GLAccountBalance computes it: Asset and Expense are
 -- debits less credits, every other type credits less debits; void rows do not count.
 -- Called by accountList and bank_accountList as property3.dbo.GLAccount_balance(co_id, account_code).
 CREATE FUNCTION GLAccount_balance (@co_id varchar(4), @account_code int)
 RETURNS money
 AS
 BEGIN
-    RETURN (SELECT ISNULL(SUM(CASE WHEN a.account_type IN ('Asset', 'Equity') THEN g.debit - g.credit ELSE g.credit - g.debit END), 0)
+    RETURN (SELECT ISNULL(SUM(CASE WHEN a.account_type IN ('Asset', 'Expense') THEN g.debit - g.credit ELSE g.credit - g.debit END), 0)
         FROM gl_trx g
         INNER JOIN account a ON a.account_code = g.account_code AND a.co_id = g.co_id
         WHERE g.co_id = @co_id AND g.account_code = @account_code AND g.status <> 'Void');
