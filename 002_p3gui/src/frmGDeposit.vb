@@ -280,11 +280,7 @@ Public Class frmGDeposit
                     ' The deposit date and bank account are taken from the returned register, not
                     ' from the form controls.
                     ctrans.deposit_date = creg.check_date
-                    If ctrans.effect = "N" Then
-                        ctrans.journal_id = creg.journal_id
-                    Else
-                        ctrans.journal_id = creg.journal_id
-                    End If
+                    ctrans.journal_id = creg.journal_id
                     ctrans.bank_account_id = creg.bank_account_id
                     ctrans.UpdateRecord(CoID, SiteID, thisUser.user_id)
                 Next
