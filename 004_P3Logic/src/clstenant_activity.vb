@@ -148,7 +148,7 @@ Public Class clstenant_activity
         Try
 
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -187,6 +187,9 @@ Public Class clstenant_activity
 
             objDataClass.ExecuteSQL(strSQL)
 
+            snapshot_time = CStr(objDataClass.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & "")
+            InDatabase = True
+
         Catch excep As Exception
             Throw New Exception("classtenant_activity::InsertRecord::Error occured." & excep.ToString, excep)
         End Try
@@ -200,7 +203,7 @@ Public Class clstenant_activity
         Try
 
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -254,7 +257,7 @@ Public Class clstenant_activity
         Try
 
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -280,7 +283,7 @@ Public Class clstenant_activity
 
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", err)
             End If
