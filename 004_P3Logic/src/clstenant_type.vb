@@ -198,7 +198,7 @@ Public Class clstenant_type
         Dim sSql As String
         Try
             ' An empty or Nothing co_id stops the call before any database work.
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -263,7 +263,7 @@ Public Class clstenant_type
         Dim sSql As String
         Dim dt As DataTable
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -316,6 +316,15 @@ Public Class clstenant_type
                 Param("@key_co_id", co_id), _
                 Param("@key_site_id", site_id))
 
+            ' The stamp just written becomes the new snapshot, so a later save by this object is
+            ' not taken as a change by another user.
+            dt = GetTable("SELECT lastupdated FROM tenant_type WHERE tenant_type_id = @key_id AND co_id = @key_co_id AND site_id = @key_site_id", _
+                Param("@key_id", tenant_type_id), _
+                Param("@key_co_id", co_id), _
+                Param("@key_site_id", site_id))
+            If dt.Rows.Count > 0 Then snapshot_time = dt.Rows(0)("lastupdated") & ""
+            dt = Nothing
+
             ' InsertRecord does not set this flag. Only GetRecord and UpdateRecord do.
             InDatabase = True
         Catch ex As Exception
@@ -332,7 +341,7 @@ Public Class clstenant_type
         Dim cnt As New classDataLib(basLogic.ConnectionString)
         Dim sSql As String
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -361,7 +370,7 @@ Public Class clstenant_type
         Dim sSql As String
         Dim dt As DataTable = Nothing
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
@@ -383,8 +392,8 @@ Public Class clstenant_type
             End If
 
             ' This is the server clock at the moment of reading, the same clock that stamps
-            ' lastupdated. It is set only here, so UpdateRecord's change check depends on
-            ' GetRecord having run first.
+            ' lastupdated. It is set here and after each UpdateRecord, so UpdateRecord's change
+            ' check depends on GetRecord having run first.
             snapshot_time = dt.Rows(0)("snapshot_time") & ""
             tenant_type_id = dt.Rows(0)("tenant_type_id") & ""
             ' A null column becomes 0. IIf evaluates both branches, which is harmless here because
@@ -421,8 +430,8 @@ Public Class clstenant_type
                 Param("@key_site_id", site_id), _
                 Param("@key_co_id", co_id))
 
-            ' With no rows for this company and site, MAX gives NULL and Total becomes empty, so
-            ' only the prefix is returned. From the example, that is "AB12".
+            ' With no rows for this company and site, ISNULL turns the NULL MAX into 0, so Total
+            ' is 1. From the example, that is "AB121".
             sCo_Site = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
             Return sCo_Site
         Catch ex As Exception
