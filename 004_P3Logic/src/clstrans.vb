@@ -741,7 +741,7 @@ Public Class clstrans
         '
         Try
             '
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception()
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -831,8 +831,8 @@ Public Class clstrans
             strSQL = strSQL + "'" + FixSQL(m_owner_id, 15) + "',"
             strSQL = strSQL + "'" + FixSQL(m_journal_id, 15) + "',"
             strSQL = strSQL + "'" + FixSQL(m_bank_account_id, 15) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_trans_date, -1) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_due_date, -1) + "',"
+            strSQL = strSQL + FixDate(m_trans_date, -1) + ","
+            strSQL = strSQL + FixDate(m_due_date, -1) + ","
             strSQL = strSQL + "'" + FixSQL(m_trans_type_id, 15) + "',"
             strSQL = strSQL & "" & m_trans_code & ","
             strSQL = strSQL + "'" + FixSQL(m_effect, 1) + "',"
@@ -852,9 +852,9 @@ Public Class clstrans
             Else
                 strSQL = strSQL & CStr(CInt(0)) & ","
             End If
-            strSQL = strSQL + "'" + FixSQL(m_deposit_date, -1) + "',"
+            strSQL = strSQL + FixDate(m_deposit_date, -1) + ","
             strSQL = strSQL + "'" + FixSQL(m_deposit_batch_id, 15) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_last_late_fee_date, -1) + "',"
+            strSQL = strSQL + FixDate(m_last_late_fee_date, -1) + ","
             strSQL = strSQL + "'" + FixSQL(m_late_fee_count, -1) + "',"
             strSQL = strSQL & "" & m_total_late_fees.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_running_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
@@ -899,12 +899,12 @@ Public Class clstrans
             strSQL = strSQL & "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-            strSQL = strSQL + "'" + FixSQL(m_custom_date, -1) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_custom_date1, -1) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_custom_date2, -1) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_custom_date3, -1) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_custom_date4, -1) + "',"
-            strSQL = strSQL + "'" + FixSQL(m_custom_date5, -1) + "',"
+            strSQL = strSQL + FixDate(m_custom_date, -1) + ","
+            strSQL = strSQL + FixDate(m_custom_date1, -1) + ","
+            strSQL = strSQL + FixDate(m_custom_date2, -1) + ","
+            strSQL = strSQL + FixDate(m_custom_date3, -1) + ","
+            strSQL = strSQL + FixDate(m_custom_date4, -1) + ","
+            strSQL = strSQL + FixDate(m_custom_date5, -1) + ","
             strSQL = strSQL + "GETDATE(),"
             strSQL = strSQL + "'" + FixSQL(m_enteredby, 15) + "',"
             strSQL = strSQL + "GETDATE(),"
@@ -923,7 +923,7 @@ Public Class clstrans
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception()
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -957,8 +957,8 @@ Public Class clstrans
             strSQL = strSQL + "owner_id = '" + FixSQL(m_owner_id, 15) & "',"
             strSQL = strSQL + "journal_id = '" + FixSQL(m_journal_id, 15) & "',"
             strSQL = strSQL + "bank_account_id = '" + FixSQL(m_bank_account_id, 15) & "',"
-            strSQL = strSQL + "trans_date = '" + FixSQL(m_trans_date, -1) & "',"
-            strSQL = strSQL + "due_date = '" + FixSQL(m_due_date, -1) & "',"
+            strSQL = strSQL + "trans_date = " + FixDate(m_trans_date, -1) & ","
+            strSQL = strSQL + "due_date = " + FixDate(m_due_date, -1) & ","
             strSQL = strSQL + "trans_type_id = '" + FixSQL(m_trans_type_id, 15) & "',"
             strSQL = strSQL + "trans_code = " & m_trans_code & "  ,"
             strSQL = strSQL + "effect = '" + FixSQL(m_effect, 1) & "',"
@@ -978,9 +978,9 @@ Public Class clstrans
             Else
                 strSQL = strSQL + "deposited = 0   ,"
             End If
-            strSQL = strSQL + "deposit_date = '" + FixSQL(m_deposit_date, -1) & "',"
+            strSQL = strSQL + "deposit_date = " + FixDate(m_deposit_date, -1) & ","
             strSQL = strSQL + "deposit_batch_id = '" + FixSQL(m_deposit_batch_id, 15) & "',"
-            strSQL = strSQL + "last_late_fee_date = '" + FixSQL(m_last_late_fee_date, -1) & "',"
+            strSQL = strSQL + "last_late_fee_date = " + FixDate(m_last_late_fee_date, -1) & ","
             strSQL = strSQL + "late_fee_count = '" + FixSQL(m_late_fee_count, -1) & "',"
             strSQL = strSQL + "total_late_fees = " & m_total_late_fees.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL + "running_balance = " & m_running_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
@@ -1025,12 +1025,12 @@ Public Class clstrans
             strSQL = strSQL + "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL + "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL + "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
-            strSQL = strSQL + "custom_date = '" + FixSQL(m_custom_date, -1) & "',"
-            strSQL = strSQL + "custom_date1 = '" + FixSQL(m_custom_date1, -1) & "',"
-            strSQL = strSQL + "custom_date2 = '" + FixSQL(m_custom_date2, -1) & "',"
-            strSQL = strSQL + "custom_date3 = '" + FixSQL(m_custom_date3, -1) & "',"
-            strSQL = strSQL + "custom_date4 = '" + FixSQL(m_custom_date4, -1) & "',"
-            strSQL = strSQL + "custom_date5 = '" + FixSQL(m_custom_date5, -1) & "',"
+            strSQL = strSQL + "custom_date = " + FixDate(m_custom_date, -1) & ","
+            strSQL = strSQL + "custom_date1 = " + FixDate(m_custom_date1, -1) & ","
+            strSQL = strSQL + "custom_date2 = " + FixDate(m_custom_date2, -1) & ","
+            strSQL = strSQL + "custom_date3 = " + FixDate(m_custom_date3, -1) & ","
+            strSQL = strSQL + "custom_date4 = " + FixDate(m_custom_date4, -1) & ","
+            strSQL = strSQL + "custom_date5 = " + FixDate(m_custom_date5, -1) & ","
             strSQL = strSQL + "enteredby = '" + FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL + "lastupdated = GETDATE(),"
             strSQL = strSQL + "lastuser_id = '" + FixSQL(user_id, 15) & "'"
@@ -1054,7 +1054,7 @@ Public Class clstrans
         Dim cDataLib As New classDataLib(P3Logic.basLogic.ConnectionString)
         '
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception()
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -1082,7 +1082,7 @@ Public Class clstrans
             '
             Dim strSQL As String
             '
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception()
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
@@ -1116,17 +1116,17 @@ Public Class clstrans
             trans_code = IIf(IsDBNull(rs.Rows(0)("trans_code")), 0, rs.Rows(0)("trans_code"))
             effect = rs.Rows(0)("effect") & ""
             Try
-                debit = IIf(IsDBNull(rs.Rows(0)("debit")), 0, Format(rs.Rows(0)("debit"), "C"))
+                debit = IIf(IsDBNull(rs.Rows(0)("debit")), 0, rs.Rows(0)("debit"))
             Catch ex As Exception
                 debit = 0
             End Try
             Try
-                credit = IIf(IsDBNull(rs.Rows(0)("credit")), 0, Format(rs.Rows(0)("credit"), "C"))
+                credit = IIf(IsDBNull(rs.Rows(0)("credit")), 0, rs.Rows(0)("credit"))
             Catch ex As Exception
                 credit = 0
             End Try
             Try
-                balance = IIf(IsDBNull(rs.Rows(0)("balance")), 0, Format(rs.Rows(0)("balance"), "C"))
+                balance = IIf(IsDBNull(rs.Rows(0)("balance")), 0, rs.Rows(0)("balance"))
             Catch ex As Exception
                 balance = 0
             End Try
@@ -1144,12 +1144,12 @@ Public Class clstrans
             last_late_fee_date = rs.Rows(0)("last_late_fee_date") & ""
             late_fee_count = rs.Rows(0)("late_fee_count") & ""
             Try
-                total_late_fees = IIf(IsDBNull(rs.Rows(0)("total_late_fees")), 0, Format(rs.Rows(0)("total_late_fees"), "C"))
+                total_late_fees = IIf(IsDBNull(rs.Rows(0)("total_late_fees")), 0, rs.Rows(0)("total_late_fees"))
             Catch ex As Exception
                 total_late_fees = 0
             End Try
             Try
-                running_balance = IIf(IsDBNull(rs.Rows(0)("running_balance")), 0, Format(rs.Rows(0)("running_balance"), "C"))
+                running_balance = IIf(IsDBNull(rs.Rows(0)("running_balance")), 0, rs.Rows(0)("running_balance"))
             Catch ex As Exception
                 running_balance = 0
             End Try
@@ -1170,27 +1170,27 @@ Public Class clstrans
             custom_bit2 = IIf(IsDBNull(rs.Rows(0)("custom_bit2")), 0, rs.Rows(0)("custom_bit2"))
             custom_bit3 = IIf(IsDBNull(rs.Rows(0)("custom_bit3")), 0, rs.Rows(0)("custom_bit3"))
             Try
-                custom_money = IIf(IsDBNull(rs.Rows(0)("custom_money")), 0, Format(rs.Rows(0)("custom_money"), "C"))
+                custom_money = IIf(IsDBNull(rs.Rows(0)("custom_money")), 0, rs.Rows(0)("custom_money"))
             Catch ex As Exception
                 custom_money = 0
             End Try
             Try
-                custom_money1 = IIf(IsDBNull(rs.Rows(0)("custom_money1")), 0, Format(rs.Rows(0)("custom_money1"), "C"))
+                custom_money1 = IIf(IsDBNull(rs.Rows(0)("custom_money1")), 0, rs.Rows(0)("custom_money1"))
             Catch ex As Exception
                 custom_money1 = 0
             End Try
             Try
-                custom_money2 = IIf(IsDBNull(rs.Rows(0)("custom_money2")), 0, Format(rs.Rows(0)("custom_money2"), "C"))
+                custom_money2 = IIf(IsDBNull(rs.Rows(0)("custom_money2")), 0, rs.Rows(0)("custom_money2"))
             Catch ex As Exception
                 custom_money2 = 0
             End Try
             Try
-                custom_money3 = IIf(IsDBNull(rs.Rows(0)("custom_money3")), 0, Format(rs.Rows(0)("custom_money3"), "C"))
+                custom_money3 = IIf(IsDBNull(rs.Rows(0)("custom_money3")), 0, rs.Rows(0)("custom_money3"))
             Catch ex As Exception
                 custom_money3 = 0
             End Try
             Try
-                custom_money4 = IIf(IsDBNull(rs.Rows(0)("custom_money4")), 0, Format(rs.Rows(0)("custom_money4"), "C"))
+                custom_money4 = IIf(IsDBNull(rs.Rows(0)("custom_money4")), 0, rs.Rows(0)("custom_money4"))
             Catch ex As Exception
                 custom_money4 = 0
             End Try

@@ -62,8 +62,15 @@ Public Class DatabaseTests
         Dim t As clstenant = NewTenant("Ann", "Lee")
 
         bus.ProcessTrans(co, 1, t.tenant_id, CStr(clsBusinessLogic.P3TransType.Parking_Charge), "", 120D, Now, "", "parking", "", "", User, "", "", "")
-        bus.ProcessTrans(co, 1, t.tenant_id, CStr(clsBusinessLogic.P3TransType.Tenant_Payment), "CH", 50D, Now, "1001", "payment", "", "", User, "", "", "")
+        Dim pay As clstrans = bus.ProcessTrans(co, 1, t.tenant_id, CStr(clsBusinessLogic.P3TransType.Tenant_Payment), "CH", 50D, Now, "1001", "payment", "", "", User, "", "", "")
         bus.ApplyTenantCreditByLineItem(t.tenant_id, 1, co, User)
+
+        ' The payment, inserted and then updated by the apply, is not deposited yet: it has no
+        ' deposit date, not the 1900 one an empty text would store.
+        Dim stored As New clstrans With {.trans_id = pay.trans_id}
+        stored.GetRecord(co, 1, User)
+        Assert.Equal("", stored.deposit_date)
+        Assert.Equal("", stored.last_late_fee_date)
 
         Dim ledger As DataTable = Run("exec p3_ui_get_tenant_ledger '" & t.tenant_id & "','" & co & "',1")
         Assert.Equal(2, ledger.Rows.Count)
