@@ -179,7 +179,7 @@ Public Class clstrans_status
 		Dim oData As New classDataLib(ConnectionString)
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				' Require at a minimum a site_id and co_id
 				Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
 			End If
@@ -240,7 +240,7 @@ Public Class clstrans_status
 		Dim myData As DataTable
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				' Require at a minimum a site_id and co_id
 				Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
 			End If
@@ -304,7 +304,7 @@ Public Class clstrans_status
 		Dim oData As New classDataLib(ConnectionString)
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				' Require at a minimum a site_id and co_id
 				Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
 			End If
@@ -333,7 +333,7 @@ Public Class clstrans_status
 		Dim oData As New classDataLib(ConnectionString)
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				' Require at a minimum a site_id and co_id
 				Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception)
 			End If
@@ -388,8 +388,8 @@ Public Class clstrans_status
 			strSQL = "SELECT ISNULL(max(convert(int,right(trans_status_id,(len(trans_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM trans_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			' Get next sequence #
 			myData = oData.GetDataTable(strSQL)
-			' When the company and site have no rows, max() is NULL and Total becomes "", so the
-			' result is only the prefix, such as "AB12". Trim turns the Long site_id into text.
+			' When the company and site have no rows, ISNULL turns the NULL max() into 0, so the
+			' result ends in 1, such as "AB121". Trim turns the Long site_id into text.
 			strRes = UCase(Trim(co_id) & Trim(site_id) & Trim(myData.Rows(0).Item("Total") & ""))
 		Catch e As Exception
 			Throw New Exception("classtrans_status::Settrans_status::Error occured." & e.ToString, e)
