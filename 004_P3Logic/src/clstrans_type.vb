@@ -523,7 +523,7 @@ Public Class clstrans_type
             'make sure you write these two lines of code for every function.
             'this make certain that everybody has the correct domain set when they
             'call the function
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -635,12 +635,12 @@ Public Class clstrans_type
             SQL &= "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL &= "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             SQL &= "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-            SQL &= "'" & FixSQL(m_custom_date, -1) & "',"
-            SQL &= "'" & FixSQL(m_custom_date1, -1) & "',"
-            SQL &= "'" & FixSQL(m_custom_date2, -1) & "',"
-            SQL &= "'" & FixSQL(m_custom_date3, -1) & "',"
-            SQL &= "'" & FixSQL(m_custom_date4, -1) & "',"
-            SQL &= "'" & FixSQL(m_custom_date5, -1) & "',"
+            SQL &= FixDate(m_custom_date, -1) & ","
+            SQL &= FixDate(m_custom_date1, -1) & ","
+            SQL &= FixDate(m_custom_date2, -1) & ","
+            SQL &= FixDate(m_custom_date3, -1) & ","
+            SQL &= FixDate(m_custom_date4, -1) & ","
+            SQL &= FixDate(m_custom_date5, -1) & ","
             SQL &= "GETDATE(),"
             SQL &= "'" & FixSQL(m_enteredby, 15) & "',"
             SQL &= "GETDATE(),"
@@ -665,7 +665,7 @@ Public Class clstrans_type
             'make sure you write these two lines of code for every function.
             'this make certain that everybody has the correct domain set when they
             'call the function
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -747,12 +747,12 @@ Public Class clstrans_type
             SQL &= "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL &= "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             SQL &= "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
-            SQL &= "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
-            SQL &= "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
-            SQL &= "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
-            SQL &= "custom_date3 = '" & FixSQL(m_custom_date3, -1) & "',"
-            SQL &= "custom_date4 = '" & FixSQL(m_custom_date4, -1) & "',"
-            SQL &= "custom_date5 = '" & FixSQL(m_custom_date5, -1) & "',"
+            SQL &= "custom_date = " & FixDate(m_custom_date, -1) & ","
+            SQL &= "custom_date1 = " & FixDate(m_custom_date1, -1) & ","
+            SQL &= "custom_date2 = " & FixDate(m_custom_date2, -1) & ","
+            SQL &= "custom_date3 = " & FixDate(m_custom_date3, -1) & ","
+            SQL &= "custom_date4 = " & FixDate(m_custom_date4, -1) & ","
+            SQL &= "custom_date5 = " & FixDate(m_custom_date5, -1) & ","
             SQL &= "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             SQL &= "lastupdated = GETDATE(),"
             SQL &= "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -760,6 +760,9 @@ Public Class clstrans_type
             SQL &= " AND co_id = '" & Replace(co_id, "'", "''") & "' "
             SQL &= " AND site_id = " & site_id & " "
             objData.ExecuteSQL(SQL)
+            objDT = objData.GetDataTable("SELECT GETDATE() AS snapshot_time")
+            snapshot_time = objDT.Rows(0).Item("snapshot_time") & ""
+            objDT = Nothing
             InDatabase = True
 
         Catch ex As Exception
@@ -777,7 +780,7 @@ Public Class clstrans_type
             'make sure you write these two lines of code for every function.
             'this make certain that everybody has the correct domain set when they
             'call the function
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -806,7 +809,7 @@ Public Class clstrans_type
             'make sure you write these two lines of code for every function.
             'this make certain that everybody has the correct domain set when they
             'call the function
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim e As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", e)
             End If
@@ -833,7 +836,7 @@ Public Class clstrans_type
             description = objDT.Rows(0).Item("description") & ""
             effect = objDT.Rows(0).Item("effect") & ""
             Try
-                charge_per_unit = IIf(IsDBNull(objDT.Rows(0).Item("charge_per_unit")), 0, Format(objDT.Rows(0).Item("charge_per_unit"), "C"))
+                charge_per_unit = IIf(IsDBNull(objDT.Rows(0).Item("charge_per_unit")), 0, objDT.Rows(0).Item("charge_per_unit"))
             Catch ex As Exception
                 charge_per_unit = 0
             End Try
@@ -855,27 +858,27 @@ Public Class clstrans_type
             custom_bit2 = IIf(IsDBNull(objDT.Rows(0).Item("custom_bit2")), 0, objDT.Rows(0).Item("custom_bit2"))
             custom_bit3 = IIf(IsDBNull(objDT.Rows(0).Item("custom_bit3")), 0, objDT.Rows(0).Item("custom_bit3"))
             Try
-                custom_money = IIf(IsDBNull(objDT.Rows(0).Item("custom_money")), 0, Format(objDT.Rows(0).Item("custom_money"), "C"))
+                custom_money = IIf(IsDBNull(objDT.Rows(0).Item("custom_money")), 0, objDT.Rows(0).Item("custom_money"))
             Catch ex As Exception
                 custom_money = 0
             End Try
             Try
-                custom_money1 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money1")), 0, Format(objDT.Rows(0).Item("custom_money1"), "C"))
+                custom_money1 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money1")), 0, objDT.Rows(0).Item("custom_money1"))
             Catch ex As Exception
                 custom_money1 = 0
             End Try
             Try
-                custom_money2 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money2")), 0, Format(objDT.Rows(0).Item("custom_money2"), "C"))
+                custom_money2 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money2")), 0, objDT.Rows(0).Item("custom_money2"))
             Catch ex As Exception
                 custom_money2 = 0
             End Try
             Try
-                custom_money3 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money3")), 0, Format(objDT.Rows(0).Item("custom_money3"), "C"))
+                custom_money3 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money3")), 0, objDT.Rows(0).Item("custom_money3"))
             Catch ex As Exception
                 custom_money3 = 0
             End Try
             Try
-                custom_money4 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money4")), 0, Format(objDT.Rows(0).Item("custom_money4"), "C"))
+                custom_money4 = IIf(IsDBNull(objDT.Rows(0).Item("custom_money4")), 0, objDT.Rows(0).Item("custom_money4"))
             Catch ex As Exception
                 custom_money4 = 0
             End Try
