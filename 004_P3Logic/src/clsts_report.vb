@@ -199,6 +199,12 @@ Public Class clsts_report
 		
 	End Function
 	
+	Private Function ServerTime(ByVal objData As classDataLib) As String
+		Dim objDataTmp As DataTable = objData.GetDataTable("SELECT GETDATE() AS snapshot_time")
+		ServerTime = objDataTmp.Rows(0).Item("snapshot_time") & ""
+		objDataTmp.Dispose()
+	End Function
+	
 	Public Sub InsertRecord(ByVal co_id As String, _
 				   ByVal user_id As String)
 		Dim objData As New classDataLib(basLogic.ConnectionString)
@@ -242,6 +248,8 @@ Public Class clsts_report
 			strSQL = strSQL & "GETDATE(),"
 			strSQL = strSQL & "'" & FixSQL(user_id, 15) & "'"
 			objData.ExecuteSQL(strSQL)
+			snapshot_time = ServerTime(objData)
+			InDatabase = True
 			
 		Catch ex As Exception
 			Throw New System.Exception("classts_report::InsertRecord::Error occured." & ex.ToString, ex)
@@ -295,6 +303,7 @@ Public Class clsts_report
 			strSQL = strSQL & " WHERE ts_report_id = '" & Replace(ts_report_id, "'", "''") & "'"
 			strSQL = strSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 			objData.ExecuteSQL(strSQL)
+			snapshot_time = ServerTime(objData)
 			
 			InDatabase = True
 			
