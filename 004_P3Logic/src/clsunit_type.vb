@@ -120,7 +120,7 @@ Public Class clsunit_type
         Dim DataLib As New classDataLib(ConnectionString)
         Try
             'Security Check
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -155,6 +155,7 @@ Public Class clsunit_type
             strSQL = strSQL & "'" & FixSQL(user_id, 15) & "'"
 
             DataLib.ExecuteSQL(strSQL)
+            Me.snapshot_time = DataLib.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
         Catch ex As System.Exception
             Throw New System.Exception("classunit_type::InsertRecord::Error occured." & ex.ToString, ex)
         End Try
@@ -166,7 +167,7 @@ Public Class clsunit_type
         Dim DataLib As New classDataLib(ConnectionString)
         Try
             'Security Check
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -200,6 +201,7 @@ Public Class clsunit_type
             strSQL = strSQL & " AND site_id = " & site_id & " "
 
             DataLib.ExecuteSQL(strSQL)
+            Me.snapshot_time = DataLib.GetDataTable("SELECT GETDATE() AS snapshot_time").Rows(0).Item("snapshot_time") & ""
             Me.InDatabase = True
         Catch ex As System.Exception
             Throw New System.Exception("classunit_type::UpdateRecord::Error occured." & ex.ToString, ex)
@@ -212,7 +214,7 @@ Public Class clsunit_type
         Dim DataLib As New classDataLib(ConnectionString)
         Try
             'Security Check
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -237,7 +239,7 @@ Public Class clsunit_type
         Dim DataLib As New classDataLib(ConnectionString)
         Try
             'Security Check
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
