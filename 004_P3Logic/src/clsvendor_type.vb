@@ -135,7 +135,7 @@ Public Class clsvendor_type
         Dim dbData As New P3DataLib.classDataLib(ConnectionString)
         Dim thisSQL As String
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception())
             End If
             If Len(vendor_type_id) < 1 Then
@@ -182,7 +182,7 @@ Public Class clsvendor_type
     Public Sub UpdateRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim dbData As New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception())
             End If
 
@@ -233,7 +233,7 @@ Public Class clsvendor_type
         Dim dbData As New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim thisSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New System.Exception())
             End If
 
@@ -256,7 +256,7 @@ Public Class clsvendor_type
         Dim strsql As String
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New System.Exception())
             End If
             strsql = "SELECT *,GETDATE() AS snapshot_time FROM vendor_type WHERE vendor_type_id = '" & Replace(vendor_type_id, "'", "''") & "'"
