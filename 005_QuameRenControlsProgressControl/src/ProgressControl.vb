@@ -19,6 +19,9 @@ Public Class ProgressControl
 
     <System.ComponentModel.Browsable(False), Description("Table used for data binding.")> WriteOnly Property DataTable() As DataTable
         Set(ByVal Value As DataTable)
+            If m_DataView IsNot Nothing Then
+                RemoveHandler m_DataView.ListChanged, AddressOf OnDataChanged
+            End If
             m_DataView = Value.DefaultView
             ' Every change to the view's rows recalculates the average.
             AddHandler m_DataView.ListChanged, AddressOf OnDataChanged
@@ -53,7 +56,7 @@ Public Class ProgressControl
         End Set
     End Property
 
-    <System.ComponentModel.Category("Appearance"), DefaultValue(False), Description("Show item percent.")> Public Property ShowPercent() As Boolean
+    <System.ComponentModel.Category("Appearance"), DefaultValue(True), Description("Show item percent.")> Public Property ShowPercent() As Boolean
         Get
             Return m_ShowPercent
         End Get
@@ -133,11 +136,11 @@ Public Class ProgressControl
             ' draw the empty bar
             DrawBar(g, rect.Left, rect.Top, rect.Width, rect.Height, m_ProgressBackColor)
             ' now draw the progress - if there is any!
-            If m_ActualValue > 0 Then
+            If m_ActualValue > 0 And m_MaxValue <> 0 Then
                 ratio = m_ActualValue / m_MaxValue
                 ' With the default 112-pixel height the bar is 92 pixels tall, so 250 of 1000
                 ' fills 23 pixels from the bottom.
-                actualHeight = CInt(rect.Height * ratio)
+                actualHeight = CInt(rect.Height * Math.Min(ratio, 1D))
                 DrawBar(g, rect.Left, rect.Bottom - actualHeight, rect.Width, actualHeight, m_ProgressBarColor)
                 ' draw the percent text onto the bar if necessary
                 If Me.ShowPercent Then
@@ -156,10 +159,12 @@ Public Class ProgressControl
         For i As Integer = ShadowSize To 0 Step -1
             g.FillRectangle(hBrush, x + i, y + i, width, height)
         Next i
+        hBrush.Dispose()
         ' draw the bar tha floats on top of the shadow, using a gradient blend
         Dim rect As Rectangle = New Rectangle(x, y, width, height)
         Dim bBrush As New LinearGradientBrush(rect, color, GetHighlightColor(color), LinearGradientMode.Horizontal)
         g.FillRectangle(bBrush, x, y, width, height)
+        bBrush.Dispose()
     End Sub
     ' DrawBar
 
@@ -168,7 +173,9 @@ Public Class ProgressControl
         percent = "YTD " & Format(m_ActualValue, "Currency")
         Dim textSize As Size = g.MeasureString(percent, Me.Font).ToSize()
         ' The text is centered within the filled part of the bar, not the whole control.
-        g.DrawString(percent, Me.Font, New SolidBrush(Me.ForeColor), CSng(x + (width - textSize.Width) / 2), CSng(y + (height - textSize.Height) / 2))
+        Using textBrush As New SolidBrush(Me.ForeColor)
+            g.DrawString(percent, Me.Font, textBrush, CSng(x + (width - textSize.Width) / 2), CSng(y + (height - textSize.Height) / 2))
+        End Using
     End Sub
     ' DrawPercent
 
