@@ -24,12 +24,12 @@ Public Class clsjournal_type
 
 
     ''' <summary>
-    ''' Quotes are doubled first, then the result is trimmed and cut to iLen. An iLen of zero or
+    ''' The value is trimmed and cut to iLen first, then its quotes are doubled. An iLen of zero or
     ''' less means no cut. For example, "O'Neil " with 50 becomes "O''Neil".
     ''' </summary>
     Private Function FixSQL(ByVal strin As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            Return Microsoft.VisualBasic.Left(Trim(Replace(strin, "'", "''")), iLen)
+            Return Replace(Microsoft.VisualBasic.Left(Trim(strin), iLen), "'", "''")
         Else
             Return Trim(Replace(strin, "'", "''"))
         End If
@@ -46,7 +46,7 @@ Public Class clsjournal_type
         Dim DBC As New P3DataLib.classDataLib(ConnectionString)      'database connection object
         Try
             Dim Sql As String                          'sql command string
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -72,7 +72,7 @@ Public Class clsjournal_type
         Try
             Dim Sql As String                          'sql command string
             Dim dtTemp As DataTable
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -91,9 +91,9 @@ Public Class clsjournal_type
             ' A NULL lastupdated reads as "", so the change check is skipped and the update goes
             ' ahead.
             If Len(dtTemp.Rows(0).Item("lastupdated") & "") > 1 Then
-                ' DateValue keeps only the date part of each value, so the two are compared by
-                ' day.
-                If DateValue(dtTemp.Rows(0).Item("lastupdated") & "") > DateValue(Me.snapshot_time) Then
+                ' CDate keeps the date and the time of each value, so a later save on the same
+                ' day is seen.
+                If CDate(dtTemp.Rows(0).Item("lastupdated") & "") > CDate(Me.snapshot_time) Then
                     Throw New Exception("Update_Record: This record has been changed by [" & dtTemp.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", New Exception)
                 End If
             End If
@@ -123,7 +123,7 @@ Public Class clsjournal_type
         Try
             Dim Sql As String                          'sql command string
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -168,7 +168,7 @@ Public Class clsjournal_type
         Try
             Dim Sql As String                          'sql command string
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Get_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception)
             End If
 
@@ -209,10 +209,10 @@ Public Class clsjournal_type
                 ' site_id 3 the prefix "AB3" is 3 long, so "AB37" yields 7 and Total is 8. Any
                 ' description whose tail is not numeric makes the convert fail and the call
                 ' throws.
-                Sql = "SELECT max(convert(int,right(description,(len(description) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM journal_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+                Sql = "SELECT ISNULL(max(convert(int,right(description,(len(description) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM journal_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
                 dt = DBC.GetDataTable(Sql)
-                ' With no rows for this company and site, MAX gives NULL, Total reads as "", and
-                ' only the prefix is returned. For example, co_id "AB" and site_id 3 give "AB3".
+                ' With no rows for this company and site, ISNULL starts the count at 1. For
+                ' example, co_id "AB" and site_id 3 give "AB31".
                 stemp = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0).Item("Total") & ""))
 
                 Setjournal_typeID = stemp
@@ -221,7 +221,7 @@ Public Class clsjournal_type
             End Try
 
         Finally
-            dt.Dispose()
+            If Not dt Is Nothing Then dt.Dispose()
         End Try
     End Function
 
