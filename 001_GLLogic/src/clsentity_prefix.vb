@@ -58,12 +58,12 @@ Public Class clsentity_prefix
 
 #Region "Private Functions"
     ''' <summary>
-    ''' Doubles single quotes so the value fits inside a '...' literal, then trims. An iLen of zero
-    ''' or less means no length limit.
+    ''' Trims and cuts the value, then doubles single quotes so it fits inside a '...' literal. An
+    ''' iLen of zero or less means no length limit.
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             Return Trim(Replace(strIn, "'", "''"))
         End If
@@ -87,7 +87,7 @@ Public Class clsentity_prefix
         Dim DataLib As New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim SQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim pException As New Exception()
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", pException)
             End If
@@ -114,7 +114,7 @@ Public Class clsentity_prefix
         Dim DataLib As New P3DataLib.classDataLib(ConnectionString)
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim pException As New Exception()
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", pException)
             End If
@@ -130,7 +130,7 @@ Public Class clsentity_prefix
             ElseIf Len(dt.Rows.Item(0).Item("lastupdated") & "") > 1 Then
                 ' snapshot_time is set only by GetRecord, so call GetRecord before updating.
                 ' Otherwise this conversion fails whenever lastupdated has a value.
-                If DateValue(dt.Rows.Item(0).Item("lastupdated") & "") > DateValue(snapshot_time) Then
+                If CDate(dt.Rows.Item(0).Item("lastupdated") & "") > CDate(snapshot_time) Then
                     Dim pException As New Exception()
                     Throw New Exception("Update_Record: This record has been changed by [" & dt.Rows.Item(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", pException)
                 End If
@@ -160,7 +160,7 @@ Public Class clsentity_prefix
 
         Try
             Dim SQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim pException As New Exception()
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", pException)
             End If
@@ -210,7 +210,7 @@ Public Class clsentity_prefix
 
         Try
             Dim SQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim pException As New Exception()
                 Throw New Exception("Get_Record: Domain restrictions missing (site_id and or co_id)! ", pException)
             End If
@@ -254,10 +254,10 @@ Public Class clsentity_prefix
             ' The new number is the largest numeric tail of entity after each row's own co_id and
             ' site_id, plus one. Example: co_id "AB", site_id 3, entity "AB37": tail "7", so the
             ' result is "AB38". A tail that is not an integer makes the query fail.
-            SQL = "SELECT max(convert(int,right(entity,(len(entity) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM entity_prefix WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQL = "SELECT ISNULL(max(convert(int,right(entity,(len(entity) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM entity_prefix WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = DataLib.GetDataTable(SQL)
-            ' With no rows, MAX gives NULL, which becomes "" here, so the result is only co_id and
-            ' site_id. The whole ID is upper-cased.
+            ' With no rows, ISNULL starts the count at 1, so the result is co_id and site_id
+            ' followed by 1. The whole ID is upper-cased.
             Setentity_prefixID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows.Item(0).Item("Total") & ""))
         Catch ex As Exception
             Throw New Exception("classentity_prefix::Setentity_prefix::Error occured." & ex.ToString, ex)
