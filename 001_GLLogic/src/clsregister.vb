@@ -277,10 +277,10 @@ Public Class clsregister
     End Property
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            ' Quotes are doubled before truncating, so each apostrophe counts twice toward the
-            ' limit: "O'Neil" with iLen 5 gives "O''Ne". An iLen of zero or less only trims
+            ' The value is cut before quotes are doubled, so a doubled quote is never split:
+            ' "O'Neil" with iLen 5 gives "O''Nei". An iLen of zero or less only trims
             ' surrounding spaces and keeps the full length.
-            Return Left(Trim(Replace(strIn, "'", "''")), iLen)
+            Return Replace(Left(Trim(strIn), iLen), "'", "''")
         Else : Return Trim(Replace(strIn, "'", "''"))
         End If
     End Function
@@ -547,10 +547,10 @@ Public Class clsregister
         Dim My_P3DataLib As New classDataLib(ConnectionString)
         Try
             Dim sSQL As String
-            sSQL = "SELECT max(convert(int,right(register_id,(len(register_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM register WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            sSQL = "SELECT ISNULL(max(convert(int,right(register_id,(len(register_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM register WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             oDataTable = My_P3DataLib.GetDataTable(sSQL)
-            ' With no matching rows, MAX returns NULL and Total is "", so the result is just co_id
-            ' and site_id, "AB1" in the example above.
+            ' With no matching rows, ISNULL starts the count at 1, so the result is "AB11" in the
+            ' example above.
             SetregisterID = UCase(Trim(co_id) & Trim(site_id) & Trim(oDataTable.Rows(0).Item("Total") & ""))
         Catch myErr As Exception
             Throw New System.Exception("classregister::Setregister::Error occured." & myErr.ToString(), myErr)
