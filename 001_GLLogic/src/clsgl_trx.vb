@@ -266,7 +266,7 @@ Private snapshot_time As String
             strSQL = strSQL & "'" & FixSQL(co_id, 4) & "',"
             strSQL = strSQL & "'" & FixSQL(m_t_date, -1) & "',"
             strSQL = strSQL & "'" & FixSQL(m_journal_id, 15) & "',"
-            strSQL = strSQL & "" & m_account_code & ","
+            strSQL = strSQL & "" & m_account_code.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_debit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_credit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "'" & FixSQL(m_status, 15) & "',"
@@ -314,7 +314,7 @@ Private snapshot_time As String
             strSQL = strSQL & "gl_trx_id = '" & FixSQL(m_gl_trx_id, 15) & "',"
             strSQL = strSQL & "t_date = '" & FixSQL(m_t_date, -1) & "',"
             strSQL = strSQL & "journal_id = '" & FixSQL(m_journal_id, 15) & "',"
-            strSQL = strSQL & "account_code = " & m_account_code & "  ,"
+            strSQL = strSQL & "account_code = " & m_account_code.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "debit = " & m_debit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "credit = " & m_credit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             strSQL = strSQL & "status = '" & FixSQL(m_status, 15) & "',"
@@ -400,7 +400,7 @@ Private snapshot_time As String
                 Me.t_date = ds.Rows(0)("t_date") & ""
                 Me.journal_id = ds.Rows(0)("journal_id") & ""
                 Try
-                    Me.account_code = IIf(IsDBNull(ds.Rows(0)("account_code")), 0, Format(ds.Rows(0)("account_code"), "C"))
+                    Me.account_code = IIf(IsDBNull(ds.Rows(0)("account_code")), 0, ds.Rows(0)("account_code"))
                 Catch mye1 As Exception
                     Me.account_code = 0
                 End Try
@@ -444,7 +444,7 @@ Private snapshot_time As String
 
       Try
             Dim strSQL As String
-            strSQL = "SELECT max(convert(int,right(gl_trx_id,(len(gl_trx_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM gl_trx WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(gl_trx_id,(len(gl_trx_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM gl_trx WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             ds = db.GetDataTable(strSQL)
             Setgl_trxID = UCase(Trim(co_id) & Trim(site_id) & Trim(ds.Rows(0)("Total") & ""))
         Catch Exp As Exception
