@@ -414,7 +414,7 @@ Public Class clsaccount
             account_type_code = IIf(IsDBNull(dt.Rows(0).Item("account_type_code")), 0, dt.Rows(0).Item("account_type_code"))
             account_type = dt.Rows(0).Item("account_type") & ""
             Try
-                balance = IIf(IsDBNull(dt.Rows(0).Item("balance")), 0, Format(dt.Rows(0).Item("balance"), "C"))
+                balance = IIf(IsDBNull(dt.Rows(0).Item("balance")), 0, dt.Rows(0).Item("balance"))
             Catch ex As Exception
                 balance = 0
             End Try
