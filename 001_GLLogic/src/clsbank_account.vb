@@ -602,7 +602,7 @@ Public Class clsbank_account
         Dim strSQL As String
 
         Try
-            strSQL = "SELECT max(convert(int,right(bank_account_id,(len(bank_account_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total " & _
+            strSQL = "SELECT ISNULL(max(convert(int,right(bank_account_id,(len(bank_account_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total " & _
             "FROM bank_account WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             objDataTable = r_data_lib.GetDataTable(strSQL)
