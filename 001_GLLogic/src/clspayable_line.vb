@@ -348,7 +348,7 @@ Public Class clspayable_line
         Dim rst As DataTable = Nothing
 
         Try
-            strSQL = "SELECT max(convert(int,right(payable_line_id,(len(payable_line_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM payable_line WHERE site_id = " & CStr(site_id) & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(payable_line_id,(len(payable_line_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM payable_line WHERE site_id = " & CStr(site_id) & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             rst = myDB.GetDataTable(strSQL)
             Setpayable_lineID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(rst.Rows(0)("Total") & ""))
