@@ -404,8 +404,8 @@ Public Class clspayable_line_payment
 		Try
 			' Strips the co_id + site_id prefix and adds 1 to the highest remaining number. For
 			' example, co_id "AB", site 1 and highest id "AB17": the length is 4 - 3 = 1, so the
-			' number is 7 and the result is 8. With no rows, MAX gives NULL and so does Total.
-			SQL = "SELECT max(convert(int,right(payable_line_payment_id,(len(payable_line_payment_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total" & _
+			' number is 7 and the result is 8. With no rows, ISNULL makes Total 1.
+			SQL = "SELECT ISNULL(max(convert(int,right(payable_line_payment_id,(len(payable_line_payment_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total" & _
 				   " FROM payable_line_payment" & _
 				   " WHERE site_id = " & site_id & _
 				   " AND co_id = '" & Replace(co_id, "'", "''") & "'"
@@ -413,7 +413,7 @@ Public Class clspayable_line_payment
 			dt = objDataLib.GetDataTable(SQL)
 
 			' Joins the prefix and the number and uppercases the result, giving "AB18" in the
-			' example above. When Total is NULL, only the prefix "AB1" is returned.
+			' example above. With no rows the result is "AB11".
 			Setpayable_line_paymentID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0).Item("Total") & ""))
 
 		Catch e As Exception
