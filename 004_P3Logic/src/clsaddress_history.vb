@@ -501,12 +501,11 @@ Public Class clsaddress_history
         Try
 
             'Get the next ID serialization number from the address_history table.
-            strSQL = "SELECT max(convert(int,right(address_id,(len(address_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM address_history WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(address_id,(len(address_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM address_history WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = db.GetDataTable(strSQL)
 
-            ' With no rows for this company and site, the max is NULL and Total becomes "". The
-            ' result is then only the prefix, such as "AB7". The whole ID is upper-cased, but the
-            ' lookup above used co_id as passed.
+            ' With no rows for this company and site, Total is 1, such as "AB71". The whole ID is
+            ' upper-cased, but the lookup above used co_id as passed.
             strID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0)("Total") & ""))
             Setaddress_historyID = strID
 
