@@ -351,9 +351,8 @@ Public Class clsaddress_type
             ' Identifiers are co_id, then site_id, then a number. The prefix length is cut off and
             ' the largest remaining number is incremented. For example, with co_id "AB", site_id 7
             ' and an existing "AB73", the length of "AB7" (3) is removed, leaving 3, and the
-            ' result is "AB74". With no matching rows MAX is NULL, Total reads as "", and the
-            ' result is just "AB7".
-            cmd = "SELECT max(convert(int,right(address_type_id,(len(address_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM address_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            ' result is "AB74". With no matching rows Total is 1 and the result is "AB71".
+            cmd = "SELECT ISNULL(max(convert(int,right(address_type_id,(len(address_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM address_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             obj = dlib.GetDataTable(cmd)
             Setaddress_typeID = UCase(Trim(co_id) + Trim(site_id) + Trim(obj.Rows(0).Item("Total") & ""))
 
