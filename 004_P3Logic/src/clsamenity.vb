@@ -329,9 +329,9 @@ Public Class clsamenity
         Try
             ' The ID is co_id followed by site_id followed by a running number. For example, with
             ' co_id "AB", site_id 3 and existing IDs "AB31" and "AB37", the suffixes are 1 and 7,
-            ' so Total is 8 and the result is "AB38". With no rows, MAX gives NULL, Total is
-            ' empty, and the result is just "AB3".
-            strSQL = "SELECT max(convert(int,right(amenity_id,(len(amenity_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM amenity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            ' so Total is 8 and the result is "AB38". With no rows, Total is 1 and the result is
+            ' "AB31".
+            strSQL = "SELECT ISNULL(max(convert(int,right(amenity_id,(len(amenity_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM amenity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rst = dbDataLib.GetDataTable(strSQL)
             SetamenityID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(rst.Rows(0).Item("Total") & ""))
         Catch ex As Exception
