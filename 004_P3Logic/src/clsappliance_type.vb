@@ -264,7 +264,7 @@ Public Class clsappliance_type
         Dim data As New classDataLib(ConnectionString)
         Dim strSQL As String
         Try
-            strSQL = "SELECT max(convert(int,right(appliance_type_id,(len(appliance_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM appliance_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(appliance_type_id,(len(appliance_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM appliance_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dtTemp = data.GetDataTable(strSQL)
             Return UCase(Trim(co_id) & Trim(site_id) & Trim(dtTemp.Rows(0).Item("Total") & ""))
         Catch exErr As Exception
