@@ -307,7 +307,7 @@ Public Class clsbrand
         Dim dbDataLayer As New classDataLib(ConnectionString)
 
         Try
-            cmdTmp = "SELECT max(convert(int,right(brand_id,(len(brand_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 " & _
+            cmdTmp = "SELECT ISNULL(max(convert(int,right(brand_id,(len(brand_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 " & _
                         "AS Total FROM brand WHERE site_id = " & site_id & _
                         " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
