@@ -339,13 +339,12 @@ Public Class clscolor
             ' The numeric suffix is whatever follows co_id and site_id in color_id. With co_id
             ' "AB", site 3 and existing "AB37", the suffix is 7, so Total is 8 and the result is
             ' "AB38". A non-numeric suffix makes the convert fail.
-            L_ExecSQL = "SELECT max(convert(int,right(color_id,(len(color_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM color WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            L_ExecSQL = "SELECT ISNULL(max(convert(int,right(color_id,(len(color_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM color WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
 
             dt = db.GetDataTable(L_ExecSQL)
 
-            ' With no rows, MAX gives NULL, Total becomes "" and the id is just co_id and site_id,
-            ' for example "AB3".
+            ' With no rows, Total is 1, for example "AB31".
             SetcolorID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0).Item("Total") & ""))
 
         Catch ex As Exception
