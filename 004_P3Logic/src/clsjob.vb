@@ -1007,7 +1007,7 @@ Public Class clsjob
 
         Try
 
-            SQL = "SELECT max(convert(int,right(job_id,(len(job_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM job WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQL = "SELECT ISNULL(max(convert(int,right(job_id,(len(job_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM job WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             tData = cDB.GetDataTable(SQL)
 
