@@ -348,7 +348,7 @@ Public Class clsjob_activity
 		Dim dt As DataTable
 		Dim strsql As String
 		Try
-			strsql = "SELECT max(convert(int,right(job_activity_id,(len(job_activity_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM job_activity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strsql = "SELECT ISNULL(max(convert(int,right(job_activity_id,(len(job_activity_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM job_activity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			dt = mcLib.GetDataTable(strsql)
 			Setjob_activityID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
 		Catch e As Exception
