@@ -331,7 +331,7 @@ Public Class clsjob_status
         Dim objRS As DataTable = Nothing
 
         Try
-            strSQL = "SELECT max(convert(int,right(job_status_id,(len(job_status_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM job_status " &
+            strSQL = "SELECT ISNULL(max(convert(int,right(job_status_id,(len(job_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM job_status " &
                     "WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             objRS = objDataLib.GetDataTable(strSQL)
 
