@@ -412,8 +412,8 @@ Public Class clsjob_type
             ' The new id takes the highest numeric suffix after the co_id and site_id prefix, plus
             ' one. For example, with co_id "AB", site_id 3 and ids AB31 and AB32, the suffix
             ' lengths are 4 - 3 = 1 and the max is 2, so this returns "AB33". With no rows for
-            ' that company and site, Total is NULL and the result is only the prefix.
-            Dim strSQL As String = "SELECT max(convert(int,right(job_type_id,(len(job_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total" & _
+            ' that company and site, Total is 1.
+            Dim strSQL As String = "SELECT ISNULL(max(convert(int,right(job_type_id,(len(job_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total" & _
                                " FROM job_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = DataLib.GetDataTable(strSQL)
 
