@@ -417,12 +417,11 @@ Public Class clslease_status
             ' that prefix from each stored ID and returns the highest numeric suffix plus one. For
             ' co_id "AB" and site_id 12, IDs "AB127" and "AB1210" give suffixes 7 and 10, so Total
             ' is 11.
-            strSQL = "SELECT max(convert(int,right(lease_status_id,(len(lease_status_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM lease_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            strSQL = "SELECT ISNULL(max(convert(int,right(lease_status_id,(len(lease_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM lease_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rsTemp = objDBAccess.GetDataTable(strSQL)
 
-            ' With no rows for this company and site, MAX gives NULL and Total reads back as "".
-            ' The result is then the bare prefix, e.g. "AB12". The prefix here uses the co_id
-            ' argument, while the SQL measures the stored co_id column.
+            ' With no rows for this company and site, Total is 1, e.g. "AB121". The prefix here
+            ' uses the co_id argument, while the SQL measures the stored co_id column.
             Setlease_statusID = UCase(Trim(co_id) & Trim(site_id) & Trim(rsTemp.Rows(0).Item("Total") & ""))
 
 
