@@ -355,7 +355,7 @@ Public Class clslease_type
         Try
 
             Dim SQL As String
-            SQL = "SELECT max(convert(int,right(lease_type_id,(len(lease_type_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM lease_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            SQL = "SELECT ISNULL(max(convert(int,right(lease_type_id,(len(lease_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM lease_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             DT = db.GetDataTable(SQL)
             Setlease_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim(DT.Rows(0).Item("Total") & ""))
