@@ -296,8 +296,7 @@ Public Class clsletter
 	''' <summary>
 	''' The next ID is co_id + site_id + (largest numeric suffix + 1). For example, co_id "AB",
 	''' site_id 3 and existing "AB37": the prefix "AB3" is 3 long, so the suffix "7" gives 8 and the
-	''' result is "AB38". With no matching rows, MAX is NULL, Total reads as "", and the result is
-	''' just "AB3".
+	''' result is "AB38". With no matching rows, Total is 1 and the result is "AB31".
 	''' </summary>
 	Function SetletterID(ByVal co_id As String, ByVal site_id As Long) As String
 		
@@ -306,7 +305,7 @@ Public Class clsletter
 		Dim strSQL As String
 		
 		Try
-			strSQL = "SELECT max(convert(int,right(letter_id,(len(letter_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM letter WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			strSQL = "SELECT ISNULL(max(convert(int,right(letter_id,(len(letter_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM letter WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			dtData = dblLib.GetDataTable(strSQL)
 			' UCase applies to the whole ID, so a lowercase co_id yields an uppercase prefix.
 			SetletterID = UCase(Trim(co_id) & Trim(site_id) & Trim(dtData.Rows(0)("Total") & ""))
