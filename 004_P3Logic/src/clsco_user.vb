@@ -256,7 +256,7 @@ Public Class clsco_user
 
       strSQL = strSQL & "'" & FixSQL(m_phone, 25) & "',"
       strSQL = strSQL & "'" & FixSQL(m_email, 150) & "',"
-      strSQL = strSQL & "'" & FixSQL(m_last_login_date, -1) & "',"
+      strSQL = strSQL & FixDate(m_last_login_date, -1) & ","
       strSQL = strSQL & "" & m_login_count & ","
       strSQL = strSQL & "'" & FixSQL(m_user_type, 25) & "',"
       strSQL = strSQL & "'" & FixSQL(m_technician_id, 15) & "',"
@@ -320,7 +320,7 @@ Public Class clsco_user
 
       strSQL = strSQL & "phone = '" & FixSQL(m_phone, 25) & "',"
       strSQL = strSQL & "email = '" & FixSQL(m_email, 150) & "',"
-      strSQL = strSQL & "last_login_date = '" & FixSQL(m_last_login_date, -1) & "',"
+      strSQL = strSQL & "last_login_date = " & FixDate(m_last_login_date, -1) & ","
       strSQL = strSQL & "login_count = " & m_login_count & "  ,"
       strSQL = strSQL & "user_type = '" & FixSQL(m_user_type, 25) & "',"
       strSQL = strSQL & "technician_id = '" & FixSQL(m_technician_id, 15) & "',"
@@ -439,7 +439,7 @@ Public Class clsco_user
 
       Dim strSQL As String
 
-      strSQL = "SELECT max(convert(int,right(user_id,(len(user_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM co_user WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+      strSQL = "SELECT ISNULL(max(convert(int,right(user_id,(len(user_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM co_user WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
       dt = db.GetDataTable(strSQL)
 
       Setco_userID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & "")) 'if co_id and site_id are only specifying information
