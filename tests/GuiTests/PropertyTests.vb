@@ -295,6 +295,9 @@ Public Class PropertyTests
         f.cmdLeaseDetail.PerformClick()
         Dialogs.Pump()
         Assert.Equal(leaseId, Child(Of lease)().KeyValue)
+        ' The new lease has not been billed yet.
+        Assert.Equal("", Child(Of lease)().txtlast_billing_date.Text)
+        Assert.Equal("", Child(Of lease)().txtnext_billing_date.Text)
         Shown()
     End Sub
 
