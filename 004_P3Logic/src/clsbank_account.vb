@@ -325,7 +325,7 @@ Public Class clsbank_account
 			SqlText = SqlText & "" & m_last_check_num & ","
 			SqlText = SqlText & "" & m_check_type & ","
 			SqlText = SqlText & "" & m_beg_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-			SqlText = SqlText & "'" & FixSQL(m_balance_date, -1) & "',"
+			SqlText = SqlText & FixDate(m_balance_date, -1) & ","
 			SqlText = SqlText & "GETDATE(),"
 			SqlText = SqlText & "'" & FixSQL(m_enteredby, 15) & "',"
 			SqlText = SqlText & "GETDATE(),"
@@ -376,7 +376,7 @@ Public Class clsbank_account
 			SqlText = SqlText & "last_check_num = " & m_last_check_num & "  ,"
 			SqlText = SqlText & "check_type = " & m_check_type & "  ,"
 			SqlText = SqlText & "beg_balance = " & m_beg_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
-			SqlText = SqlText & "balance_date = '" & FixSQL(m_balance_date, -1) & "',"
+			SqlText = SqlText & "balance_date = " & FixDate(m_balance_date, -1) & ","
 			SqlText = SqlText & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
 			SqlText = SqlText & "lastupdated = GETDATE(),"
 			SqlText = SqlText & "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -468,7 +468,7 @@ Public Class clsbank_account
 		Dim rstID As DataTable
 		Try
 			Dim SqlText As String
-			SqlText = "SELECT max(convert(int,right(bank_account_id,(len(bank_account_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total" & " FROM bank_account WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+			SqlText = "SELECT ISNULL(max(convert(int,right(bank_account_id,(len(bank_account_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total" & " FROM bank_account WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			
 			rstID = MyData.GetDataTable(SqlText)
 			Setbank_accountID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(rstID.Rows(0).Item("Total") & ""))
