@@ -197,7 +197,7 @@ Public Class clslease_tenant
             sSQL = sSQL & "'" & FixSQL(m_occupant_rel_id, 15) & "',"
             sSQL = sSQL & "GETDATE()" & ","
             sSQL = sSQL & "'" & FixSQL(m_enteredby, 15) & "',"
-            sSQL = sSQL & "'" & FixSQL(m_lastupdate, -1) & "',"
+            sSQL = sSQL & FixDate(m_lastupdate, -1) & ","
             sSQL = sSQL & "'" & FixSQL(user_id, 15) & "',"
             sSQL = sSQL & "'" & FixSQL(m_relationship_id, 15) & "'"
 
@@ -255,7 +255,7 @@ Public Class clslease_tenant
 
             sSQL = sSQL & "occupant_rel_id = '" & FixSQL(m_occupant_rel_id, 15) & "',"
             sSQL = sSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
-            sSQL = sSQL & "lastupdate = '" & FixSQL(m_lastupdate, -1) & "',"
+            sSQL = sSQL & "lastupdate = " & FixDate(m_lastupdate, -1) & ","
             sSQL = sSQL & "lastuser_id = '" & FixSQL(user_id, 15) & "',"
             sSQL = sSQL & "relationship_id = '" & FixSQL(m_relationship_id, 15) & "'"
 
