@@ -130,7 +130,7 @@ Public Class clsline_item
         Dim DB As P3DataLib.classDataLib = New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -171,7 +171,7 @@ Public Class clsline_item
         Try
             Dim dt As DataTable
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -216,7 +216,7 @@ Public Class clsline_item
         Dim DB As P3DataLib.classDataLib = New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -236,7 +236,7 @@ Public Class clsline_item
         Dim dt As DataTable
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
