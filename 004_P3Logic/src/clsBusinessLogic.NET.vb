@@ -2075,7 +2075,7 @@ Public Class clsBusinessLogic
                     myDebitTrans.UpdateRecord(co_id, site_id, enteredby)
                     '''insert line item
                     Dim myLineItem As New clsline_item
-                    myLineItem.amount = CStr(Applied)
+                    myLineItem.amount = Applied.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     myLineItem.beneficiary_trans_id = CStr(row.Item("trans_id"))
                     myLineItem.enteredby = enteredby
                     myLineItem.trans_id = myCreditTrans.trans_id
