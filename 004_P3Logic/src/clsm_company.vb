@@ -649,7 +649,7 @@ Public Class clsm_company
     End Property
     ''' <summary>
     ''' Fields start as empty strings, zero and False. A new instance inserted without setting them
-    ''' therefore writes blanks and zeros rather than NULL.
+    ''' therefore writes blanks and zeros rather than NULL, but NULL for its empty dates.
     ''' </summary>
     Private m_co_id As String = ""
     Private m_description As String = ""
@@ -860,9 +860,8 @@ Public Class clsm_company
             sSQL &= "'" & FixSQL(m_def_bank_account_id, 15) & "',"
             sSQL &= "'" & FixSQL(m_email, 150) & "',"
             sSQL &= "" & CStr(m_fiscal_month) & ","
-            ' A length of -1 turns off the cut for date text. An empty date is still sent as an
-            ' empty quoted string, not as NULL.
-            sSQL &= "'" & FixSQL(m_last_close_date, -1) & "',"
+            ' A length of -1 turns off the cut for date text. An empty date is sent as NULL.
+            sSQL &= FixDate(m_last_close_date, -1) & ","
             sSQL &= "'" & FixSQL(m_ts_id, 150) & "',"
             sSQL &= "'" & FixSQL(m_ts_pwd, 50) & "',"
             sSQL &= "'" & FixSQL(m_ts_cookie, 50) & "',"
@@ -904,12 +903,12 @@ Public Class clsm_company
             sSQL &= "" & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             sSQL &= "" & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             sSQL &= "" & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-            sSQL &= "'" & FixSQL(m_custom_date, -1) & "',"
-            sSQL &= "'" & FixSQL(m_custom_date1, -1) & "',"
-            sSQL &= "'" & FixSQL(m_custom_date2, -1) & "',"
-            sSQL &= "'" & FixSQL(m_custom_date3, -1) & "',"
-            sSQL &= "'" & FixSQL(m_custom_date4, -1) & "',"
-            sSQL &= "'" & FixSQL(m_custom_date5, -1) & "',"
+            sSQL &= FixDate(m_custom_date, -1) & ","
+            sSQL &= FixDate(m_custom_date1, -1) & ","
+            sSQL &= FixDate(m_custom_date2, -1) & ","
+            sSQL &= FixDate(m_custom_date3, -1) & ","
+            sSQL &= FixDate(m_custom_date4, -1) & ","
+            sSQL &= FixDate(m_custom_date5, -1) & ","
             ' creationdate and lastupdated come from the server clock. The creationdate and
             ' lastupdated properties are not sent.
             sSQL &= "GETDATE(),"
@@ -996,7 +995,7 @@ Public Class clsm_company
             sSQL &= "def_bank_account_id = '" & FixSQL(m_def_bank_account_id, 15) & "',"
             sSQL &= "email = '" & FixSQL(m_email, 150) & "',"
             sSQL &= "fiscal_month = " & CStr(m_fiscal_month) & "  ,"
-            sSQL &= "last_close_date = '" & FixSQL(m_last_close_date, -1) & "',"
+            sSQL &= "last_close_date = " & FixDate(m_last_close_date, -1) & ","
             sSQL &= "ts_id = '" & FixSQL(m_ts_id, 150) & "',"
             sSQL &= "ts_pwd = '" & FixSQL(m_ts_pwd, 50) & "',"
             sSQL &= "ts_cookie = '" & FixSQL(m_ts_cookie, 50) & "',"
@@ -1038,12 +1037,12 @@ Public Class clsm_company
             sSQL &= "custom_money2 = " & m_custom_money2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             sSQL &= "custom_money3 = " & m_custom_money3.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
             sSQL &= "custom_money4 = " & m_custom_money4.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
-            sSQL &= "custom_date = '" & FixSQL(m_custom_date, -1) & "',"
-            sSQL &= "custom_date1 = '" & FixSQL(m_custom_date1, -1) & "',"
-            sSQL &= "custom_date2 = '" & FixSQL(m_custom_date2, -1) & "',"
-            sSQL &= "custom_date3 = '" & FixSQL(m_custom_date3, -1) & "',"
-            sSQL &= "custom_date4 = '" & FixSQL(m_custom_date4, -1) & "',"
-            sSQL &= "custom_date5 = '" & FixSQL(m_custom_date5, -1) & "',"
+            sSQL &= "custom_date = " & FixDate(m_custom_date, -1) & ","
+            sSQL &= "custom_date1 = " & FixDate(m_custom_date1, -1) & ","
+            sSQL &= "custom_date2 = " & FixDate(m_custom_date2, -1) & ","
+            sSQL &= "custom_date3 = " & FixDate(m_custom_date3, -1) & ","
+            sSQL &= "custom_date4 = " & FixDate(m_custom_date4, -1) & ","
+            sSQL &= "custom_date5 = " & FixDate(m_custom_date5, -1) & ","
             ' enteredby keeps whatever this instance holds, which is normally the value GetRecord
             ' read. lastupdated and lastuser_id are reset on every save, and the next concurrency
             ' check reads them back.
@@ -1172,31 +1171,30 @@ Public Class clsm_company
             Me.custom_bit1 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_bit1")), 0, rsTemp.Rows(0).Item("custom_bit1"))
             Me.custom_bit2 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_bit2")), 0, rsTemp.Rows(0).Item("custom_bit2"))
             Me.custom_bit3 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_bit3")), 0, rsTemp.Rows(0).Item("custom_bit3"))
-            ' The text produced by Format is converted back to Decimal when it is assigned. If
-            ' that conversion fails, the field is set to 0 and the load goes on instead of failing
-            ' as a whole.
+            ' The stored amount is converted to Decimal when it is assigned. If that conversion
+            ' fails, the field is set to 0 and the load goes on instead of failing as a whole.
             Try
-                Me.custom_money = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money")), 0, Format(rsTemp.Rows(0).Item("custom_money"), "C"))
+                Me.custom_money = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money")), 0, rsTemp.Rows(0).Item("custom_money"))
             Catch ex As Exception
                 Me.custom_money = 0
             End Try
             Try
-                Me.custom_money1 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money1")), 0, Format(rsTemp.Rows(0).Item("custom_money1"), "C"))
+                Me.custom_money1 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money1")), 0, rsTemp.Rows(0).Item("custom_money1"))
             Catch ex As Exception
                 Me.custom_money1 = 0
             End Try
             Try
-                Me.custom_money2 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money2")), 0, Format(rsTemp.Rows(0).Item("custom_money2"), "C"))
+                Me.custom_money2 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money2")), 0, rsTemp.Rows(0).Item("custom_money2"))
             Catch ex As Exception
                 Me.custom_money2 = 0
             End Try
             Try
-                Me.custom_money3 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money3")), 0, Format(rsTemp.Rows(0).Item("custom_money3"), "C"))
+                Me.custom_money3 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money3")), 0, rsTemp.Rows(0).Item("custom_money3"))
             Catch ex As Exception
                 Me.custom_money3 = 0
             End Try
             Try
-                Me.custom_money4 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money4")), 0, Format(rsTemp.Rows(0).Item("custom_money4"), "C"))
+                Me.custom_money4 = IIf(IsDBNull(rsTemp.Rows(0).Item("custom_money4")), 0, rsTemp.Rows(0).Item("custom_money4"))
             Catch ex As Exception
                 Me.custom_money4 = 0
             End Try
@@ -1236,10 +1234,9 @@ Public Class clsm_company
         Dim rsTemp As System.Data.DataTable
         Dim objDataLayer As New P3DataLib.classDataLib(ConnectionString)
         Try
-            sSQL = "SELECT max(convert(int,right(co_id,(len(co_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM m_company WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+            sSQL = "SELECT ISNULL(max(convert(int,right(co_id,(len(co_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM m_company WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rsTemp = objDataLayer.GetDataTable(sSQL)
-            ' When no row matches, MAX yields NULL and NULL + 1 is still NULL. The & "" turns that
-            ' into an empty string, so the result is just co_id followed by site_id.
+            ' When no row matches, MAX yields NULL, which ISNULL turns into 0, so Total is 1.
             Setm_companyID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(rsTemp.Rows(0).Item("Total") & ""))
         Catch ex As Exception
             Throw New System.Exception("classm_company::Setm_company::Error occured." & ex.ToString, ex)
