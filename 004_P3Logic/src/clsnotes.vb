@@ -174,7 +174,7 @@ Public Class clsnotes
 		Dim sSQL As String
 		Dim gl As New classDataLib(ConnectionString)
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim ex As New Exception
 				Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
 			End If
@@ -224,7 +224,7 @@ Public Class clsnotes
 		Dim gl As New classDataLib(ConnectionString)
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim ex As New Exception
 				Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
 			End If
@@ -273,7 +273,7 @@ Public Class clsnotes
 		Dim sSQL As String
 		Dim gl As New classDataLib(ConnectionString)
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim ex As New Exception
 				Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
 			End If
@@ -297,7 +297,7 @@ Public Class clsnotes
 		Dim sSQL As String
 
 		Try
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim ex As New Exception
 				Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
 			End If
