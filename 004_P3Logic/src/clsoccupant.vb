@@ -120,17 +120,13 @@ Public Class clsoccupant
     End Property
 
     ''' <summary>
-    ''' Doubles single quotes, trims, then cuts to iLen when iLen is above zero. Quotes are doubled
-    ''' before the cut, so each quote counts as two characters, e.g. "O'Neil" becomes "O''Neil",
-    ''' seven characters.
+    ''' Trims, cuts to iLen when iLen is above zero, then doubles single quotes. The cut comes
+    ''' before the doubling, so each quote counts as one character, e.g. "O'Neil" with iLen 6
+    ''' becomes "O''Neil".
     ''' </summary>
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            FixSQL = Left(Trim(Replace(strIn, "'", "''")), iLen)
-            ' A cut that splits a doubled quote leaves an odd run of trailing quotes; drop the lone one.
-            If (Len(FixSQL) - Len(FixSQL.TrimEnd("'"c))) Mod 2 = 1 Then
-                FixSQL = Left(FixSQL, Len(FixSQL) - 1)
-            End If
+            FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -157,7 +153,7 @@ Public Class clsoccupant
         Dim strSQL As String
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myException As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", myException)
             End If
@@ -214,7 +210,7 @@ Public Class clsoccupant
         Dim strSQL As String
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myException As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", myException)
             End If
@@ -273,7 +269,7 @@ Public Class clsoccupant
         Dim strSQL As String
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myException As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", myException)
             End If
@@ -298,7 +294,7 @@ Public Class clsoccupant
         Dim strSQL As String
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myException As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", myException)
             End If
@@ -354,8 +350,7 @@ Public Class clsoccupant
         Dim strSQL As String
         Try
             ' Every stored id for the site must end in an integer, or the convert fails and the
-            ' call throws. With no rows, max gives NULL and Total reads as empty, so the result is
-            ' just co_id and site_id.
+            ' call throws. With no rows, ISNULL turns max's NULL into 0, so Total is 1.
             strSQL = "SELECT ISNULL(max(convert(int,right(occupant_id,(len(occupant_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM occupant WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             ldtbMyTable = lobjDataLib.GetDataTable(strSQL)
