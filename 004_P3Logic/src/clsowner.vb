@@ -833,7 +833,7 @@ Public Class clsowner
             SQL = SQL & FixDate(m_contract_start, -1) & ","
             SQL = SQL & FixDate(m_contract_end, -1) & ","
             SQL = SQL & "" & m_owner_reserve.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-            SQL = SQL & "'" & FixSQL(m_fiscal_year_begin, -1) & "',"
+            SQL = SQL & FixDate(m_fiscal_year_begin, -1) & ","
             SQL = SQL & "'" & FixSQL(m_custom1, 50) & "',"
             SQL = SQL & "'" & FixSQL(m_custom2, 50) & "',"
             SQL = SQL & "'" & FixSQL(m_custom3, 50) & "',"
@@ -988,7 +988,7 @@ Public Class clsowner
 
             SQL = SQL & "owner_reserve = " & m_owner_reserve.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 
-            SQL = SQL & "fiscal_year_begin = '" & FixSQL(m_fiscal_year_begin, -1) & "',"
+            SQL = SQL & "fiscal_year_begin = " & FixDate(m_fiscal_year_begin, -1) & ","
 
             SQL = SQL & "custom1 = '" & FixSQL(m_custom1, 50) & "',"
 
@@ -1189,7 +1189,7 @@ Public Class clsowner
                 contract_end = nDS.Rows(0)("contract_end") & ""
 
                 Try
-                    owner_reserve = IIf(IsDBNull(nDS.Rows(0)("owner_reserve")) = True, 0, Format(nDS.Rows(0)("owner_reserve"), "C"))
+                    owner_reserve = IIf(IsDBNull(nDS.Rows(0)("owner_reserve")) = True, 0, nDS.Rows(0)("owner_reserve"))
                 Catch ex As Exception
                     owner_reserve = 0
                 End Try
@@ -1225,31 +1225,31 @@ Public Class clsowner
                 custom_bit3 = IIf(IsDBNull(nDS.Rows(0)("custom_bit3")) = True, 0, nDS.Rows(0)("custom_bit3"))
 
                 Try
-                    custom_money = IIf(IsDBNull(nDS.Rows(0)("custom_money")) = True, 0, Format(nDS.Rows(0)("custom_money"), "C"))
+                    custom_money = IIf(IsDBNull(nDS.Rows(0)("custom_money")) = True, 0, nDS.Rows(0)("custom_money"))
                 Catch ex As Exception
                     custom_money = 0
                 End Try
 
                 Try
-                    custom_money1 = IIf(IsDBNull(nDS.Rows(0)("custom_money1")) = True, 0, Format(nDS.Rows(0)("custom_money1"), "C"))
+                    custom_money1 = IIf(IsDBNull(nDS.Rows(0)("custom_money1")) = True, 0, nDS.Rows(0)("custom_money1"))
                 Catch ex As Exception
                     custom_money1 = 0
                 End Try
 
                 Try
-                    custom_money2 = IIf(IsDBNull(nDS.Rows(0)("custom_money2")) = True, 0, Format(nDS.Rows(0)("custom_money2"), "C"))
+                    custom_money2 = IIf(IsDBNull(nDS.Rows(0)("custom_money2")) = True, 0, nDS.Rows(0)("custom_money2"))
                 Catch ex As Exception
                     custom_money2 = 0
                 End Try
 
                 Try
-                    custom_money3 = IIf(IsDBNull(nDS.Rows(0)("custom_money3")) = True, 0, Format(nDS.Rows(0)("custom_money3"), "C"))
+                    custom_money3 = IIf(IsDBNull(nDS.Rows(0)("custom_money3")) = True, 0, nDS.Rows(0)("custom_money3"))
                 Catch ex As Exception
                     custom_money3 = 0
                 End Try
 
                 Try
-                    custom_money4 = IIf(IsDBNull(nDS.Rows(0)("custom_money4")) = True, 0, Format(nDS.Rows(0)("custom_money4"), "C"))
+                    custom_money4 = IIf(IsDBNull(nDS.Rows(0)("custom_money4")) = True, 0, nDS.Rows(0)("custom_money4"))
                 Catch ex As Exception
                     custom_money4 = 0
                 End Try
