@@ -121,12 +121,9 @@ Public Class clsowner_type
 
     Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
         If iLen > 0 Then
-            ' Quotes are doubled before the cut to iLen. A doubled quote therefore counts as two
-            ' characters: "O'Neil" becomes "O''Neil", which is 7 characters long. An iLen of 0 or
-            ' less means no cut.
-            Dim strCut As String = Left(Trim(Replace(strIn, "'", "''")), iLen)
-            If (Len(strCut) - Len(strCut.TrimEnd("'"c))) Mod 2 = 1 Then strCut = Left(strCut, Len(strCut) - 1)
-            FixSQL = strCut
+            ' The text is cut to iLen before quotes are doubled, so a quote counts as one
+            ' character: "O'Neil" with iLen 6 becomes "O''Neil". An iLen of 0 or less means no cut.
+            FixSQL = Replace(Left(Trim(strIn), iLen), "'", "''")
         Else
             FixSQL = Trim(Replace(strIn, "'", "''"))
         End If
@@ -146,7 +143,7 @@ Public Class clsowner_type
         Dim strSQL As String
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -198,7 +195,7 @@ Public Class clsowner_type
         Dim odata As DataTable
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -250,7 +247,7 @@ Public Class clsowner_type
         Dim strSQL As String
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -274,7 +271,7 @@ Public Class clsowner_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception())
             End If
 
@@ -319,8 +316,8 @@ Public Class clsowner_type
             ' Builds the next ID as co_id, then site_id, then one more than the highest number
             ' after that prefix. With co_id "AB", site 3 and IDs "AB31" and "AB32", the prefix
             ' "AB3" is 3 characters long, so the suffixes are 1 and 2 and the result is "AB33".
-            ' With no rows for the company and site, MAX gives NULL and the result is the bare
-            ' prefix "AB3".
+            ' With no rows for the company and site, ISNULL turns MAX's NULL into 0 and the
+            ' result is "AB31".
             strSQL = "SELECT ISNULL(max(convert(int,right(owner_type_id,(len(owner_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM owner_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             odata = oDataLib.GetDataTable(strSQL)
             Setowner_typeID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(CStr(odata.Rows(0).Item("Total") & "")))
