@@ -434,7 +434,7 @@ Public Class clsp_manager
                 fee_percentage = 0.0
             End Try
             Try
-                flat_fee = IIf(IsDBNull(rstData.Rows(0).Item("flat_fee")), 0, Format(rstData.Rows(0).Item("flat_fee"), "C"))
+                flat_fee = IIf(IsDBNull(rstData.Rows(0).Item("flat_fee")), 0, rstData.Rows(0).Item("flat_fee"))
             Catch excpt As Exception
                 flat_fee = 0.0
             End Try
