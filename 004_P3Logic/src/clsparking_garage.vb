@@ -176,7 +176,7 @@ Public Class clsparking_garage
         Dim dl As New classDataLib(basLogic.ConnectionString)
 		Try
 			'domain cannot be null
-            If (Len(site_id) < 1 Or Len(co_id) < 1) Then
+            If (site_id = 0 Or Len(co_id) < 1) Then
                 Dim e As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -241,7 +241,7 @@ Public Class clsparking_garage
 
 
             'domain cannot be null
-            If (Len(site_id) < 1 Or Len(co_id) < 1) Then
+            If (site_id = 0 Or Len(co_id) < 1) Then
                 Dim e As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -305,7 +305,7 @@ Public Class clsparking_garage
         Try
 
             'domain cannot be null
-            If (Len(site_id) < 1 Or Len(co_id) < 1) Then
+            If (site_id = 0 Or Len(co_id) < 1) Then
                 Dim e As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -339,7 +339,7 @@ Public Class clsparking_garage
         Try
 
             'domain cannot be null
-            If (Len(site_id) < 1 Or Len(co_id) < 1) Then
+            If (site_id = 0 Or Len(co_id) < 1) Then
                 Dim e As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", e)
             End If
