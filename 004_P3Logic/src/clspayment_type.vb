@@ -134,7 +134,7 @@ Public Class clspayment_type
         Dim mobjDataLib As P3DataLib.classDataLib = New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As Exception = New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -179,7 +179,7 @@ Public Class clspayment_type
         Try
             Dim strSQL As String
             Dim dt As DataTable
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As Exception = New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -225,7 +225,7 @@ Public Class clspayment_type
         Dim mobjDataLib As P3DataLib.classDataLib = New P3DataLib.classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As Exception = New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -247,7 +247,7 @@ Public Class clspayment_type
         Dim dt As DataTable = Nothing
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As Exception = New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
