@@ -114,8 +114,8 @@ Public Class clspriority_type
 	End Property
 
 	''' <summary>
-	''' Doubles single quotes for use inside a SQL literal, then trims. Values longer than iLen are
-	''' cut to iLen; an iLen of 0 or less means no limit.
+	''' Trims and cuts values longer than iLen to iLen, then doubles single quotes for use inside a
+	''' SQL literal; an iLen of 0 or less means no limit.
 	''' </summary>
 	Private Function FixSQL(ByVal strIn As String, ByVal iLen As Integer) As String
 
@@ -148,7 +148,7 @@ Public Class clspriority_type
 
 			Dim strSQL As String
 
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim tmp_err As New Exception
 				Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", tmp_err)
 			End If
@@ -173,7 +173,7 @@ Public Class clspriority_type
 			' INSERT with a SELECT and no FROM adds exactly one row.
 			strSQL = strSQL & " SELECT "
 			strSQL = strSQL & "'" & FixSQL(m_priority_type_id, 15) & "',"
-			' co_id is trimmed and cut to 4 characters after quotes are doubled.
+			' co_id is trimmed and cut to 4 characters before quotes are doubled.
 			strSQL = strSQL & "'" & FixSQL(co_id, 4) & "',"
 			strSQL = strSQL & "" & site_id & ","
 			strSQL = strSQL & "'" & FixSQL(m_Description, 15) & "',"
@@ -202,7 +202,7 @@ Public Class clspriority_type
 			Dim strSQL As String
 			Dim rsTemp As DataTable
 
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim tmp_err As New Exception
 				Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", tmp_err)
 			End If
@@ -262,7 +262,7 @@ Public Class clspriority_type
 
 			Dim strSQL As String
 
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim tmp_err As New Exception
 				Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", tmp_err)
 			End If
@@ -292,7 +292,7 @@ Public Class clspriority_type
 
 			Dim strSQL As String
 
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim tmp_err As New Exception
 				Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", tmp_err)
 			End If
@@ -342,11 +342,9 @@ Public Class clspriority_type
 			Dim strSQL As String
 			' The co_id and site_id prefix is stripped and the numeric remainder's maximum plus
 			' one is taken. For example, with co_id AB and site_id 3, ids AB31 and AB32 give
-			' suffixes 1 and 2, so Total is 3. With no matching rows, MAX gives NULL.
+			' suffixes 1 and 2, so Total is 3. With no matching rows, ISNULL gives 0 and Total is 1.
 			strSQL = "SELECT ISNULL(max(convert(int,right(priority_type_id,(len(priority_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM priority_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 			rsTemp = DataLib.GetDataTable(strSQL)
-			' A NULL Total becomes an empty string here, so the result is then only co_id followed
-			' by site_id.
 			Setpriority_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim(rsTemp.Rows(0)("Total") & ""))
 
 		Catch ex As Exception
