@@ -972,7 +972,7 @@ Public Class clsproperty
 		Try
 			
 			'Test for key value.
-			If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+			If (site_id = 0) Or (Len(co_id) < 1) Then
 				Dim ex As New Exception
 				Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
 			End If
@@ -1079,7 +1079,7 @@ Public Class clsproperty
             strSQL = strSQL & "" & m_bedrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_bathrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
             strSQL = strSQL & "" & m_square_footage.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
-            strSQL = strSQL & "'" & FixSQL(m_fiscal_year_start, -1) & "',"
+            strSQL = strSQL & FixDate(m_fiscal_year_start, -1) & ","
             strSQL = strSQL & "" & m_year_built & ","
             strSQL = strSQL & "" & m_grace_days & ","
             strSQL = strSQL & "" & m_late_fee_basis & ","
@@ -1176,7 +1176,7 @@ Public Class clsproperty
 		Try
 			
 			'Test for key value.
-			If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+			If (site_id = 0) Or (Len(co_id) < 1) Then
 				Dim ex As New Exception
 				Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
 			Else
@@ -1222,7 +1222,7 @@ Public Class clsproperty
 				strSQL = strSQL & "bedrooms = " & m_bedrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 				strSQL = strSQL & "bathrooms = " & m_bathrooms.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
 				strSQL = strSQL & "square_footage = " & m_square_footage.ToString(System.Globalization.CultureInfo.InvariantCulture) & "  ,"
-				strSQL = strSQL & "fiscal_year_start = '" & FixSQL(m_fiscal_year_start, -1) & "',"
+				strSQL = strSQL & "fiscal_year_start = " & FixDate(m_fiscal_year_start, -1) & ","
 				strSQL = strSQL & "year_built = " & m_year_built & "  ,"
 				strSQL = strSQL & "grace_days = " & m_grace_days & "  ,"
 				strSQL = strSQL & "late_fee_basis = " & m_late_fee_basis & "  ,"
@@ -1333,7 +1333,7 @@ Public Class clsproperty
 		Try
 			
 			'Test for key value.
-			If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+			If (site_id = 0) Or (Len(co_id) < 1) Then
 				Dim ex As New Exception
 				Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
 			Else
@@ -1376,7 +1376,7 @@ Public Class clsproperty
 		Try
 			
 			'Test for key value.
-			If (Len(site_id) < 1) Or (Len(co_id) < 1) Then
+			If (site_id = 0) Or (Len(co_id) < 1) Then
 				Dim ex As New Exception
 				Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
 			End If
@@ -1410,19 +1410,19 @@ Public Class clsproperty
 				Me.state = dtRecord.Rows(0).Item("state") & ""
 				Me.zip = dtRecord.Rows(0).Item("zip") & ""
 				Try
-					Me.bedrooms = IIf(IsDBNull(dtRecord.Rows(0).Item("bedrooms")), 0, Format(dtRecord.Rows(0).Item("bedrooms"), "C"))
+					Me.bedrooms = IIf(IsDBNull(dtRecord.Rows(0).Item("bedrooms")), 0, dtRecord.Rows(0).Item("bedrooms"))
 				Catch ex As Exception
 					Me.bedrooms = 0
 				End Try
 				
 				Try
-					Me.bathrooms = IIf(IsDBNull(dtRecord.Rows(0).Item("bathrooms")), 0, Format(dtRecord.Rows(0).Item("bathrooms"), "C"))
+					Me.bathrooms = IIf(IsDBNull(dtRecord.Rows(0).Item("bathrooms")), 0, dtRecord.Rows(0).Item("bathrooms"))
 				Catch ex As Exception
 					Me.bathrooms = 0
 				End Try
 				
 				Try
-					Me.square_footage = IIf(IsDBNull(dtRecord.Rows(0).Item("square_footage")), 0, Format(dtRecord.Rows(0).Item("square_footage"), "C"))
+					Me.square_footage = IIf(IsDBNull(dtRecord.Rows(0).Item("square_footage")), 0, dtRecord.Rows(0).Item("square_footage"))
 				Catch ex As Exception
 					Me.square_footage = 0
 				End Try
@@ -1433,25 +1433,25 @@ Public Class clsproperty
 				Me.late_fee_basis = IIf(IsDBNull(dtRecord.Rows(0).Item("late_fee_basis")), 0, dtRecord.Rows(0).Item("late_fee_basis"))
 				
 				Try
-					Me.late_fee = IIf(IsDBNull(dtRecord.Rows(0).Item("late_fee")), 0, Format(dtRecord.Rows(0).Item("late_fee"), "C"))
+					Me.late_fee = IIf(IsDBNull(dtRecord.Rows(0).Item("late_fee")), 0, dtRecord.Rows(0).Item("late_fee"))
 				Catch ex As Exception
 					Me.late_fee = 0
 				End Try
 				
 				Try
-					Me.daily_late_fee = IIf(IsDBNull(dtRecord.Rows(0).Item("daily_late_fee")), 0, Format(dtRecord.Rows(0).Item("daily_late_fee"), "C"))
+					Me.daily_late_fee = IIf(IsDBNull(dtRecord.Rows(0).Item("daily_late_fee")), 0, dtRecord.Rows(0).Item("daily_late_fee"))
 				Catch ex As Exception
 					Me.daily_late_fee = 0
 				End Try
 				
 				Try
-					Me.deposit_amount = IIf(IsDBNull(dtRecord.Rows(0).Item("deposit_amount")), 0, Format(dtRecord.Rows(0).Item("deposit_amount"), "C"))
+					Me.deposit_amount = IIf(IsDBNull(dtRecord.Rows(0).Item("deposit_amount")), 0, dtRecord.Rows(0).Item("deposit_amount"))
 				Catch ex As Exception
 					Me.deposit_amount = 0
 				End Try
 				
 				Try
-					Me.rent = IIf(IsDBNull(dtRecord.Rows(0).Item("rent")), 0, Format(dtRecord.Rows(0).Item("rent"), "C"))
+					Me.rent = IIf(IsDBNull(dtRecord.Rows(0).Item("rent")), 0, dtRecord.Rows(0).Item("rent"))
 				Catch ex As Exception
 					Me.rent = 0
 				End Try
@@ -1486,31 +1486,31 @@ Public Class clsproperty
 				Me.custom_bit3 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_bit3")), 0, dtRecord.Rows(0).Item("custom_bit3"))
 				
 				Try
-					Me.custom_money = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money")), 0, Format(dtRecord.Rows(0).Item("custom_money"), "C"))
+					Me.custom_money = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money")), 0, dtRecord.Rows(0).Item("custom_money"))
 				Catch ex As Exception
 					Me.custom_money = 0
 				End Try
 				
 				Try
-					Me.custom_money1 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money1")), 0, Format(dtRecord.Rows(0).Item("custom_money1"), "C"))
+					Me.custom_money1 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money1")), 0, dtRecord.Rows(0).Item("custom_money1"))
 				Catch ex As Exception
 					Me.custom_money1 = 0
 				End Try
 				
 				Try
-					Me.custom_money2 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money2")), 0, Format(dtRecord.Rows(0).Item("custom_money2"), "C"))
+					Me.custom_money2 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money2")), 0, dtRecord.Rows(0).Item("custom_money2"))
 				Catch ex As Exception
 					Me.custom_money2 = 0
 				End Try
 				
 				Try
-					Me.custom_money3 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money3")), 0, Format(dtRecord.Rows(0).Item("custom_money3"), "C"))
+					Me.custom_money3 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money3")), 0, dtRecord.Rows(0).Item("custom_money3"))
 				Catch ex As Exception
 					Me.custom_money3 = 0
 				End Try
 				
 				Try
-					Me.custom_money4 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money4")), 0, Format(dtRecord.Rows(0).Item("custom_money4"), "C"))
+					Me.custom_money4 = IIf(IsDBNull(dtRecord.Rows(0).Item("custom_money4")), 0, dtRecord.Rows(0).Item("custom_money4"))
 				Catch ex As Exception
 					Me.custom_money4 = 0
 				End Try

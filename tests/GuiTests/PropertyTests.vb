@@ -109,6 +109,7 @@ Public Class PropertyTests
         Assert.Equal(103, CInt(row("property_status_code")))
         Assert.Equal(CStr(row("property_id")), f.txtPropertyID.Text)
         Assert.Equal("Building", f.txtPropertyType.Text)
+        Assert.Equal("", f.txtFiscalYearSt.Text)
         Assert.True(f.TabControl2.Visible)
 
         f.TabControl2.SelectedTab = f.tdpOwners
