@@ -152,7 +152,7 @@ Public Class clsproperty_amenity
         Dim cDL As New P3DataLib.classDataLib(ConnectionString)
         Try
             ' A Nothing or empty co_id stops here before any SQL is sent.
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myTemp As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", myTemp)
             End If
@@ -203,7 +203,7 @@ Public Class clsproperty_amenity
         Dim dR As DataTable
         Dim cDL As New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myTemp As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", myTemp)
             End If
@@ -270,7 +270,7 @@ Public Class clsproperty_amenity
         Dim sSQL As String
         Dim cDL As New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myTemp As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", myTemp)
             End If
@@ -298,7 +298,7 @@ Public Class clsproperty_amenity
         Dim dR As DataTable = Nothing
         Dim cDL As New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim myTemp As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", myTemp)
             End If
@@ -358,8 +358,7 @@ Public Class clsproperty_amenity
             ' throw.
             sSQL = "SELECT ISNULL(max(convert(int,right(property_id,(len(property_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_amenity WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dR = cDL.GetDataTable(sSQL)
-            ' With no rows, MAX is NULL, so Total is empty and the result is only the prefix, such
-            ' as "AB3".
+            ' With no rows, ISNULL turns MAX's NULL into 0, so Total is 1, such as "AB31".
             Setproperty_amenityID = UCase(Trim(co_id) + Trim(site_id) + Trim(dR.Rows(0).Item("Total") & ""))
         Catch MyException As Exception
             Throw New System.Exception("classproperty_amenity::Setproperty_amenity::Error occured." & MyException.ToString, MyException)
