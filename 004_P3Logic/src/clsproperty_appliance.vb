@@ -195,7 +195,7 @@ Public Class clsproperty_appliance
 		
 		Try
 			
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
 			End If
 			
@@ -265,7 +265,7 @@ Public Class clsproperty_appliance
 			
 			' The date check and the update are separate statements with no transaction between
 			' them.
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
 			End If
 			
@@ -338,7 +338,7 @@ Public Class clsproperty_appliance
 		
 		Try
 			
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
 			End If
 			
@@ -374,7 +374,7 @@ Public Class clsproperty_appliance
 		Try
 			
 			
-			If Len(site_id) < 1 Or Len(co_id) < 1 Then
+			If site_id = 0 Or Len(co_id) < 1 Then
 				Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception())
 			End If
 			
@@ -450,8 +450,8 @@ Public Class clsproperty_appliance
 			
 			db_P3 = dao.GetDataTable(SQL)
 			
-			' With no rows for this company and site, MAX is NULL, Total becomes "", and the
-			' result is just co_id & site_id with no number.
+			' With no rows for this company and site, ISNULL turns MAX's NULL into 0, so Total
+			' is 1.
 			Setproperty_applianceID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(CStr(db_P3.Rows(0).Item("Total") & "")))
 			
 		Catch ex As Exception
