@@ -181,9 +181,8 @@ Public Class clsproperty_owner
         ''This routine should insert a new record based on the values on properties
         Try
             Dim strSQL As String
-            ' Len of a Long is its storage size, which is never below 1. Only an empty co_id stops
-            ' the call here.
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            ' A zero site_id or an empty co_id stops the call here.
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim eX As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", eX)
             End If
@@ -231,7 +230,7 @@ Public Class clsproperty_owner
     Public Sub UpdateRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim DataLib As New classDataLib(basLogic.ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim eX As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", eX)
             End If
@@ -294,7 +293,7 @@ Public Class clsproperty_owner
     Public Sub DeleteRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim DataLib As New classDataLib(basLogic.ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim eX As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", eX)
             End If
@@ -318,7 +317,7 @@ Public Class clsproperty_owner
         Dim dt As DataTable = Nothing
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim eX As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", eX)
             End If
@@ -347,20 +346,20 @@ Public Class clsproperty_owner
             Me.site_id = IIf(IsDBNull(dt.Rows(0)("site_id")), 0, dt.Rows(0)("site_id"))
             fee_basis = IIf(IsDBNull(dt.Rows(0)("fee_basis")), 0, dt.Rows(0)("fee_basis"))
             Try
-                ' Format "C" turns the value into a currency string, which is then converted back
-                ' to Decimal. Any conversion failure leaves the field at 0.
-                fee_percentage = IIf(IsDBNull(dt.Rows(0)("fee_percentage")), 0, Format(dt.Rows(0)("fee_percentage"), "C"))
+                ' The stored value is converted to Decimal. Any conversion failure leaves the
+                ' field at 0.
+                fee_percentage = IIf(IsDBNull(dt.Rows(0)("fee_percentage")), 0, dt.Rows(0)("fee_percentage"))
             Catch eX As Exception
                 fee_percentage = 0
             End Try
 
             Try
-                flat_fee = IIf(IsDBNull(dt.Rows(0)("flat_fee")), 0, Format(dt.Rows(0)("flat_fee"), "C"))
+                flat_fee = IIf(IsDBNull(dt.Rows(0)("flat_fee")), 0, dt.Rows(0)("flat_fee"))
             Catch eX As Exception
                 flat_fee = 0
             End Try
             Try
-                ownership_perc = IIf(IsDBNull(dt.Rows(0)("ownership_perc")), 0, Format(dt.Rows(0)("ownership_perc"), "C"))
+                ownership_perc = IIf(IsDBNull(dt.Rows(0)("ownership_perc")), 0, dt.Rows(0)("ownership_perc"))
             Catch eX As Exception
                 ownership_perc = 0
             End Try
@@ -394,9 +393,8 @@ Public Class clsproperty_owner
             strSQL = "SELECT ISNULL(max(convert(int,right(owner_id,(len(owner_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total " & _
                      "FROM property_owner WHERE site_id = " & site_id & " AND co_id = '" & FixSQL(co_id, 0) & "'"
             dt = DataLib.GetDataTable(strSQL)
-            ' With no rows for this company and site, Total is NULL and reads as "", so the result
-            ' is just co_id and site_id, for example "AB7". For the example above the result is
-            ' "AB713".
+            ' With no rows for this company and site, ISNULL makes Total 1, for example "AB71".
+            ' For the example above the result is "AB713".
             property_ownerID = UCase(Trim(co_id) & Trim(site_id) & Trim(CStr(dt.Rows(0)("Total") & "")))
 
             Return property_ownerID
