@@ -328,8 +328,8 @@ Public Class clsproperty_status
             ' returned as "AB313". Every suffix must convert to int or the query fails.
             sqlstring = "SELECT ISNULL(max(convert(int,right(property_status_id,(len(property_status_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_status WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             ds = classlib.GetDataTable(sqlstring)
-            ' With no rows for the company and unit, MAX is NULL, Total becomes an empty string
-            ' and the result is only the prefix, such as "AB3".
+            ' With no rows for the company and unit, ISNULL turns MAX's NULL into 0, so Total is
+            ' 1, such as "AB31".
             myguid = UCase(Trim(co_id) & Trim(site_id) & Trim(ds.Rows.Item(0)("Total") & ""))
             Return myguid
         Catch ex As Exception
