@@ -161,7 +161,7 @@ Public Class clsproperty_type
         Dim dl As New P3DataLib.classDataLib(basLogic.ConnectionString)
         Try
             Dim sqlstr As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
 
                 Dim loError As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", loError)
@@ -212,7 +212,7 @@ Public Class clsproperty_type
         Try
             Dim dt As DataTable
             Dim sqlstr As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim loError As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", loError)
 
@@ -268,7 +268,7 @@ Public Class clsproperty_type
         Try
             Dim sqlstr As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
 
                 Dim loError As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", loError)
@@ -295,7 +295,7 @@ Public Class clsproperty_type
         Try
             Dim sqlstr As String
             ' Domain Restrictions
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim loError As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", loError)
             End If
@@ -346,8 +346,8 @@ Public Class clsproperty_type
             ' give "AB38". A suffix that is not numeric makes the convert fail.
             sqlstr = "SELECT ISNULL(max(convert(int,right(property_type_id,(len(property_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM property_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = dl.GetDataTable(sqlstr)
-            ' With no rows for this company and site, max() is NULL, so Total is NULL and the
-            ' result is only the prefix. The whole ID, prefix included, is upper-cased.
+            ' With no rows for this company and site, ISNULL turns max()'s NULL into 0, so Total
+            ' is 1. The whole ID, prefix included, is upper-cased.
             Setproperty_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
         Catch ex As Exception
             Throw New Exception("classproperty_type::Setproperty_type::Error occured." & ex.ToString, ex)
