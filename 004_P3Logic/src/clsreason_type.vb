@@ -159,8 +159,8 @@ Public Class clsreason_type
         Try
             Dim strSQL As String
 
-            ' Len of a Long gives its storage size, so only an empty co_id fails this test.
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            ' A zero site_id or an empty co_id fails this test.
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -211,7 +211,7 @@ Public Class clsreason_type
         Try
             Dim strSQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -268,7 +268,7 @@ Public Class clsreason_type
         Try
             Dim strSQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -290,7 +290,7 @@ Public Class clsreason_type
         Dim dt As DataTable
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
@@ -340,8 +340,8 @@ Public Class clsreason_type
             ' the convert fails and the method throws.
             strSQL = "SELECT ISNULL(max(convert(int,right(reason_type_id,(len(reason_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM reason_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = dl.GetDataTable(strSQL)
-            ' MAX over no rows yields one row holding NULL. That becomes "", so the first id for a
-            ' company and site is the bare prefix, e.g. "AB3".
+            ' MAX over no rows yields one row holding NULL, which ISNULL turns into 0, so the first
+            ' id for a company and site ends in 1, e.g. "AB31".
             Setreason_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0).Item("Total") & ""))
 
         Catch ex As Exception
