@@ -342,7 +342,7 @@ Public Class clsrecurring_charge
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -417,7 +417,7 @@ Public Class clsrecurring_charge
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", e)
             End If
@@ -442,7 +442,7 @@ Public Class clsrecurring_charge
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim e As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", e)
             End If
@@ -517,8 +517,8 @@ Public Class clsrecurring_charge
             ' 1 = 3, and the new id is "AB33".
             SQLString = "SELECT ISNULL(max(convert(int,right(recurring_charge_id,(len(recurring_charge_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM recurring_charge WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             rsTemp = GetDB.GetDataTable(SQLString)
-            ' When no rows match, max() returns NULL and Total reads as "", so the result is only
-            ' co_id followed by site_id. The whole value is upper-cased.
+            ' When no rows match, ISNULL turns max()'s NULL into 0, so Total is 1. The whole value
+            ' is upper-cased.
             Setrecurring_chargeID = UCase(Trim(co_id) & Trim(site_id) & Trim(rsTemp.Rows(0)("Total") & ""))
         Catch ex As Exception
             Throw New Exception("classrecurring_charge::Setrecurring_charge::Error occured." & ex.ToString, ex)
