@@ -139,7 +139,7 @@ Public Class clsreferral_type
         Dim clsDL As New P3DataLib.classDataLib(ConnectionString)
         Try
             ' Domain restrictions checking
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -194,7 +194,7 @@ Public Class clsreferral_type
         Try
             ' Domain restrictions checking
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -248,7 +248,7 @@ Public Class clsreferral_type
         Dim clsDL As New P3DataLib.classDataLib(ConnectionString)
         Try
             ' Domain restrictions checking
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -273,7 +273,7 @@ Public Class clsreferral_type
         Try
             Dim strSQL As String
             ' Domain restrictions checking
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", err)
             End If
@@ -322,7 +322,7 @@ Public Class clsreferral_type
             ' The new number is the highest numeric tail after the co_id and site_id prefix, plus
             ' one. For co_id "AB", site 12 and an existing "AB127", the prefix "AB12" is 4
             ' characters, so right(…, 5 - 4) gives "7" and the result is "AB128". With no rows,
-            ' max is NULL, NULL + 1 stays NULL, and the result is only the prefix.
+            ' ISNULL turns max's NULL into 0, and the result is the prefix followed by 1.
             strSQL = "SELECT ISNULL(max(convert(int,right(referral_type_id,(len(referral_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM referral_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = clsDL.GetDataTable(strSQL)
             ' The whole id is upper-cased, including the numeric tail.
