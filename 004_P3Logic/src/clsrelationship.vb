@@ -164,7 +164,7 @@ Public Class clsrelationship
         Dim SQLUp As String
         Dim tmpTTable As DataTable
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -209,7 +209,7 @@ Public Class clsrelationship
         tmpData = New classDataLib(ConnectionString)
         Try
             Dim SQLDel As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception()
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -234,7 +234,7 @@ Public Class clsrelationship
             Dim SQLGet As String
 
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id < 1 Or Len(co_id) < 1 Then
                 Dim ex As New Exception()
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
