@@ -544,9 +544,8 @@ Public Class clssite
 
          Dim strSQL As String
 
-         ' With no matching row, MAX returns NULL, Total reads back as "" and the result is just
-         ' co_id followed by site_id.
-         strSQL = "SELECT max(convert(int,right(site_id,(len(site_id) - len(co_id + convert(varchar(15),site_id)))))) + 1 AS Total FROM site WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
+         ' With no matching row, MAX returns NULL, which ISNULL turns into 0, so Total is 1.
+         strSQL = "SELECT ISNULL(max(convert(int,right(site_id,(len(site_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM site WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
          jr = db.GetDataTable(strSQL)
          ' Each part is trimmed and the whole is upper-cased: co_id "ab ", site_id 12 and Total 3
          ' give "AB123".
