@@ -137,7 +137,7 @@ Public Class clssite_permission
 
         Dim objDataLib As New P3DataLib.classDataLib(basLogic.ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -158,10 +158,10 @@ Public Class clssite_permission
             strSQL = strSQL & "'" & FixSQL(m_user_id, 15) & "',"
             strSQL = strSQL & "'" & FixSQL(co_id, 4) & "',"
             strSQL = strSQL & "" & Me.site_id & ","
-            strSQL = strSQL & "'" & FixSQL(m_last_login_date, -1) & "',"
+            strSQL = strSQL & FixDate(m_last_login_date, -1) & ","
             strSQL = strSQL & "" & m_login_count & ","
             strSQL = strSQL & "'" & FixSQL(m_module_access, 20) & "',"
-            strSQL = strSQL & "'" & FixSQL(m_creatondate, -1) & "',"
+            strSQL = strSQL & FixDate(m_creatondate, -1) & ","
             strSQL = strSQL & "'" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "GETDATE(),"
             strSQL = strSQL & "'" & FixSQL(user_id, 15) & "'"
@@ -174,7 +174,7 @@ Public Class clssite_permission
     Public Sub UpdateRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim objDataLib As New P3DataLib.classDataLib(basLogic.ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -208,10 +208,10 @@ Public Class clssite_permission
             'Update into SQL string
             strSQL = "UPDATE site_permission SET "
             strSQL = strSQL & "user_id = '" & FixSQL(m_user_id, 15) & "',"
-            strSQL = strSQL & "last_login_date = '" & FixSQL(m_last_login_date, -1) & "',"
+            strSQL = strSQL & "last_login_date = " & FixDate(m_last_login_date, -1) & ","
             strSQL = strSQL & "login_count = " & m_login_count & "  ,"
             strSQL = strSQL & "module_access = '" & FixSQL(m_module_access, 20) & "',"
-            strSQL = strSQL & "creatondate = '" & FixSQL(m_creatondate, -1) & "',"
+            strSQL = strSQL & "creatondate = " & FixDate(m_creatondate, -1) & ","
             strSQL = strSQL & "enteredby = '" & FixSQL(m_enteredby, 15) & "',"
             strSQL = strSQL & "lastupdated = GETDATE(),"
             strSQL = strSQL & "lastuser_id = '" & FixSQL(user_id, 15) & "'"
@@ -231,7 +231,7 @@ Public Class clssite_permission
     Public Sub DeleteRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim objDataLib As New P3DataLib.classDataLib(basLogic.ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -280,7 +280,7 @@ Public Class clssite_permission
         Dim dtData As DataTable = Nothing
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
