@@ -36,7 +36,7 @@ Public Class clssubsidy
     Public Sub InsertRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim DbObj As New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -84,7 +84,7 @@ Public Class clssubsidy
         Dim DbObj As New P3DataLib.classDataLib(ConnectionString)
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -136,7 +136,7 @@ Public Class clssubsidy
     Public Sub DeleteRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim DbObj As New P3DataLib.classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -158,7 +158,7 @@ Public Class clssubsidy
         Dim DbObj As New P3DataLib.classDataLib(ConnectionString)
         Dim dt As DataTable = Nothing
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex)
             End If
