@@ -140,7 +140,7 @@ Public Class clstask_reference
     Sub InsertRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim cmd As New classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -178,7 +178,7 @@ Public Class clstask_reference
         Dim cmd As New classDataLib(ConnectionString)
         Dim rst As DataTable
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -231,7 +231,7 @@ Public Class clstask_reference
     Sub DeleteRecord(ByVal co_id As String, ByVal site_id As Long, ByVal user_id As String)
         Dim cmd As New classDataLib(ConnectionString)
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
@@ -276,7 +276,7 @@ Public Class clstask_reference
         Dim cmd As New classDataLib(ConnectionString)
         Dim rst As DataTable
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex As New System.Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site_id and or co_id)! ", ex)
             End If
