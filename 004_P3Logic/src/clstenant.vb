@@ -1000,7 +1000,7 @@ Public Class clstenant
         Dim data As New classDataLib(ConnectionString)
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex2 As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", ex2)
             End If
@@ -1229,7 +1229,7 @@ Public Class clstenant
         Dim data As New classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex2 As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", ex2)
             End If
@@ -1384,7 +1384,7 @@ Public Class clstenant
         Try
 
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex2 As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", ex2)
             End If
@@ -1417,7 +1417,7 @@ Public Class clstenant
         Dim data As New classDataLib(ConnectionString)
         Try
             Dim strSQL As String
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim ex2 As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", ex2)
             End If
@@ -1461,7 +1461,7 @@ Public Class clstenant
             occupation = myData.Rows(0).Item("occupation") & ""
             employer = myData.Rows(0).Item("employer") & ""
             Try
-                annual_income = IIf(IsDBNull(myData.Rows(0).Item("annual_income")), 0, Format(myData.Rows(0).Item("annual_income"), "C"))
+                annual_income = IIf(IsDBNull(myData.Rows(0).Item("annual_income")), 0, myData.Rows(0).Item("annual_income"))
             Catch ex As Exception
                 annual_income = 0
             End Try
@@ -1510,27 +1510,27 @@ Public Class clstenant
             custom_bit2 = IIf(IsDBNull(myData.Rows(0).Item("custom_bit2")), 0, myData.Rows(0).Item("custom_bit2"))
             custom_bit3 = IIf(IsDBNull(myData.Rows(0).Item("custom_bit3")), 0, myData.Rows(0).Item("custom_bit3"))
             Try
-                custom_money = IIf(IsDBNull(myData.Rows(0).Item("custom_money")), 0, Format(myData.Rows(0).Item("custom_money"), "C"))
+                custom_money = IIf(IsDBNull(myData.Rows(0).Item("custom_money")), 0, myData.Rows(0).Item("custom_money"))
             Catch ex As Exception
                 custom_money = 0
             End Try
             Try
-                custom_money1 = IIf(IsDBNull(myData.Rows(0).Item("custom_money1")), 0, Format(myData.Rows(0).Item("custom_money1"), "C"))
+                custom_money1 = IIf(IsDBNull(myData.Rows(0).Item("custom_money1")), 0, myData.Rows(0).Item("custom_money1"))
             Catch ex As Exception
                 custom_money1 = 0
             End Try
             Try
-                custom_money2 = IIf(IsDBNull(myData.Rows(0).Item("custom_money2")), 0, Format(myData.Rows(0).Item("custom_money2"), "C"))
+                custom_money2 = IIf(IsDBNull(myData.Rows(0).Item("custom_money2")), 0, myData.Rows(0).Item("custom_money2"))
             Catch ex As Exception
                 custom_money2 = 0
             End Try
             Try
-                custom_money3 = IIf(IsDBNull(myData.Rows(0).Item("custom_money3")), 0, Format(myData.Rows(0).Item("custom_money3"), "C"))
+                custom_money3 = IIf(IsDBNull(myData.Rows(0).Item("custom_money3")), 0, myData.Rows(0).Item("custom_money3"))
             Catch ex As Exception
                 custom_money3 = 0
             End Try
             Try
-                custom_money4 = IIf(IsDBNull(myData.Rows(0).Item("custom_money4")), 0, Format(myData.Rows(0).Item("custom_money4"), "C"))
+                custom_money4 = IIf(IsDBNull(myData.Rows(0).Item("custom_money4")), 0, myData.Rows(0).Item("custom_money4"))
             Catch ex As Exception
                 custom_money4 = 0
             End Try
