@@ -145,9 +145,8 @@ Public Class clstenant_activity_type
 
         Try
             Dim strSQL As String
-            ' Len of a Long is its storage size, not its digit count. So this test only rejects an
-            ' empty co_id.
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            ' A site_id of 0 or an empty co_id is refused.
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim E As New System.Exception
                 Throw New System.Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", E)
             End If
@@ -208,7 +207,7 @@ Public Class clstenant_activity_type
             Dim LclRS As DataTable
 
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim E As New System.Exception
                 Throw New System.Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", E)
             End If
@@ -272,7 +271,7 @@ Public Class clstenant_activity_type
         Try
             Dim strSQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim E As New System.Exception
                 Throw New System.Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", E)
             End If
@@ -301,7 +300,7 @@ Public Class clstenant_activity_type
         Try
             Dim strSQL As String
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim E As New System.Exception
                 Throw New System.Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", E)
             End If
@@ -352,8 +351,8 @@ Public Class clstenant_activity_type
             ' suffix that is not a number makes the convert fail, so the call throws.
             strSQL = "SELECT ISNULL(max(convert(int,right(tenant_activity_type_id,(len(tenant_activity_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM tenant_activity_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             LclRS = LclDB.GetDataTable(strSQL)
-            ' With no rows, MAX is NULL and Total is empty. The result is then just the prefix,
-            ' for example "AB12".
+            ' With no rows, ISNULL turns the NULL MAX into 0, so the first id ends in 1, for
+            ' example "AB121".
             MyID = UCase(Trim(co_id) & Trim(site_id) & Trim(LclRS.Rows(0)!Total & ""))
         Catch ex As Exception
             Throw New System.Exception("classtenant_activity_type::Settenant_activity_type::Error occured." & ex.ToString, ex)
