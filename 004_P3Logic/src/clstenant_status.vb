@@ -155,7 +155,7 @@ Public Class clstenant_status
 
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -215,7 +215,7 @@ Public Class clstenant_status
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -271,7 +271,7 @@ Public Class clstenant_status
 
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", New Exception())
             End If
 
@@ -304,7 +304,7 @@ Public Class clstenant_status
 
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", New Exception())
             End If
 
@@ -372,8 +372,8 @@ Public Class clstenant_status
                         "WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
             dt = dc.GetDataTable(cmdstring)
 
-            ' With no rows for the company and site, max returns NULL, so Total is empty and the
-            ' result is just co_id and site_id with no number, for example "AB3".
+            ' With no rows for the company and site, ISNULL turns the NULL max into 0, so the
+            ' result ends in 1, for example "AB31".
             Settenant_statusID = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
 
             Exit Function
