@@ -157,7 +157,7 @@ Public Class clstermination_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -212,7 +212,7 @@ Public Class clstermination_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Update_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -275,7 +275,7 @@ Public Class clstermination_type
 
         Try
 
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Delete_Record: Domain restrictions missing (site_id and or co_id)! ", err)
             End If
@@ -303,7 +303,7 @@ Public Class clstermination_type
         Dim p3Data As New P3DataLib.classDataLib(basLogic.ConnectionString)
 
         Try
-            If Len(site_id) < 1 Or Len(co_id) < 1 Then
+            If site_id = 0 Or Len(co_id) < 1 Then
                 Dim err As New Exception
                 Throw New Exception("Get_Record: Domain restrictions missing (site id  or company id)! ", err)
             End If
@@ -356,13 +356,12 @@ Public Class clstermination_type
         Try
 
             ' A code whose suffix is not numeric makes the int conversion fail, and the error is
-            ' rethrown below. With no rows for the site, MAX gives NULL.
+            ' rethrown below. With no rows for the site, ISNULL turns the NULL MAX into 0.
             mySQL = "SELECT ISNULL(max(convert(int,right(termination_type_id,(len(termination_type_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM termination_type WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
 
             mytable = p3Data.GetDataTable(mySQL)
 
-            ' When Total is NULL it becomes "", so the result is the prefix alone, such as "AB12".
-            ' The whole code is uppercased.
+            ' Total is then 1, giving a first code such as "AB121". The whole code is uppercased.
             Settermination_typeID = UCase(Trim(co_id) & Trim(site_id) & Trim(mytable.Rows(0).Item("Total") & ""))
 
         Catch err As Exception
