@@ -1,3 +1,0 @@
-Partial Public Class frmSystemPref
-    Inherits clsP3DetailForm
-End Class
