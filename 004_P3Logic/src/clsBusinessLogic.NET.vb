@@ -670,9 +670,9 @@ Public Class clsBusinessLogic
                 myTrans.bank_account_id = bank_account_id
             End If
             '''call insert function
-            Dim gdteap As Object
-            gdteap = New Collection
-            Dim pglgap As New GLLogic.GLLogic
+            Dim lineItems As Object
+            lineItems = New Collection
+            Dim myGLLogic As New GLLogic.GLLogic
             Dim glCheck As GLLogic.clsCheckItems
             ' A refund check is written from the given bank account, with one item on account 6031
             ' for the absolute amount, payable to the tenant's name and address. If SubmitCheck
@@ -683,7 +683,7 @@ Public Class clsBusinessLogic
                     glCheck.account_code = 6031
                     glCheck.amount = Math.Abs(amount)
                     glCheck.description = "Check"
-                    gdteap.Add(glCheck)
+                    lineItems.Add(glCheck)
                     Dim myDepMethod As New GLLogic.clsbank_account
                     myDepMethod.bank_account_id = bank_account_id
                     myDepMethod.GetRecord(co_id, enteredby)
@@ -691,7 +691,7 @@ Public Class clsBusinessLogic
                     myTenant.tenant_id = tenant_id
                     myTenant.GetRecord(co_id, site_id, enteredby)
                     Dim myJrn As GLLogic.clsjournal
-                    myJrn = pglgap.SubmitCheck(co_id, myDepMethod.bank_account_id, myDepMethod.account_code, 0, t_date.ToShortDateString, Math.Abs(amount), pglgap.CheckAmountToWords(Math.Abs(amount)), myTenant.first_name & " " & myTenant.last_name, myTenant.address & vbCrLf & myTenant.city & vbCrLf & myTenant.state & " " & myTenant.zip, myTenant.tenant_id, myTenant.site_id, "Tenant", "Tenant Check", enteredby, True, False, gdteap, "P3")
+                    myJrn = myGLLogic.SubmitCheck(co_id, myDepMethod.bank_account_id, myDepMethod.account_code, 0, t_date.ToShortDateString, Math.Abs(amount), myGLLogic.CheckAmountToWords(Math.Abs(amount)), myTenant.first_name & " " & myTenant.last_name, myTenant.address & vbCrLf & myTenant.city & vbCrLf & myTenant.state & " " & myTenant.zip, myTenant.tenant_id, myTenant.site_id, "Tenant", "Tenant Check", enteredby, True, False, lineItems, "P3")
                     If Not myJrn Is Nothing Then
                         myTrans.journal_id = myJrn.journal_id
                         myTrans.InsertRecord(co_id, site_id, enteredby)
@@ -706,21 +706,21 @@ Public Class clsBusinessLogic
                     myGL.account_code = myType.account_code
                     myGL.debit = 0
                     myGL.credit = Math.Abs(amount)
-                    myGL.note = pglgap.GLAccountDescription(co_id, myGL.account_code)
-                    gdteap.Add(myGL)
+                    myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
+                    lineItems.Add(myGL)
                     myGL = New GLLogic.clsgl_trx
                     myGL.account_code = 1006
                     myGL.debit = Math.Abs(amount)
                     myGL.credit = 0
-                    myGL.note = pglgap.GLAccountDescription(co_id, myGL.account_code)
-                    gdteap.Add(myGL)
+                    myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
+                    lineItems.Add(myGL)
                     Dim myJrn As GLLogic.clsjournal
                     ' The journal is created first so its id can be stored on the row. The
                     ' reference back is added after the insert because it needs the new trans_id.
-                    myJrn = pglgap.AddJournalEntry(co_id, "P3Transaction: Auto Journal ", t_date, enteredby, gdteap, "P3", "")
+                    myJrn = myGLLogic.AddJournalEntry(co_id, "P3Transaction: Auto Journal ", t_date, enteredby, lineItems, "P3", "")
                     myTrans.journal_id = myJrn.journal_id
                     myTrans.InsertRecord(co_id, site_id, enteredby)
-                    pglgap.AddJournalReference(co_id, myJrn.journal_id, myTrans.trans_id, enteredby)
+                    myGLLogic.AddJournalReference(co_id, myJrn.journal_id, myTrans.trans_id, enteredby)
                 End If
             ElseIf myTrans.effect = P3Logic.clsBusinessLogic.tranDeposit Then
                 ' The refund check is drawn on the bank account recorded on the original deposit.
@@ -730,7 +730,7 @@ Public Class clsBusinessLogic
                     glCheck.account_code = 2022
                     glCheck.amount = Math.Abs(myOriginalTran.debit)
                     glCheck.description = "Security Deposit Refund"
-                    gdteap.Add(glCheck)
+                    lineItems.Add(glCheck)
                     Dim myDepMethod As New GLLogic.clsbank_account
                     myDepMethod.bank_account_id = myOriginalTran.bank_account_id
                     myDepMethod.GetRecord(co_id, enteredby)
@@ -738,7 +738,7 @@ Public Class clsBusinessLogic
                     myTenant.tenant_id = tenant_id
                     myTenant.GetRecord(co_id, site_id, enteredby)
                     Dim myJrn As GLLogic.clsjournal
-                    myJrn = pglgap.SubmitCheck(co_id, myDepMethod.bank_account_id, myDepMethod.account_code, 0, t_date.ToShortDateString, Math.Abs(myOriginalTran.debit), pglgap.CheckAmountToWords(Math.Abs(amount)), myTenant.first_name & " " & myTenant.last_name, myTenant.address & vbCrLf & myTenant.city & vbCrLf & myTenant.state & " " & myTenant.zip, myTenant.tenant_id, myTenant.site_id, "Tenant", "Security Deposit Refund", enteredby, True, False, gdteap, "P3")
+                    myJrn = myGLLogic.SubmitCheck(co_id, myDepMethod.bank_account_id, myDepMethod.account_code, 0, t_date.ToShortDateString, Math.Abs(myOriginalTran.debit), myGLLogic.CheckAmountToWords(Math.Abs(amount)), myTenant.first_name & " " & myTenant.last_name, myTenant.address & vbCrLf & myTenant.city & vbCrLf & myTenant.state & " " & myTenant.zip, myTenant.tenant_id, myTenant.site_id, "Tenant", "Security Deposit Refund", enteredby, True, False, lineItems, "P3")
 
                     ' The original deposit is marked refunded (700) whether or not a check journal
                     ' came back.
@@ -766,19 +766,19 @@ Public Class clsBusinessLogic
                 myGL.account_code = 1006
                 myGL.debit = 0
                 myGL.credit = Math.Abs(amount)
-                myGL.note = pglgap.GLAccountDescription(co_id, myGL.account_code)
-                gdteap.Add(myGL)
+                myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
+                lineItems.Add(myGL)
                 myGL = New GLLogic.clsgl_trx
                 myGL.account_code = 6031
                 myGL.debit = Math.Abs(amount)
                 myGL.credit = 0
-                myGL.note = pglgap.GLAccountDescription(co_id, myGL.account_code)
-                gdteap.Add(myGL)
+                myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
+                lineItems.Add(myGL)
                 Dim myJrn As GLLogic.clsjournal
-                myJrn = pglgap.AddJournalEntry(co_id, "P3Transaction: Auto Journal ", t_date, enteredby, gdteap, "P3", "")
+                myJrn = myGLLogic.AddJournalEntry(co_id, "P3Transaction: Auto Journal ", t_date, enteredby, lineItems, "P3", "")
                 myTrans.journal_id = myJrn.journal_id
                 myTrans.InsertRecord(co_id, site_id, enteredby)
-                pglgap.AddJournalReference(co_id, myJrn.journal_id, myTrans.trans_id, enteredby)
+                myGLLogic.AddJournalReference(co_id, myJrn.journal_id, myTrans.trans_id, enteredby)
             Else
                 ' All other types, credit-effect types other than Misc_Credit among them, are
                 ' inserted with no journal.
@@ -2183,24 +2183,24 @@ Public Class clsBusinessLogic
             ElseIf myTrans.trans_code = P3TransType.Misc_Credit Then
                 ' This posts the mirror of the ProcessTrans entry: 1006 Dr and 6031 Cr for the
                 ' credit's absolute amount, dated today. The two must be changed together.
-                Dim gdteap
-                gdteap = New Collection
-                Dim pglgap As New GLLogic.GLLogic
+                Dim lineItems
+                lineItems = New Collection
+                Dim myGLLogic As New GLLogic.GLLogic
 
                 Dim myGL As New GLLogic.clsgl_trx
                 myGL.account_code = 1006
                 myGL.debit = Math.Abs(myTrans.credit)
                 myGL.credit = 0
-                myGL.note = pglgap.GLAccountDescription(co_id, myGL.account_code)
-                gdteap.Add(myGL)
+                myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
+                lineItems.Add(myGL)
                 myGL = New GLLogic.clsgl_trx
                 myGL.account_code = 6031
                 myGL.debit = 0
                 myGL.credit = Math.Abs(myTrans.credit)
-                myGL.note = pglgap.GLAccountDescription(co_id, myGL.account_code)
-                gdteap.Add(myGL)
+                myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
+                lineItems.Add(myGL)
                 Dim myJrn As GLLogic.clsjournal
-                myJrn = pglgap.AddJournalEntry(co_id, "P3 Auto Journal: Misc Tenant Credit Reversal: " & myTrans.trans_id, Now.ToShortDateString, enteredby, gdteap, myTrans.trans_id, "")
+                myJrn = myGLLogic.AddJournalEntry(co_id, "P3 Auto Journal: Misc Tenant Credit Reversal: " & myTrans.trans_id, Now.ToShortDateString, enteredby, lineItems, myTrans.trans_id, "")
 
 
             ElseIf myTrans.effect = P3Logic.clsBusinessLogic.tranDeposit Then
