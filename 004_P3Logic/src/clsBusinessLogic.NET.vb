@@ -680,7 +680,7 @@ Public Class clsBusinessLogic
             If myTrans.effect = P3Logic.clsBusinessLogic.tranDebit Then
                 If myTrans.trans_code = P3TransType.Tenant_Refund_Check Then
                     glCheck = New GLLogic.clsCheckItems
-                    glCheck.account_code = 6031
+                    glCheck.account_code = GLLogic.GLLogic.Misc_Expense_Account
                     glCheck.amount = Math.Abs(amount)
                     glCheck.description = "Check"
                     lineItems.Add(glCheck)
@@ -709,7 +709,7 @@ Public Class clsBusinessLogic
                     myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
                     lineItems.Add(myGL)
                     myGL = New GLLogic.clsgl_trx
-                    myGL.account_code = 1006
+                    myGL.account_code = GLLogic.GLLogic.Accounts_Receivable_Asset_Account
                     myGL.debit = Math.Abs(amount)
                     myGL.credit = 0
                     myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
@@ -727,7 +727,7 @@ Public Class clsBusinessLogic
                 ' It has one item on account 2022 for that deposit's amount.
                 If myTrans.trans_code = P3TransType.Security_Deposit_Refund Then
                     glCheck = New GLLogic.clsCheckItems
-                    glCheck.account_code = 2022
+                    glCheck.account_code = GLLogic.GLLogic.Security_Deposit_Liability_Account
                     glCheck.amount = Math.Abs(myOriginalTran.debit)
                     glCheck.description = "Security Deposit Refund"
                     lineItems.Add(glCheck)
@@ -763,13 +763,13 @@ Public Class clsBusinessLogic
                 ' A miscellaneous credit posts 1006 Cr and 6031 Dr for the absolute amount. This
                 ' branch is reached only for types whose effect is neither D nor N.
                 Dim myGL As New GLLogic.clsgl_trx
-                myGL.account_code = 1006
+                myGL.account_code = GLLogic.GLLogic.Accounts_Receivable_Asset_Account
                 myGL.debit = 0
                 myGL.credit = Math.Abs(amount)
                 myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
                 lineItems.Add(myGL)
                 myGL = New GLLogic.clsgl_trx
-                myGL.account_code = 6031
+                myGL.account_code = GLLogic.GLLogic.Misc_Expense_Account
                 myGL.debit = Math.Abs(amount)
                 myGL.credit = 0
                 myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
@@ -1636,10 +1636,10 @@ Public Class clsBusinessLogic
                 myChild.bedrooms = CDec(sBD)
                 myChild.address = sAddress
                 myChild.square_footage = sSF
-                myChild.property_status_code = 100
+                myChild.property_status_code = P3PropertyStatus.statusVacant
                 myChild.property_status_id = GetPropertyStatusIDByCode(myChild.property_status_code, site_id, co_id)
-                myChild.property_type_code = 103
-                myChild.property_type_id = GetPropertyTypeIDByCode(103, site_id, co_id)
+                myChild.property_type_code = P3PropertyType.Unit
+                myChild.property_type_id = GetPropertyTypeIDByCode(P3PropertyType.Unit, site_id, co_id)
                 myChild.rent = dRent
                 myChild.deposit_amount = dDeposit
 
@@ -1813,7 +1813,7 @@ Public Class clsBusinessLogic
                 Try
                     If strEntity = "account" Then
                         Dim myAccountType As New clsaccount
-                        myAccountType.account_id = CStr(strKeyValue)
+                        myAccountType.account_id = strKeyValue
                         myAccountType.GetRecord(co_id, "")
                         strSQL = "select count(*) as total from gl_trx where co_id = '" & SqlText(co_id) & "' and account_code = " & CStr(myAccountType.account_type_code)
                         dTable = myData.GetDataTable(strSQL)
@@ -2188,13 +2188,13 @@ Public Class clsBusinessLogic
                 Dim myGLLogic As New GLLogic.GLLogic
 
                 Dim myGL As New GLLogic.clsgl_trx
-                myGL.account_code = 1006
+                myGL.account_code = GLLogic.GLLogic.Accounts_Receivable_Asset_Account
                 myGL.debit = Math.Abs(myTrans.credit)
                 myGL.credit = 0
                 myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
                 lineItems.Add(myGL)
                 myGL = New GLLogic.clsgl_trx
-                myGL.account_code = 6031
+                myGL.account_code = GLLogic.GLLogic.Misc_Expense_Account
                 myGL.debit = 0
                 myGL.credit = Math.Abs(myTrans.credit)
                 myGL.note = myGLLogic.GLAccountDescription(co_id, myGL.account_code)
