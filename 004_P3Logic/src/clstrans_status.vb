@@ -368,7 +368,7 @@ Public Class clstrans_status
 			Throw New Exception("clstrans_status::GetRecord::Error occured." & e.ToString, e)
 		Finally
 			If (myData IsNot Nothing) Then
-				CType(myData, IDisposable).Dispose()
+				myData.Dispose()
 			End If
 		End Try
 
@@ -395,7 +395,7 @@ Public Class clstrans_status
 			Throw New Exception("classtrans_status::Settrans_status::Error occured." & e.ToString, e)
 		Finally
 			If (myData IsNot Nothing) Then
-				CType(myData, IDisposable).Dispose()
+				myData.Dispose()
 			End If
 		End Try
 		Return strRes
