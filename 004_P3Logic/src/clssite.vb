@@ -282,18 +282,18 @@ Public Class clssite
       Try
 
          Dim strSQL As String
-         Dim bb As clsP3IDGen
+         Dim objIDGen As clsP3IDGen
          ' Len of an empty or Nothing co_id is 0, so a missing company code throws before any
          ' number is generated.
          If Len(site_id) < 1 Or Len(co_id) < 1 Then
             Dim p3ex As New Exception
             Throw New Exception("Insert_Record: Domain restrictions missing (site_id and or co_id)! ", p3ex)
          End If
-         bb = New clsP3IDGen
+         objIDGen = New clsP3IDGen
          ' The number stored is the one returned by clsP3IDGen.SetEntityID, not the site_id passed
          ' in. It is written back to the site_id property so the caller can read it, which raises
          ' site_id_Changed.
-         site_id = CLng(bb.SetEntityID(co_id, site_id, "site", "site_id"))
+         site_id = CLng(objIDGen.SetEntityID(co_id, site_id, "site", "site_id"))
          Me.site_id = site_id
          ' Set on the field, so no enteredby_Changed event is raised. On a new row, enteredby and
          ' lastuser_id both get user_id.
@@ -378,7 +378,7 @@ Public Class clssite
          End If
 
          ' Check to see if row has been updated (changed) since last SELECT
-         If CStr(CStr(r.Rows(0)("lastupdated") & "")).Length > 1 Then
+         If CStr(r.Rows(0)("lastupdated") & "").Length > 1 Then
             ' The full date and time of day are compared, so a save made after the read, even
             ' later on the same day, stops the update.
             If CDate(CStr(r.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
@@ -537,7 +537,7 @@ Public Class clssite
 
    End Sub
    Public Function SetsiteID(ByVal co_id As String, ByVal site_id As Long) As String
-      Dim jr As System.Data.DataTable = Nothing
+      Dim r As System.Data.DataTable = Nothing
       Dim db As New P3DataLib.classDataLib(ConnectionString)
       Try
 
@@ -546,14 +546,14 @@ Public Class clssite
 
          ' With no matching row, MAX returns NULL, which ISNULL turns into 0, so Total is 1.
          strSQL = "SELECT ISNULL(max(convert(int,right(site_id,(len(site_id) - len(co_id + convert(varchar(15),site_id)))))), 0) + 1 AS Total FROM site WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
-         jr = db.GetDataTable(strSQL)
+         r = db.GetDataTable(strSQL)
          ' Each part is trimmed and the whole is upper-cased: co_id "ab ", site_id 12 and Total 3
          ' give "AB123".
-         Return UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(jr.Rows(0)("Total") & ""))
+         Return UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(r.Rows(0)("Total") & ""))
       Catch ex As Exception
          Throw New Exception("classsite::Setsite::Error occured." & ex.ToString, ex)
       Finally
-         If Not jr Is Nothing Then jr.Dispose()
+         If Not r Is Nothing Then r.Dispose()
       End Try
 
    End Function
