@@ -321,7 +321,6 @@ Public Class clsproperty_status
         Dim ds As DataTable = Nothing
         Dim sqlstring As String
         Try
-            Dim myguid As String
             ' The identifier is the company code, then the business unit number, then a counter,
             ' so this strips that prefix, reads the rest as an integer and adds one to the
             ' highest. For example, co_id "AB" and site_id 3 with rows "AB31" and "AB312" give 13,
@@ -330,8 +329,7 @@ Public Class clsproperty_status
             ds = classlib.GetDataTable(sqlstring)
             ' With no rows for the company and unit, ISNULL turns MAX's NULL into 0, so Total is
             ' 1, such as "AB31".
-            myguid = UCase(Trim(co_id) & Trim(site_id) & Trim(ds.Rows.Item(0)("Total") & ""))
-            Return myguid
+            Return UCase(Trim(co_id) & Trim(site_id) & Trim(ds.Rows.Item(0)("Total") & ""))
         Catch ex As Exception
             Throw New Exception("classproperty_status::Setproperty_status::Error occured." & ex.ToString, ex)
         Finally
