@@ -419,7 +419,6 @@ Public Class clstenant_type
         Dim dt As DataTable = Nothing
         Dim cnt As New classDataLib(basLogic.ConnectionString)
         Dim sSql As String
-        Dim sCo_Site As String
         Try
             ' The id is co_id followed by site_id and a number. The prefix length is cut off, the
             ' rest is read as an int, and the highest plus one is returned. For example, co_id
@@ -432,8 +431,7 @@ Public Class clstenant_type
 
             ' With no rows for this company and site, ISNULL turns the NULL MAX into 0, so Total
             ' is 1. From the example, that is "AB121".
-            sCo_Site = UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
-            Return sCo_Site
+            Return UCase(Trim(co_id) & Trim(site_id) & Trim(dt.Rows(0)("Total") & ""))
         Catch ex As Exception
             Throw New Exception("classtenant_type::Settenant_type::Error occured." & ex.ToString, ex)
         Finally
