@@ -385,7 +385,6 @@ Public Class clsproperty_owner
         Try
             Dim strSQL As String
 
-            Dim property_ownerID As String
             ' The owner number is co_id, then site_id, then a sequence number. The sequence is
             ' whatever follows that prefix, taken as an int, plus one. For example, co_id "AB",
             ' site_id 7 and a highest owner_id of "AB712" give right("AB712", 5 - 3) = "12", so
@@ -395,9 +394,7 @@ Public Class clsproperty_owner
             dt = DataLib.GetDataTable(strSQL)
             ' With no rows for this company and site, ISNULL makes Total 1, for example "AB71".
             ' For the example above the result is "AB713".
-            property_ownerID = UCase(Trim(co_id) & Trim(site_id) & Trim(CStr(dt.Rows(0)("Total") & "")))
-
-            Return property_ownerID
+            Return UCase(Trim(co_id) & Trim(site_id) & Trim(CStr(dt.Rows(0)("Total") & "")))
         Catch eX As Exception
             Throw New Exception("classproperty_owner::Setproperty_owner::Error occured." & eX.ToString, eX)
         Finally
