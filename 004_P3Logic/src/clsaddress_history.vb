@@ -242,12 +242,10 @@ Public Class clsaddress_history
     ''' FixSQL and wrapped in quotes.
     ''' </summary>
     Private Function FixDate(ByVal strIn As String, ByVal iLen As Integer) As String
-        Dim fd As String
         If strIn = "" Then
             FixDate = "NULL"
         Else
-            fd = FixSQL(strIn, iLen)
-            FixDate = "'" & fd & "'"
+            FixDate = "'" & FixSQL(strIn, iLen) & "'"
         End If
     End Function
 
@@ -496,7 +494,6 @@ Public Class clsaddress_history
         Dim dt As DataTable
         Dim strSQL As String
         Dim db As classDataLib = New classDataLib(ConnectionString)
-        Dim strID As String
 
         Try
 
@@ -506,8 +503,7 @@ Public Class clsaddress_history
 
             ' With no rows for this company and site, Total is 1, such as "AB71". The whole ID is
             ' upper-cased, but the lookup above used co_id as passed.
-            strID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0)("Total") & ""))
-            Setaddress_historyID = strID
+            Setaddress_historyID = UCase(Trim(co_id) & Trim(CStr(site_id)) & Trim(dt.Rows(0)("Total") & ""))
 
         Catch excpt As Exception
             Throw New System.Exception("classaddress_history::Setaddress_history::Error occured." & excpt.ToString(), excpt)
