@@ -118,16 +118,12 @@ Public Class clsvendor_type
     End Function
     Private Function FixDate(ByVal strIn As String, ByVal iLen As Integer) As String
 
-        Dim str As String
-
         If strIn = "" Then
             FixDate = "NULL"
             Exit Function
         End If
 
-        str = "'" & FixSQL(strIn, iLen) & "'"
-
-        FixDate = str
+        FixDate = "'" & FixSQL(strIn, iLen) & "'"
 
     End Function
 
