@@ -172,7 +172,7 @@ Public Class clsnotes
 		'Inserts current row into the notes table
 		'************************************************
 		Dim sSQL As String
-		Dim gl As New classDataLib(ConnectionString)
+		Dim db As New classDataLib(ConnectionString)
 		Try
 			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim ex As New Exception
@@ -209,7 +209,7 @@ Public Class clsnotes
 			sSQL = sSQL & "'" & FixSQL(m_enteredby, 15) & "',"
 			sSQL = sSQL & "'" & FixSQL(user_id, 15) & "',"
 			sSQL = sSQL & "GETDATE()"
-			gl.ExecuteSQL(sSQL)
+			db.ExecuteSQL(sSQL)
 		Catch ex As Exception
 			Throw New Exception("classnotes::InsertRecord::Error occured." & ex.ToString, ex)
 		End Try
@@ -221,7 +221,7 @@ Public Class clsnotes
 		'************************************************
 		Dim sSQL As String
 		Dim rsRecord As DataTable
-		Dim gl As New classDataLib(ConnectionString)
+		Dim db As New classDataLib(ConnectionString)
 
 		Try
 			If site_id = 0 Or Len(co_id) < 1 Then
@@ -233,7 +233,7 @@ Public Class clsnotes
 			sSQL = sSQL & " WHERE notes_id = '" & Replace(notes_id, "'", "''") & "'"
 			sSQL = sSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 			sSQL = sSQL & " AND site_id = " & site_id & " "
-			rsRecord = gl.GetDataTable(sSQL)
+			rsRecord = db.GetDataTable(sSQL)
 			If rsRecord.Rows.Count < 1 Then
 				Dim ex As New Exception
 				Throw New Exception("Update_Record: Record not found in database! ", ex)
@@ -258,7 +258,7 @@ Public Class clsnotes
             sSQL = sSQL & " WHERE notes_id = '" & Replace(notes_id, "'", "''") & "'"
             sSQL = sSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 			sSQL = sSQL & " AND site_id = " & site_id & " "
-			gl.ExecuteSQL(sSQL)
+			db.ExecuteSQL(sSQL)
             Me.InDatabase = True
 		Catch ex As Exception
 			Throw New Exception("classnotes::UpdateRecord::Error occured." & ex.ToString, ex)
@@ -271,7 +271,7 @@ Public Class clsnotes
 		'Deletes current row from the notes table
 		'************************************************
 		Dim sSQL As String
-		Dim gl As New classDataLib(ConnectionString)
+		Dim db As New classDataLib(ConnectionString)
 		Try
 			If site_id = 0 Or Len(co_id) < 1 Then
 				Dim ex As New Exception
@@ -281,7 +281,7 @@ Public Class clsnotes
 			sSQL = sSQL & " WHERE notes_id = '" & Replace(m_notes_id, "'", "''") & "'"
 			sSQL = sSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
             sSQL = sSQL & " AND site_id = " & site_id & " "
-			gl.ExecuteSQL(sSQL)
+			db.ExecuteSQL(sSQL)
 		Catch ex As Exception
 			Throw New Exception("classm_company::DeleteRecord::Error occured." & ex.ToString, ex)
 		Finally
@@ -292,7 +292,7 @@ Public Class clsnotes
 		'************************************************
 		'Get row from the notes table
 		'************************************************
-		Dim gl As New classDataLib(ConnectionString)
+		Dim db As New classDataLib(ConnectionString)
 		Dim rsRecord As DataTable
 		Dim sSQL As String
 
@@ -305,7 +305,7 @@ Public Class clsnotes
 			sSQL = "SELECT *,GETDATE() AS snapshot_time FROM notes WHERE notes_id = '" & Replace(notes_id, "'", "''") & "'"
 			sSQL = sSQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "
 			sSQL = sSQL & " AND site_id = " & site_id & " "
-			rsRecord = gl.GetDataTable(sSQL)
+			rsRecord = db.GetDataTable(sSQL)
 			If rsRecord.Rows.Count < 1 Then
 				Dim ex As New Exception
 				Throw New Exception("Record not found in database! " & vbCrLf & vbCrLf & "SQL -> " & sSQL, ex)
@@ -337,11 +337,11 @@ Public Class clsnotes
 
 	Public Function SetnotesID(ByVal co_id As String, ByVal site_id As Long) As String
 		Dim rs As DataTable
-		Dim gl As New classDataLib(ConnectionString)
+		Dim db As New classDataLib(ConnectionString)
 		Dim sSQL As String
 		Try
 			sSQL = "SELECT isnull(max(convert(int,right(notes_id,(len(notes_id) - len(co_id + convert(varchar(15),site_id)))))),0) + 1 AS Total FROM notes WHERE site_id = " & site_id & " AND co_id = '" & Replace(co_id, "'", "''") & "'"
-			rs = gl.GetDataTable(sSQL)
+			rs = db.GetDataTable(sSQL)
 			SetnotesID = UCase(Trim(co_id) & Trim(site_id) & Trim(CStr(rs.Rows(0)("Total") & "")))
 		Catch ex As Exception
 			Throw New Exception("classnotes::Setnotes::Error occured." & ex.ToString, ex)
