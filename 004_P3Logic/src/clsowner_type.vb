@@ -150,8 +150,8 @@ Public Class clsowner_type
             ' An empty ID is replaced by a generated one before the insert. Setting it through the
             ' property also raises owner_type_id_Changed.
             If Len(owner_type_id) < 1 Then
-                Dim randomID As New clsP3IDGen
-                owner_type_id = randomID.SetEntityID(co_id, site_id, "owner_type", "owner_type_id")
+                Dim objIDGen As New clsP3IDGen
+                owner_type_id = objIDGen.SetEntityID(co_id, site_id, "owner_type", "owner_type_id")
             End If
 
             ' Sets the field directly, so enteredby_Changed is not raised on insert.
