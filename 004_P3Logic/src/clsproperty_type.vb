@@ -170,8 +170,8 @@ Public Class clsproperty_type
             ' A new ID is made only when none is set, so a preset property_type_id is inserted as
             ' it is.
             If Len(property_type_id) < 1 Then
-                Dim lcid As New clsP3IDGen
-                property_type_id = lcid.SetEntityID(co_id, site_id, "property_type", "property_type_id")
+                Dim objIDGen As New clsP3IDGen
+                property_type_id = objIDGen.SetEntityID(co_id, site_id, "property_type", "property_type_id")
             End If
             ' The inserting user always replaces any enteredby value already on the object.
             m_enteredby = user_id
