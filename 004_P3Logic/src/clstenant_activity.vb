@@ -154,8 +154,8 @@ Public Class clstenant_activity
             End If
 
             If Len(tenant_activity_id) < 1 Then
-                Dim dg As New clsP3IDGen
-                tenant_activity_id = dg.SetEntityID(co_id, site_id, "tenant_activity", "tenant_activity_id")
+                Dim objIDGen As New clsP3IDGen
+                tenant_activity_id = objIDGen.SetEntityID(co_id, site_id, "tenant_activity", "tenant_activity_id")
             End If
 
             m_enteredby = user_id
