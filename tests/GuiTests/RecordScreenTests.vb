@@ -1,7 +1,7 @@
 Imports p3_gui
 
 ''' <summary>
-''' The record screens of issue 10: a list form (New, Detail, Delete, Refresh) inside the main
+''' The record screens: a list form (New, Detail, Delete, Refresh) inside the main
 ''' window and the detail form it opens, saving through its cls class.
 ''' </summary>
 Public Class RecordScreenTests
