@@ -2,7 +2,7 @@ Imports P3Logic
 Imports p3_gui
 
 ''' <summary>
-''' Tenants, leases and rent (issue 11), on a property with two units made through the program's
+''' Tenants, leases and rent, on a property with two units made through the program's
 ''' own property logic; each job driven through its form as a user does.
 ''' </summary>
 Public Class TenantTests
@@ -450,7 +450,7 @@ Public Class TenantTests
         Said("Create tenant lease with the following properties:", "Lease was created successfully!")
     End Sub
 
-    ' Tenant screening (issue 25): the provider that the vendor service lists, chosen in System
+    ' Tenant screening: the provider that the vendor service lists, chosen in System
     ' Settings, and reports requested from the tenant window's screening tab.
 
     ''' <summary>System Settings, IXTS Screening tab: the listed provider chosen with the account's user ID and password, and saved;
