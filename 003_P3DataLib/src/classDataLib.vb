@@ -140,7 +140,6 @@ Public Class classDataLib
 
     Public Function ExecuteSQL(ByVal strSQL As String) As Long
         Dim cmd As New SqlCommand
-        Dim rc As Long
 
         Try
             Call CheckConnection()
@@ -148,8 +147,7 @@ Public Class classDataLib
             cmd.Connection = _mainConnection
             ' This needs the connection opened by CheckConnection and returns the number of rows
             ' affected.
-            rc = cmd.ExecuteNonQuery
-            Return rc
+            Return cmd.ExecuteNonQuery
         Catch ex As Exception
             Throw New Exception("classDataLib::ExecuteSQL --> " & ex.ToString, ex)
         Finally
