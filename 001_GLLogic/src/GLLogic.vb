@@ -797,8 +797,7 @@ Public Class GLLogic
             sSQL = sSQL & " and gl_trx.account_code = account.account_code "
             sSQL = sSQL & " and account.co_id = '" & Replace(co_id, "'", "''") & "'"
             sSQL = sSQL & " order by t_date asc"
-            Dim dt As DataTable = dp.GetDataTable(sSQL)
-            Return dt
+            Return dp.GetDataTable(sSQL)
         Catch ex As Exception
             Throw New Exception("GLLogic::GetLedgerDataTable::", ex)
         End Try
@@ -995,8 +994,7 @@ Public Class GLLogic
             sSQL = sSQL & " and register.co_id = '" & Replace(co_id, "'", "''") & "'"
             sSQL = sSQL & " and register.account_code = " & account_code
             sSQL = sSQL & " order by register.check_date desc"
-            Dim dt As DataTable = dp.GetDataTable(sSQL)
-            Return dt
+            Return dp.GetDataTable(sSQL)
         Catch ex As Exception
             Throw New Exception("GLLogic::GetChecksToPrintDT::", ex)
         End Try
@@ -1134,8 +1132,7 @@ Public Class GLLogic
             sSQL = sSQL & " and (select sum(balance) from payable_line "
             sSQL = sSQL & " where payable_line.payable_id = payable.payable_id) > 0 "
             sSQL = sSQL & " and payable.status <> 'Void'"
-            Dim dt As DataTable = dp.GetDataTable(sSQL)
-            Return dt
+            Return dp.GetDataTable(sSQL)
         Catch ex As Exception
             Throw New Exception("GLLogic::GetBillsDueDT::", ex)
         End Try
@@ -1317,8 +1314,7 @@ Public Class GLLogic
             sSQL = sSQL & " from payable"
             sSQL = sSQL & " where payable.co_id = '" & Replace(co_id, "'", "''") & "'"
             sSQL = sSQL & " and payable.vendor_id = '" & Replace(vendor_id, "'", "''") & "'"
-            Dim dt As DataTable = dp.GetDataTable(sSQL)
-            Return dt
+            Return dp.GetDataTable(sSQL)
         Catch ex As Exception
             Throw New Exception("GLLogic::GetVendorBillsDT::", ex)
         End Try
