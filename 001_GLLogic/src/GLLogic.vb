@@ -649,11 +649,9 @@ Public Class GLLogic
                 If MyLine.debit <= 0 And MyLine.credit <= 0 Then
                     Throw New Exception("GLLogic:: An invalid line-item was found this Journal!", New Exception)
                 End If
-                dcredit = dcredit + MyLine.debit
-                dDebit = dDebit + MyLine.credit
+                dDebit = dDebit + MyLine.debit
+                dcredit = dcredit + MyLine.credit
             Next
-            ' The totals are compared only for equality, so which variable holds which side does
-            ' not change the result.
             If (dDebit <> dcredit) Or (dDebit = 0) Then
                 Throw New Exception("Journal Entry is not in balance!", New Exception)
             End If
