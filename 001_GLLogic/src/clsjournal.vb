@@ -354,7 +354,7 @@ Public Class clsjournal
         Dim dRS As DataTable
 
         Try
-            strSQLCommand = "SELECT * FROM journal WHERE co_id = '" & Replace(co_id, "'", "''") & "' AND site_id = " & CLng(site_id) & ""
+            strSQLCommand = "SELECT * FROM journal WHERE co_id = '" & Replace(co_id, "'", "''") & "' AND site_id = " & site_id & ""
             dRS = p3.GetDataTable(strSQLCommand)
 
             If dRS.Rows.Count < 1 Then
