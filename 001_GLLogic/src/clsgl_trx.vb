@@ -303,7 +303,7 @@ Private snapshot_time As String
             If ds.Rows.Count < 1 Then
                 Dim ex2 As New Exception
                 Throw New Exception("Update_Record: Record not found in database! ", ex2)
-            ElseIf Len(ds.Rows(0)("lastupdated") & "") > 1 AndAlso CDate(CStr(ds.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
+            ElseIf Len(ds.Rows(0)("lastupdated") & "") > 1 AndAlso CDate(ds.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                 Dim ex3 As New Exception
                 Throw New Exception("Update_Record: This record has been changed by [" & ds.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", ex3)
             End If
