@@ -231,7 +231,7 @@ Public Class clspayable_line
             Else
                 'Check for changes
                 If Len(rsCheck.Rows(0)("lastupdated") & "") > 1 Then
-                    If CDate(CStr(rsCheck.Rows(0)("lastupdated") & "")) > CDate(snapshot_time) Then
+                    If CDate(rsCheck.Rows(0)("lastupdated") & "") > CDate(snapshot_time) Then
                         Dim Ex As New System.Exception
                         Throw New System.Exception("Update_Record: This record has been changed by [" & rsCheck.Rows(0)("lastuser_id") & "] since it was read! Changes cannot be saved.", Ex)
                     End If
@@ -308,7 +308,7 @@ Public Class clspayable_line
                 Dim Ex As New System.Exception
                 Throw New System.Exception("Record not found in database! " & vbCrLf & vbCrLf & "SQL -> " & strSQL, Ex)
             End If
-            snapshot_time = CStr(rst.Rows(0)("snapshot_time") & "")
+            snapshot_time = rst.Rows(0)("snapshot_time") & ""
             payable_line_id = rst.Rows(0)("payable_line_id") & ""
             payable_id = rst.Rows(0)("payable_id") & ""
             vendor_id = rst.Rows(0)("vendor_id") & ""
