@@ -274,7 +274,7 @@ Public Class clspayable_line_payment
 			If Len(dt.Rows(0).Item("lastupdated") & "") > 1 Then
 				' Both values are compared as full date and time. The save is refused when the stored
 				' update is later than the read.
-				If CDate(CStr(dt.Rows(0).Item("lastupdated") & "")) > CDate(Me.snapshot_time) Then
+				If CDate(dt.Rows(0).Item("lastupdated") & "") > CDate(Me.snapshot_time) Then
 					Dim newException As New System.Exception
 					Throw New System.Exception("Update_Record: This record has been changed by [" & dt.Rows(0).Item("lastuser_id") & "] since it was read! Changes cannot be saved.", newException)
 				End If
