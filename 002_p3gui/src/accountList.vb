@@ -184,7 +184,7 @@ Public Class accountList
 
             strSQL += " order by account_type asc"
 
-            LoadListView(Me.lvwaccount, strSQL, P3_UI_Module.P3ImageList, 11, 0, False, strKeyName, "", "", False)
+            LoadListView(Me.lvwaccount, strSQL, P3_UI_Module.P3ImageList, P3Icons.iconAccount, 0, False, strKeyName, "", "", False)
             ' The count reflects only the rows of the current type filter.
             lblTotal.Text = lvwaccount.Items.Count & " record(s)"
 
