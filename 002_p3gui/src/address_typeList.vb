@@ -94,7 +94,7 @@ Public Class address_typeList
     Sub LoadMainListView()
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim datI As New P3DataLib.classDataLib(P3_UI_Module.ConnectionString)
+            Dim objData As New P3DataLib.classDataLib(P3_UI_Module.ConnectionString)
             Dim strQuery As String
             Cursor.Current = Cursors.WaitCursor
             ' Single quotes in CoID are doubled so the value stays inside the SQL literal, e.g.
@@ -103,7 +103,7 @@ Public Class address_typeList
 
             ' strKeyName is passed as the key column, and the query selects address_type_id first,
             ' so keep the two in step.
-            Call LoadListView(Me.lvwaddress_type, strQuery, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            Call LoadListView(Me.lvwaddress_type, strQuery, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
 
             ' The count is read after the load, so an empty result shows "0 record(s)".
             lblTotal.Text = CStr(Me.lvwaddress_type.Items.Count) & " record(s)"
