@@ -89,10 +89,10 @@ Partial Public Class amenityList
     Sub LoadMainListView()
         Try
             Dim strSQL As String
-            Dim NewLev As P3DataLib.classDataLib
+            Dim objDataLib As P3DataLib.classDataLib
             'Open a new connection that will be used to query the table
             Try
-                NewLev = New P3DataLib.classDataLib(ConnectionString)
+                objDataLib = New P3DataLib.classDataLib(ConnectionString)
 
                 Cursor.Current = Cursors.WaitCursor
                 strSQL = "select amenity_id,Description, monthly_cost" & _
@@ -100,7 +100,7 @@ Partial Public Class amenityList
                     SiteID & " and co_id ='" & Replace(CoID, "'", "''") & "'"
                 ' "Amenity ID" names the first column set up in BuildHeaders, and the 'Monthly
                 ' Cost' alias matches the third header.
-                LoadListView(lvwamenity, strSQL, P3ImageList, 5, 0, False, strKeyName, "Amenity ID", "", False)
+                LoadListView(lvwamenity, strSQL, P3ImageList, P3Icons.iconAmenity, 0, False, strKeyName, "Amenity ID", "", False)
                 lblTotal.Text = lvwamenity.Items.Count & " record(s)"
             Catch ex As Exception
                 ' Load errors are reported here and not rethrown, so callers such as Load and
