@@ -119,7 +119,7 @@ Public Class applianceList
 
                 ' strKeyName names the id column selected first; delete and detail are given the
                 ' same name to find rows.
-                LoadListView(Me.lvwappliance, strSQL, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+                LoadListView(Me.lvwappliance, strSQL, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
 
                 ' On a failed load this line is skipped, so the label keeps its previous count.
                 lblTotal.Text = lvwappliance.Items.Count & " record(s)"
