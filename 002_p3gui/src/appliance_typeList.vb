@@ -118,7 +118,7 @@ Public Class appliance_typeList
             " where site_id ='" & SiteID & "'" & _
             " and co_id ='" & Replace(CoID, "'", "''") & "'"
             loaded = True
-            LoadListView(lvwappliance_type, Sql, P3ImageList, 5, 0, loaded, strKeyName, "", "", False)
+            LoadListView(lvwappliance_type, Sql, P3ImageList, P3Icons.iconGeneric, 0, loaded, strKeyName, "", "", False)
             ' The count is taken after loading, so it reflects the rows actually shown.
             lblTotal.Text = CStr(lvwappliance_type.Items.Count) & " record(s)"
 
