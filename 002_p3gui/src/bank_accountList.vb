@@ -109,18 +109,18 @@ Public Class bank_accountList
         '------------------------------------------
         'Will Load Data To Display
         '------------------------------------------
-        Dim objP3undy As P3DataLib.classDataLib
+        Dim objP3Lib As P3DataLib.classDataLib
         Dim strSQLStatement As String
         Try
             'Show Hour Glass
             Cursor.Current = Cursors.WaitCursor
-            objP3undy = New P3DataLib.classDataLib(ConnectionString)
+            objP3Lib = New P3DataLib.classDataLib(ConnectionString)
             'Show Hour Glass
             Cursor.Current = Cursors.WaitCursor
             'Select Data That Needs to be displayed
             strSQLStatement = "select bank_account_id as ID,bank_account.account_name as [Account Name], bank_name as [Bank Name], property3.dbo.GLAccount_balance(co_id,account_code) as [Balance] from bank_account where co_id ='" & Replace(CoID, "'", "''") & "'"
             'Load This data into listview
-            LoadListView(lvwbank_account, strSQLStatement, P3ImageList, 5, 0D, True, "ID", "", "", False)
+            LoadListView(lvwbank_account, strSQLStatement, P3ImageList, P3Icons.iconGeneric, 0D, True, "ID", "", "", False)
             ' Counts the rows that were actually loaded, so three accounts show "3 record(s)".
             lblTotal.Text = lvwbank_account.Items.Count & " record(s)"
         Catch myException As Exception
