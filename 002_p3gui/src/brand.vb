@@ -31,7 +31,7 @@ Public Class brand
         Set(ByVal Value As String)
             strKeyValue = Value
             mybrand = New P3Logic.clsbrand
-            mybrand.brand_id = CType(strKeyValue, String)
+            mybrand.brand_id = strKeyValue
             mybrand.GetRecord(CoID, thisUser.user_id)
         End Set
     End Property
