@@ -109,7 +109,7 @@ Public Class brandList
                 "from brand " & _
                 "where co_id ='" & Replace(CoID, "'", "''") & "'"
 
-            LoadListView(lvwbrand, strSQL, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            LoadListView(lvwbrand, strSQL, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
             ' The count is read after loading, so it reflects the rows actually shown.
             lblTotal.Text = lvwbrand.Items.Count & " record(s)"
 
