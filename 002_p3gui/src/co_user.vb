@@ -30,7 +30,7 @@ Public Class co_user
             Cursor.Current = Cursors.WaitCursor
             ' Any user whose GetUserType is not 1000 is refused with no data bound, and the form
             ' closes once Load has returned (Mono cannot close an MDI child while it is shown).
-            If P3_UI_Module.thisUser.GetUserType <> 1000 Then
+            If P3_UI_Module.thisUser.GetUserType <> P3UserType.Admin Then
                 MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
                 Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                 Exit Sub
