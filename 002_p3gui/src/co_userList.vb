@@ -153,7 +153,7 @@ Public Class co_userList
             ' e.g. O'Neil becomes O''Neil.
             strSQL = "select user_id,co_user.first_name,co_user.last_name,co_user.phone,co_user.email from co_user where co_id ='" & Replace(CoID, "'", "''") & "'"
 
-            Call LoadListView(lvwco_user, strSQL, P3ImageList, 5, 0D, True, strKeyName, "", "", False)
+            Call LoadListView(lvwco_user, strSQL, P3ImageList, P3Icons.iconGeneric, 0D, True, strKeyName, "", "", False)
 
             ' The count is read after loading, so it reflects the rows now shown, including zero.
             lblTotal.Text = lvwco_user.Items.Count & " record(s)"
