@@ -34,7 +34,7 @@ Public Class frmGDeposit
             ' Single quotes in CoID are doubled so the value cannot end the SQL string literal
             ' early.
             sSQL = "exec p3_ui_get_undeposited_trans '" & Replace(CoID, "'", "''") & "'," & SiteID
-            LoadListView(lvwPayments, sSQL, P3ImageList, 13, 0, False, "", "", "trans_id", False)
+            LoadListView(lvwPayments, sSQL, P3ImageList, P3Icons.iconPayment, 0, False, "", "", "trans_id", False)
         Catch ex As Exception
             UIErrorMessage(Me, ex, "LoadList", "")
         End Try
