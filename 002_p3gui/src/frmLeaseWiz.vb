@@ -722,7 +722,7 @@ Public Class frmLeaseWiz
 
             lIndex = 0
 
-            If CBool(Me.cboTenant.Visible) Then
+            If Me.cboTenant.Visible Then
                 ' The earlier selection is put back by its key.
                 lIndex = cboTenant.SelectedIndex
                 Dim sTenKey As String = ""
@@ -755,7 +755,7 @@ Public Class frmLeaseWiz
             sSQL = "exec p3_ui_get_properties_with_no_lease '" & Replace(CoID, "'", "''") & "'," & SiteID
             ' With Show All checked the wider list is left as is rather than replaced by the
             ' unleased-only list.
-            If CBool(Me.cboProperty.Visible) And Me.chkAllProp.Checked = False Then
+            If Me.cboProperty.Visible And Me.chkAllProp.Checked = False Then
                 lIndex = cboProperty.SelectedIndex
                 Call PopulateCombo(cboProperty, "property_id", "p_name", "property", sSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
                 Try
@@ -808,7 +808,7 @@ Public Class frmLeaseWiz
 
             ' Status code 101 is treated as already on lease. Answering Yes keeps the user on page
             ' 1 to pick another property; No goes on and allows several tenants on one property.
-            If propObject.property_status_code = 101 Then
+            If propObject.property_status_code = P3PropertyStatus.statusOnLease Then
                 If MsgBox("This property is already on lease! You can still setup many tenants to the same property in roommate situations. Would you like to select a different property? ", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Application.ProductName) = MsgBoxResult.Yes Then Exit Sub
             End If
 
