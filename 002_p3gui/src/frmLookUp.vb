@@ -183,7 +183,7 @@ Public Class frmLookup
                             Else
                                 ' Appending "" turns a DBNull value into an empty string before
                                 ' display.
-                                sitem.Text = CStr(row(clm.ColumnName) & "")
+                                sitem.Text = row(clm.ColumnName) & ""
                             End If
                             lvitem.SubItems.Add(sitem)
 
