@@ -44,7 +44,7 @@ Public Class frmMailMerge
             ' Single quotes in CoID are doubled so it stays one string literal in the exec call.
             strSQL = "exec p3_ui_get_tenant_all_for_mailmerge '" & Replace(CoID, "'", "''") & "'," & SiteID
             ' Errors here are reported to the user; a failed load leaves the list empty.
-            LoadListView(lvwTenant, strSQL, P3ImageList, 14, 0, False, "tenant_id", "", "", False)
+            LoadListView(lvwTenant, strSQL, P3ImageList, P3Icons.iconTenant, 0, False, "tenant_id", "", "", False)
 
         Catch ex As Exception
             UIErrorMessage(Me, ex, "LoadTenants", "")
@@ -95,7 +95,7 @@ Public Class frmMailMerge
                 objTenant.tenant_id = my_item.Text
                 objTenant.GetRecord(CoID, SiteID, thisUser.user_id)
                 ' Each quick pick sets every row, so ticks made by hand before are replaced.
-                If objTenant.tenant_status_code = 105 Then
+                If objTenant.tenant_status_code = P3TenantStatus.statusOnLease Then
                     my_item.Checked = True
                 Else
                     my_item.Checked = False
