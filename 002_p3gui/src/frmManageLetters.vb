@@ -17,8 +17,8 @@ Public Class frmManageLetters
         ' literal.
         sSQL = "select letter_id, description, filename " & _
             "from letter " & _
-            "where co_id = '" & Replace(CStr(CoID), "'", "''") & "'"
-        LoadListView(lvwLetter, sSQL, P3ImageList, 5, 0D, False, "letter_id", "", "", False)
+            "where co_id = '" & Replace(CoID, "'", "''") & "'"
+        LoadListView(lvwLetter, sSQL, P3ImageList, P3Icons.iconDocument, 0D, False, "letter_id", "", "", False)
 
     End Sub
 
