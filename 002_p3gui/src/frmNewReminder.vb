@@ -29,7 +29,7 @@ Public Class frmNewReminder
             ' Single quotes in CoID are doubled so the value stays inside its SQL string literal.
             ' SiteID is appended unquoted.
             strSQL = "EXEC p3_ui_get_tenant_list '" & Replace(CoID, "'", "''") & "'," & SiteID
-            LoadListView(lvwTenant, strSQL, P3ImageList, 14, 0D, False, "tenant_id", "", "", False)
+            LoadListView(lvwTenant, strSQL, P3ImageList, P3Icons.iconTenant, 0D, False, "tenant_id", "", "", False)
 
             ' A failure here is ignored so the form still opens.
             Try
@@ -91,7 +91,7 @@ Public Class frmNewReminder
 
             'create the JOB
             Dim myJob As New clsjob
-            myJob.job_status_code = 100
+            myJob.job_status_code = P3JobStatus.jobNew
             myJob.job_status_id = myBus.GetJobStatusIDByCode(myJob.job_status_code, SiteID, CoID)
             myJob.target_date = CStr(txtDate.Value)
             myJob.description = Me.txtNotes.Text
