@@ -128,7 +128,7 @@ Public Class frmOLDJL
             Select Case myTType.effect
                 Case "C" 'CHARGES
                     Select Case myTType.trans_code
-                        Case 9010, 9000, 9017
+                        Case P3TransType.tranApplication_Fee, P3TransType.tranTenant_Payment, P3TransType.tranSubsidized_Payment
                             If cboTender.SelectedIndex < 1 Then
                                 MsgBox("The Tender type is required for this type of transaction!", MsgBoxStyle.Critical, Application.ProductName)
                                 cboTender.Focus()
@@ -148,7 +148,7 @@ Public Class frmOLDJL
             ' An NSF entry needs a reference. The originating transaction must then exist, and if
             ' its reference differs from the one entered, the user must confirm or the entry is
             ' dropped.
-            If myTType.trans_code = 9008 Then  'NSF
+            If myTType.trans_code = P3TransType.tranNSF_Fee_Charge Then  'NSF
                 If txtCheck.Text.Trim.Length < 1 Then
                     MsgBox("The reference/check number cannot be blank for an NSF transaction!", MsgBoxStyle.Critical, Application.ProductName)
                     txtCheck.Focus()
@@ -168,7 +168,7 @@ Public Class frmOLDJL
                         End If
                     End If
                 End With
-            ElseIf myTType.trans_code = 9011 Or myTType.trans_code = 9001 Then
+            ElseIf myTType.trans_code = P3TransType.tranPro_rated_Rent_Charge Or myTType.trans_code = P3TransType.tranRent_Charge Then
                 'preconfigure any special instructions for this
                 'adjustment entry code
             End If
@@ -262,13 +262,13 @@ Public Class frmOLDJL
                 ' These codes are refused here. Setting the index to 0 raises this handler again
                 ' with index 0, which only refreshes the memo, and the exit skips
                 ' SetRelevantControls.
-                If myTType.trans_code = 9001 Or myTType.trans_code = 9011 Then
+                If myTType.trans_code = P3TransType.tranRent_Charge Or myTType.trans_code = P3TransType.tranPro_rated_Rent_Charge Then
                     MsgBox("Rent Charges are applied in the scope of tenants only. Please launch the Tenant Transaction Posting screen.", MsgBoxStyle.Exclamation, Application.ProductName)
                     cboTranType.SelectedIndex = 0
                     Exit Sub
                 End If
 
-                If myTType.trans_code = 9008 Then  'NSF
+                If myTType.trans_code = P3TransType.tranNSF_Fee_Charge Then  'NSF
                     LoadNSFs()
                 End If
 
@@ -296,7 +296,7 @@ Public Class frmOLDJL
             cboBankAccount.Enabled = True
             lblBankAccount.Enabled = True
 
-            If myTType.trans_code = 9008 Then  'NSF
+            If myTType.trans_code = P3TransType.tranNSF_Fee_Charge Then  'NSF
             End If
         Catch ex As Exception
             UIErrorMessage(Me, ex, "SetRelevantControls", "")
