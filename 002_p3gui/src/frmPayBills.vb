@@ -194,7 +194,7 @@ Partial Public Class frmPayBills
             For i = 1 To (Me.fgExpense.Rows.Count - 1)
                 If CBool(Me.fgExpense.GetData(i, 1)) Then
                     CheckItem = New GLLogic.clsCheckItems()
-                    CheckItem.account_code = 2001
+                    CheckItem.account_code = GLLogic.GLLogic.Accounts_Payable_Liability_Account
                     CheckItem.amount = CType(Me.fgExpense.GetData(i, Me.fgExpense.Cols.Count - 1), Decimal)
                     CheckItem.description = "Bill Pay"
 
