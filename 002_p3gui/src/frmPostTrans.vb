@@ -154,7 +154,7 @@ Public Class frmPostTrans
             myTType.GetRecord(CoID, SiteID, P3_UI_Module.thisUser.user_id)
             ' Type 9022 is exempt because SetRelevantControls disables the amount box for it. A
             ' zero amount is accepted for that type.
-            If CDbl(txtAmount.Text) = 0 And Not myTType.trans_code = 9022 Then
+            If CDbl(txtAmount.Text) = 0 And Not myTType.trans_code = P3TransType.Security_Deposit_Refund Then
                 MsgBox("Amount cannot be zero", MsgBoxStyle.Critical, Application.ProductName)
                 txtAmount.Focus()
                 Exit Sub
@@ -165,7 +165,7 @@ Public Class frmPostTrans
             Select Case effect
                 Case "C"
                     Select Case myTType.trans_code
-                        Case 9010, 9000, 9017
+                        Case P3TransType.tranApplication_Fee, P3TransType.tranTenant_Payment, P3TransType.tranSubsidized_Payment
                             If cboTender.SelectedIndex < 1 Then
                                 MsgBox("The Tender type is required for this type of transaction!", MsgBoxStyle.Critical, Application.ProductName)
                                 cboTender.Focus()
@@ -175,7 +175,7 @@ Public Class frmPostTrans
                 Case "N" 'NSF
                     ' For NSF-effect types the tender is required, except for 9022, whose tender
                     ' combo stays disabled.
-                    If cboTender.SelectedIndex < 1 And Not myTType.trans_code = 9022 Then
+                    If cboTender.SelectedIndex < 1 And Not myTType.trans_code = P3TransType.Security_Deposit_Refund Then
                         MsgBox("The Tender type is required for this type of transaction!", MsgBoxStyle.Critical, Application.ProductName)
                         cboTender.Focus()
                         Exit Sub
@@ -185,7 +185,7 @@ Public Class frmPostTrans
 
             Dim sNSFID As String = ""
 
-            If myTType.trans_code = 9000 Then  'Payment
+            If myTType.trans_code = P3TransType.tranTenant_Payment Then  'Payment
                 Dim myTBal As New P3Logic.clsTBalance
 
                 myTBal.tenant_id = P3_UI_Module.GetComboKey(Me.cboTenant.SelectedItem)
@@ -198,7 +198,7 @@ Public Class frmPostTrans
                     End If
                 End If
 
-            ElseIf myTType.trans_code = 9008 Then  'NSF
+            ElseIf myTType.trans_code = P3TransType.tranNSF_Fee_Charge Then  'NSF
                 If txtCheck.Text.Trim.Length < 1 Then
                     MsgBox("The reference/check number cannot be blank for an NSF transaction!", MsgBoxStyle.Critical, Application.ProductName)
                     txtCheck.Focus()
@@ -225,7 +225,7 @@ Public Class frmPostTrans
                         Exit Sub
                     End If
                 End If
-            ElseIf myTType.trans_code = 9011 Or myTType.trans_code = 9001 Then  'rent related items, check for month
+            ElseIf myTType.trans_code = P3TransType.tranPro_rated_Rent_Charge Or myTType.trans_code = P3TransType.tranRent_Charge Then  'rent related items, check for month
                 ' cboMonth is filled only by LoadTSummary, and only when the tenant's move-in
                 ' value is a date. An empty list means no month can be chosen.
                 If Me.cboMonth.Items.Count < 1 Then
@@ -240,13 +240,13 @@ Public Class frmPostTrans
 
                     ' The duplicate-month check applies to both 9011 and 9001. The lease-window
                     ' check below applies to 9001 only.
-                    If myBus.RentAlreadyPostedforTenantInMonth(P3_UI_Module.GetComboKey(Me.cboTenant.SelectedItem), CStr(P3_UI_Module.GetComboKey(cboMonth.SelectedItem)), CoID, P3_UI_Module.SiteID) Then
+                    If myBus.RentAlreadyPostedforTenantInMonth(P3_UI_Module.GetComboKey(Me.cboTenant.SelectedItem), P3_UI_Module.GetComboKey(cboMonth.SelectedItem), CoID, P3_UI_Module.SiteID) Then
                         MsgBox("The rent has already been posted for this Tenant for the specified month!", MsgBoxStyle.Exclamation, Application.ProductName)
                         Exit Sub
                     End If
 
                     'Second check for migrating tenants so we don't assign a charge for rent for a month where the tenant is off lease.
-                    If myTType.trans_code = 9001 Then 'rent
+                    If myTType.trans_code = P3TransType.tranRent_Charge Then 'rent
                         ' The month combo key must parse as a date, or CDate throws into the outer
                         ' Catch.
                         If myBus.LeaseMonthOutOfLeaseWindows(P3_UI_Module.GetComboKey(Me.cboTenant.SelectedItem), CDate(P3_UI_Module.GetComboKey(cboMonth.SelectedItem)), CoID, P3_UI_Module.SiteID) Then
@@ -256,12 +256,12 @@ Public Class frmPostTrans
                     End If
                 End If
 
-            ElseIf myTType.trans_code = 9023 Or myTType.trans_code = 9022 Then 'Check for Espresso and deposits
+            ElseIf myTType.trans_code = P3TransType.Tenant_Refund_Check Or myTType.trans_code = P3TransType.Security_Deposit_Refund Then 'Check for Espresso and deposits
                 ' Transaction types 9023 and 9022 need the "Accounting" permission. Without it the
                 ' post stops here with no message from this form.
                 If P3_UI_Module.GoodPermission(Me, "Accounting") = False Then Exit Sub
 
-                If myTType.trans_code = 9023 Then  'Espresso
+                If myTType.trans_code = P3TransType.Tenant_Refund_Check Then  'Espresso
                     If Me.cboBankAccount.SelectedIndex < 1 Then
                         MsgBox("The Bank Account was not selected!", MsgBoxStyle.Critical, Application.ProductName)
                         Me.cboBankAccount.Focus()
@@ -508,16 +508,16 @@ Public Class frmPostTrans
 
                 ' Runs after the charge_per_unit default, so a positive rent from the summary
                 ' takes precedence for rent types.
-                If myTType.trans_code = 9001 Or myTType.trans_code = 9011 Then
+                If myTType.trans_code = P3TransType.tranRent_Charge Or myTType.trans_code = P3TransType.tranPro_rated_Rent_Charge Then
                     If CDec(txtRent.Text) > 0 Then
                         Me.txtAmount.Text = Me.txtRent.Text
                     End If
                 End If
                 'Load specific stuff here
-                If myTType.trans_code = 9008 Then 'nfs
+                If myTType.trans_code = P3TransType.tranNSF_Fee_Charge Then 'nfs
                     Me.LoadNSFs()
                 End If
-                If myTType.trans_code = 9022 Then
+                If myTType.trans_code = P3TransType.Security_Deposit_Refund Then
                     Me.LoadDeps()
                 End If
 
@@ -572,7 +572,7 @@ Public Class frmPostTrans
                 Case "C"
                     Me.txtCheck.Enabled = True
                     Select Case myTType.trans_code
-                        Case 9010, 9000, 9017
+                        Case P3TransType.tranApplication_Fee, P3TransType.tranTenant_Payment, P3TransType.tranSubsidized_Payment
                             Me.cboTender.Enabled = True
                             ' For payment-like credits the amount is prefilled from the balance
                             ' label. This replaces any charge_per_unit default set by the caller.
@@ -580,18 +580,18 @@ Public Class frmPostTrans
                     End Select
                 Case "D"
                     Select Case myTType.trans_code
-                        Case 9001, 9011
+                        Case P3TransType.tranRent_Charge, P3TransType.tranPro_rated_Rent_Charge
                             Me.lblBankAccount.Visible = False
                             Me.cboMonth.Visible = True
                             Me.lblMonth.Visible = True
                             Me.cboMonth.Enabled = True
                             Me.lblMonth.Enabled = True
-                        Case 9008
+                        Case P3TransType.tranNSF_Fee_Charge
                             Me.txtCheck.Enabled = True
                             Me.cboNSF.Visible = True
                             Me.lblNSF.Visible = True
 
-                        Case 9023
+                        Case P3TransType.Tenant_Refund_Check
                             Me.lblBankAccount.Visible = True
                             Me.cboBankAccount.Visible = True
                             Me.lblBankAccount.Enabled = True
@@ -599,7 +599,7 @@ Public Class frmPostTrans
                     End Select
                 Case "N"
                     Select Case myTType.trans_code
-                        Case 9022
+                        Case P3TransType.Security_Deposit_Refund
                             Me.cboDepTrans.Visible = True
                             Me.lblDepTrans.Visible = True
                             Me.txtAmount.Enabled = False
