@@ -27,7 +27,7 @@ Partial Public Class frmRecurManager
 
         Try
             stSQL = "exec p3_ui_get_recurring_charges '" & CoID & "'," & SiteID
-            Call LoadListView(lvwRecurringCharges, stSQL, P3ImageList, 23, 0D, False, "id", "", "", False)
+            Call LoadListView(lvwRecurringCharges, stSQL, P3ImageList, P3Icons.iconTransaction, 0D, False, "id", "", "", False)
 
             ' Shows the number of rows loaded, e.g. "3 record (s)".
             txtCount.Text = CStr(lvwRecurringCharges.Items.Count) & " record (s)"
