@@ -56,10 +56,10 @@ Public Class frmReminder
             Call P3_UI_Module.SetButtonIcon(cmdRefresh, P3_UI_Module.P3Icons.iconRefresh)
 
             TabPage1.ImageList = P3_UI_Module.P3ImageList
-            TabPage1.ImageIndex = 1
+            TabPage1.ImageIndex = P3_UI_Module.P3Icons.iconCalendar
 
 
-            ' LoadMainListView at 41 returned at once because iLoading was True, so the task list
+            ' LoadMainListView above returned at once because iLoading was True, so the task list
             ' is really filled by this refresh. Keep the flag cleared before the click.
             iLoading = False
 
@@ -186,7 +186,7 @@ Public Class frmReminder
 
                         ' The task's reference is matched directly as the tenant id here, with no
                         ' task_reference rows, and rent posting is not offered.
-                        Case 201
+                        Case P3_UI_Module.P3ReminderType.Lease_Expiration
                             cmdViewLease.Enabled = True
                             cmdMarkAsComplete.Enabled = True
 
@@ -205,12 +205,12 @@ Public Class frmReminder
 
                             ' tenant_id is the first selected column, so each item's Text is the
                             ' tenant id used by View and Post Rent.
-                            P3_UI_Module.LoadListView(lvwTenants, strSQL2, P3_UI_Module.P3ImageList, 14, 0, False, "", "", "tenant_id", True)
+                            P3_UI_Module.LoadListView(lvwTenants, strSQL2, P3_UI_Module.P3ImageList, P3_UI_Module.P3Icons.iconTenant, 0, False, "", "", "tenant_id", True)
                             lvwTenants.Enabled = True
 
                         ' Only this type enables rent posting. Its leases come from task_reference
                         ' rows still marked done = 0.
-                        Case 221
+                        Case P3_UI_Module.P3ReminderType.Post_Monthly_Rent_Charges
 
                             cmdViewLease.Enabled = True
                             cmdPostSelectedRent.Enabled = True
@@ -231,7 +231,7 @@ Public Class frmReminder
                             strSQL3 = strSQL3 & " AND task_reference.job_id = '" & SqlText(objjob.job_id) & "'"
                             strSQL3 = strSQL3 & " AND task_reference.done = 0"
 
-                            P3_UI_Module.LoadListView(lvwTenants, strSQL3, P3_UI_Module.P3ImageList, 14, 0, False, "", "", "tenant_id", True)
+                            P3_UI_Module.LoadListView(lvwTenants, strSQL3, P3_UI_Module.P3ImageList, P3_UI_Module.P3Icons.iconTenant, 0, False, "", "", "tenant_id", True)
                             lvwTenants.Enabled = True
 
                         ' Lists tenants only, without lease columns. View Tenant Detail is enabled
@@ -246,7 +246,7 @@ Public Class frmReminder
                             strSQL4 = strSQL4 & " AND task_reference.job_id = '" & SqlText(objjob.job_id) & "'"
                             strSQL4 = strSQL4 & " AND task_reference.done = 0"
 
-                            P3_UI_Module.LoadListView(lvwTenants, strSQL4, P3_UI_Module.P3ImageList, 14, 0, False, "", "", "tenant_id", True)
+                            P3_UI_Module.LoadListView(lvwTenants, strSQL4, P3_UI_Module.P3ImageList, P3_UI_Module.P3Icons.iconTenant, 0, False, "", "", "tenant_id", True)
 
                             If (lvwTenants.Items.Count < 1) Then
                                 lvwTenants.Enabled = False
@@ -439,9 +439,9 @@ Public Class frmReminder
             objjob.job_id = lvwjob.SelectedItems(0).Tag
             objjob.GetRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
 
-            ' Must stay equal to the code excluded at 122. The status id is then looked up from
+            ' Must stay equal to the code excluded in LoadMainListView. The status id is then looked up from
             ' this code for the current site and company.
-            objjob.job_status_code = 200
+            objjob.job_status_code = P3_UI_Module.P3JobStatus.jobComplete
             objjob.job_status_id = myBus.GetJobStatusIDByCode(objjob.job_status_code, P3_UI_Module.SiteID, P3_UI_Module.CoID)
             objjob.UpdateRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
 
