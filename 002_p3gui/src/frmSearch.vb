@@ -191,7 +191,7 @@ Public Class frmSearch
             End If
 
 
-            P3_UI_Module.LoadListView(lvwSearch, sSQL, P3_UI_Module.P3ImageList, 5, 0, True, sKeyName, "", sDomain, False)
+            P3_UI_Module.LoadListView(lvwSearch, sSQL, P3_UI_Module.P3ImageList, P3Icons.iconGeneric, 0, True, sKeyName, "", sDomain, False)
 
             'load total items into Total label below the datagrid.. should be on the left-side of the grid
             lblTotal.Text = lvwSearch.Items.Count() & " record(s)"
