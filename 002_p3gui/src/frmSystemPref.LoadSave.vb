@@ -84,7 +84,7 @@ Partial Public Class frmSystemPref
             tbpPref.ImageIndex = 21
 
             tbpUser.ImageList = P3ImageList
-            tbpUser.ImageIndex = 14
+            tbpUser.ImageIndex = P3Icons.iconUser
 
             Standard_Form_Load_Formatting(Me, strEntity)
 
@@ -646,7 +646,7 @@ Partial Public Class frmSystemPref
 
             ' The P3Emergency account is left out of the user list.
             strSQL = "select user_id,co_user.first_name,co_user.last_name,co_user.phone,co_user.email from co_user where co_id ='" & CoID & "' and user_id not in ('P3Emergency')"
-            LoadListView(lvwUser, strSQL, P3ImageList, 14, 0, True, "user_id", "", "", False)
+            LoadListView(lvwUser, strSQL, P3ImageList, P3Icons.iconUser, 0, True, "user_id", "", "", False)
 
         Catch ex As Exception
 
