@@ -72,7 +72,7 @@ Public Class job
 
 
             TabPage1.ImageList = P3ImageList
-            TabPage1.ImageIndex = 25
+            TabPage1.ImageIndex = P3Icons.iconWorkOrder
 
             cmdAddActivity.ImageList = P3ImageList32
             cmdAddActivity.ImageIndex = 12
@@ -399,7 +399,7 @@ Public Class job
 
             ' Saving with status code 400 or 200 closes the form. Close does not leave this sub,
             ' so the explorer refresh and status message below still run.
-            If myjob.job_status_code = 400 Or myjob.job_status_code = 200 Then
+            If myjob.job_status_code = P3JobStatus.jobCancelled Or myjob.job_status_code = P3JobStatus.jobComplete Then
                 Me.Close()
             End If
             Dim objParent As Object = MdiParent
@@ -572,7 +572,7 @@ cboVendor.TextChanged, _
             strsql = "exec p3_ui_get_job_activity '" & Replace(CoID, "'", "''") & "'," & SiteID & ",'" & Replace(myjob.job_id, "'", "''") & "'"
             ' The list is cleared first and any load error is swallowed, so a failure leaves no
             ' activity shown and no message.
-            LoadListView(Me.lvwNotes, strsql, P3ImageList, 12, 0, True, "job_activity_id", "", "", False)
+            LoadListView(Me.lvwNotes, strsql, P3ImageList, P3Icons.iconNotes, 0, True, "job_activity_id", "", "", False)
 
         Catch ex As Exception
 
