@@ -66,7 +66,7 @@ Public Class jobList
             SetButtonIcon(cmdRefresh, P3Icons.iconRefresh)
             SetButtonIcon(cmdPrint, P3Icons.iconPrint)
             TabPage1.ImageList = P3ImageList
-            TabPage1.ImageIndex = 25
+            TabPage1.ImageIndex = P3Icons.iconWorkOrder
             chkAll.Checked = True
 
             iLoading = False
@@ -199,7 +199,7 @@ Public Class jobList
 
             ssql = ssql & " order by job.creationdate desc"
 
-            LoadListView(lvwjob, ssql, P3ImageList, 25, 0, False, strKeyName, "", "", False)
+            LoadListView(lvwjob, ssql, P3ImageList, P3Icons.iconWorkOrder, 0, False, strKeyName, "", "", False)
 
             lblTotal.Text = lvwjob.Items.Count & " record(s)"
 
