@@ -139,7 +139,7 @@ Public Class job_activityList
                                     "'"
             ' The record count label below reads the list view's item count, so it has to be set
             ' after this load.
-            LoadListView(lvwjob_activity, l_str_sql, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            LoadListView(lvwjob_activity, l_str_sql, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
 
             'Update total no. records
             lblTotal.Text = lvwjob_activity.Items.Count & " record(s)"
