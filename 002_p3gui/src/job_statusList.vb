@@ -91,7 +91,7 @@ Partial Public Class job_statusList
             ' The key column is selected ahead of job_status.* so it comes first in each row, and
             ' therefore appears twice. Only rows for the current site and company are loaded.
             strsql = "select job_status_id,job_status.* from job_status where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
-            Call LoadListView(lvwjob_status, strsql, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            Call LoadListView(lvwjob_status, strsql, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
             ' The count is taken after loading, so it matches the rows now in the list.
             lblTotal.Text = lvwjob_status.Items.Count & " record(s)"
         Catch ex As Exception
