@@ -113,7 +113,7 @@ Public Class job_typeList
             SQLstring = "select job_type_id,job_type.description from job_type" & _
                     " where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
 
-            Call LoadListView(lvwjob_type, SQLstring, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            Call LoadListView(lvwjob_type, SQLstring, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
 
 
             ' The count is taken after the reload, so it matches what the grid shows, for example
