@@ -19,9 +19,7 @@ Public Class lease
 
     Public Property KeyValue() As String
         Get
-            Dim retstr As String
-            retstr = strKeyValue
-            Return retstr
+            Return strKeyValue
         End Get
         Set(ByVal Value As String)
             strKeyValue = Value
@@ -38,9 +36,7 @@ Public Class lease
     ''' </summary>
     Public Property RecMode() As Integer
         Get
-            Dim intRetVal As Integer
-            intRetVal = mMode
-            Return intRetVal
+            Return mMode
         End Get
         Set(ByVal Value As Integer)
             mMode = Value
@@ -201,17 +197,17 @@ Public Class lease
             'End Current Edit
             Me.BindingContext(mylease).EndCurrentEdit()
 
-            If RecMode = 1 Then
+            If RecMode = p3RecordMode.modeNew Then
                 'This is a new record ...
                 mylease.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' From here on a second save updates the inserted row instead of inserting another
                 ' one.
-                RecMode = 2
+                RecMode = p3RecordMode.modeExisting
                 ' Reloading through KeyValue swaps in a new mylease instance, so the rebind on the
                 ' next line is needed or the controls keep editing the discarded object.
                 KeyValue = mylease.lease_id
                 Bind_Controls()
-            ElseIf RecMode = 2 Then
+            ElseIf RecMode = p3RecordMode.modeExisting Then
                 mylease.UpdateRecord(CoID, SiteID, thisUser.user_id)
 
             End If
