@@ -111,7 +111,7 @@ Public Class lease_typeList
                 Cursor.Current = Cursors.WaitCursor
                 strSQLStatement = "select lease_type_id,lease_type.description,number_of_months from " & _
                 "lease_type where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
-                LoadListView(lvwlease_type, strSQLStatement, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+                LoadListView(lvwlease_type, strSQLStatement, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
                 lblTotal.Text = lvwlease_type.Items.Count & " record(s)"
 
             Catch ex As Exception
