@@ -51,13 +51,13 @@ Partial Public Class owner
             tabInner.TabPages.Item(0).Refresh()
 
             tbpLedger.ImageList = p3_gui.P3ImageList
-            tbpLedger.ImageIndex = 11
+            tbpLedger.ImageIndex = P3Icons.iconLedger
             tbpNotes.ImageList = p3_gui.P3ImageList
-            tbpNotes.ImageIndex = 12
+            tbpNotes.ImageIndex = P3Icons.iconNotes
             tbpRecurringCharges.ImageList = p3_gui.P3ImageList
-            tbpRecurringCharges.ImageIndex = 23
+            tbpRecurringCharges.ImageIndex = P3Icons.iconTransaction
             cmdLedgerPrint.ImageList = p3_gui.P3ImageList
-            cmdLedgerPrint.ImageIndex = 27
+            cmdLedgerPrint.ImageIndex = P3Icons.iconPrint
 
             ' An owner_id that is not empty is treated as an existing record. An empty one
             ' is a new record, whose ledger, notes and recurring charges are not loaded.
@@ -96,7 +96,7 @@ Partial Public Class owner
             ' Single quotes are doubled so each value stays inside its quoted literal. SiteID is
             ' passed as a number, without quotes.
             strSQLmain = "exec p3_ui_get_owner_ledger '" & Replace(.owner_id, "'", "''") & "','" & Replace(CoID, "'", "''") & "'," & SiteID
-            Call p3_gui.LoadListView(lvwLedger, strSQLmain, p3_gui.P3ImageList, 23, 6, False, "trans_id", "", "trans", False)
+            Call p3_gui.LoadListView(lvwLedger, strSQLmain, p3_gui.P3ImageList, P3Icons.iconTransaction, 6, False, "trans_id", "", "trans", False)
         End With
     End Sub
     Public Sub Bind_Controls()
@@ -297,7 +297,7 @@ Partial Public Class owner
             ' Argument order here is company, site, owner. The ledger procedure takes owner,
             ' company, site instead.
             strSQL = "exec p3_ui_get_owner_recurring_charges '" & Replace(CoID, "'", "''") & "'," & SiteID & ",'" & Replace(myOwner.owner_id, "'", "''") & "'"
-            Call p3_gui.LoadListView(lvwRecurringCharges, strSQL, p3_gui.P3ImageList, 23, 0, False, "id", "", "", False)
+            Call p3_gui.LoadListView(lvwRecurringCharges, strSQL, p3_gui.P3ImageList, P3Icons.iconTransaction, 0, False, "id", "", "", False)
         End If
     End Sub
 
@@ -330,7 +330,7 @@ Partial Public Class owner
         Dim strSQL As String
         If myOwner.owner_id.Length > 0 Then
             strSQL = "exec p3_ui_get_owner_notes '" & Replace(CoID, "'", "''") & "'," & SiteID & ",'" & Replace(myOwner.owner_id, "'", "''") & "'"
-            Call p3_gui.LoadListView(lvwNotes, strSQL, p3_gui.P3ImageList, 12, 0, False, "id", "", "", False)
+            Call p3_gui.LoadListView(lvwNotes, strSQL, p3_gui.P3ImageList, P3Icons.iconNotes, 0, False, "id", "", "", False)
         End If
     End Sub
 
