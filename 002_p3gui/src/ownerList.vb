@@ -121,7 +121,7 @@ Public Class ownerList
             strSQL = strSQL + " from owner where co_id ='" & Replace(CoID, "'", "''") & "'"
 
 
-            LoadListView(lvwowner, strSQL, P3ImageList, 22, 0, False, strKeyName, "Owner ID", "", False)
+            LoadListView(lvwowner, strSQL, P3ImageList, P3Icons.iconOwner, 0, False, strKeyName, "Owner ID", "", False)
             ' load the total count in the listview 
             lblTotal.Text = CStr(lvwowner.Items.Count) + " record(s)"
             dtaList = Nothing
