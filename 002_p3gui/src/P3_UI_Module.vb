@@ -403,8 +403,8 @@ start:
 
                 Try
                     ' Thread start failures are ignored, so background work never blocks startup.
-                    Dim thrVirus As New System.Threading.Thread(AddressOf StartOffsiteBackupSvc)
-                    thrVirus.Start()
+                    Dim thrBackup As New System.Threading.Thread(AddressOf StartOffsiteBackupSvc)
+                    thrBackup.Start()
                 Catch ex As Exception
 
                 End Try
@@ -414,8 +414,8 @@ start:
                     End
                 End If
                 Try
-                    Dim thrVirus As New System.Threading.Thread(AddressOf UpdateClientInfo)
-                    thrVirus.Start()
+                    Dim thrClientInfo As New System.Threading.Thread(AddressOf UpdateClientInfo)
+                    thrClientInfo.Start()
                 Catch ex As Exception
 
                 End Try
