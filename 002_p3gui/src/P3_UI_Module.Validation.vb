@@ -195,7 +195,7 @@ Partial Module P3_UI_Module
     End Function
 
     Public Function isDate(ByVal pStr As String) As Boolean
-        Dim pInt As Date
+        Dim pDate As Date
 
         'Blank is ok
         If Len(pStr) = 0 Then
@@ -204,7 +204,7 @@ Partial Module P3_UI_Module
         End If
 
         Try
-            pInt = CDate(pStr)
+            pDate = CDate(pStr)
             isDate = True
         Catch ex As Exception
             isDate = False
