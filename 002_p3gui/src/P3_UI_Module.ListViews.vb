@@ -79,7 +79,7 @@ Partial Module P3_UI_Module
                 If Trim(strKeyColCaption) <> "" Then
                     ' At least one column must exist here. With BuildHeaders False on an empty
                     ' control this throws and is wrapped below.
-                    .Columns(0).Text = CStr(strKeyColCaption)
+                    .Columns(0).Text = strKeyColCaption
                 End If
 
                 'Add the data if we want to
@@ -117,11 +117,11 @@ Partial Module P3_UI_Module
                             Case "trans"
                                 Select Case dataRow.Item("effect")
                                     Case "C"    'CASH ICON
-                                        lv.ImageIndex = 13
+                                        lv.ImageIndex = P3Icons.iconPayment
                                     Case "D"    'DEPOSIT IN TRANSIT
                                         lv.ImageIndex = 23
                                     Case "N"
-                                        lv.ImageIndex = 13
+                                        lv.ImageIndex = P3Icons.iconDeposit
                                 End Select
                         End Select
                     Catch ex As Exception
@@ -260,7 +260,7 @@ Partial Module P3_UI_Module
                 End If
 
                 If Trim(strKeyColCaption) <> "" Then
-                    .Columns(0).Text = CStr(strKeyColCaption)
+                    .Columns(0).Text = strKeyColCaption
                 End If
 
                 'Add the data if we want to
@@ -307,7 +307,7 @@ Partial Module P3_UI_Module
                     ' overdue.
                     If cOver > 0 Then
                         lv.ForeColor = System.Drawing.Color.Red
-                        lv.ImageIndex = 26
+                        lv.ImageIndex = P3Icons.iconDelinquent
                     ElseIf cBalance < 0 Then
                         lv.ForeColor = System.Drawing.Color.Blue
                     End If
