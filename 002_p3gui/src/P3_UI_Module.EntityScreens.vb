@@ -327,15 +327,15 @@ Partial Module P3_UI_Module
             myBL = New clsBusinessLogic
 
             ' Types 1003 and 1004 can never delete any record.
-            If thisUser.GetUserType = 1003 Or _
-                thisUser.GetUserType = 1004 Then
+            If thisUser.GetUserType = P3UserType.LimitedUser Or _
+                thisUser.GetUserType = P3UserType.NoAccess Then
                 MsgBox("You do not have enough permissions to delete this record!", MsgBoxStyle.Critical, Application.ProductName)
                 ' Exit Function leaves the result as Nothing, not False.
                 Exit Function
             End If
 
             '3/8/11 - Only allow administrator and add/delete jobs (no employee yet)
-            If thisUser.GetUserType = 1001 And (strEntity <> "job" And strEntity <> "job_activity") Then
+            If thisUser.GetUserType = P3UserType.Technician And (strEntity <> "job" And strEntity <> "job_activity") Then
                 MsgBox("You do not have enough permissions to delete this record!", MsgBoxStyle.Critical, Application.ProductName)
                 Exit Function
             End If
