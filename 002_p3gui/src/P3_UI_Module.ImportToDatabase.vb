@@ -58,11 +58,11 @@ Partial Module P3_UI_Module
                     lopCount += 1
                     myForm.txtStatus.Text = "Importing properties...item [" & dr.Item(1) & "] " & lopCount & " of " & myForm.dsProperties.Tables(0).Rows.Count
                     myForm.txtStatus.Refresh()
-                    Dim unitVal As Decimal
+                    Dim rentVal As Decimal
                     Try
-                        unitVal = CType(dr.Item(0), Decimal)
+                        rentVal = CType(dr.Item(0), Decimal)
                     Catch ex As Exception
-                        unitVal = 0
+                        rentVal = 0
                     End Try
 
                     If GetUnitsUsed() + 1 > MaxUnits Then
@@ -80,7 +80,7 @@ Partial Module P3_UI_Module
                         Try
                             Dim itemProperty As New clsproperty
                             Try
-                                itemProperty.rent = unitVal
+                                itemProperty.rent = rentVal
                             Catch ex As Exception
                             End Try
                             itemProperty.property_code = dr.Item(1)
@@ -131,25 +131,25 @@ Partial Module P3_UI_Module
                     myForm.txtStatus.Refresh()
 
                     ' Blank or non-numeric money columns become 0 instead of skipping the row.
-                    Dim RentVal As Decimal
+                    Dim balanceForwardVal As Decimal
                     Try
-                        RentVal = CType(dr.Item(10), Decimal)
+                        balanceForwardVal = CType(dr.Item(10), Decimal)
                     Catch ex As Exception
-                        RentVal = 0
+                        balanceForwardVal = 0
                     End Try
 
-                    Dim deposVal As Decimal
+                    Dim rentVal As Decimal
                     Try
-                        deposVal = CType(dr.Item(9), Decimal)
+                        rentVal = CType(dr.Item(9), Decimal)
                     Catch ex As Exception
-                        deposVal = 0
+                        rentVal = 0
                     End Try
 
-                    Dim serFeeVal As Decimal
+                    Dim depositVal As Decimal
                     Try
-                        serFeeVal = CType(dr.Item(11), Decimal)
+                        depositVal = CType(dr.Item(11), Decimal)
                     Catch ex As Exception
-                        serFeeVal = 0
+                        depositVal = 0
                     End Try
 
 
@@ -172,7 +172,7 @@ Partial Module P3_UI_Module
                                 End If
 
                                 Try
-                                    tmpProp.rent = deposVal
+                                    tmpProp.rent = rentVal
                                 Catch ex As Exception
                                 End Try
 
@@ -220,7 +220,7 @@ Partial Module P3_UI_Module
 
                             ' Columns 7 and 8 must convert to Date. A bad date throws after the
                             ' tenant was inserted, which leaves that tenant without a lease.
-                            If lBL.CreateLease(CoID, SiteID, tmpT.tenant_id, tmpProp.property_id, "", deposVal, 0, serFeeVal, RentVal, CType(dr.Item(7), Date), CType(dr.Item(8), Date), thisUser.user_id, 0, "") Then
+                            If lBL.CreateLease(CoID, SiteID, tmpT.tenant_id, tmpProp.property_id, "", rentVal, 0, depositVal, balanceForwardVal, CType(dr.Item(7), Date), CType(dr.Item(8), Date), thisUser.user_id, 0, "") Then
                                 LeaseCreated += 1
                             End If
                         Catch ex As Exception
