@@ -56,11 +56,11 @@ Partial Module P3_UI_Module
                     End If
 
                     lopCount += 1
-                    myForm.txtStatus.Text = "Importing properties...item [" & dr.Item(1) & "] " & lopCount & " of " & myForm.dsProperties.Tables(0).Rows.Count
+                    myForm.txtStatus.Text = "Importing properties...item [" & dr.Item(P3PropertyImport.PropertyCode) & "] " & lopCount & " of " & myForm.dsProperties.Tables(0).Rows.Count
                     myForm.txtStatus.Refresh()
                     Dim rentVal As Decimal
                     Try
-                        rentVal = CType(dr.Item(0), Decimal)
+                        rentVal = CType(dr.Item(P3PropertyImport.Rent), Decimal)
                     Catch ex As Exception
                         rentVal = 0
                     End Try
@@ -75,7 +75,7 @@ Partial Module P3_UI_Module
 
                     ' A row whose column 1 code already exists is skipped without an update and is
                     ' not counted in propcount.
-                    If lBL.UnitCodeDoesNotExist(dr.Item(1), SiteID, CoID) Then
+                    If lBL.UnitCodeDoesNotExist(dr.Item(P3PropertyImport.PropertyCode), SiteID, CoID) Then
                         'insert
                         Try
                             Dim itemProperty As New clsproperty
@@ -83,31 +83,31 @@ Partial Module P3_UI_Module
                                 itemProperty.rent = rentVal
                             Catch ex As Exception
                             End Try
-                            itemProperty.property_code = dr.Item(1)
-                            itemProperty.unit_code = dr.Item(2)
+                            itemProperty.property_code = dr.Item(P3PropertyImport.PropertyCode)
+                            itemProperty.unit_code = dr.Item(P3PropertyImport.UnitCode)
 
                             Try
-                                itemProperty.bedrooms = CType(dr.Item(3), Decimal)
+                                itemProperty.bedrooms = CType(dr.Item(P3PropertyImport.Bedrooms), Decimal)
                             Catch ex As Exception
                             End Try
                             Try
-                                itemProperty.bathrooms = CType(dr.Item(4), Decimal)
+                                itemProperty.bathrooms = CType(dr.Item(P3PropertyImport.Bathrooms), Decimal)
                             Catch ex As Exception
                             End Try
 
                             ' Unlike bedrooms and bathrooms, a bad square footage or a null text
                             ' column throws here, and the outer Catch drops the whole row without
                             ' a message.
-                            itemProperty.square_footage = CType(dr.Item(5), Decimal)
-                            itemProperty.address = CType(dr.Item(6), String)
-                            itemProperty.city = CType(dr.Item(7), String)
-                            itemProperty.state = CType(dr.Item(8), String)
-                            itemProperty.zip = CType(dr.Item(9), String)
+                            itemProperty.square_footage = CType(dr.Item(P3PropertyImport.SquareFeet), Decimal)
+                            itemProperty.address = CType(dr.Item(P3PropertyImport.Address), String)
+                            itemProperty.city = CType(dr.Item(P3PropertyImport.City), String)
+                            itemProperty.state = CType(dr.Item(P3PropertyImport.State), String)
+                            itemProperty.zip = CType(dr.Item(P3PropertyImport.Zip), String)
 
                             ' These codes are turned into this company's ids just below, so they
                             ' must be set before the lookups.
-                            itemProperty.property_status_code = 100
-                            itemProperty.property_type_code = 100
+                            itemProperty.property_status_code = P3PropertyStatus.statusVacant
+                            itemProperty.property_type_code = P3PropertyType.SingleRental
 
                             itemProperty.property_status_id = lBL.GetPropertyStatusIDByCode(itemProperty.property_status_code, SiteID, CoID)
                             itemProperty.property_type_id = lBL.GetPropertyTypeIDByCode(itemProperty.property_type_code, SiteID, CoID)
@@ -127,27 +127,27 @@ Partial Module P3_UI_Module
                 'tenants (on leases)
                 For Each dr In myForm.dsTenant.Tables(0).Rows
                     TnantCount += 1
-                    myForm.txtStatus.Text = "Importing tenants...item [" & dr.Item(0) & " " & dr.Item(2) & "] " & TnantCount & " of " & myForm.dsTenant.Tables(0).Rows.Count
+                    myForm.txtStatus.Text = "Importing tenants...item [" & dr.Item(P3TenantImport.FirstName) & " " & dr.Item(P3TenantImport.LastName) & "] " & TnantCount & " of " & myForm.dsTenant.Tables(0).Rows.Count
                     myForm.txtStatus.Refresh()
 
                     ' Blank or non-numeric money columns become 0 instead of skipping the row.
                     Dim balanceForwardVal As Decimal
                     Try
-                        balanceForwardVal = CType(dr.Item(10), Decimal)
+                        balanceForwardVal = CType(dr.Item(P3TenantImport.BalanceForward), Decimal)
                     Catch ex As Exception
                         balanceForwardVal = 0
                     End Try
 
                     Dim rentVal As Decimal
                     Try
-                        rentVal = CType(dr.Item(9), Decimal)
+                        rentVal = CType(dr.Item(P3TenantImport.Rent), Decimal)
                     Catch ex As Exception
                         rentVal = 0
                     End Try
 
                     Dim depositVal As Decimal
                     Try
-                        depositVal = CType(dr.Item(11), Decimal)
+                        depositVal = CType(dr.Item(P3TenantImport.SecurityDepositPaid), Decimal)
                     Catch ex As Exception
                         depositVal = 0
                     End Try
@@ -159,7 +159,7 @@ Partial Module P3_UI_Module
                         ' Column 6 serves as both property code and unit code. An unknown code
                         ' creates a bare property with no address, so the tenant below copies
                         ' empty address fields. A known code is loaded and set to status code 101.
-                        If lBL.UnitCodeDoesNotExist(CStr(dr.Item(6)), SiteID, CoID) Then
+                        If lBL.UnitCodeDoesNotExist(CStr(dr.Item(P3TenantImport.UnitCode)), SiteID, CoID) Then
                             Try
                                 If GetUnitsUsed() + 1 > MaxUnits Then
                                     MsgBox("Unit Capacity has been reached. Cannot add more units without upgrading the capacity! You can quickly order an Upgrade pack within the application. Click okay to launch the Ordering screen.", MsgBoxStyle.Exclamation, Application.ProductName)
@@ -176,37 +176,37 @@ Partial Module P3_UI_Module
                                 Catch ex As Exception
                                 End Try
 
-                                tmpProp.property_status_code = 101
-                                tmpProp.property_type_code = 100
-                                tmpProp.property_status_code = 101
+                                tmpProp.property_status_code = P3PropertyStatus.statusOnLease
+                                tmpProp.property_type_code = P3PropertyType.SingleRental
+                                tmpProp.property_status_code = P3PropertyStatus.statusOnLease
                                 tmpProp.property_status_id = lBL.GetPropertyStatusIDByCode(tmpProp.property_status_code, SiteID, CoID)
                                 tmpProp.property_type_id = lBL.GetPropertyTypeIDByCode(tmpProp.property_type_code, SiteID, CoID)
-                                tmpProp.property_code = dr.Item(6) & ""
-                                tmpProp.unit_code = dr.Item(6) & ""
+                                tmpProp.property_code = dr.Item(P3TenantImport.UnitCode) & ""
+                                tmpProp.unit_code = dr.Item(P3TenantImport.UnitCode) & ""
                                 tmpProp.grace_days = thisConfig.grace_period
                                 tmpProp.InsertRecord(CoID, SiteID, thisUser.user_id)
                             Catch ex As Exception
                             End Try
                         Else ' Exists
-                            tmpProp.property_id = lBL.GetPropertyIDByPropertyCode(CStr(dr.Item(6)), SiteID, CoID)
+                            tmpProp.property_id = lBL.GetPropertyIDByPropertyCode(CStr(dr.Item(P3TenantImport.UnitCode)), SiteID, CoID)
                             tmpProp.GetRecord(CoID, SiteID, thisUser.user_id)
-                            tmpProp.property_status_code = 101
+                            tmpProp.property_status_code = P3PropertyStatus.statusOnLease
                             tmpProp.property_status_id = lBL.GetPropertyStatusIDByCode(tmpProp.property_status_code, SiteID, CoID)
                             tmpProp.grace_days = thisConfig.grace_period
                             tmpProp.UpdateRecord(CoID, SiteID, thisUser.user_id)
                         End If
 
                         Try
-                            tmpT.first_name = (dr.Item(0) & "")
-                            tmpT.last_name = (dr.Item(2) & "")
-                            tmpT.mi = (dr.Item(1) & "")
-                            tmpT.phone = dr.Item(5) & ""
-                            tmpT.ssn = dr.Item(4) & ""
-                            tmpT.tenant_type_code = 100
+                            tmpT.first_name = (dr.Item(P3TenantImport.FirstName) & "")
+                            tmpT.last_name = (dr.Item(P3TenantImport.LastName) & "")
+                            tmpT.mi = (dr.Item(P3TenantImport.MI) & "")
+                            tmpT.phone = dr.Item(P3TenantImport.Phone) & ""
+                            tmpT.ssn = dr.Item(P3TenantImport.SocialSecurity) & ""
+                            tmpT.tenant_type_code = P3TenantType.Residential
                             tmpT.tenant_type_id = lBL.GetTenantTypeIDByCode(tmpT.tenant_type_code, SiteID, CoID)
-                            tmpT.tenant_status_code = 105
+                            tmpT.tenant_status_code = P3TenantStatus.statusOnLease
                             tmpT.tenant_status_id = lBL.GetTenantStatusIDByCode(tmpT.tenant_status_code, SiteID, CoID)
-                            tmpT.dob = (dr.Item(3) & "")
+                            tmpT.dob = (dr.Item(P3TenantImport.DateOfBirth) & "")
                             tmpT.grace_period = thisConfig.grace_period
                             tmpT.address = tmpProp.address
                             tmpT.city = tmpProp.city
@@ -220,7 +220,7 @@ Partial Module P3_UI_Module
 
                             ' Columns 7 and 8 must convert to Date. A bad date throws after the
                             ' tenant was inserted, which leaves that tenant without a lease.
-                            If lBL.CreateLease(CoID, SiteID, tmpT.tenant_id, tmpProp.property_id, "", rentVal, 0, depositVal, balanceForwardVal, CType(dr.Item(7), Date), CType(dr.Item(8), Date), thisUser.user_id, 0, "") Then
+                            If lBL.CreateLease(CoID, SiteID, tmpT.tenant_id, tmpProp.property_id, "", rentVal, 0, depositVal, balanceForwardVal, CType(dr.Item(P3TenantImport.Move_in), Date), CType(dr.Item(P3TenantImport.Move_out), Date), thisUser.user_id, 0, "") Then
                                 LeaseCreated += 1
                             End If
                         Catch ex As Exception
