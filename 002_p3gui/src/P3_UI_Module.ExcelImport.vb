@@ -47,7 +47,7 @@ Partial Module P3_UI_Module
             For Each rstuff In P3Prop.Tables(0).Rows
                 ' Appending "" turns DBNull into an empty string so Trim and Len work. A property
                 ' row is kept only when columns 0, 1 and 2 all hold text.
-                If Len(Trim(rstuff(0) & "")) < 1 Or Len(Trim(rstuff(1) & "")) < 1 Or Len(Trim(rstuff(2) & "")) < 1 Then
+                If Len(Trim(rstuff(P3PropertyImport.Rent) & "")) < 1 Or Len(Trim(rstuff(P3PropertyImport.PropertyCode) & "")) < 1 Or Len(Trim(rstuff(P3PropertyImport.UnitCode) & "")) < 1 Then
                 Else
                     myForm.dsProperties.Tables(0).Rows.Add(rstuff.ItemArray)
                 End If
@@ -58,7 +58,7 @@ Partial Module P3_UI_Module
             For Each rstuff In myTenant.Tables(0).Rows
                 ' Tenant rows need columns 0, 2 and 9, so a tenant sheet with fewer than ten
                 ' columns throws and ends in the Catch handler.
-                If Len(Trim(rstuff(0) & "")) < 1 Or Len(Trim(rstuff(2) & "")) < 1 Or Len(Trim(rstuff(9) & "")) < 1 Then
+                If Len(Trim(rstuff(P3TenantImport.FirstName) & "")) < 1 Or Len(Trim(rstuff(P3TenantImport.LastName) & "")) < 1 Or Len(Trim(rstuff(P3TenantImport.Rent) & "")) < 1 Then
                 Else
                     myForm.dsTenant.Tables(0).Rows.Add(rstuff.ItemArray)
                 End If
@@ -79,10 +79,10 @@ Partial Module P3_UI_Module
                 If Len(Trim(rstuff(0) & "")) > 0 Then
                     iter += 1
                     lvwitem = New ListViewItem
-                    If Len(Trim(rstuff(0) & "")) < 1 Or Len(Trim(rstuff(1) & "")) < 1 Or Len(Trim(rstuff(2) & "")) < 1 Then
-                        lvwitem.ImageIndex = 31
+                    If Len(Trim(rstuff(P3PropertyImport.Rent) & "")) < 1 Or Len(Trim(rstuff(P3PropertyImport.PropertyCode) & "")) < 1 Or Len(Trim(rstuff(P3PropertyImport.UnitCode) & "")) < 1 Then
+                        lvwitem.ImageIndex = P3Icons.iconWarning
                     Else
-                        lvwitem.ImageIndex = 16
+                        lvwitem.ImageIndex = P3Icons.iconProperty
                     End If
                     lvwitem.Text = iter
                     For i = 0 To myForm.dsProperties.Tables(0).Columns.Count - 1
@@ -103,11 +103,11 @@ Partial Module P3_UI_Module
                 If Len(Trim(rstuff(0) & "")) > 0 Then
                     iter += 1
                     lvwitem = New ListViewItem
-                    If Len(Trim(rstuff(0) & "")) < 1 Or Len(Trim(rstuff(2) & "")) < 1 Or Len(Trim(rstuff(9) & "")) < 1 Then
-                        lvwitem.ImageIndex = 31
+                    If Len(Trim(rstuff(P3TenantImport.FirstName) & "")) < 1 Or Len(Trim(rstuff(P3TenantImport.LastName) & "")) < 1 Or Len(Trim(rstuff(P3TenantImport.Rent) & "")) < 1 Then
+                        lvwitem.ImageIndex = P3Icons.iconWarning
                     Else
-                        lvwitem.ImageIndex = 14
-                        lvwitem.StateImageIndex = 14
+                        lvwitem.ImageIndex = P3Icons.iconTenant
+                        lvwitem.StateImageIndex = P3Icons.iconTenant
                     End If
 
                     lvwitem.Text = iter
