@@ -171,7 +171,7 @@ Partial Module P3_UI_Module
 			Do While DR.Read
 				lvw = New ListViewItem
 				lvw.Checked = True
-				lvw.ImageIndex = 16
+				lvw.ImageIndex = P3Icons.iconProperty
 				lvw.Text = DR("Property_ID")
 				lvw.Tag = DR("Property_ID")
 
@@ -254,7 +254,7 @@ Partial Module P3_UI_Module
 			If DT.Rows.Count() < 1 Then Exit Sub
 
 			'has job already been created for this month?
-			strSQL = "select * from job where job_status_code = " & 100 & " and job_type_code = " & 221 & " and co_id = @co_id and site_id = " & SiteID & " and reference = '" & Now.Month() & "/1/" & Now.Year() & "'"
+			strSQL = "select * from job where job_status_code = " & P3JobStatus.jobNew & " and job_type_code = " & P3ReminderType.Post_Monthly_Rent_Charges & " and co_id = @co_id and site_id = " & SiteID & " and reference = '" & Now.Month() & "/1/" & Now.Year() & "'"
 			SQLCmd = DB.GetSQLCommand(strSQL)
 			SQLCmd.Parameters.AddWithValue("@co_id", CoID & "")
 			DTReference = ReadTable(SQLCmd)
@@ -287,10 +287,10 @@ Partial Module P3_UI_Module
 
 			objJob = New P3Logic.clsjob
 
-			objJob.job_status_code = 100
+			objJob.job_status_code = P3JobStatus.jobNew
 			objJob.job_status_id = oB.GetJobStatusIDByCode(objJob.job_status_code, SiteID, CoID)
 			objJob.target_date = Now()
-			objJob.job_type_code = 221
+			objJob.job_type_code = P3ReminderType.Post_Monthly_Rent_Charges
 			objJob.job_type_id = oB.GetJobTypeIDByCode(objJob.job_type_code, SiteID, CoID)
 			' This must stay in the same format as the lookup above, or the next run will not find
 			' this job and will create another one.
@@ -361,7 +361,7 @@ Partial Module P3_UI_Module
 
 			' ABS makes the 30-day window apply both ways. A lease whose move-out was up to 30
 			' days ago matches, as does one whose move-out is up to 30 days ahead.
-			strSQL = "select * from lease where lease_status_code = " & 100 & " and co_id = @co_id and site_id = " & SiteID & " and ABS(DATEDIFF ( day , move_out  , getdate())) <=30 "
+			strSQL = "select * from lease where lease_status_code = " & P3LeaseStatus.leaseActive & " and co_id = @co_id and site_id = " & SiteID & " and ABS(DATEDIFF ( day , move_out  , getdate())) <=30 "
 			SQLCmd = DB.GetSQLCommand(strSQL)
 			SQLCmd.Parameters.AddWithValue("@co_id", CoID & "")
 			DT = ReadTable(SQLCmd)
@@ -384,10 +384,10 @@ Partial Module P3_UI_Module
 					' the next lease.
 					Try
 						objJob = New P3Logic.clsjob
-						objJob.job_status_code = 100
+						objJob.job_status_code = P3JobStatus.jobNew
 						objJob.job_status_id = oB.GetJobStatusIDByCode(objJob.job_status_code, SiteID, CoID)
 						objJob.target_date = dr("move_out")
-						objJob.job_type_code = 201
+						objJob.job_type_code = P3ReminderType.Lease_Expiration
 						objJob.lease_id = dr("lease_id")
 						objJob.tenant_id = dr("tenant_id")
 						objJob.job_type_id = oB.GetJobTypeIDByCode(objJob.job_type_code, SiteID, CoID)
