@@ -120,17 +120,17 @@ Partial Public Class tenant
             Me.cboRUntil.SelectedIndex = 0
 
             Me.cmdLedgerPrint.ImageList = P3ImageList
-            Me.cmdLedgerPrint.ImageIndex = 27
+            Me.cmdLedgerPrint.ImageIndex = P3Icons.iconPrint
 
             SetButtonIcon(Me.cmdSave, P3Icons.iconSave)
 
             ' Tab icon indexes match the icon index each tab's LoadListView call passes: ledger
             ' 11, notes 12, recurring 23, service calls 25. Keep them in step if one changes.
             Me.tbpLedger.ImageList = P3ImageList
-            Me.tbpLedger.ImageIndex = 11
+            Me.tbpLedger.ImageIndex = P3Icons.iconLedger
 
             Me.tbpNotes.ImageList = P3ImageList
-            Me.tbpNotes.ImageIndex = 12
+            Me.tbpNotes.ImageIndex = P3Icons.iconNotes
 
             Me.tbpOccupants.ImageList = P3ImageList
             Me.tbpOccupants.ImageIndex = 22
@@ -139,7 +139,7 @@ Partial Public Class tenant
             Me.tbpRecurringCharges.ImageIndex = 23
 
             Me.tbpServiceCalls.ImageList = P3ImageList
-            Me.tbpServiceCalls.ImageIndex = 25
+            Me.tbpServiceCalls.ImageIndex = P3Icons.iconWorkOrder
 
             ' Bindings run after every combo is populated, because SetComboItem inside
             ' Bind_Controls can only select items that are already in the list.
@@ -205,7 +205,7 @@ Partial Public Class tenant
         If mytenant.tenant_id.Length > 0 Then
             Dim strSQLString As String
             strSQLString = "exec p3_ui_get_tenant_ledger '" & pStrTenantID.Replace("'", "''") & "','" & CoID.Replace("'", "''") & "'," & SiteID
-            LoadListView(Me.lvwTenantLedger, strSQLString, P3ImageList, 11, 6, False, "trans_id", "", "trans", False)
+            LoadListView(Me.lvwTenantLedger, strSQLString, P3ImageList, P3Icons.iconLedger, 6, False, "trans_id", "", "trans", False)
 
         End If
     End Sub
@@ -234,7 +234,7 @@ Partial Public Class tenant
             Dim strSQLString As String
             ' The query uses mytenant.tenant_id instead of the parameter.
             strSQLString = "exec p3_ui_get_open_workorders_by_tenant '" & CoID.Replace("'", "''") & "'," & SiteID & ",'" & mytenant.tenant_id.Replace("'", "''") & "'"
-            LoadListView(Me.lvwServiceCalls, strSQLString, P3ImageList, 25, 0, False, "job_id", "", "", False)
+            LoadListView(Me.lvwServiceCalls, strSQLString, P3ImageList, P3Icons.iconWorkOrder, 0, False, "job_id", "", "", False)
 
         End If
     End Sub
@@ -244,7 +244,7 @@ Partial Public Class tenant
             Dim strSQLString As String = "select notes_id, date_entered as [Date],notes as [Description],lastuser_id as [User ID] from notes"
             strSQLString = strSQLString & " where tenant_id='" & pStrTenantID.Replace("'", "''") & "'"
             strSQLString = strSQLString & " and site_id = " & SiteID & " and co_id = '" & CoID.Replace("'", "''") & "'"
-            LoadListView(Me.lvwNotes, strSQLString, P3ImageList, 12, 3, False, "notes_id", "", "", False)
+            LoadListView(Me.lvwNotes, strSQLString, P3ImageList, P3Icons.iconNotes, 3, False, "notes_id", "", "", False)
         End If
     End Sub
 
@@ -382,7 +382,7 @@ Partial Public Class tenant
             ' Any status code other than 105 drops the service call and recurring charge tabs.
             ' Nothing here adds them back, so they stay gone for the life of the form even if a
             ' later rebind loads a tenant with code 105.
-            If mytenant.tenant_status_code <> 105 Then
+            If mytenant.tenant_status_code <> P3TenantStatus.statusOnLease Then
                 Try
                     Me.tabInner.TabPages.Remove(Me.tbpServiceCalls)
                     Me.tabInner.TabPages.Remove(Me.tbpRecurringCharges)
@@ -413,7 +413,7 @@ Partial Public Class tenant
 
             ' For tenant type code 200, the first-name box widens from 160 to 448 and is labelled
             ' Company, and the middle-initial and last-name fields are hidden.
-            If mytenant.tenant_type_code = 200 Then
+            If mytenant.tenant_type_code = P3TenantType.Commercial Then
                 Me.lblfirst_name.Text = "Company:"
                 Me.txtfirst_name.Width = 448
                 Me.lbllast_name.Visible = False
