@@ -18,7 +18,7 @@ Partial Public Class tenant
             ' Both full-name fields are required only for a stored tenant of type code 100; every
             ' other case, including any new record, requires only the first-name field, which
             ' holds the company name.
-            If mytenant.InDatabase And mytenant.tenant_type_code = 100 Then
+            If mytenant.InDatabase And mytenant.tenant_type_code = P3TenantType.Residential Then
                 If txtfirst_name.Text.Trim.Length < 1 Or txtlast_name.Text.Trim.Length < 1 Then
                     MsgBox("Tenant Lastname and Tenant Firstname fields are required!", MsgBoxStyle.Critical, Application.ProductName)
                     txtfirst_name.Focus()
@@ -53,18 +53,18 @@ Partial Public Class tenant
                     mytenant.tenant_type_code = CLng(GetComboKey(cmbTenantType.SelectedItem))
                     mytenant.tenant_type_id = myBus.GetTenantTypeIDByCode(mytenant.tenant_type_code, SiteID, CoID)
                 Else
-                    mytenant.tenant_type_code = 100
+                    mytenant.tenant_type_code = P3TenantType.Residential
                     mytenant.tenant_type_id = myBus.GetTenantTypeIDByCode(mytenant.tenant_type_code, SiteID, CoID)
                 End If
                 ' New tenants always start at status code 100, with the grace period taken from
                 ' the current configuration.
-                mytenant.tenant_status_code = 100
+                mytenant.tenant_status_code = P3TenantStatus.statusNew
                 mytenant.tenant_status_id = myBus.GetTenantStatusIDByCode(mytenant.tenant_status_code, SiteID, CoID)
                 mytenant.grace_period = thisConfig.grace_period
                 mytenant.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' The new id goes into KeyValue because notes, occupants and recurring charges
                 ' added from this screen attach to KeyValue.
-                RecMode = 2
+                RecMode = p3RecordMode.modeExisting
                 KeyValue = mytenant.tenant_id
             Else
                 'Update existing record
@@ -370,7 +370,7 @@ Partial Public Class tenant
             tenant = New P3Logic.clstenant
             tenant.tenant_id = GetComboKey(cboNewOccupant.SelectedItem)
             tenant.GetRecord(CoID, SiteID, thisUser.user_id)
-            tenant.tenant_status_code = 107  '*** id for occupant
+            tenant.tenant_status_code = P3TenantStatus.statusOccupant  '*** id for occupant
             tenant.tenant_status_id = myBus.GetTenantStatusIDByCode(tenant.tenant_status_code, SiteID, CoID)
             tenant.UpdateRecord(CoID, SiteID, thisUser.user_id)
             LoadOccupants()
@@ -450,7 +450,7 @@ Partial Public Class tenant
         If mytenant.tenant_id.Length > 0 Then
             Dim strSQL As String
             strSQL = "exec p3_ui_get_tenant_notes '" & Replace(CoID, "'", "''") & "'," & SiteID & ",'" & Replace(mytenant.tenant_id, "'", "''") & "'"
-            LoadListView(lvwNotes, strSQL, P3ImageList, 12, 0, False, "id", "", "", False)
+            LoadListView(lvwNotes, strSQL, P3ImageList, P3Icons.iconNotes, 0, False, "id", "", "", False)
         End If
     End Sub
 
