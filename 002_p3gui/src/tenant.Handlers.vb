@@ -75,9 +75,9 @@ Partial Public Class tenant
         Try
             Dim myform As New lease
 
-            If mytenant.tenant_status_code = 105 Then
+            If mytenant.tenant_status_code = P3TenantStatus.statusOnLease Then
                 myform.KeyValue = myBus.GetTenantLeaseIDByTenantID(mytenant.tenant_id, P3_UI_Module.SiteID, P3_UI_Module.CoID)
-            ElseIf mytenant.tenant_status_code = 109 Then
+            ElseIf mytenant.tenant_status_code = P3TenantStatus.statusCosigner Then
                 myform.KeyValue = myBus.GetCosignerLeaseIDByCosignerID(mytenant.tenant_id, P3_UI_Module.SiteID, P3_UI_Module.CoID)
             End If
 
@@ -141,7 +141,7 @@ Partial Public Class tenant
 
             Try
 
-                Dim iTSID As String = CStr(thisConfig.ts_provider_id)
+                Dim iTSID As String = thisConfig.ts_provider_id
                 If iTSID.Trim.Length < 1 Then
                     cmdRequestReport.Enabled = False
                     lnkViewReport.Enabled = False
@@ -171,7 +171,7 @@ Partial Public Class tenant
     End Sub
     Public Sub LeaseStatusFields()
         Try
-            If mytenant.tenant_status_code = 105 Or mytenant.tenant_status_code = 109 Then
+            If mytenant.tenant_status_code = P3TenantStatus.statusOnLease Or mytenant.tenant_status_code = P3TenantStatus.statusCosigner Then
                 cmdNewLease2.Enabled = False
                 cmdLeaseDetails2.Enabled = True
                 cmdProperty2.Enabled = True
@@ -189,7 +189,7 @@ Partial Public Class tenant
         txtfirst_name.Focus()
         If cmbTenantType.SelectedIndex <= 0 Then Exit Sub
 
-        If CDbl(GetComboKey(CStr(cmbTenantType.SelectedItem))) = 200 Then
+        If CDbl(GetComboKey(CStr(cmbTenantType.SelectedItem))) = P3TenantType.Commercial Then
             lblfirst_name.Text = "Company:"
             txtfirst_name.Width = 448
             lbllast_name.Visible = False
@@ -214,7 +214,7 @@ Partial Public Class tenant
         Try
             If txtPropID.Text.Trim.Length <= 4 Then Exit Sub
 
-            If mytenant.tenant_status_code = 109 Then
+            If mytenant.tenant_status_code = P3TenantStatus.statusCosigner Then
 
                 Dim sPropID2 As String
                 sPropID2 = myBus.GetPropertyIDByCosignerID(mytenant.tenant_id, P3_UI_Module.SiteID, P3_UI_Module.CoID)
@@ -277,7 +277,7 @@ Partial Public Class tenant
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            If thisUser.GetUserType() <> 1000 Then
+            If thisUser.GetUserType() <> P3UserType.Admin Then
                 MsgBox("You do not have enough permissions to perform this operation!", MsgBoxStyle.Critical, Application.ProductName)
                 Exit Sub
             End If
