@@ -84,7 +84,7 @@ Partial Public Class tenant
             ' SubItems(3) is the file path used by view and delete. Style 101 formats the date as
             ' mm/dd/yyyy.
             Dim sqlstring As String = "select ts_report_id, convert(varchar(12),creationdate,101),ts_report_type_id, file_name from ts_report where tenant_id = '" & mytenant.tenant_id.Replace("'", "''") & "'"
-            LoadListView(Me.lvwCredit, sqlstring, P3_UI_Module.P3ImageList, 5, 0, False, "ts_report_id", "", "", False)
+            LoadListView(Me.lvwCredit, sqlstring, P3_UI_Module.P3ImageList, P3Icons.iconDocument, 0, False, "ts_report_id", "", "", False)
         End If
     End Sub
     Private Sub cmdViewReport_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkViewReport.LinkClicked
