@@ -27,8 +27,7 @@ Partial Public Class property_details
 
     ''' <summary>
     ''' Doubles each single quote so a value can sit inside a '...' literal in the SQL strings
-    ''' below, e.g. O'Neil becomes O''Neil. Numeric values such as SiteID are added through CStr or
-    ''' CLng and are not quoted.
+    ''' below, e.g. O'Neil becomes O''Neil. Numeric values such as SiteID are added unquoted.
     ''' </summary>
     Private Shared Function QuoteSql(ByVal value As String) As String
         Return Replace(value, "'", "''")
@@ -70,13 +69,13 @@ Partial Public Class property_details
             strSQL = "exec p3_ui_get_managers '" & QuoteSql(CoID) & "'," & CStr(SiteID)
             Call PopulateCombo(cmbManager, "[Name]", "p_manager_id", "p_manager", strSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
             ' property type
-            strSQL = "select Property_type_code,description from Property_type where Property_type_code <> " & CStr(103) & " and co_id ='" & QuoteSql(CoID) & "' and site_id = " & CStr(SiteID)
+            strSQL = "select Property_type_code,description from Property_type where Property_type_code <> " & CStr(P3PropertyType.Unit) & " and co_id ='" & QuoteSql(CoID) & "' and site_id = " & CStr(SiteID)
             Call PopulateCombo(cboPropertyType, "Description", "Property_type_code", "Property_type", strSQL, comboBlankEntries.sNoneString, "", "")
             strSQL = "exec p3_ui_get_amenities '" & QuoteSql(CoID) & "'," & CStr(SiteID)
             ' This call gets an empty SQL string, so strSQL still holds the amenities query from
             ' the line above for LoadListView. Do not assign strSQL between these lines.
             Call PopulateCombo(cboUnitType, "unit_type_id", "Description", "unit_type", "", comboBlankEntries.sNoneString, "", "")
-            Call LoadListView(lvwAmenity, strSQL, P3ImageList, 5, 0, False, "amenity_id", "", "", False)
+            Call LoadListView(lvwAmenity, strSQL, P3ImageList, P3Icons.iconAmenity, 0, False, "amenity_id", "", "", False)
             'owners
             strSQL = "exec p3_ui_get_owner_all '" & QuoteSql(CoID) & "'," & CStr(SiteID)
             Call PopulateCombo(cboOwner, "[Name]", "owner_id", "owner", strSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
@@ -94,19 +93,19 @@ Partial Public Class property_details
 
             'set tab image and text
             tbpLedger.ImageList = P3ImageList
-            tbpLedger.ImageIndex = 11
+            tbpLedger.ImageIndex = P3Icons.iconLedger
             tbpNotes.ImageList = P3ImageList
-            tbpNotes.ImageIndex = 12
+            tbpNotes.ImageIndex = P3Icons.iconNotes
             tbpLeases.ImageList = P3ImageList
-            tbpLeases.ImageIndex = 10
+            tbpLeases.ImageIndex = P3Icons.iconLease
             tbpUnits.ImageList = P3ImageList
-            tbpUnits.ImageIndex = 16
+            tbpUnits.ImageIndex = P3Icons.iconProperty
             tdpOwners.ImageList = P3ImageList
-            tdpOwners.ImageIndex = 22
+            tdpOwners.ImageIndex = P3Icons.iconOwner
             tbpServiceCalls.ImageList = P3ImageList
-            tbpServiceCalls.ImageIndex = 25
+            tbpServiceCalls.ImageIndex = P3Icons.iconWorkOrder
             tbpAmenities.ImageList = P3ImageList
-            tbpAmenities.ImageIndex = 5
+            tbpAmenities.ImageIndex = P3Icons.iconAmenity
             tbpappliances.ImageList = P3ImageList
             tbpappliances.ImageIndex = 5
 
@@ -119,8 +118,8 @@ Partial Public Class property_details
                 LoadOwners()
                 LoadNotes()
                 fillServiceCalls()
-                strSQL = "exec p3_ui_get_property_amenities '" & QuoteSql(CoID) & "'," & CLng(SiteID) & ",'" & QuoteSql(myProperty.property_id) & "'"
-                Call LoadListView(lvwPAmenity, strSQL, P3ImageList, 5, 0, False, "amenity_id", "", "", False)
+                strSQL = "exec p3_ui_get_property_amenities '" & QuoteSql(CoID) & "'," & SiteID & ",'" & QuoteSql(myProperty.property_id) & "'"
+                Call LoadListView(lvwPAmenity, strSQL, P3ImageList, P3Icons.iconAmenity, 0, False, "amenity_id", "", "", False)
                 'loeads the ledger list view based on the property id
                 fillPropertyLedger()
                 'loeads the lease list view based on the POID
@@ -168,8 +167,8 @@ Partial Public Class property_details
             If myProperty.property_id.Length = 0 Then
                 Exit Sub
             End If
-            strSQL = "exec p3_ui_get_property_units '" & QuoteSql(CoID) & "'," & CLng(SiteID) & ",'" & QuoteSql(myProperty.property_id) & "','" & QuoteSql(myProperty.property_code) & "'"
-            Call LoadListView(Me.lvwUnits, strSQL, P3ImageList, 16, 5, False, "property_id", "", "", False)
+            strSQL = "exec p3_ui_get_property_units '" & QuoteSql(CoID) & "'," & SiteID & ",'" & QuoteSql(myProperty.property_id) & "','" & QuoteSql(myProperty.property_code) & "'"
+            Call LoadListView(Me.lvwUnits, strSQL, P3ImageList, P3Icons.iconProperty, 5, False, "property_id", "", "", False)
         Catch myException As Exception
         End Try
 
@@ -180,9 +179,9 @@ Partial Public Class property_details
             If myProperty.property_id.Length = 0 Then
                 Exit Sub
             End If
-            strSQL = "exec p3_ui_get_property_ledger '" & QuoteSql(myProperty.property_id) & "','" & QuoteSql(CoID) & "'," & CLng(SiteID)
+            strSQL = "exec p3_ui_get_property_ledger '" & QuoteSql(myProperty.property_id) & "','" & QuoteSql(CoID) & "'," & SiteID
 
-            Call LoadListView(Me.lvwLedger, strSQL, P3ImageList, 23, 0, False, "trans_id", "", "trans", False)
+            Call LoadListView(Me.lvwLedger, strSQL, P3ImageList, P3Icons.iconTransaction, 0, False, "trans_id", "", "trans", False)
         Catch myException As Exception
         End Try
 
@@ -203,9 +202,9 @@ Partial Public Class property_details
             Dim dep_amt As Decimal
             Dim nsfs As Long
             'Display the already saved leases with this property if this form is shown to view the sub details
-            strSQL = "exec p3_ui_get_property_leases '" & QuoteSql(CoID) & "'," & CLng(SiteID) & ",'" & QuoteSql(myProperty.property_id) & "'"
+            strSQL = "exec p3_ui_get_property_leases '" & QuoteSql(CoID) & "'," & SiteID & ",'" & QuoteSql(myProperty.property_id) & "'"
 
-            Call LoadListView(Me.lvwLease, strSQL, P3ImageList, 10, 0, False, "lease_id", "", "", False)
+            Call LoadListView(Me.lvwLease, strSQL, P3ImageList, P3Icons.iconLease, 0, False, "lease_id", "", "", False)
             'get the summation of balances
             For Each Item In Me.lvwLease.Items
                 t_balance = New P3Logic.clsTBalance
@@ -235,7 +234,7 @@ Partial Public Class property_details
             End If
 
             Dim strSQL As String
-            strSQL = "exec p3_ui_get_property_appliances '" & QuoteSql(CoID) & "'," & CLng(SiteID) & ",'" & QuoteSql(myProperty.property_id) & "'"
+            strSQL = "exec p3_ui_get_property_appliances '" & QuoteSql(CoID) & "'," & SiteID & ",'" & QuoteSql(myProperty.property_id) & "'"
             Call LoadListView(Me.lvwAppliances, strSQL, P3ImageList, 25, 0, False, "appliance_id", "", "", False)
 
         Catch myException As Exception
@@ -325,9 +324,9 @@ Partial Public Class property_details
                 ' units tab. The inner Try keeps a failure here from skipping the manager and unit
                 ' type selection below.
                 Try
-                    If myProperty.property_type_code = 101 Or myProperty.property_type_code = 102 Then
+                    If myProperty.property_type_code = P3PropertyType.Building Or myProperty.property_type_code = P3PropertyType.Commercial Then
 
-                        If myProperty.property_type_code = 101 Then
+                        If myProperty.property_type_code = P3PropertyType.Building Then
                             txtRent.Visible = False
                             lblRent.Visible = False
                         End If
