@@ -31,7 +31,7 @@ Partial Public Class property_details
         End Try
     End Sub
 
-    Private Sub tenant_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
+    Private Sub property_details_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
     Handles MyBase.Closing
         'unless an auto save is called for, check if any data has been changed.
 
