@@ -113,7 +113,7 @@ Public Class parking_garageList
             Dim strSQL As String
             ' Single quotes in CoID are doubled so the value stays inside its SQL string literal.
             strSQL = "select parking_garage_id,parking_garage.description, parking_garage.lot_number from parking_garage where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
-            LoadListView(lvwparking_garage, strSQL, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            LoadListView(lvwparking_garage, strSQL, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
             ' The count is read after the load, so three returned rows show "3 record(s)".
             lblTotal.Text = lvwparking_garage.Items.Count & " record(s)"
         Catch ex As Exception
