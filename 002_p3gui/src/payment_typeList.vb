@@ -109,7 +109,7 @@ Public Class payment_typeList
                         "where site_id ='" & CStr(SiteID) & "'" & " and co_id ='" & Replace(CoID, "'", "''") & "'"
 
             ' The key column passed here is payment_type_id, which the query also selects.
-            LoadListView(Me.lvwpayment_type, strSql, P3_UI_Module.P3ImageList, 5, 0, True, Me.strKeyName, "", "", False)
+            LoadListView(Me.lvwpayment_type, strSql, P3_UI_Module.P3ImageList, P3Icons.iconGeneric, 0, True, Me.strKeyName, "", "", False)
             ' The count is read after loading, so the label matches the rows just shown.
             Me.lblTotal.Text = CStr(Me.lvwpayment_type.Items.Count()) & " record(s)"
         Catch ex As Exception
