@@ -112,7 +112,7 @@ Public Class referral_typeList
             ' literal.
             strSQL = "select referral_type_id,referral_type.description from referral_type where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
 
-            Call LoadListView(lvwreferral_type, strSQL, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            Call LoadListView(lvwreferral_type, strSQL, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
             ' For example, 12 rows loaded show "12 record(s)".
             lblTotal.Text = lvwreferral_type.Items.Count & " record(s)"
 
