@@ -76,7 +76,7 @@ Public Class siteList
             ' Doubling single quotes keeps CoID inside the SQL literal, e.g. O'Neil becomes
             ' O''Neil.
             Dim sSQL As String = "select site_id,co_id as [Company ID],Description from site where co_id ='" + Replace(CoID, "'", "''") + "'"
-            LoadListView(Me.lvwsite, sSQL, P3ImageList, 5, 0, blnBuildHeaders, strKeyName, "Site ID", "", False)
+            LoadListView(Me.lvwsite, sSQL, P3ImageList, P3Icons.iconGeneric, 0, blnBuildHeaders, strKeyName, "Site ID", "", False)
             ' The count is read after loading, so it matches the rows actually shown.
             lblTotal.Text = lvwsite.Items.Count & " record(s)"
         Catch ex As Exception
