@@ -114,9 +114,9 @@ Public Class subsidyList
 
                 Call LoadListView(lvwsubsidy, _
                                        strSQL, P3ImageList, _
-                                       5, 0, True, strKeyName, "", "", False)
+                                       P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
                 ' The count is taken after the load, so it matches the rows actually shown.
-                lblTotal.Text = CInt(lvwsubsidy.Items.Count) & " record(s)"
+                lblTotal.Text = lvwsubsidy.Items.Count & " record(s)"
 
             Catch ex As Exception
                 UIErrorMessage(Me, ex, "subsidyList_Load", "")
