@@ -110,7 +110,7 @@ Public Class technicianList
                 ' indices 0 to 3.
                 strSQl = "select technician_id, first_name + ' ' + last_name as [Name],Email, Phone " & _
                                 " from technician where site_id =" & P3_UI_Module.SiteID & " and co_id ='" & Replace(P3_UI_Module.CoID, "'", "''") & "'"
-                LoadListView(lvwtechnician, strSQl, P3ImageList, 5, 0, False, strKeyName, "technician_id", "", False)
+                LoadListView(lvwtechnician, strSQl, P3ImageList, P3Icons.iconGeneric, 0, False, strKeyName, "technician_id", "", False)
                 lblTotal.Text = lvwtechnician.Items.Count & " record(s)"
                 dt = Nothing
             Catch ex As Exception
