@@ -109,7 +109,7 @@ Public Class tenant_activityList
             ' Single quotes in CoID are doubled for the SQL literal, so a CoID of O'Neil becomes
             ' 'O''Neil'.
             strSQL = "select tenant_activity_id,tenant_activity.* from tenant_activity where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
-            LoadListView(Me.lvwtenant_activity, strSQL, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            LoadListView(Me.lvwtenant_activity, strSQL, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
             ' The count is read after loading, so 12 rows shows "12 record(s)".
             lblTotal.Text = lvwtenant_activity.Items.Count & " record(s)"
         Catch ex As Exception
