@@ -109,7 +109,7 @@ Partial Public Class tenant_activity_typeList
             ' Only rows for the current site and company are listed. Single quotes in CoID are
             ' doubled so the value stays inside its SQL literal.
             Dim strSql As String = "select tenant_activity_type_id,tenant_activity_type.* from tenant_activity_type where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'"
-            LoadListView(lvwtenant_activity_type, strSql, P3ImageList, 5, 0, True, strKeyName, "", "", False)
+            LoadListView(lvwtenant_activity_type, strSql, P3ImageList, P3Icons.iconGeneric, 0, True, strKeyName, "", "", False)
             ' The count is taken after loading, so the label matches the rows shown and reads "0
             ' record(s)" for an empty result.
             lblTotal.Text = lvwtenant_activity_type.Items.Count & " record(s)"
