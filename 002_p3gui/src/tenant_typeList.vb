@@ -112,7 +112,7 @@ Public Class tenant_typeList
                 Cursor.Current = Cursors.WaitCursor
                 ' Single quotes in CoID are doubled so the value stays inside its string literal.
                 strsql = ("select tenant_type_id,tenant_type.* from tenant_type where site_id ='" & SiteID & "' and co_id ='" & Replace(CoID, "'", "''") & "'")
-                LoadListView(lvwtenant_type, strsql, P3ImageList, 5, 0.0, True, strKeyName, "", "", False)
+                LoadListView(lvwtenant_type, strsql, P3ImageList, P3Icons.iconGeneric, 0.0, True, strKeyName, "", "", False)
                 ' The count is taken after loading, e.g. 3 rows give "3 record(s)".
                 lblTotal.Text = lvwtenant_type.Items.Count & " record(s)"
 
