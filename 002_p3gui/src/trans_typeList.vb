@@ -118,7 +118,7 @@ Public Class trans_typeList
             Dim strsql As String = "select trans_type_id,trans_type.trans_code,trans_type.description,trans_type.account_code from trans_type" & _
             " where trans_type.site_id ='" & P3_UI_Module.SiteID & "' and trans_type.co_id ='" & Replace(P3_UI_Module.CoID, "'", "''") & "'"
 
-            P3_UI_Module.LoadListView(Me.lvwtrans_type, strsql, P3_UI_Module.P3ImageList, 5, 0, False, strKeyName, "", "", False)
+            P3_UI_Module.LoadListView(Me.lvwtrans_type, strsql, P3_UI_Module.P3ImageList, P3Icons.iconGeneric, 0, False, strKeyName, "", "", False)
             ' The count is read after loading, e.g. 12 rows show "12 record(s)".
             lblTotal.Text = CStr(lvwtrans_type.Items.Count) + " record(s)"
         Catch ex As Exception
