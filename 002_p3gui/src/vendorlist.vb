@@ -120,7 +120,7 @@ Public Class VendorList
              "first_name + ' ' + last_name as [contact], city " & _
               "from vendor where co_id ='" & Replace(CoID, "'", "''") & "'"
 
-            LoadListView(lvwVendor, strSQL, P3ImageList, 22, 0, False, strKeyName, "Vendor ID", "", False)
+            LoadListView(lvwVendor, strSQL, P3ImageList, P3Icons.iconOwner, 0, False, strKeyName, "Vendor ID", "", False)
             Me.lblTotal.Text = CStr(lvwVendor.Items.Count) & " record(s)"
 
             dtData = Nothing
