@@ -122,7 +122,7 @@ Partial Public Class tenantList
             ' Single quotes in CoID are doubled so the value stays one T-SQL string literal;
             ' SiteID is appended unquoted.
             sql = "EXEC p3_ui_get_tenant_list '" & Replace(CoID, "'", "''") & "'," & SiteID
-            LoadListView(lvwtenant, sql, P3ImageList, 14, 0, False, "tenant_id", "", "", False)
+            LoadListView(lvwtenant, sql, P3ImageList, P3Icons.iconTenant, 0, False, "tenant_id", "", "", False)
             ' This replaces the designer text with the count of rows just loaded.
             lblTotal.Text = lvwtenant.Items.Count & " record(s)"
             MyDataTable = Nothing
