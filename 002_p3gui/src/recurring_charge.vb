@@ -54,7 +54,7 @@ Public Class recurring_charge
             If Len(myrecurring_charge.recurring_charge_id) > 0 Then
                 'load recurring trans history
                 sSQL = "exec p3_ui_get_recurring_offsprings '" & Replace(myrecurring_charge.recurring_charge_id, "'", "''") & "','" & Replace(CoID, "'", "''") & "'," & SiteID
-                LoadListView(lvwPayments, sSQL, P3ImageList, 13, 0, False, "trans_id", "", "trans", False)
+                LoadListView(lvwPayments, sSQL, P3ImageList, P3Icons.iconPayment, 0, False, "trans_id", "", "trans", False)
                 StatusMessage("Viewing recurring_charge record with reference [" & strKeyValue & "]", Me)
             Else
                 StatusMessage("Please enter the new record.", Me)
