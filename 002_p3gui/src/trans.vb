@@ -39,7 +39,7 @@ Partial Public Class trans
                 ' Single quotes are doubled so the ids can sit inside quoted literals, e.g. O'Neil
                 ' becomes O''Neil; SiteID is joined unquoted.
                 LoadListView(Me.lvwTrans, "exec get_line_item_distributions '" & Replace(CoID, "'", "''") & "'," & SiteID & ",'" & _
-                Replace(mytrans.trans_id, "'", "''") & "'", P3ImageList, 23, 0, False, "trans_id", "", "", False)
+                Replace(mytrans.trans_id, "'", "''") & "'", P3ImageList, P3Icons.iconTransaction, 0, False, "trans_id", "", "", False)
 
                 StatusMessage("Viewing transaction record with reference [" & strKeyValue & "]", Me)
             Else
