@@ -46,10 +46,10 @@ Partial Public Class vendor
             tabInner.TabPages.Remove(tbpRecurringCharges)
 
             tbpLedger.ImageList = P3ImageList
-            tbpLedger.ImageIndex = 11
+            tbpLedger.ImageIndex = P3Icons.iconLedger
 
             tbpNotes.ImageList = P3ImageList
-            tbpNotes.ImageIndex = 12
+            tbpNotes.ImageIndex = P3Icons.iconNotes
 
             tbpRecurringCharges.ImageList = P3ImageList
             tbpRecurringCharges.ImageIndex = 23
@@ -358,7 +358,7 @@ Partial Public Class vendor
         Dim strSQL As String
         If myvendor.vendor_id.Length > 0 Then
             strSQL = "exec p3_ui_get_vendor_notes '" & Replace(CoID, "'", "''") & "'," & SiteID & ",'" & Replace(myvendor.vendor_id, "'", "''") & "'"
-            LoadListView(lvwNotes, strSQL, P3ImageList, 12, 0, False, "id", "", "", False)
+            LoadListView(lvwNotes, strSQL, P3ImageList, P3Icons.iconNotes, 0, False, "id", "", "", False)
         End If
     End Sub
 
