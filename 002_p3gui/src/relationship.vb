@@ -197,42 +197,42 @@ Public Class relationship
 
 
 	Private Sub relationship_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-		Call Form_KeyPress_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Form_KeyPress_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	''' <summary>
 	''' These handlers forward control events to shared handlers, passing this form with the sender.
 	''' </summary>
 	Public Sub KeyPressHandler(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtdescription.KeyPress, txtrelationship_id.KeyPress, txtlastupdated.KeyPress, txtlastuser_id.KeyPress, txtenteredby.KeyPress, txtcreationdate.KeyPress
-		Call Control_KeyPress_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_KeyPress_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtdescription.Enter, txtrelationship_id.Enter, txtlastuser_id.Enter, txtlastupdated.Enter, txtenteredby.Enter, txtcreationdate.Enter
-		Call Control_Enter_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_Enter_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtdescription.Leave, txtrelationship_id.Leave, txtlastupdated.Leave, txtlastuser_id.Leave, txtenteredby.Leave, txtcreationdate.Leave
-		Call Control_Leave_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_Leave_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_Validated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtdescription.Validated, txtrelationship_id.Validated, txtlastupdated.Validated, txtlastuser_id.Validated, txtenteredby.Validated, txtcreationdate.Validated
-		Call Control_Validated_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_Validated_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_InValidated(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.InvalidateEventArgs) Handles txtdescription.Invalidated, txtrelationship_id.Invalidated, txtlastupdated.Invalidated, txtlastuser_id.Invalidated, txtenteredby.Invalidated, txtcreationdate.Invalidated
-		Call Control_Invalidated_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_Invalidated_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_GotFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtdescription.GotFocus, txtrelationship_id.GotFocus, txtlastupdated.GotFocus, txtlastuser_id.GotFocus, txtenteredby.GotFocus, txtcreationdate.GotFocus
-		Call Control_GotFocus_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_GotFocus_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtdescription.LostFocus, txtrelationship_id.LostFocus, txtlastupdated.LostFocus, txtlastuser_id.LostFocus, txtenteredby.LostFocus, txtcreationdate.LostFocus
-		Call Control_LostFocus_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_LostFocus_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 	Public Sub Control_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtdescription.TextChanged, txtrelationship_id.TextChanged, txtlastupdated.TextChanged, txtlastuser_id.TextChanged, txtenteredby.TextChanged, txtcreationdate.TextChanged
-		Call Control_TextChanged_Handler(Me, CType(eventSender, Object), eventArgs)
+		Call Control_TextChanged_Handler(Me, eventSender, eventArgs)
 	End Sub
 
 
