@@ -18,7 +18,7 @@ Public Class trans_type
         Set(ByVal Value As String)
             strKeyValue = Value
             mytrans_type = New clstrans_type
-            mytrans_type.trans_type_id = CStr(strKeyValue)
+            mytrans_type.trans_type_id = strKeyValue
             ' The record is loaded for the current company, site and user.
             mytrans_type.GetRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, thisUser.user_id)
         End Set
