@@ -202,7 +202,7 @@ Public Class trans_status
             ' inserted, and an id of four or more characters is updated.
             BindingContext(mytrans_status).EndCurrentEdit()
             ' detect if the key value is assigned or not
-            If mytrans_status.trans_status_id.Length < CInt(4) Then
+            If mytrans_status.trans_status_id.Length < 4 Then
                 ' insert the record into the database here.
                 mytrans_status.InsertRecord(CoID, SiteID, thisUser.user_id)
                 ' set key getrecord after insert 
