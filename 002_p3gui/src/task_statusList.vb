@@ -34,7 +34,7 @@ Public Class task_statusList
         frm = Me
         Try
             Dim iMsg As Integer = MsgBox("Delete selected record (s) are you sure?", MsgBoxStyle.YesNo)
-            If iMsg = 6 Then 'iMsg = 6 for yes
+            If iMsg = MsgBoxResult.Yes Then
                 ' The list reloads only when the delete reports success.
                 If ListView_DeleteEntity(lvwtask_status, frm, strKeyName, strEntity) Then
                     Call LoadMainListView()
