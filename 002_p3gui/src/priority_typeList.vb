@@ -44,8 +44,8 @@ Public Class priority_typeList
             Dim intResult As Integer
             Dim blnOK As Boolean
 
-            ' 4 gives Yes/No buttons; only Yes goes on to delete.
-            intResult = MsgBox("Delete selected record (s) are you sure?", 4)
+            ' Only Yes goes on to delete.
+            intResult = MsgBox("Delete selected record (s) are you sure?", MsgBoxStyle.YesNo)
             If intResult = vbYes Then
                 blnOK = ListView_DeleteEntity(lvwpriority_type, Me, strKeyName, strEntity)
                 ' Reload only when the delete reports success, so a failed delete leaves the list
