@@ -53,10 +53,10 @@ Partial Public Class property_typeList
                 Exit Sub
             End If
 
-            Dim ss As Boolean = ListView_DeleteEntity(Me.lvwproperty_type, Me, strKeyName, strEntity)
+            Dim blnDeletedOK As Boolean = ListView_DeleteEntity(Me.lvwproperty_type, Me, strKeyName, strEntity)
 
                 ' The list is reloaded only when the delete reports success.
-                If ss = True Then
+                If blnDeletedOK = True Then
                     Call LoadMainListView()
                 End If
 
