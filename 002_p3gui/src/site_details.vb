@@ -22,11 +22,11 @@ Partial Public Class site
             Standard_Form_Load_Formatting(Me, strEntity)
 
             ' Doubling single quotes lets CoID sit inside the SQL string literal.
-            Dim strMsg As String = "exec p3_ui_get_managers '" & Replace(CoID, "'", "''") & "'," & SiteID
-            PopulateCombo(cboManager, "[Name]", "p_manager_id", "p_manager", strMsg, comboBlankEntries.sAddNewAndNoneStrings, "", "")
+            Dim strSQL As String = "exec p3_ui_get_managers '" & Replace(CoID, "'", "''") & "'," & SiteID
+            PopulateCombo(cboManager, "[Name]", "p_manager_id", "p_manager", strSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
 
-            strMsg = "SELECT site_id, description, address1 from site where co_id ='" & Replace(CoID, "'", "''") & "'"
-            PopulateCombo(cboSite, "description", "site_id", "site", strMsg, comboBlankEntries.sNoneString, "", "")
+            strSQL = "SELECT site_id, description, address1 from site where co_id ='" & Replace(CoID, "'", "''") & "'"
+            PopulateCombo(cboSite, "description", "site_id", "site", strSQL, comboBlankEntries.sNoneString, "", "")
 
             Call Bind_Controls()
 
@@ -327,8 +327,8 @@ Partial Public Class site
 
             ' The manager list is reloaded whenever the form is activated, so a manager added
             ' through "< Add New >" shows up on return.
-            Dim strMsg As String = "exec p3_ui_get_managers '" & Replace(CoID, "'", "''") & "'," & SiteID
-            PopulateCombo(cboManager, "[Name]", "p_manager_id", "p_manager", strMsg, comboBlankEntries.sAddNewAndNoneStrings, "", "")
+            Dim strSQL As String = "exec p3_ui_get_managers '" & Replace(CoID, "'", "''") & "'," & SiteID
+            PopulateCombo(cboManager, "[Name]", "p_manager_id", "p_manager", strSQL, comboBlankEntries.sAddNewAndNoneStrings, "", "")
 
         Catch ex As Exception
             UIErrorMessage(Me, ex, "cboManager_SelectedIndexChanged", "")
