@@ -1,5 +1,5 @@
 ' Stand-in for the ComponentOne C1Command menu library (C1.Win.C1Command), which no package
-' registry serves. Written from 002_p3gui's calls (P3Mdi, P3Mdi.Layout.Designer.vb's InitializeComponent), not
+' registry serves. Written from p3_gui's calls (P3Mdi, P3Mdi.Layout.Designer.vb's InitializeComponent), not
 ' from the vendor's: a C1CommandHolder keeps the commands, a C1MainMenu on the form shows its
 ' links as a Windows Forms menu strip, a link to a C1CommandMenu opens that menu's links as a
 ' submenu, a delimiter link draws a separator, and choosing an entry raises its C1Command's Click.

@@ -1,5 +1,5 @@
 ' Stand-in for the ComponentOne C1FlexGrid library (C1.Win.C1FlexGrid), which no package registry
-' serves. Written from 002_p3gui's calls (the GL forms and vendor), not from the vendor's: a grid
+' serves. Written from p3_gui's calls (the GL forms and vendor), not from the vendor's: a grid
 ' drawn on a Windows Forms control that holds a value per cell by Item(row, col), with row 0 as the
 ' caption row and column 0 as the row-number column. ColumnInfo and DataSource set up its columns;
 ' values written to a column with a DataType are converted to it when they can be. A typed value is

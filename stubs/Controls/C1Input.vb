@@ -1,5 +1,5 @@
 ' Stand-in for the ComponentOne C1Input library (C1.Win.C1Input: C1TextBox, C1NumericEdit), which no
-' package registry serves. Written from 002_p3gui's calls (the GL forms and bank_account), not from
+' package registry serves. Written from p3_gui's calls (the GL forms and bank_account), not from
 ' the vendor's: a Windows Forms text box whose Value is its text read as DataType, and which shows a
 ' Value written to it as currency or as a whole number when FormatType asks for that.
 Imports System.ComponentModel

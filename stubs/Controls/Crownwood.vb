@@ -1,6 +1,6 @@
 ' Stand-in for the Crownwood Magic control library (Crownwood.Magic.Controls.TabControl, TabPage,
 ' WizardControl, WizardPage; Crownwood.Magic.Docking.DockingManager; Crownwood.Magic.Common.VisualStyle,
-' ResourceHelper), which no package registry serves. Written from 002_p3gui's calls, not from the vendor's: the tab
+' ResourceHelper), which no package registry serves. Written from p3_gui's calls, not from the vendor's: the tab
 ' control draws a tab for each page's Title, shows the selected page and raises SelectionChanged;
 ' the wizard shows one page at a time under its title and subtitle, steps with Back and Next,
 ' raises WizardPageLeave and WizardPageEnter, and raises FinishClick and CancelClick from its buttons.

@@ -1,5 +1,5 @@
 ' Stand-in for the XPanderControl library (XPanderControl.XPander, XPanderList), which no package
-' registry serves. Written from 002_p3gui's calls (ctlP3Desktop), not from the vendor's: an XPander
+' registry serves. Written from p3_gui's calls (ctlP3Desktop), not from the vendor's: an XPander
 ' is a panel under a coloured caption bar, and a click on the caption collapses it to the bar or
 ' expands it again; an XPanderList paints a gradient behind its XPanders and stacks them top down,
 ' so the ones below move up when one collapses.

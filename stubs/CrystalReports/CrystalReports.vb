@@ -1,6 +1,6 @@
 ' Plain stand-in for the Crystal Reports engine and viewer (CrystalDecisions.CrystalReports.Engine,
 ' CrystalDecisions.Shared, CrystalDecisions.Windows.Forms.CrystalReportViewer), a report renderer
-' that no package registry serves and that is not rebuilt here. Written from 002_p3gui's calls
+' that no package registry serves and that is not rebuilt here. Written from p3_gui's calls
 ' (P3_UI_Module.PrintReport), not from the vendor's: a ReportDocument takes the report file name,
 ' the log-on info for its table, the parameter values and the record selection formula it is
 ' handed, and the viewer shows those in its window in place of a rendered report.

@@ -1,5 +1,5 @@
 ' Stand-in for the Jet OLE DB provider (Microsoft.Jet.OLEDB.4.0, a Windows DLL) as reached through
-' System.Data.OleDb, which Mono does not implement. Written from 002_p3gui's one caller,
+' System.Data.OleDb, which Mono does not implement. Written from p3_gui's one caller,
 ' P3_UI_Module.ImportFromExcel, with only the members it calls: a connection that takes the
 ' workbook from its "data source=", and an adapter whose "select * from [Sheet]" fills a DataSet
 ' with one table for that sheet. As with Jet's default HDR=Yes, the sheet's first row gives the

@@ -1,5 +1,5 @@
 ' Stand-in for the vendor's web service P3System (p3systemws/p3system.asmx), the licence, backup,
-' shopping and error-log server that the program's proxy 002_p3gui/src/P3SystemWS2/P3System.vb
+' shopping and error-log server that the program's proxy p3_gui/P3SystemWS2/P3System.vb
 ' calls with SOAP 1.1 (document/literal, wrapped, namespace http://tempuri.org/P3SystemWS/P3System).
 ' It listens on 127.0.0.1 only:
 '     mono P3SystemService.exe [--port 18080] [--store folder]

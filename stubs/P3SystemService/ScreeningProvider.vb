@@ -1,6 +1,6 @@
 ' Stand-in for a tenant-screening provider (a screening bureau), the one provider that the web-service
 ' stand-in lists in GetScreeningProviders. A bureau is not rebuilt here: this is a plain stand-in that
-' lets the program's RequestTenantScreeningReport (002_p3gui/src/P3_UI_Module.TenantScreening.vb) run, and it holds
+' lets the program's RequestTenantScreeningReport (p3_gui/P3_UI_Module.TenantScreening.vb) run, and it holds
 ' no bureau records. It answers in the same process and on the same port as P3SystemService, on
 ' REQUEST_PATH, which GetScreeningProviderURL gives for the command REP_REQUEST. It takes the
 ' program's POST, whose body is the REQ_CMD=…&AccountUserID=…& text with each value URL-encoded (readHtmlPage),

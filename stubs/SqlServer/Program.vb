@@ -1,7 +1,7 @@
 ' Stand-in for Microsoft SQL Server: a TDS server bound to 127.0.0.1 that keeps its data in one
 ' SQLite file. A new database file first gets the given T-SQL script; a catalog named in a login
 ' that the server does not hold yet is made the same way, in its own file beside it.
-'   mono SqlServer.exe --port 14330 --db /tmp/p3.db --script 002_p3gui/src/Database/p3_schema.sql
+'   mono SqlServer.exe --port 14330 --db /tmp/p3.db --script p3_gui/Database/p3_schema.sql
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading

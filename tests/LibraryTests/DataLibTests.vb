@@ -4,7 +4,7 @@ Imports P3DataLib
 Imports P3Logic
 
 ' classDataLib and clstenant_type as the program calls them, against the SQL Server stand-in
-' (stubs/SqlServer) loaded with 002_p3gui/src/Database/p3_schema.sql; port from P3_SQL_PORT
+' (stubs/SqlServer) loaded with p3_gui/Database/p3_schema.sql; port from P3_SQL_PORT
 ' (default 14330). Each test works in its own company.
 Public Class DataLibTests
 

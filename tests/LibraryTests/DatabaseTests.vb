@@ -3,7 +3,7 @@ Imports P3DataLib
 Imports P3Logic
 
 ' The database jobs, against the SQL Server stand-in loaded with
-' 002_p3gui/src/Database/p3_schema.sql (port from P3_SQL_PORT, default 14330). Each test sets up
+' p3_gui/Database/p3_schema.sql (port from P3_SQL_PORT, default 14330). Each test sets up
 ' its own company the way a registered install holds one: the company row through clsm_company,
 ' then the new-licensee procedure P3Register runs, which gives it site 1, the lists and the
 ' chart of accounts. The rest is made through the logic classes' InsertRecord calls and read

@@ -3,9 +3,9 @@
 -- Run once on a new database (the SQL Server stand-in in stubs/SqlServer runs it when its data
 -- file is new). Batches are separated by GO lines.
 --
--- Tables: one per logic class of 001_GLLogic/src and 004_P3Logic/src, with the columns that
+-- Tables: one per logic class of GLLogic and P3Logic, with the columns that
 -- its InsertRecord, UpdateRecord and GetRecord name, the varchar lengths of their FixSQL cuts
--- and the keys of their WHERE clauses; plus the few tables only the forms of 002_p3gui/src read
+-- and the keys of their WHERE clauses; plus the few tables only the forms of p3_gui read
 -- or write. Site-level rows are keyed by (id, co_id, site_id), company-level rows by (id, co_id).
 --
 -- Rows: p3_system_new_licensee gives the company that registers its first site, with the lists
@@ -13,7 +13,7 @@
 -- of accounts; p3_ui_clone_site_lists copies a site's lists to a new site.
 -- p3_report holds one row per report the program prints. m_company starts empty.
 
--- 004_P3Logic/src/clsaccount_type.vb
+-- P3Logic/clsaccount_type.vb
 CREATE TABLE account_type (
     account_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -27,7 +27,7 @@ CREATE TABLE account_type (
 );
 GO
 
--- 001_GLLogic/src/clsaccount.vb
+-- GLLogic/clsaccount.vb
 -- site_id is read by frmOLDJL.
 CREATE TABLE account (
     account_id varchar(15) NOT NULL,
@@ -48,7 +48,7 @@ CREATE TABLE account (
 );
 GO
 
--- 004_P3Logic/src/clsaddress_history.vb
+-- P3Logic/clsaddress_history.vb
 CREATE TABLE address_history (
     address_id varchar(15) NOT NULL,
     tenant_id varchar(15) NULL,
@@ -68,7 +68,7 @@ CREATE TABLE address_history (
 );
 GO
 
--- 004_P3Logic/src/clsaddress_type.vb
+-- P3Logic/clsaddress_type.vb
 CREATE TABLE address_type (
     address_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -82,7 +82,7 @@ CREATE TABLE address_type (
 );
 GO
 
--- 004_P3Logic/src/clsamenity.vb
+-- P3Logic/clsamenity.vb
 CREATE TABLE amenity (
     amenity_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -97,7 +97,7 @@ CREATE TABLE amenity (
 );
 GO
 
--- 004_P3Logic/src/clsappliance_type.vb
+-- P3Logic/clsappliance_type.vb
 CREATE TABLE appliance_type (
     appliance_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -111,7 +111,7 @@ CREATE TABLE appliance_type (
 );
 GO
 
--- 004_P3Logic/src/clsappliance.vb
+-- P3Logic/clsappliance.vb
 CREATE TABLE appliance (
     appliance_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -139,7 +139,7 @@ CREATE TABLE appliance (
 );
 GO
 
--- 001_GLLogic/src/clsbank_account.vb
+-- GLLogic/clsbank_account.vb
 CREATE TABLE bank_account (
     bank_account_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -167,7 +167,7 @@ CREATE TABLE bank_account (
 );
 GO
 
--- 004_P3Logic/src/clsbrand.vb
+-- P3Logic/clsbrand.vb
 CREATE TABLE brand (
     brand_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -180,7 +180,7 @@ CREATE TABLE brand (
 );
 GO
 
--- 004_P3Logic/src/clsco_user.vb
+-- P3Logic/clsco_user.vb
 CREATE TABLE co_user (
     user_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -202,7 +202,7 @@ CREATE TABLE co_user (
 );
 GO
 
--- 004_P3Logic/src/clscolor.vb
+-- P3Logic/clscolor.vb
 CREATE TABLE color (
     color_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -216,7 +216,7 @@ CREATE TABLE color (
 );
 GO
 
--- 001_GLLogic/src/clsentity_prefix.vb
+-- GLLogic/clsentity_prefix.vb
 CREATE TABLE entity_prefix (
     entity varchar(50) NULL,
     prefix varchar(2) NULL,
@@ -227,7 +227,7 @@ CREATE TABLE entity_prefix (
 );
 GO
 
--- 001_GLLogic/src/clsgl_trx.vb
+-- GLLogic/clsgl_trx.vb
 CREATE TABLE gl_trx (
     gl_trx_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -250,7 +250,7 @@ CREATE TABLE gl_trx (
 );
 GO
 
--- 004_P3Logic/src/clsjob_activity.vb
+-- P3Logic/clsjob_activity.vb
 CREATE TABLE job_activity (
     job_activity_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -268,7 +268,7 @@ CREATE TABLE job_activity (
 );
 GO
 
--- 004_P3Logic/src/clsjob_status.vb
+-- P3Logic/clsjob_status.vb
 CREATE TABLE job_status (
     job_status_id varchar(15) NOT NULL,
     job_status_code int NULL,
@@ -283,7 +283,7 @@ CREATE TABLE job_status (
 );
 GO
 
--- 004_P3Logic/src/clsjob_type.vb
+-- P3Logic/clsjob_type.vb
 CREATE TABLE job_type (
     job_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -300,7 +300,7 @@ CREATE TABLE job_type (
 );
 GO
 
--- 004_P3Logic/src/clsjob.vb
+-- P3Logic/clsjob.vb
 CREATE TABLE job (
     job_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -349,7 +349,7 @@ CREATE TABLE job (
 );
 GO
 
--- 001_GLLogic/src/clsjournal_type.vb
+-- GLLogic/clsjournal_type.vb
 CREATE TABLE journal_type (
     description varchar(50) NULL,
     co_id varchar(4) NULL,
@@ -359,7 +359,7 @@ CREATE TABLE journal_type (
 );
 GO
 
--- 001_GLLogic/src/clsjournal.vb
+-- GLLogic/clsjournal.vb
 CREATE TABLE journal (
     journal_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -377,7 +377,7 @@ CREATE TABLE journal (
 );
 GO
 
--- 004_P3Logic/src/clslease_status.vb
+-- P3Logic/clslease_status.vb
 CREATE TABLE lease_status (
     lease_status_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -392,7 +392,7 @@ CREATE TABLE lease_status (
 );
 GO
 
--- 004_P3Logic/src/clslease_tenant.vb
+-- P3Logic/clslease_tenant.vb
 -- lastupdated is read by UpdateRecord's check for another user's change.
 CREATE TABLE lease_tenant (
     lease_id varchar(15) NOT NULL,
@@ -412,7 +412,7 @@ CREATE TABLE lease_tenant (
 );
 GO
 
--- 004_P3Logic/src/clslease_type.vb
+-- P3Logic/clslease_type.vb
 CREATE TABLE lease_type (
     lease_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -428,7 +428,7 @@ CREATE TABLE lease_type (
 );
 GO
 
--- 004_P3Logic/src/clslease.vb
+-- P3Logic/clslease.vb
 CREATE TABLE lease (
     lease_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -487,7 +487,7 @@ CREATE TABLE lease (
 );
 GO
 
--- 004_P3Logic/src/clsletter.vb
+-- P3Logic/clsletter.vb
 CREATE TABLE letter (
     letter_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -500,7 +500,7 @@ CREATE TABLE letter (
 );
 GO
 
--- 004_P3Logic/src/clsline_item.vb
+-- P3Logic/clsline_item.vb
 CREATE TABLE line_item (
     line_item_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -514,7 +514,7 @@ CREATE TABLE line_item (
 );
 GO
 
--- 004_P3Logic/src/clsm_company.vb
+-- P3Logic/clsm_company.vb
 -- m_company_id and site_id are read by m_companyList.
 CREATE TABLE m_company (
     co_id varchar(4) NOT NULL,
@@ -586,7 +586,7 @@ CREATE TABLE m_company (
 );
 GO
 
--- 004_P3Logic/src/clsnotes.vb
+-- P3Logic/clsnotes.vb
 CREATE TABLE notes (
     notes_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -604,7 +604,7 @@ CREATE TABLE notes (
 );
 GO
 
--- 004_P3Logic/src/clsoccupant.vb
+-- P3Logic/clsoccupant.vb
 CREATE TABLE occupant (
     occupant_id varchar(15) NOT NULL,
     tenant_id varchar(15) NULL,
@@ -619,7 +619,7 @@ CREATE TABLE occupant (
 );
 GO
 
--- 004_P3Logic/src/clsowner_type.vb
+-- P3Logic/clsowner_type.vb
 CREATE TABLE owner_type (
     owner_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -634,7 +634,7 @@ CREATE TABLE owner_type (
 );
 GO
 
--- 004_P3Logic/src/clsowner.vb
+-- P3Logic/clsowner.vb
 CREATE TABLE owner (
     owner_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -702,7 +702,7 @@ CREATE TABLE owner (
 );
 GO
 
--- 004_P3Logic/src/clsp_manager.vb
+-- P3Logic/clsp_manager.vb
 CREATE TABLE p_manager (
     p_manager_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -728,7 +728,7 @@ CREATE TABLE p_manager (
 );
 GO
 
--- 004_P3Logic/src/clsparking_garage.vb
+-- P3Logic/clsparking_garage.vb
 CREATE TABLE parking_garage (
     parking_garage_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -743,7 +743,7 @@ CREATE TABLE parking_garage (
 );
 GO
 
--- 001_GLLogic/src/clspayable_line_payment.vb
+-- GLLogic/clspayable_line_payment.vb
 CREATE TABLE payable_line_payment (
     payable_line_payment_id varchar(15) NOT NULL,
     payable_line_id varchar(15) NULL,
@@ -759,7 +759,7 @@ CREATE TABLE payable_line_payment (
 );
 GO
 
--- 001_GLLogic/src/clspayable_line.vb
+-- GLLogic/clspayable_line.vb
 CREATE TABLE payable_line (
     payable_line_id varchar(15) NOT NULL,
     payable_id varchar(15) NULL,
@@ -776,7 +776,7 @@ CREATE TABLE payable_line (
 );
 GO
 
--- 001_GLLogic/src/clspayable.vb
+-- GLLogic/clspayable.vb
 CREATE TABLE payable (
     payable_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -802,7 +802,7 @@ CREATE TABLE payable (
 );
 GO
 
--- 004_P3Logic/src/clspayment_type.vb
+-- P3Logic/clspayment_type.vb
 CREATE TABLE payment_type (
     payment_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -817,7 +817,7 @@ CREATE TABLE payment_type (
 );
 GO
 
--- 004_P3Logic/src/clspriority_type.vb
+-- P3Logic/clspriority_type.vb
 CREATE TABLE priority_type (
     priority_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -831,7 +831,7 @@ CREATE TABLE priority_type (
 );
 GO
 
--- 004_P3Logic/src/clsproperty_amenity.vb
+-- P3Logic/clsproperty_amenity.vb
 -- property_amenity_id is read by property_amenityList.
 CREATE TABLE property_amenity (
     property_id varchar(15) NOT NULL,
@@ -847,7 +847,7 @@ CREATE TABLE property_amenity (
 );
 GO
 
--- 004_P3Logic/src/clsproperty_appliance.vb
+-- P3Logic/clsproperty_appliance.vb
 CREATE TABLE property_appliance (
     property_id varchar(15) NOT NULL,
     appliance_id varchar(15) NOT NULL,
@@ -861,7 +861,7 @@ CREATE TABLE property_appliance (
 );
 GO
 
--- 004_P3Logic/src/clsproperty_owner.vb
+-- P3Logic/clsproperty_owner.vb
 CREATE TABLE property_owner (
     owner_id varchar(15) NOT NULL,
     property_id varchar(15) NOT NULL,
@@ -879,7 +879,7 @@ CREATE TABLE property_owner (
 );
 GO
 
--- 004_P3Logic/src/clsproperty_status.vb
+-- P3Logic/clsproperty_status.vb
 CREATE TABLE property_status (
     property_status_id varchar(15) NOT NULL,
     property_status_code int NULL,
@@ -894,7 +894,7 @@ CREATE TABLE property_status (
 );
 GO
 
--- 004_P3Logic/src/clsproperty_type.vb
+-- P3Logic/clsproperty_type.vb
 CREATE TABLE property_type (
     property_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -909,7 +909,7 @@ CREATE TABLE property_type (
 );
 GO
 
--- 004_P3Logic/src/clsproperty.vb
+-- P3Logic/clsproperty.vb
 CREATE TABLE property (
     property_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -984,7 +984,7 @@ CREATE TABLE property (
 );
 GO
 
--- 004_P3Logic/src/clsreason_type.vb
+-- P3Logic/clsreason_type.vb
 CREATE TABLE reason_type (
     reason_type_id varchar(15) NOT NULL,
     reason_type_code int NULL,
@@ -999,7 +999,7 @@ CREATE TABLE reason_type (
 );
 GO
 
--- 004_P3Logic/src/clsrecurring_charge.vb
+-- P3Logic/clsrecurring_charge.vb
 CREATE TABLE recurring_charge (
     recurring_charge_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1024,7 +1024,7 @@ CREATE TABLE recurring_charge (
 );
 GO
 
--- 004_P3Logic/src/clsreferral_type.vb
+-- P3Logic/clsreferral_type.vb
 CREATE TABLE referral_type (
     referral_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1038,7 +1038,7 @@ CREATE TABLE referral_type (
 );
 GO
 
--- 001_GLLogic/src/clsregister.vb
+-- GLLogic/clsregister.vb
 CREATE TABLE register (
     register_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1067,7 +1067,7 @@ CREATE TABLE register (
 );
 GO
 
--- 004_P3Logic/src/clsrelationship.vb
+-- P3Logic/clsrelationship.vb
 CREATE TABLE relationship (
     relationship_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1081,7 +1081,7 @@ CREATE TABLE relationship (
 );
 GO
 
--- 004_P3Logic/src/clssite_permission.vb
+-- P3Logic/clssite_permission.vb
 CREATE TABLE site_permission (
     user_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1097,7 +1097,7 @@ CREATE TABLE site_permission (
 );
 GO
 
--- 004_P3Logic/src/clssite.vb
+-- P3Logic/clssite.vb
 CREATE TABLE site (
     site_id int NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1120,7 +1120,7 @@ CREATE TABLE site (
 );
 GO
 
--- 004_P3Logic/src/clssubsidy.vb
+-- P3Logic/clssubsidy.vb
 CREATE TABLE subsidy (
     subsidy_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1136,7 +1136,7 @@ CREATE TABLE subsidy (
 );
 GO
 
--- 004_P3Logic/src/clstask_reference.vb
+-- P3Logic/clstask_reference.vb
 CREATE TABLE task_reference (
     job_id varchar(15) NULL,
     co_id varchar(4) NULL,
@@ -1151,7 +1151,7 @@ CREATE TABLE task_reference (
 );
 GO
 
--- 004_P3Logic/src/clsTechnician.vb
+-- P3Logic/clsTechnician.vb
 CREATE TABLE technician (
     technician_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1169,7 +1169,7 @@ CREATE TABLE technician (
 );
 GO
 
--- 004_P3Logic/src/clstenant_activity_type.vb
+-- P3Logic/clstenant_activity_type.vb
 CREATE TABLE tenant_activity_type (
     tenant_activity_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1183,7 +1183,7 @@ CREATE TABLE tenant_activity_type (
 );
 GO
 
--- 004_P3Logic/src/clstenant_activity.vb
+-- P3Logic/clstenant_activity.vb
 CREATE TABLE tenant_activity (
     tenant_activity_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1199,7 +1199,7 @@ CREATE TABLE tenant_activity (
 );
 GO
 
--- 004_P3Logic/src/clstenant_status.vb
+-- P3Logic/clstenant_status.vb
 CREATE TABLE tenant_status (
     tenant_status_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1214,7 +1214,7 @@ CREATE TABLE tenant_status (
 );
 GO
 
--- 004_P3Logic/src/clstenant_type.vb
+-- P3Logic/clstenant_type.vb
 CREATE TABLE tenant_type (
     tenant_type_id varchar(15) NOT NULL,
     tenant_type_code int NULL,
@@ -1229,7 +1229,7 @@ CREATE TABLE tenant_type (
 );
 GO
 
--- 004_P3Logic/src/clstenant.vb
+-- P3Logic/clstenant.vb
 CREATE TABLE tenant (
     tenant_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1321,7 +1321,7 @@ CREATE TABLE tenant (
 );
 GO
 
--- 004_P3Logic/src/clstermination_type.vb
+-- P3Logic/clstermination_type.vb
 CREATE TABLE termination_type (
     termination_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1335,7 +1335,7 @@ CREATE TABLE termination_type (
 );
 GO
 
--- 004_P3Logic/src/clstrans_status.vb
+-- P3Logic/clstrans_status.vb
 CREATE TABLE trans_status (
     trans_status_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1350,7 +1350,7 @@ CREATE TABLE trans_status (
 );
 GO
 
--- 004_P3Logic/src/clstrans_type.vb
+-- P3Logic/clstrans_type.vb
 CREATE TABLE trans_type (
     trans_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1396,7 +1396,7 @@ CREATE TABLE trans_type (
 );
 GO
 
--- 004_P3Logic/src/clstrans.vb
+-- P3Logic/clstrans.vb
 CREATE TABLE trans (
     trans_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1467,7 +1467,7 @@ CREATE TABLE trans (
 );
 GO
 
--- 004_P3Logic/src/clsts_report.vb
+-- P3Logic/clsts_report.vb
 CREATE TABLE ts_report (
     ts_report_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1483,7 +1483,7 @@ CREATE TABLE ts_report (
 );
 GO
 
--- 004_P3Logic/src/clsunit_type.vb
+-- P3Logic/clsunit_type.vb
 CREATE TABLE unit_type (
     unit_type_id varchar(50) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1497,7 +1497,7 @@ CREATE TABLE unit_type (
 );
 GO
 
--- 004_P3Logic/src/clsvendor_type.vb
+-- P3Logic/clsvendor_type.vb
 CREATE TABLE vendor_type (
     vendor_type_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
@@ -1511,7 +1511,7 @@ CREATE TABLE vendor_type (
 );
 GO
 
--- 001_GLLogic/src/clsvendor.vb
+-- GLLogic/clsvendor.vb
 CREATE TABLE vendor (
     vendor_id varchar(15) NOT NULL,
     co_id varchar(4) NOT NULL,
