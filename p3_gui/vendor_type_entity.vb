@@ -164,7 +164,7 @@ Partial Module P3_UI_Module
     Public Enum P3TransType
         tranBankBatchDeposit = 9148
         tranTenant_Payment = 9000
-        tranMisc_Charge = 9022
+        tranMisc_Charge = 9002
         tranRent_Charge = 9001
         tranParking_Charge = 9003
         tranCleaning_Charge = 9004
