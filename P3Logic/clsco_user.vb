@@ -252,7 +252,7 @@ Public Class clsco_user
       'need to encrypt password
       Dim cSec As New clsSecurity
 
-      strSQL = strSQL & "'" & cSec.QuareRixEncrypt(FixSQL(m_password, 150), True) & "',"
+      strSQL = strSQL & "'" & cSec.QuareRixEncrypt(Left(Trim(m_password), 150), True) & "',"
 
       strSQL = strSQL & "'" & FixSQL(m_phone, 25) & "',"
       strSQL = strSQL & "'" & FixSQL(m_email, 150) & "',"
@@ -313,7 +313,7 @@ Public Class clsco_user
       'need to encrypt password
       Dim cSec As New clsSecurity
       Try
-        strSQL = strSQL & "password = '" & cSec.QuareRixEncrypt(FixSQL(m_password, 150), True) & "',"
+        strSQL = strSQL & "password = '" & cSec.QuareRixEncrypt(Left(Trim(m_password), 150), True) & "',"
       Catch ex As Exception
         'do nothing
       End Try
