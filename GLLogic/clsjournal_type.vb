@@ -7,6 +7,7 @@ Public Class clsjournal_type
 
     Public InDatabase As Boolean = False       'used to determine if this record is in the database
     Private snapshot_time As String            'internal - set by GetRecord, used by UpdateRecord
+    Private read_description As String         'internal - set by GetRecord, finds the row in UpdateRecord
 
     Public Event description_Changed As System.EventHandler
     Private m_description As String = ""
@@ -78,7 +79,7 @@ Public Class clsjournal_type
 
             'Check to see if changed
             Sql = "SELECT lastupdated, lastuser_id FROM journal_type "
-            Sql &= " WHERE description = '" & Replace(Me.description, "'", "''") & "'"
+            Sql &= " WHERE description = '" & Replace(Me.read_description, "'", "''") & "'"
 
             Sql &= " AND co_id = '" & Replace(co_id, "'", "''") & "' "
             Sql &= " AND site_id = " & site_id & " "
@@ -103,7 +104,7 @@ Public Class clsjournal_type
             Sql = "UPDATE journal_type SET "
             Sql &= "description = '" & FixSQL(Me.m_description, 50) & "'"
 
-            Sql &= " WHERE description = '" & Replace(Me.description, "'", "''") & "'"
+            Sql &= " WHERE description = '" & Replace(Me.read_description, "'", "''") & "'"
 
             Sql &= " AND co_id = '" & Replace(co_id, "'", "''") & "' "
             Sql &= " AND site_id = " & site_id & " "
@@ -189,6 +190,7 @@ Public Class clsjournal_type
 
             ' Going through the property raises description_Changed while the record loads.
             Me.description = dt.Rows(0).Item("description") & ""
+            Me.read_description = Me.description
             Me.InDatabase = True
         Catch ex As Exception
             Throw New Exception("clsjournal_type::GetRecord::Error occured." & ex.ToString, ex)

@@ -550,4 +550,16 @@ Public Class GLTests
         Assert.Equal(bank.account_code + 2, made.Result)
     End Sub
 
+    <Fact>
+    Public Sub JournalTypeRenamedAfterItIsReadIsSaved()
+        Registered.Install()
+        Dim co As String = P3_UI_Module.CoID
+        Dim jt As New GLLogic.clsjournal_type With {.description = "Checks"}
+        jt.InsertRecord(co, 1, Registered.UserID)
+        jt.GetRecord(co, 1, Registered.UserID)
+        jt.description = "Cheques"
+        jt.UpdateRecord(co, 1, Registered.UserID)
+        Assert.Equal({"Cheques"}, Registered.Sql("SELECT description FROM journal_type WHERE co_id = '" & co & "'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+    End Sub
+
 End Class
