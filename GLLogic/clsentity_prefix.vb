@@ -139,7 +139,9 @@ Public Class clsentity_prefix
 
             SQL = "UPDATE entity_prefix SET "
             SQL = SQL & "entity = '" & FixSQL(m_entity, 50) & "',"
-            SQL = SQL & "prefix = '" & FixSQL(m_prefix, 2) & "'"
+            SQL = SQL & "prefix = '" & FixSQL(m_prefix, 2) & "',"
+            SQL = SQL & "lastupdated = GETDATE(),"
+            SQL = SQL & "lastuser_id = '" & FixSQL(user_id, 15) & "'"
             ' The row is matched on the current entity value together with co_id and site_id.
             SQL = SQL & " WHERE entity = '" & Replace(entity, "'", "''") & "'"
             SQL = SQL & " AND co_id = '" & Replace(co_id, "'", "''") & "' "

@@ -102,7 +102,9 @@ Public Class clsjournal_type
             dtTemp = Nothing
 
             Sql = "UPDATE journal_type SET "
-            Sql &= "description = '" & FixSQL(Me.m_description, 50) & "'"
+            Sql &= "description = '" & FixSQL(Me.m_description, 50) & "',"
+            Sql &= "lastupdated = GETDATE(),"
+            Sql &= "lastuser_id = '" & FixSQL(user_id, 15) & "'"
 
             Sql &= " WHERE description = '" & Replace(Me.read_description, "'", "''") & "'"
 

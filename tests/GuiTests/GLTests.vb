@@ -562,4 +562,32 @@ Public Class GLTests
         Assert.Equal({"Cheques"}, Registered.Sql("SELECT description FROM journal_type WHERE co_id = '" & co & "'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub LedgerSetupSavedByAnotherUserSinceItWasReadIsRefused()
+        Registered.Install()
+        Dim co As String = P3_UI_Module.CoID
+        Dim mine As New GLLogic.clsentity_prefix With {.entity = "vendor", .prefix = "VN"}
+        mine.InsertRecord(co, 1, Registered.UserID)
+        Dim theirs As New GLLogic.clsentity_prefix With {.entity = "vendor"}
+        Dim myType As New GLLogic.clsjournal_type With {.description = "Checks"}
+        myType.InsertRecord(co, 1, Registered.UserID)
+        Dim theirType As New GLLogic.clsjournal_type With {.description = "Checks"}
+        mine.GetRecord(co, 1, Registered.UserID)
+        theirs.GetRecord(co, 1, "other")
+        myType.GetRecord(co, 1, Registered.UserID)
+        theirType.GetRecord(co, 1, "other")
+        ' The other saves come a second after the reads, as the stored times count whole seconds.
+        Threading.Thread.Sleep(1100)
+        theirs.prefix = "VD"
+        theirs.UpdateRecord(co, 1, "other")
+        theirType.description = "CHECKS"
+        theirType.UpdateRecord(co, 1, "other")
+        mine.prefix = "VE"
+        Assert.Contains("changed by [other]", Assert.ThrowsAny(Of Exception)(Sub() mine.UpdateRecord(co, 1, Registered.UserID)).Message)
+        Assert.Equal("VD", Registered.Scalar("SELECT prefix FROM entity_prefix WHERE co_id = '" & co & "'"))
+        myType.description = "Cheques"
+        Assert.Contains("changed by [other]", Assert.ThrowsAny(Of Exception)(Sub() myType.UpdateRecord(co, 1, Registered.UserID)).Message)
+        Assert.Equal("CHECKS", Registered.Scalar("SELECT description FROM journal_type WHERE co_id = '" & co & "'"))
+    End Sub
+
 End Class
