@@ -314,8 +314,13 @@ Public Class job
             myjob.vendor_id = GetComboKey(cboVendor.SelectedItem)
             myjob.priority_id = GetComboKey(cboPriority.SelectedItem)
 
-            ' Every save stamps date_resolved with today's date, whatever the status.
-            myjob.date_resolved = Now.ToShortDateString
+            ' The save that marks the job complete stamps date_resolved with today's date; any
+            ' other status clears it.
+            If GetComboKey(cboStatus.SelectedItem) <> P3JobStatus.jobComplete Then
+                myjob.date_resolved = ""
+            ElseIf myjob.date_resolved = "" Then
+                myjob.date_resolved = Now.ToShortDateString
+            End If
 
             ' The status is captured before the combo value overwrites it. The comparison below
             ' can then tell whether this save changed the status, and only then is a status

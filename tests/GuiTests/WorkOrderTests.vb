@@ -69,6 +69,8 @@ Public Class WorkOrderTests
         Dim jobID As String = wo.myjob.job_id
         Dim row As DataRow = Registered.Sql("SELECT * FROM job WHERE job_id = '" & jobID & "'").Rows(0)
         Assert.Equal({techID, t.tenant_id, unit, "100"}, {row("technician_id"), row("tenant_id"), row("property_id"), CStr(row("job_status_code"))})
+        ' Not resolved while it is new; the save that completes it gives today's date.
+        Assert.Equal(DBNull.Value, row("date_resolved"))
         Assert.Equal({jobID}, OpenOrders("tenant", t.tenant_id))
         Assert.Equal({jobID}, OpenOrders("property", unit))
         ' The tenant's window and the unit's window list it among their service calls.
@@ -116,6 +118,7 @@ Public Class WorkOrderTests
         Dialogs.Pump()
         Assert.Empty(Dialogs.Seen)
         Assert.True(wo.IsDisposed)
+        Assert.Equal(Today, Registered.Scalar("SELECT date_resolved FROM job WHERE job_id = '" & jobID & "'"))
         Assert.Empty(OpenOrders("tenant", t.tenant_id))
         Assert.Empty(OpenOrders("property", unit))
         Activated(tw)
