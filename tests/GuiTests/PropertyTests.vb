@@ -476,4 +476,23 @@ Public Class PropertyTests
         Main.Close()
     End Sub
 
+    ''' <summary>
+    ''' Cancelling the photo dialog, whose last pick was another photo, leaves the photo empty and
+    ''' stores nothing for it.
+    ''' </summary>
+    <Fact>
+    Public Sub CancelledPhotoDialogLeavesThePhotoAsItWas()
+        Dim f = SavedRental("BIRCH")
+        f.TabControl1.SelectedTab = f.TabPage3
+        f.OpenFileDialog1.FileName = IO.Path.Combine(IO.Path.GetTempPath(), "front.bmp")
+        Dim cancel As New Timer With {.Interval = 50}
+        AddHandler cancel.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(d) d.GetType().Name = "DialogForm" AndAlso d.Visible).ToList().ForEach(Sub(d) d.DialogResult = DialogResult.Cancel)
+        cancel.Start()
+        f.cmdPhoto2.PerformClick()
+        cancel.Dispose()
+        Assert.Equal("", f.txtPhoto2.Text)
+        Assert.Equal("", Registered.Scalar("SELECT photo2 FROM property WHERE property_code = 'BIRCH'") & "")
+        Shown()
+    End Sub
+
 End Class
