@@ -97,7 +97,18 @@ Partial Public Class tenant
 
             Try
 
-                If mytenant.tenant_id.Length > 0 Then
+                If DataChanged Then
+                    ' Edits not yet saved are put on the record, as Save does, so the lists and
+                    ' bindings rebuilt below show them again. The record is read afresh on the
+                    ' first return after they are saved.
+                    BindingContext(mytenant).EndCurrentEdit()
+                    mytenant.auto2_color_id = GetComboKey(cmbAuto2Color.SelectedItem)
+                    mytenant.auto1_color_id = GetComboKey(cmbAuto1Color.SelectedItem)
+                    mytenant.parking_garage_id = GetComboKey(cmbParkingGarage.SelectedItem)
+                    mytenant.referral_type_id = GetComboKey(cmbReferralType.SelectedItem)
+                    mytenant.emergency_contact_id = GetComboKey(cboEmerg.SelectedItem)
+                    mytenant.emergency_contact_rel_id = GetComboKey(cboEmergRel.SelectedItem)
+                ElseIf mytenant.tenant_id.Length > 0 Then
                     mytenant.GetRecord(P3_UI_Module.CoID, P3_UI_Module.SiteID, P3_UI_Module.thisUser.user_id)
                 End If
             Catch ex As Exception

@@ -385,6 +385,24 @@ Public Class TenantTests
         Said()
     End Sub
 
+    ''' <summary>
+    ''' A phone number typed and a colour chosen in a saved tenant's window are still there when
+    ''' the user returns to the window from another one, and they are saved.
+    ''' </summary>
+    <Fact>
+    Public Sub EditsAreKeptWhenTheUserReturnsToTheWindow()
+        Dim f As tenant = NewTenant("Ann", "Lee")
+        f.txtphone.Text = "555-0101"
+        f.KeyPressHandler(f.txtphone, New KeyPressEventArgs("1"c))
+        Screens.Type(f, "cmbAuto1Color", "Silver")
+        WorkOrderTests.Activated(f)
+        Assert.Equal({"555-0101", "Silver"}, {f.txtphone.Text, GetComboBoxTextWithoutKey(f.cmbAuto1Color.Text)})
+        f.cmdSave.PerformClick()
+        Dialogs.Pump()
+        Assert.Equal("555-0101", Registered.Scalar("SELECT phone FROM tenant WHERE tenant_id = '" & f.KeyValue & "'"))
+        Said()
+    End Sub
+
     ''' <summary>The button of the wizard that shows this text.</summary>
     Private Function WizardButton(ByVal wiz As Crownwood.Magic.Controls.WizardControl, ByVal text As String) As Button
         Return wiz.Controls.Cast(Of Control).SelectMany(Function(p) p.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = text)
