@@ -209,7 +209,12 @@ Public Class frmMailMerge
                 objNewRTB = New System.Windows.Forms.RichTextBox
 
                 OpenRichTextFile(objNewRTB, m_filename)
-                strMergeDoc = objNewRTB.Text
+                ' The letter is merged as RTF, so its formatting stays. The header, up to the
+                ' first \pard, is written once; each tenant's copy of the body, up to the closing
+                ' brace, follows it, and the document is closed after the last one.
+                strMergeDoc = objNewRTB.Rtf
+                strMailMerge = Mid(strMergeDoc, 1, InStr(strMergeDoc, "\pard") - 1)
+                strMergeDoc = Mid(strMergeDoc, InStr(strMergeDoc, "\pard"), InStrRev(strMergeDoc, "}") - InStr(strMergeDoc, "\pard"))
 
                 For Each my_item In lvwTenant.CheckedItems
                     objTenant = New clsTenant
@@ -221,6 +226,7 @@ Public Class frmMailMerge
 
                     objNewRTB.Text &= strMailMerge
                 Next
+                strMailMerge &= "}"
 
 
                 'WRITTE FILE TO RTF

@@ -344,6 +344,8 @@ Public Class TenantTests
         Assert.Equal(1, letters.lvwLetter.Items.Count)
         Dim editor As frmP3Editor = Application.OpenForms.OfType(Of frmP3Editor).Single()
         editor.rtbLetter.Text = "Dear <% FIRST_NAME %> <% LAST_NAME %>, of <% ADDRESS %>, <% CITY %> <% STATE %> <% ZIP %>: welcome."
+        editor.rtbLetter.Select(0, 4)
+        editor.rtbLetter.SelectionFont = New Drawing.Font(editor.rtbLetter.Font, Drawing.FontStyle.Bold)
         editor.cmdSave.PerformClick()
         editor.Close()
 
@@ -360,8 +362,13 @@ Public Class TenantTests
         Dialogs.Pump()
 
         Said()
-        Dim merged As String = Application.OpenForms.OfType(Of frmP3Editor).Single().rtbLetter.Text
-        Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged)
+        Dim merged As frmP3Editor = Application.OpenForms.OfType(Of frmP3Editor).Single()
+        Assert.Contains("Dear Ida Vale, of 1 Oak St #1, Springfield IL 62701: welcome.", merged.rtbLetter.Text)
+        ' An RTF file: the greeting keeps its bold, and the page break is no text.
+        Assert.StartsWith("{\rtf", IO.File.ReadAllText(merged.Filename))
+        Assert.DoesNotContain("\page", merged.rtbLetter.Text)
+        merged.rtbLetter.Select(0, 4)
+        Assert.True(merged.rtbLetter.SelectionFont.Bold)
 
         Registered.Sql("UPDATE tenant SET dob = DATEADD(year, -30, GETDATE()) WHERE tenant_id = '" & id & "'")
         merge.cmdDeSelectAll.PerformClick()
