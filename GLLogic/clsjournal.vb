@@ -331,6 +331,7 @@ Public Class clsjournal
             oCmd.Parameters.AddWithValue("@journal_id", Me.journal_id)
             oCmd.Parameters.AddWithValue("@co_id", co_id)
             snapshot_time = oCmd.ExecuteScalar() & ""
+            oCmd.Connection.Close()
 
             'Set the InDatabase flag to true to reflect the fact that this record can
             'now be found in the database, if it hadn't been saved before

@@ -441,6 +441,7 @@ Public Class clsregister
             oCmd.Parameters.AddWithValue("@register_id", register_id)
             oCmd.Parameters.AddWithValue("@co_id", co_id)
             snapshot_time = oCmd.ExecuteScalar() & ""
+            oCmd.Connection.Close()
             InDatabase = True
         Catch myErr As Exception
             Throw New System.Exception("classregister::UpdateRecord::Error occured." & myErr.ToString(), myErr)

@@ -477,6 +477,7 @@ Public Class clsvendor
             oCmd.Parameters.AddWithValue("@vendor_id", vendor_id)
             oCmd.Parameters.AddWithValue("@co_id", co_id)
             snapshot_time = oCmd.ExecuteScalar() & ""
+            oCmd.Connection.Close()
             InDatabase = True
         Catch e As Exception
             Throw (New Exception("classvendor::UpdateRecord::Error occured." & e.ToString(), e))

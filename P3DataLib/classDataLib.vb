@@ -54,9 +54,9 @@ Public Class classDataLib
     Private Sub CheckConnection()
         Dim iTries As Integer = 0
 
-        ' Connecting happens only once per instance. After the first successful open this flag
-        ' stays true, so later calls skip this block even if the connection has since closed.
-        If Not DidPreviouslyConnect Then
+        ' The connection is opened whenever it is not open: each call closes it again when it is
+        ' done, as does a reader run with CommandBehavior.CloseConnection.
+        If _mainConnection.State <> ConnectionState.Open Then
             RaiseEvent ConnectionStatusChange("Connecting to Database server..")
             Do
                 Try
@@ -118,6 +118,7 @@ Public Class classDataLib
         Finally
             'Dispose objects
             sdr.Dispose()
+            _mainConnection.Close()
         End Try
         Return dt
     End Function
@@ -135,6 +136,8 @@ Public Class classDataLib
         Catch ex As Exception
             FillDataset = False
             Throw New Exception("classDataLib::FillDataSet --> " & ex.ToString, ex)
+        Finally
+            _mainConnection.Close()
         End Try
     End Function
 
@@ -152,6 +155,7 @@ Public Class classDataLib
             Throw New Exception("classDataLib::ExecuteSQL --> " & ex.ToString, ex)
         Finally
             cmd.Dispose()
+            _mainConnection.Close()
         End Try
     End Function
 
@@ -169,6 +173,8 @@ Public Class classDataLib
     Public Function GetSQLAdapter(ByVal strSQL As String) As SqlDataAdapter
         Try
             Call CheckConnection()
+            ' The adapter opens the closed connection itself when it fills, and closes it again.
+            _mainConnection.Close()
             Return New SqlDataAdapter(strSQL, _mainConnection)
         Catch ex As Exception
             Throw New Exception("classDataLib::GetSQLAdapter --> " & ex.ToString, ex)

@@ -55,6 +55,7 @@ Partial Public Class frmRecurManager
             Dim cmd As SqlClient.SqlCommand = localClassDataLib.GetSQLCommand(stSQL & " where recurring_charge_id = @id")
             cmd.Parameters.AddWithValue("@id", CStr(lvwRecurringCharges.SelectedItems(0).Tag))
             cmd.ExecuteNonQuery()
+            cmd.Connection.Close()
 
             LoadMainListView()
         Catch ex As Exception

@@ -173,6 +173,21 @@ Public Class DataLibTests
         Assert.Equal(2627, CType(twice.InnerException, SqlException).Number)
     End Sub
 
+    ' Each call gives its connection back, so instances dropped after a call hold none from a pool
+    ' of one, and an instance serves again after a reader closed its connection.
+    <Fact>
+    Public Sub EachCallGivesItsConnectionBack()
+        Dim one As String = conn & "Max Pool Size=1;Connect Timeout=1;"
+        Assert.Equal(0L, New classDataLib(one).ExecuteSQL("UPDATE property SET rent = 0 WHERE co_id = '" & co & "'"))
+        Assert.True(New classDataLib(one).FillDataset("SELECT * FROM property WHERE co_id = '" & co & "'", New DataSet, "property"))
+        Assert.Equal(0, New classDataLib(one).GetSQLAdapter("SELECT * FROM property WHERE co_id = '" & co & "'").Fill(New DataTable))
+        Dim db As New classDataLib(one)
+        Dim cmd As SqlCommand = db.GetSQLCommand("SELECT * FROM property WHERE co_id = @co_id")
+        cmd.Parameters.AddWithValue("@co_id", co)
+        cmd.ExecuteReader(CommandBehavior.CloseConnection).Close()
+        Assert.Equal(0L, db.ExecuteSQL("UPDATE property SET rent = 0 WHERE co_id = '" & co & "'"))
+    End Sub
+
     ' No server listens on the port: after its tries the open error itself reaches the caller,
     ' not a later complaint about an unopened connection.
     <Fact>
