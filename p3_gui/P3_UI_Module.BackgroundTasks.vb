@@ -393,8 +393,8 @@ Partial Module P3_UI_Module
                 Dim strSQL As String = "select db_version from m_company"
                 dt = [myClass].GetDataTable(strSQL)
 
-                ' A missing row, a null value or a failed query all give 0, and then every pack in
-                ' the file is treated as new.
+                ' A missing row or a null value gives 0, and then every pack in the file is treated
+                ' as new. A failed query reaches RunDBSQLPacks, which reports it and runs no pack.
                 If dt.Rows.Count < 1 Then
                     Return 0
                 End If
@@ -405,11 +405,11 @@ Partial Module P3_UI_Module
                     Return dt.Rows(0).Item(0)
                 End If
             Catch ex As Exception
-                Return 0
+                Throw
             End Try
 
         Catch ex As Exception
-            ErrorMessage(ex, "RunDBSQLPacks", "")
+            Throw
         End Try
     End Function
 

@@ -123,6 +123,14 @@ Public Class StartTests
         Assert.Empty(Dialogs.Seen)
         Assert.Equal("GOLD", Registered.Scalar("SELECT name FROM pack_tier"))
         Assert.Equal(7L, GetP3DBversion())
+
+        ' A version query that fails gives no version at all, not 0, which would run every pack again.
+        P3_UI_Module.ConnectionString = "server=127.0.0.1,1;initial catalog=p3;user id=sa;password=p3;Connect Timeout=1;"
+        Try
+            Assert.ThrowsAny(Of Exception)(Function() GetP3DBversion())
+        Finally
+            P3_UI_Module.ConnectionString = Registered.Conn
+        End Try
     End Sub
 
 End Class
