@@ -37,7 +37,7 @@ Partial Module P3_UI_Module
                 Try
                     ResultString = readHtmlPage(ProviderURL, sParams)
                 Catch ex As Exception
-                    ResultString = GetHtmlPageSource(ProviderURL & "?" & sParams)
+                    ResultString = ""
                 End Try
                 'write result into file and read result set
                 If ResultString.Trim.Length > 0 Then

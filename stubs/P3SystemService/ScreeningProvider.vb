@@ -4,7 +4,7 @@
 ' no bureau records. It answers in the same process and on the same port as P3SystemService, on
 ' REQUEST_PATH, which GetScreeningProviderURL gives for the command REP_REQUEST. It takes the
 ' program's POST, whose body is the REQ_CMD=…&AccountUserID=…& text with each value URL-encoded (readHtmlPage),
-' and its GET fallback with that text as the query (GetHtmlPageSource), and answers the XML that the
+' and a GET with that text as the query, and answers the XML that the
 ' program reads with DataSet.ReadXml: one row of return_code, return_message, credit_report_url
 ' (empty) and credit_report_data. The codes are the program's TSReturnCodes: 1000 with an HTML report
 ' made from what was sent, 1001 for another REQ_CMD, 1003 when the account user ID or password is
