@@ -61,31 +61,6 @@ Public Class LoginTests
         dlg.Close()
     End Sub
 
-    ' A new password with an apostrophe, set on the change-password form, is the one that logs in.
-    <Fact>
-    Public Sub PasswordWithAnApostropheChangedOnTheFormLogsIn()
-        Registered.Install()
-        Dialogs.Watch()
-        Dim frm As New frmChangePassword
-        frm.Show()
-        frm.txtOld.Text = Registered.Password
-        frm.txtNew.Text = "o'hara1"
-        frm.txtConfirm.Text = "o'hara1"
-        frm.cmdChange.PerformClick()
-        Dialogs.Pump()
-        Assert.Equal({"Your password has been changed successfully!"}, Dialogs.Seen)
-
-        P3_UI_Module.thisUser = Nothing
-        Dim dlg As New Login
-        dlg.Show()
-        dlg.txtUserID.Text = Registered.UserID
-        dlg.txtPassword.Text = "o'hara1"
-        dlg.cmdOK.PerformClick()
-        Dialogs.Pump()
-        Assert.True(dlg.LoginSuccess)
-        dlg.Close()
-    End Sub
-
     ''' <summary>Another site of the company, made through clssite, that the test user may use.</summary>
     Friend Shared Function AddSite(ByVal description As String) As Long
         Dim site As New clssite

@@ -37,8 +37,8 @@ Public Class StartTests
                                     For Each frm As frmChangePassword In Application.OpenForms.OfType(Of frmChangePassword)().Where(Function(f) f.Visible).ToList()
                                         typist.Stop()
                                         frm.txtOld.Text = "wrong"
-                                        frm.txtNew.Text = "pass2"
-                                        frm.txtConfirm.Text = "pass2"
+                                        frm.txtNew.Text = "o'hara2"
+                                        frm.txtConfirm.Text = "o'hara2"
                                         frm.cmdChange.PerformClick()
                                         frm.txtOld.Text = Registered.Password
                                         frm.cmdChange.PerformClick()
@@ -54,7 +54,7 @@ Public Class StartTests
         Dim dlg As New Login
         dlg.Show()
         dlg.txtUserID.Text = Registered.UserID
-        dlg.txtPassword.Text = "pass2"
+        dlg.txtPassword.Text = "o'hara2"
         dlg.cmdOK.PerformClick()
         Assert.True(dlg.LoginSuccess)
         dlg.Close()
